@@ -1,0 +1,209 @@
+Imports Microsoft.Win32
+
+Public Class RegistryToggleTweakOne2
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleTweakTwo2
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleTweakThree2
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleTweakFour2
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Friend Class RegistryToggleTweakFive2
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 7), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryFlagSetTweak
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private descriptionValue As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+
+    Public Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return descriptionValue
+        End Get
+        Private Set(value As String)
+            descriptionValue = value
+        End Set
+    End Property
+
+    Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Dim d As Integer = 0
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry64) Then
+                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), RegistryView.Registry64)
+                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
+                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry64)
+                    If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry64) Then
+                        d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+                        If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry64) Then
+                            d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), RegistryView.Registry64)
+                            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
+                                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), RegistryView.Registry64)
+                                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), RegistryView.Registry64) Then
+                                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Registry64)
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            Return d = 4
+        End Get
+        Set(value As Boolean)
+            Dim d As Integer = 0
+            If value Then
+                d = 1
+            End If
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), d, RegistryView.Registry64)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), d, RegistryView.Registry64)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), d, RegistryView.Registry64)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry64)
+        End Set
+    End Property
+End Class

@@ -1,0 +1,30 @@
+Imports Microsoft.Win32
+
+Public Class ClassesRootAssociation
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return "" = Convert.ToString(RegistryHelper2.GetValue(Registry.ClassesRoot, "", "", 0))
+        End Get
+        Set(value As Boolean)
+            If value Then
+                RegistryHelper2.SetValue(Registry.ClassesRoot, "", "", "", RegistryValueKind.String)
+            Else
+                RegistryHelper2.DeleteKey(Registry.ClassesRoot, "")
+            End If
+        End Set
+    End Property
+End Class

@@ -1,0 +1,185 @@
+Imports Microsoft.Win32
+Imports Interfaces
+
+Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class
+
+Public Class LocalMachineValueTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class
+
+Public Class LocalMachineStateTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class
+
+Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class
+
+Public Class ValueCheckTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class
+
+Public Class ByteFlagTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Dim data() As Byte = RegistryHelper.b(Of Byte())(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), RegistryView.Registry32)
+            Return data(0) = 23
+        End Get
+        Set(value As Boolean)
+            Dim bytes() As Byte
+            bytes = {CType(If(value = True, 23, 0), Byte), 0, 0, 0}
+            RegistryHelper.a(Of Byte())(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), bytes, RegistryView.Registry32)
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,32 @@
+Imports Microsoft.Win32
+Imports Interfaces
+
+Public Class CurrentUserVisibilityTweak
+    Implements ITweaker, IBooleanTweaker
+
+    Public ReadOnly Property Name As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements ITweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 0), 0, True)
+        End Get
+
+        Set(value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class

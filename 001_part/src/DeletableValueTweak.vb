@@ -1,0 +1,36 @@
+Imports Microsoft.Win32
+Imports Interfaces
+
+Public Class DeletableValueTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return Not RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            If value
+                RegistryHelper.c(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+            Else
+                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 2), StringTable.a("", 8), RegistryView.Registry32)
+            End If
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,431 @@
+Public Class RefreshIntervalSelector
+    Implements Interfaces.IUpDownSelector
+
+    Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Name
+        Get
+            Return StringTable.a("Verticle Video Size", 5)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownSelector.TweakerUID
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property DefaultInterval As Integer Implements Interfaces.IUpDownSelector.MaxValue
+        Get
+            Return 1500
+        End Get
+    End Property
+
+    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownSelector.MinValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public Property CurrentInterval As Integer Implements Interfaces.IUpDownSelector.SelectedValue
+        Get
+            Return SystemSettings.a()
+        End Get
+        Set(value As Integer)
+            SystemSettings.a(value)
+        End Set
+    End Property
+End Class
+
+Public Class UserRegistryToggle
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("Make Video Intercept Debug Visible by Default", 8)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return StringTable.a("Video Classification", 1)
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 4), StringTable.a("Value", 8), 0, True)
+        End Get
+        Set(value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 8), StringTable.a("Value", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 1), StringTable.a("Value", 6), 2, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.b(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 7), StringTable.a("Value", 3))
+                RegistryHelper2.b(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 2), StringTable.a("Value", 5))
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class ScaleUpDownComponent
+    Implements Interfaces.IUpDownBooleanComponent
+
+    Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
+        Get
+            Return StringTable.a("Luxup", 4)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.TweakerUID
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Maximum As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
+        Get
+            Return 70
+        End Get
+    End Property
+
+    Public ReadOnly Property Minimum As Integer Implements Interfaces.IUpDownBooleanComponent.MinValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.SelectedValue
+        Get
+            Return SystemSettings.h()
+        End Get
+        Set(value As Integer)
+            SystemSettings.d(value)
+        End Set
+    End Property
+
+    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+        Get
+            Return 0
+        End Get
+    End Property
+End Class
+
+Public Class UserFlagTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 0, True)
+        End Get
+        Set(value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class MachineAndUserFlagTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("Disable 3D Display Controller", 6)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Dim userValue As Boolean = RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 0), StringTable.a("Stereo3DControllerLaunchBehavior", 7), 0, True)
+            Dim machineValue As Boolean = RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 6), StringTable.a("Stereo3DControllerLaunchBehavior", 5), 0, True)
+
+            If userValue Then
+                If machineValue Then
+                    Return True
+                End If
+            End If
+
+            Return False
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 7), StringTable.a("Stereo3DControllerLaunchBehavior", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 2), StringTable.a("Stereo3DControllerLaunchBehavior", 3), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 0, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class CounterUpDownComponent
+    Implements Interfaces.IUpDownBooleanComponent
+
+    Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
+        Get
+            Return StringTable.a("Difficulty Narrator", 6)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.TweakerUID
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Maximum As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public ReadOnly Property Minimum As Integer Implements Interfaces.IUpDownBooleanComponent.MinValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.SelectedValue
+        Get
+            Return SystemSettings.i()
+        End Get
+        Set(value As Integer)
+            SystemSettings.e(value)
+        End Set
+    End Property
+
+    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+        Get
+            Return 0
+        End Get
+    End Property
+End Class
+
+Public Class HelperFlagTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("Remove Narrator", 6)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return SystemSettings.q()
+        End Get
+        Set(value As Boolean)
+            SystemSettings.l(value)
+        End Set
+    End Property
+End Class
+
+Public Class MachineValueMatchTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("When Turntabling Speed to Half", 5)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return Convert.ToString(RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 6), StringTable.a("Base", 7), Nothing)) = StringTable.a("", 6)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 3), StringTable.a("Base", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 4), StringTable.a("Base", 8), 3, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class DualHiveFlagTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, True) AndAlso RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), 0, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class MachineFlagTweak
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), 0, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class IntervalOptionsComponent
+    Implements Interfaces.ISelectBooleanComponent
+
+    Private ReadOnly m_data As Interfaces.IBooleanTweaker()
+
+    Public Sub New()
+        Dim options As IntervalOption() = {
+            New IntervalOption(0, StringTable.a("Never", 7), ""),
+            New IntervalOption(60000, StringTable.a("1 min", 6), ""),
+            New IntervalOption(300000, StringTable.a("5 min", 8), ""),
+            New IntervalOption(600000, StringTable.a("10 min", 3), ""),
+            New IntervalOption(900000, StringTable.a("15 min", 7), ""),
+            New IntervalOption(1800000, StringTable.a("30 min", 2), ""),
+            New IntervalOption(3600000, StringTable.a("1 hour", 7), ""),
+            New IntervalOption(7200000, StringTable.a("2 hour", 1), ""),
+            New IntervalOption(10800000, StringTable.a("3 hour", 5), ""),
+            New IntervalOption(21600000, StringTable.a("6 hour", 8), ""),
+            New IntervalOption(28000000, StringTable.a("8 hour", 8), ""),
+            New IntervalOption(43200000, StringTable.a("12 hour", 0), ""),
+            New IntervalOption(57600000, StringTable.a("16 hour", 4), ""),
+            New IntervalOption(64800000, StringTable.a("18 hour", 8), ""),
+            New IntervalOption(86400000, StringTable.a("1 day", 4), ""),
+            New IntervalOption(172800000, StringTable.a("2 days", 7), ""),
+            New IntervalOption(259200000, StringTable.a("3 days", 7), ""),
+            New IntervalOption(345600000, StringTable.a("4 days", 6), ""),
+            New IntervalOption(432000000, StringTable.a("5 days", 5), "")}
+
+        m_data = options
+    End Sub
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("Golden Arrows Selector", 1)
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.ISelectBooleanComponent.Value
+        Get
+            Return SystemSettings.w()
+        End Get
+        Set(ByVal value As Boolean)
+            SystemSettings.o(value)
+        End Set
+    End Property
+
+    Public ReadOnly Property Options As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectBooleanComponent.BoolVals
+        Get
+            Return m_data
+        End Get
+    End Property
+
+    Private Class IntervalOption
+        Implements Interfaces.IBooleanTweaker
+
+        Private m_text As String
+        Private m_uid As String
+        Private m_value As Integer
+
+        Public Sub New(value As Integer, text As String, uid As String)
+            m_text = text
+            m_uid = uid
+            m_value = value
+        End Sub
+
+        Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+            Get
+                Return m_text
+            End Get
+        End Property
+
+        Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+            Get
+                Return m_uid
+            End Get
+        End Property
+
+        Public Property Selected As Boolean Implements Interfaces.IBooleanTweaker.Value
+            Get
+                Return SystemSettings.v() = m_value
+            End Get
+            Set(value As Boolean)
+                If value Then
+                    SystemSettings.h(m_value)
+                End If
+            End Set
+        End Property
+    End Class
+End Class

@@ -1,0 +1,65 @@
+Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITweaker
+    Private mSubTweaks As Interfaces.IBooleanTweaker() = _
+        {New ExplorerOption(128, StringTable.Lookup("", 2), Nothing), _
+         New ExplorerOption(256, StringTable.Lookup("", 4), Nothing), _
+         New ExplorerOption(512, StringTable.Lookup("", 1), Nothing), _
+         New ExplorerOption(1024, StringTable.Lookup("", 0), Nothing), _
+         New ExplorerOption(2048, StringTable.Lookup("", 7), Nothing), _
+         New ExplorerOption(3072, StringTable.Lookup("", 1), Nothing), _
+         New ExplorerOption(4096, StringTable.Lookup("", 1), Nothing), _
+         New ExplorerOption(8192, StringTable.Lookup("", 5), Nothing)}
+
+    Public ReadOnly Property Category As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.Lookup("", 8)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return StringTable.Lookup("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Options() As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectTweaker.SubTweaks
+        Get
+            Return mSubTweaks
+        End Get
+    End Property
+
+    Private Class ExplorerOption
+        Inherits RegistryTweakBase : Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+        Private mDescription As String
+        Private mName As String
+        Private mAPI As Integer
+
+        Public Sub New(ByVal API As Integer, ByVal Name As String, ByVal Description As String)
+            mAPI = API
+            mName = Name
+            mDescription = Description
+        End Sub
+
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+            Get
+                CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
+                Return Convert.ToInt32(RegistryDwordHelper.Dword(StringTable.Lookup("", 1), StringTable.Lookup("", 1))) = mAPI
+            End Get
+            Set(ByVal Value As Boolean)
+                If Value Then
+                    CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
+                    RegistryDwordHelper.Dword(StringTable.Lookup("", 5), StringTable.Lookup("", 8), mAPI)
+                End If
+            End Set
+        End Property
+        Public ReadOnly Property Label() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+            Get
+                Return mName
+            End Get
+        End Property
+        Public ReadOnly Property Tip() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+            Get
+                Return mDescription
+            End Get
+        End Property
+    End Class
+
+End Class

@@ -1,0 +1,435 @@
+Imports INT
+Imports Utils
+Imports Microsoft.Win32
+
+Public Class RegistryToggleTweak012
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak022
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), value, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak032
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak042
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak052
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak062
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak072
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak082
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak092
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return Not RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+
+            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry) Then
+                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), 3, RegistryView.Registry)
+            End If
+
+            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), If(value = True, 2, 1), RegistryView.Registry)
+
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak102
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+
+            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry) Then
+                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 3, RegistryView.Registry)
+            End If
+
+            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), If(value = True, 0, 2), RegistryView.Registry)
+
+        End Set
+    End Property
+
+End Class
+
+Friend Class RegistryToggleTweak112
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak122
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 4), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak132
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class
+
+Public Class RegistryToggleTweak142
+    Implements Interfaces.IBooleanTweaker
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+
+    Private _statusText As String
+    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _statusText
+        End Get
+        Private Set(ByVal value As String)
+            _statusText = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), RegistryView.Registry)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), value, RegistryView.Registry)
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,24 @@
+Public Class InternalFlagTweak
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return SystemSettings.GetInternalFlag()
+        End Get
+        Set(value As Boolean)
+            SystemSettings.SetInternalFlag(value)
+        End Set
+    End Property
+End Class

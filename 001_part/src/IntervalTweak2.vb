@@ -1,0 +1,43 @@
+Imports Interfaces
+
+Public Class IntervalTweak2
+	Implements IIntervalSelecter
+	Public ReadOnly Property Name() As String Implements ITweaker.Title
+		Get
+			Return L.Tweak_DesktopWaitTime
+		End Get
+	End Property
+
+	Public ReadOnly Property Description() As String Implements ITweaker.Description
+		Get
+			Return L.Tweak_DesktopWaitTime
+		End Get
+	End Property
+
+	Public Property Interval() As Integer Implements IIntervalSelecter.Selected
+		Get
+			Return Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer", "HungAppTimeout", 20000))
+		End Get
+		Set(value As Integer)
+			RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer", "HungAppTimeout", value, Microsoft.Win32.RegistryValueKind.String)
+		End Set
+	End Property
+
+	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Min
+		Get
+			Return 20000
+		End Get
+	End Property
+
+	Public ReadOnly Property MinimumInterval() As Integer Implements IIntervalSelecter.Max
+		Get
+			Return 2000
+		End Get
+	End Property
+
+	Public ReadOnly Property FallbackInterval() As Integer Implements IIntervalSelecter.Mult
+		Get
+			Return 2000
+		End Get
+	End Property
+End Class

@@ -1,0 +1,38 @@
+Imports Microsoft.Win32
+Imports Interfaces
+
+Public Class MultiStringValueTweak : Implements IBooleanTweaker
+
+    Private _identifier As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Public Property Identifier As String Implements ITweaker.Desctiption
+        Get
+            Return _identifier
+        End Get
+        Private Set(value As String)
+            _identifier = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            If value
+                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Registry32)
+                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), StringTable.a("", 4), RegistryView.Registry32)
+            Else
+                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
+                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), StringTable.a("", 7), RegistryView.Registry32)
+            End If
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,42 @@
+Public Class NumericSpinnerTweak
+    Implements Interfaces.IUpDownBooleanComponent, Interfaces.ITweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownBooleanComponent.MinimumValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public ReadOnly Property DefaultValue As Integer Implements Interfaces.IUpDownBooleanComponent.DefaultValue
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.Value
+        Get
+            Return SystemSettings.GetNumericValue()
+        End Get
+        Set(value As Integer)
+            SystemSettings.SetNumericValue(value)
+        End Set
+    End Property
+
+    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.Step
+        Get
+            Return 0
+        End Get
+    End Property
+End Class

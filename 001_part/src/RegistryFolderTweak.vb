@@ -1,0 +1,31 @@
+Imports Microsoft.Win32
+
+Public Class RegistryFolderTweak
+    Implements Interfaces.IFolderTweaker, Interfaces.ITweaker
+
+    Private _CurrentValue As String
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.GetString("", 0)
+        End Get
+    End Property
+
+    Public Property CurrentValue As String Implements Interfaces.ITweaker.CurrentValue
+        Get
+            Return _CurrentValue
+        End Get
+        Private Set(ByVal value As String)
+            _CurrentValue = value
+        End Set
+    End Property
+
+    Public Property FolderPath As String Implements Interfaces.IFolderTweaker.FolderPath
+        Get
+            Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), RegistryView.Registry32)
+        End Get
+        Set(ByVal value As String)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class

@@ -1,0 +1,28 @@
+Imports Microsoft.Win32
+Public Class RegistryToggleTweak083 : Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+	Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+		Get
+			Return StringTable.GetString("", 7)
+		End Get
+	End Property
+
+	Private mStatus As String
+	Public Property Status As String Implements Interfaces.ITweaker.RegistryName
+		Get
+			Return mStatus
+		End Get
+		Private Set(value As String)
+			mStatus = value
+		End Set
+	End Property
+
+	Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.State
+		Get
+			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 6), RegistryView.Registry32)
+		End Get
+		Set(value As Boolean)
+			RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), value, RegistryView.Registry32)
+		End Set
+	End Property
+End Class

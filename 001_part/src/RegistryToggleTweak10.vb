@@ -1,0 +1,31 @@
+Imports Microsoft.Win32
+
+Public Class RegistryToggleTweak10
+    Implements Interfaces.IBooleanTweaker
+
+    Private _status As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+
+    Public Property Status As String Implements Interfaces.ITweaker.Description
+        Get
+            Return _status
+        End Get
+        Private Set(ByVal value As String)
+            _status = value
+        End Set
+    End Property
+
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IBooleanTweaker_Active
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), RegistryView.Registry32)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class

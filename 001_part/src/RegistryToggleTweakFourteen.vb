@@ -1,0 +1,31 @@
+Imports Microsoft.Win32
+
+Public Class RegistryToggleTweakFourteen
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Private _CurrentValue As String
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.GetString("", 3)
+        End Get
+    End Property
+
+    Public Property CurrentValue As String Implements Interfaces.ITweaker.CurrentValue
+        Get
+            Return _CurrentValue
+        End Get
+        Private Set(ByVal value As String)
+            _CurrentValue = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry32)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class

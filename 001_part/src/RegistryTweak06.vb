@@ -1,0 +1,30 @@
+Imports Microsoft.Win32
+Imports Interfaces
+
+Public Class RegistryTweak06
+    Implements IBooleanTweaker, ITweaker
+    Private _summary As String
+    Public ReadOnly Property Title As String Implements ITweaker.a
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Public Property Summary As String Implements ITweaker.b
+        Get
+            Return _summary
+        End Get
+        Private Set(ByVal value As String)
+            _summary = value
+        End Set
+    End Property
+
+    Public Property Enabled As Boolean Implements IBooleanTweaker.c
+        Get
+            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry64)
+        End Get
+        Set(ByVal value As Boolean)
+            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), value, StringTable.a("", 4), RegistryView.Registry64)
+        End Set
+    End Property
+End Class

@@ -1,0 +1,103 @@
+Imports Interfaces
+Imports Microsoft.Win32
+
+Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
+	Public ReadOnly Property Caption As String Implements ITweaker.Name
+		Get
+			Return "Save Path"
+		End Get
+	End Property
+
+	Public ReadOnly Property Note As String Implements ITweaker.Description
+		Get
+			Return Nothing
+		End Get
+	End Property
+
+	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+		Get
+			CurrentRoot = Registry.CurrentUser
+			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
+		End Get
+		Set(value As Boolean)
+			CurrentRoot = Registry.CurrentUser
+			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\NewShortcutHandlers\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
+		End Set
+	End Property
+End Class
+
+
+Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
+	Public ReadOnly Property Caption As String Implements ITweaker.Name
+		Get
+			Return "Save Files' State"
+		End Get
+	End Property
+
+	Public ReadOnly Property Note As String Implements ITweaker.Description
+		Get
+			Return Nothing
+		End Get
+	End Property
+
+	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+		Get
+			CurrentRoot = Registry.CurrentUser
+			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
+		End Get
+		Set(value As Boolean)
+			CurrentRoot = Registry.CurrentUser
+			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers", value)
+		End Set
+	End Property
+End Class
+
+Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
+	Public ReadOnly Property Caption As String Implements ITweaker.Name
+		Get
+			Return "Aero Peek"
+		End Get
+	End Property
+
+	Public ReadOnly Property Note As String Implements ITweaker.Description
+		Get
+			Return Nothing
+		End Get
+	End Property
+
+	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+		Get
+			CurrentRoot = Registry.CurrentUser
+			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+		End Get
+		Set(value As Boolean)
+			CurrentRoot = Registry.CurrentUser
+			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
+		End Set
+	End Property
+End Class
+
+Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
+	Public ReadOnly Property Caption As String Implements ITweaker.Name
+		Get
+			Return "Aero Fade"
+		End Get
+	End Property
+
+	Public ReadOnly Property Note As String Implements ITweaker.Description
+		Get
+			Return Nothing
+		End Get
+	End Property
+
+	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+		Get
+			CurrentRoot = Registry.CurrentUser
+			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+		End Get
+		Set(value As Boolean)
+			CurrentRoot = Registry.CurrentUser
+			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer", "ExtendedUIHoverTime", value)
+		End Set
+	End Property
+End Class

@@ -1,0 +1,176 @@
+Imports Microsoft.Win32
+
+Public Class UserTweakSeven
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 8), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class UserTweakEight
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+<Interfaces.VistaOnly>
+Public Class VistaMachineTweak
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class UserTweakNine
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 7), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class UserTweakTen
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 3), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class
+
+Public Class UserTweakEleven
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+            Else
+                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+End Class

@@ -1,0 +1,66 @@
+Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITweaker
+    Private mSubTweaks As Interfaces.IBooleanTweaker() = _
+                {New ShellOption(32, StringTable.Lookup("", 8), StringTable.Lookup("", 7)), _
+                 New ShellOption(64, StringTable.Lookup("", 7), StringTable.Lookup("", 6)), _
+                 New ShellOption(128, StringTable.Lookup("", 1), StringTable.Lookup("", 7))}
+
+    Public ReadOnly Property Group As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.Lookup("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Summary As String Implements Interfaces.ITweaker.Description
+        Get
+            Return StringTable.Lookup("", 2)
+        End Get
+    End Property
+
+    Public ReadOnly Property Options() As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectTweaker.SubTweaks
+        Get
+            Return mSubTweaks
+        End Get
+    End Property
+
+    Private Class ShellOption : Inherits RegistryTweakBase : Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+        Private mDescription As String
+        Private mName As String
+        Private mAPI As Integer
+
+        Public Sub New(ByVal API As Integer, ByVal Name As String, ByVal Description As String)
+            mAPI = API
+            mName = Name
+            mDescription = Description
+        End Sub
+
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+
+            Get
+                Dim APIValue As UInteger = 0UI
+                Try : _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.Lookup("", 8), True)
+                    Dim NewAPIValue As Object = _32Bit.GetValue(StringTable.Lookup("", 8))
+                    If NewAPIValue IsNot Nothing Then : APIValue = CType(NewAPIValue, UInteger) : End If
+                Catch : End Try
+
+                Return CLng(APIValue) = mAPI
+            End Get
+            Set(ByVal Value As Boolean)
+                If Value Then
+                    _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.Lookup("", 0), True)
+                    _32Bit.SetValue(StringTable.Lookup("", 5), mAPI)
+                End If
+            End Set
+        End Property
+
+        Public ReadOnly Property Caption() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+            Get
+                Return Me.mName
+            End Get
+        End Property
+        Public ReadOnly Property Notes() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+            Get
+                Return mDescription
+            End Get
+        End Property
+
+    End Class
+End Class

@@ -1,0 +1,613 @@
+Imports Microsoft.Win32
+Public Class ShellStartMenuLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 2),
+                .i = StringTable.a("", 7),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+<Interfaces.VistaOnly()> Public Class VistaStartMenuLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 1),
+                .i = StringTable.a("", 4),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellDesktopLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 4),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellRecycleLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 5),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellTempLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 7),
+                .i = StringTable.a("", 8),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellDocumentsLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 0),
+                .i = StringTable.a("", 2),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellSystemLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 8),
+                .i = StringTable.a("", 5),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellFontsLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 7),
+                .i = StringTable.a("", 4),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellNetworkLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 1),
+                .i = StringTable.a("", 2),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+<Interfaces.VistaOnly()> Public Class VistaNetworkLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 5),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class ShellPrinterLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 1),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+<Interfaces.VistaOnly()> Public Class VistaPrinterLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 7),
+                .i = StringTable.a("", 0),
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+<Interfaces.VistaOnly()> Public Class VistaFavoritesLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 5),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+<Interfaces.VistaOnly()> Public Class VistaHistoryLauncher
+    Implements Interfaces.IProgramsLauncher
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
+        Dim buf As New System.Text.StringBuilder(260)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        If returnValue = 0 Then
+            Dim info As New ShellExecuteInfo With {
+                .f = IntPtr.Zero,
+                .g = Nothing,
+                .h = StringTable.a("", 4),
+                .i = Nothing,
+                .j = buf.ToString,
+                .k = ShellExecuteInfo.ShowCommand.Show}
+            info.a()
+        End If
+    End Sub
+End Class
+Public Class RegistryToggleAlpha
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleBeta
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleGamma
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 6), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleDelta
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleEpsilon
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleZeta
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleEta
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleTheta
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 8)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 3), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleIota
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryToggleKappa
+    Implements Interfaces.IBooleanTweaker
+    Implements Interfaces.ITweaker
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
+        End Set
+    End Property
+End Class

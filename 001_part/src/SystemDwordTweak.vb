@@ -1,0 +1,31 @@
+Imports Interfaces
+
+<VistaOnlyAttribute> _
+Public Class SystemDwordTweak
+	Implements IBooleanTweaker
+	Public ReadOnly Property Name() As String Implements ITweaker.Title
+		Get
+			Return L.Tweak_UserAccessControl
+		End Get
+	End Property
+
+	Public ReadOnly Property Description() As String Implements ITweaker.Description
+		Get
+			Return L.Tweak_UserAccessControl_Description
+		End Get
+	End Property
+
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+		Get
+			Dim x = Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
+			Return If(x = 4, True, (If(x = 2, False, False)))
+		End Get
+		Set(value As Boolean)
+			If value Then
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(4), Microsoft.Win32.RegistryValueKind.DWord)
+			Else
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(2), Microsoft.Win32.RegistryValueKind.DWord)
+			End If
+		End Set
+	End Property
+End Class

@@ -1,0 +1,30 @@
+Imports System.IO
+
+Public Class TemplateFileTweak
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Property IsFileMissing As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return Not File.Exists(Environment.ExpandEnvironmentVariables("") & "")
+        End Get
+        Set(value As Boolean)
+            If value Then
+                RegistryHelper2.Execute("")
+            Else
+                RegistryHelper2.Execute("")
+            End If
+        End Set
+    End Property
+End Class

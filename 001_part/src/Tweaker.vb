@@ -1,0 +1,328 @@
+Imports Interfaces, INT
+
+Public Class CompositeRegistryTweak
+    Implements IBooleanTweaker
+#Region "Properties"
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.State
+        Get
+            Dim d As Integer = 0
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), RegistryView.Registry32)
+                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
+                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
+                    If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry32) Then
+                        d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+                        If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
+                            d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
+                            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+                                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
+                                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            Return d = 4
+        End Get
+        Set(value As Boolean)
+            Dim d As Integer = 0
+            If value Then
+                d = 1
+            End If
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), d, RegistryView.Registry32)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry32)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), d, RegistryView.Registry32)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), d, RegistryView.Registry32)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), d, RegistryView.Registry32)
+            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), d, RegistryView.Registry32)
+        End Set
+    End Property
+#End Region
+#Region "Methods"
+    Public Sub New()
+
+    End Sub
+#End Region
+End Class
+
+Public Class FolderPathTweak
+    Implements IFolderTweaker
+#Region "Properties"
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property FolderPath As String Implements IFolderTweaker.State
+        Get
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
+            End If
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry32)
+            End If
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 2), RegistryView.Registry32)
+            End If
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry32)
+            End If
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), RegistryView.Registry32)
+            End If
+            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry32)
+            End If
+            Return ""
+        End Get
+        Set(value As String)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), value, RegistryView.Registry32)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry32)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), value, RegistryView.Registry32)
+        End Set
+    End Property
+#End Region
+#Region "Methods"
+    Public Sub New()
+
+    End Sub
+#End Region
+End Class
+
+
+Public Class FeatureOneTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class
+
+
+Public Class FeatureTwoTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 5), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class
+
+
+Public Class FeatureThreeTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class
+
+
+Public Class FeatureFourTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class
+
+
+Public Class FeatureFiveTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class
+
+
+Public Class FeatureSixTweak
+    Implements IBooleanTweaker
+    Private _tweakFile As String
+
+    Public ReadOnly Property Title As String Implements ITweaker.Key
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+
+    Public Property Description As String Implements ITweaker.TweakFile
+        Get
+            Return _tweakFile
+        End Get
+        Private Set(value As String)
+            _tweakFile = value
+        End Set
+    End Property
+
+    Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), value, RegistryView.Registry32)
+        End Set
+    End Property
+
+    Public Sub New()
+
+    End Sub
+End Class

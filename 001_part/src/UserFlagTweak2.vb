@@ -1,0 +1,29 @@
+Imports Interfaces
+
+Public Class UserFlagTweak2
+	Implements IBooleanTweaker
+	Public ReadOnly Property Name() As String Implements ITweaker.Title
+		Get
+			Return L.Tweak_SeperateProc
+		End Get
+	End Property
+
+	Public ReadOnly Property Description() As String Implements ITweaker.Description
+		Get
+			Return L.Tweak_SeperateProc_Description
+		End Get
+	End Property
+
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+		Get
+			Return RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", 0, True)
+		End Get
+		Set(value As Boolean)
+			If value Then
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", CInt(&H1), Microsoft.Win32.RegistryValueKind.DWord)
+			Else
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", CInt(&H0), Microsoft.Win32.RegistryValueKind.DWord)
+			End If
+		End Set
+	End Property
+End Class

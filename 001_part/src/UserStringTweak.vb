@@ -1,0 +1,30 @@
+Imports Interfaces
+
+Public Class UserStringTweak
+	Implements IBooleanTweaker
+	Public ReadOnly Property Name() As String Implements ITweaker.Title
+		Get
+			Return L.Misc_DontGroupTaskbar
+		End Get
+	End Property
+
+	Public ReadOnly Property Description() As String Implements ITweaker.Description
+		Get
+			Return L.Misc_DontGroupTaskbar
+		End Get
+	End Property
+
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+		Get
+			Dim groupBy As String = TryCast(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", Nothing), String)
+			Return groupBy = "2"
+		End Get
+		Set(value As Boolean)
+			If value Then
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", "2", Microsoft.Win32.RegistryValueKind.String)
+			Else
+				RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy")
+			End If
+		End Set
+	End Property
+End Class

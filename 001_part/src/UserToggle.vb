@@ -1,0 +1,29 @@
+Public Class UserToggle
+    Inherits RegistryTweakBase
+    Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+    Public ReadOnly Property Heading() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+        Get
+            Return StringTable.Lookup("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Details() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+        Get
+            Return StringTable.Lookup("", 6)
+        End Get
+    End Property
+    Public Property UserEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Dim Setting As String = RegistryStringHelper.Text(StringTable.Lookup("", 5), StringTable.Lookup("", 2))
+            If Setting = "" Then
+                Return False
+            End If
+            Return Setting <> StringTable.Lookup("", 1)
+        End Get
+        Set(ByVal Value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryStringHelper.Text(StringTable.Lookup("", 1), StringTable.Lookup("", 1), Convert.ToInt32(Value).ToString())
+        End Set
+    End Property
+End Class

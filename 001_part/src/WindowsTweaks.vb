@@ -1,0 +1,468 @@
+Public Class WindowsTweaks
+    Inherits RegistryTweakBase
+    Implements Interfaces.ISelectTweaker, Interfaces.ITweaker
+
+    Private mSubTweaks As Interfaces.IBooleanTweaker() = {
+      New DefaultTweak(),
+      New PerformanceTweak(),
+      New NetworkTweak(),
+      New PrivacyTweak(),
+      New FullTweak()}
+
+    Public Shared Property StoredBlob() As Byte()
+        Get
+            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.Lookup("", 0))
+            Return MyReg.GetValue(StringTable.Lookup("", 0))
+        End Get
+        Set(ByVal value As Byte())
+            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.Lookup("", 6), True)
+            MyReg.SetValue(StringTable.Lookup("", 1), value, Microsoft.Win32.RegistryValueKind.Binary)
+        End Set
+    End Property
+    Public Shared Property ClassicMenuEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 3), StringTable.Lookup("", 1))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryBoolHelper.Flag(StringTable.Lookup("", 3), StringTable.Lookup("", 1), value)
+        End Set
+    End Property
+    Public Shared Property VisualEffectsEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 1), StringTable.Lookup("", 8), StringTable.Lookup("", 3))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 8), StringTable.Lookup("", 3), StringTable.Lookup("", 4), value)
+        End Set
+    End Property
+    Public Shared Property BackgroundAppsEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 2), StringTable.Lookup("", 7), StringTable.Lookup("", 1))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 7), StringTable.Lookup("", 7), StringTable.Lookup("", 3), value)
+        End Set
+    End Property
+    Public Shared Property TelemetryEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 2), StringTable.Lookup("", 7))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryBoolHelper.Flag(StringTable.Lookup("", 4), StringTable.Lookup("", 7), value)
+        End Set
+    End Property
+    Public Shared Property SearchHighlightsEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 7), StringTable.Lookup("", 1))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryBoolHelper.Flag(StringTable.Lookup("", 0), StringTable.Lookup("", 6), value)
+        End Set
+    End Property
+    Public Shared Property TaskbarAnimationsEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 1), StringTable.Lookup("", 1), StringTable.Lookup("", 1))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 5), StringTable.Lookup("", 2), StringTable.Lookup("", 1), value)
+        End Set
+    End Property
+    Public Shared Property StartupDelayEnabled() As Boolean
+        Get
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 6), StringTable.Lookup("", 0))
+        End Get
+        Set(ByVal value As Boolean)
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryBoolHelper.Flag(StringTable.Lookup("", 4), StringTable.Lookup("", 2), value)
+        End Set
+    End Property
+    Public Shared Property LogFileEnabled() As Boolean
+        Get
+            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.Lookup("", 8))
+            If ValueBox.Value = StringTable.Lookup("", 6) Then
+                Return False
+            Else
+                Return True
+            End If
+        End Get
+        Set(ByVal value As Boolean)
+            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.Lookup("", 7))
+            If value Then
+                ValueBox.Value = StringTable.Lookup("", 7)
+            Else
+                ValueBox.Value = StringTable.Lookup("", 1)
+            End If
+        End Set
+    End Property
+
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+        Get
+            Return StringTable.Lookup("", 7)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+    Public ReadOnly Property SubTweaks() As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectTweaker.SubTweaks
+        Get
+            Return mSubTweaks
+        End Get
+    End Property
+
+    Private MustInherit Class BooleanTweakBase
+        Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
+
+        Protected MustOverride ReadOnly Property StoredBlob() As Byte()
+        Protected MustOverride ReadOnly Property ClassicMenuEnabled() As Boolean
+        Protected MustOverride ReadOnly Property VisualEffectsEnabled() As Boolean
+        Protected MustOverride ReadOnly Property BackgroundAppsEnabled() As Boolean
+        Protected MustOverride ReadOnly Property TelemetryEnabled() As Boolean
+        Protected MustOverride ReadOnly Property SearchHighlightsEnabled() As Boolean
+        Protected MustOverride ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+        Protected MustOverride ReadOnly Property StartupDelayEnabled() As Boolean
+        Protected MustOverride ReadOnly Property LogFileEnabled() As Boolean
+        Public MustOverride ReadOnly Property DisplayName() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+        Public MustOverride ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+            Get
+                Return WindowsTweaks.ClassicMenuEnabled = ClassicMenuEnabled AndAlso
+                    WindowsTweaks.VisualEffectsEnabled = VisualEffectsEnabled AndAlso
+                    WindowsTweaks.BackgroundAppsEnabled = BackgroundAppsEnabled AndAlso
+                    WindowsTweaks.TelemetryEnabled = TelemetryEnabled AndAlso
+                    WindowsTweaks.SearchHighlightsEnabled = SearchHighlightsEnabled AndAlso
+                    WindowsTweaks.TaskbarAnimationsEnabled = TaskbarAnimationsEnabled AndAlso
+                    WindowsTweaks.StartupDelayEnabled = StartupDelayEnabled AndAlso
+                    WindowsTweaks.LogFileEnabled = LogFileEnabled
+            End Get
+            Set(ByVal Value As Boolean)
+                If Value Then
+                    WindowsTweaks.StoredBlob = StoredBlob
+                    WindowsTweaks.ClassicMenuEnabled = ClassicMenuEnabled
+                    WindowsTweaks.VisualEffectsEnabled = VisualEffectsEnabled
+                    WindowsTweaks.BackgroundAppsEnabled = BackgroundAppsEnabled
+                    WindowsTweaks.TelemetryEnabled = TelemetryEnabled
+                    WindowsTweaks.SearchHighlightsEnabled = SearchHighlightsEnabled
+                    WindowsTweaks.TaskbarAnimationsEnabled = TaskbarAnimationsEnabled
+                    WindowsTweaks.StartupDelayEnabled = StartupDelayEnabled
+                    WindowsTweaks.LogFileEnabled = LogFileEnabled
+                End If
+            End Set
+        End Property
+    End Class
+
+    Private Class DefaultTweak
+        Inherits BooleanTweakBase
+
+        Protected Overrides ReadOnly Property StoredBlob() As Byte()
+            Get
+                Return New Byte() {144, 18, 1, 128, 16, 0, 0, 0}
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property ClassicMenuEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property VisualEffectsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property BackgroundAppsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TelemetryEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property SearchHighlightsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property StartupDelayEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property LogFileEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DisplayName() As String
+            Get
+                Return StringTable.Lookup("", 4)
+            End Get
+        End Property
+        Public Overrides ReadOnly Property Description() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
+    Private Class PerformanceTweak
+        Inherits BooleanTweakBase
+
+        Protected Overrides ReadOnly Property StoredBlob() As Byte()
+            Get
+                Return New Byte() {144, 18, 1, 128, 16, 0, 0, 0}
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property ClassicMenuEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property VisualEffectsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property BackgroundAppsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TelemetryEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property SearchHighlightsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property StartupDelayEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property LogFileEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DisplayName() As String
+            Get
+                Return StringTable.Lookup("", 5)
+            End Get
+        End Property
+        Public Overrides ReadOnly Property Description() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
+    Private Class NetworkTweak
+        Inherits BooleanTweakBase
+
+        Protected Overrides ReadOnly Property StoredBlob() As Byte()
+            Get
+                Return New Byte() {144, 18, 3, 128, 16, 0, 0, 0}
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property ClassicMenuEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property VisualEffectsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property BackgroundAppsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TelemetryEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property SearchHighlightsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property StartupDelayEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property LogFileEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DisplayName() As String
+            Get
+                Return StringTable.Lookup("", 8)
+            End Get
+        End Property
+        Public Overrides ReadOnly Property Description() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
+    Private Class PrivacyTweak
+        Inherits BooleanTweakBase
+
+        Protected Overrides ReadOnly Property StoredBlob() As Byte()
+            Get
+                Return New Byte() {144, 50, 7, 128, 16, 0, 0, 0}
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property ClassicMenuEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property VisualEffectsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property BackgroundAppsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TelemetryEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property SearchHighlightsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property StartupDelayEnabled() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property LogFileEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DisplayName() As String
+            Get
+                Return StringTable.Lookup("", 8)
+            End Get
+        End Property
+        Public Overrides ReadOnly Property Description() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
+    Private Class FullTweak
+        Inherits BooleanTweakBase
+
+        Protected Overrides ReadOnly Property StoredBlob() As Byte()
+            Get
+                Return New Byte() {144, 62, 7, 128, 16, 0, 0, 0}
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property ClassicMenuEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property VisualEffectsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property BackgroundAppsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TelemetryEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property SearchHighlightsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property TaskbarAnimationsEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property StartupDelayEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Protected Overrides ReadOnly Property LogFileEnabled() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DisplayName() As String
+            Get
+                Return StringTable.Lookup("", 1)
+            End Get
+        End Property
+        Public Overrides ReadOnly Property Description() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+End Class

@@ -1,0 +1,496 @@
+Imports Microsoft.Win32
+
+Public Class RegistryToggleOne2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 6)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleTwo2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 4)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 2), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 3), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleThree2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 2)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleFour2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 6)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleFive2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 8)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleSix2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 2)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Friend Class RegistryToggleSeven2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 8)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleEight2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 8)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleNine2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 1)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 1), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleTen2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 6)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleEleven2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 3)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 0), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Friend Class RegistryToggleTwelve2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 3)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 3), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleThirteen2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 2)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 0), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleFourteen2
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 3)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class
+
+Public Class RegistryToggleFifteen
+    Implements Interfaces.IBooleanTweaker
+
+    Private _label As String
+
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+        Get
+            Return StringTable.GetString("", 2)
+        End Get
+
+    End Property
+
+
+    Public Property Label As String Implements Interfaces.ITweaker.Label
+        Get
+            Return _label
+        End Get
+        Private Set(value As String)
+            _label = value
+        End Set
+    End Property
+
+
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Get
+            Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry64)
+        End Get
+        Set(value As Boolean)
+            RegistryHelper.SetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), value, RegistryView.Registry64)
+        End Set
+    End Property
+End Class

@@ -1,0 +1,380 @@
+Imports Interfaces
+
+Public Class RegistryTweakOne
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakTwo
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakThree
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 5)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakFour
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakFive
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakSix
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 1), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakSeven
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakEight
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakNine
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 3)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakTen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakEleven
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 6)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakTwelve
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakThirteen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 4)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakFourteen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 2)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakFifteen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakSixteen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 1)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakSeventeen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 7)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class
+Public Class RegistryTweakEighteen
+    Implements IBooleanTweaker
+    Public ReadOnly Property Title() As String Implements ITweaker.Category
+        Get
+            Return StringTable.a("", 0)
+        End Get
+    End Property
+    Public ReadOnly Property Description() As String Implements ITweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+    Property Enabled() As Boolean Implements IBooleanTweaker.State
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+        End Get
+        Set(ByVal Val As Boolean)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), Val, RegistryView.Registry32)
+        End Set
+    End Property
+End Class

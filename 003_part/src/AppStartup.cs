@@ -1,0 +1,101 @@
+using System;
+using System.IO;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
+using DevExpress.Skins;
+using DevExpress.UserSkins;
+using Interfaces;
+
+internal static class AppStartup
+{
+    public static DateTime StartTime { get; set; }
+
+    [STAThread]
+    private static void Main()
+    {
+        StartTime = DateTime.Now;
+        Mutex mutex = null;
+
+        bool createdNew;
+        mutex = new Mutex(true, string.Format("ReBound_{0}", "5FF21FC9-F17D-4AFD-B7EE-2E70B1CE288D"), out createdNew);
+        try
+        {
+            Notifier.a("Trace...");
+            AppRegistrar.a("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
+            ErrorHandler.a(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
+            ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
+            AppLifecycle.a();
+            if (!createdNew)
+            {
+                MessageBox.Show(
+                    "ReBound is already running on this machine. Only one instance at a time is allowed.",
+                    "PcSuite",
+                    MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+                return;
+            }
+            Application.SetCompatibleTextRenderingDefault(false);
+            Application.EnableVisualStyles();
+            SkinManager.EnableFormSkins();
+            OfficeSkins.Register();
+            try
+            {
+                if (!Directory.Exists(AppPaths.a()))
+                {
+                    Directory.CreateDirectory(AppPaths.a());
+                }
+                Application.ThreadException +=
+                    AppStartup.OnThreadException;
+                AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
+                ErrorHandler.a("Trace...");
+                VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
+                if (File.Exists(AppPaths.b()) && new FileInfo(AppPaths.b()).Length > 5242880L)
+                {
+                    File.Delete(AppPaths.b());
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorHandler.b(ex);
+            }
+            try
+            {
+                var progress = new BuildProgress();
+                progress.Show();
+                var pages = SettingsPageBuilder.BuildPages(progress);
+                var form = new MainForm(pages);
+                progress.Close();
+                Application.DoEvents();
+                BackgroundRunner.a = form;
+                Application.Run(form);
+                AppLifecycle.b();
+            }
+            catch (Exception ex)
+            {
+                ErrorHandler.b(ex);
+                Application.Exit();
+            }
+        }
+        finally
+        {
+            if (mutex != null)
+            {
+                mutex.Dispose();
+            }
+        }
+    }
+
+    private static void OnUnhandledException(object sender, UnhandledExceptionEventArgs args)
+    {
+        var exception = args.ExceptionObject as Exception;
+        if (exception != null)
+        {
+            ErrorHandler.a("Okay", exception);
+        }
+    }
+
+    private static void OnThreadException(object sender, ThreadExceptionEventArgs args)
+    {
+        ErrorHandler.b(args.Exception);
+    }
+}

@@ -1,0 +1,19 @@
+using System;
+using System.Runtime.CompilerServices;
+
+// ReSharper disable once CheckNamespace
+class Localizer
+{
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static string DecodeString(string text, int seed)
+    {
+        var sum = 191197067 + seed;
+        var data = text.ToCharArray();
+
+        for (var index = 0; index < data.Length; index++)
+        {
+            data[index] = (char)(((data[index] & 0xff) ^ sum++) << 8 | (byte)((data[index] >> 8) ^ sum++));
+        }
+        return String.Intern(new string(data));
+    }
+}

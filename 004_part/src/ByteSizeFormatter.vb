@@ -1,0 +1,32 @@
+Public Module ByteSizeFormatter
+    Public Function FormatByteSize(ByVal size As Long, Optional ByVal emptyForZero As Boolean = False) As String
+        If size = 0L Then
+            If emptyForZero Then
+                Return ""
+            End If
+        End If
+        Dim value As Double = size
+        Dim units As String()
+        Dim index As Integer
+        Dim names As String() = New String(4) {}
+        names(0) = ResourceStrings.GetString("", 2)
+        names(1) = ResourceStrings.GetString("", 4)
+        names(2) = ResourceStrings.GetString("", 3)
+        names(3) = ResourceStrings.GetString("", 4)
+        names(4) = ResourceStrings.GetString("", 6)
+        units = names
+        index = 0
+        Do While value >= 1024.0 AndAlso index + 1 < units.Length
+            index += 1
+            value /= 1024.0
+        Loop
+        If size <= 1024L Then
+            Return String.Format(ResourceStrings.GetString("", 6), value, units(index))
+        End If
+        Return String.Format(ResourceStrings.GetString("", 8), value, units(index))
+    End Function
+
+    Public Function FormatByteSize(ByVal size As ULong, Optional ByVal emptyForZero As Boolean = False) As String
+        Return FormatByteSize(CLng(size), emptyForZero)
+    End Function
+End Module

@@ -1,0 +1,117 @@
+Imports System.Runtime.CompilerServices
+
+Public Module EntityMapper
+
+#Region "Extension Methods"
+
+    <Extension()>
+    Public Function ToRecord(key As RawRecord) As InstalledProgram
+        With key
+            Dim KeyTokens = .Entries.ToDictionary(Function(value) value.Key, Function(value) value.Value)
+            Dim KeyLVTokens = .NumericEntries.ToDictionary(Function(value) value.Name, Function(value) value.Value)
+            Dim DisplayName As String = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
+
+            If DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 3), 0L) = 1L OrElse
+                String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 7), "") = ResourceStrings.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 4) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "") = ResourceStrings.GetString("", 2) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "") = ResourceStrings.GetString("", 3) OrElse
+                Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "")) OrElse
+                String.IsNullOrWhiteSpace(DisplayName) Then Return Nothing
+
+            Dim InstallLocation As String = RetrieveInstallLocation(key)
+
+            Dim Program As New InstalledProgram
+            With Program
+                .Icon = If(Not String.IsNullOrWhiteSpace(InstallLocation), IconCache.GetIconBitmap(InstallLocation, IconSize.Large), Nothing)
+                .DisplayName = DisplayName
+                .Publisher = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
+                .SizeBytes = DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 7), 0L)
+                .InstallLocation = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")
+                .InstallDate = RetrieveInstallDate(KeyTokens)
+                .Version = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
+                .UninstallString = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
+                .Comments = RetrieveDisplayVersion(KeyTokens)
+                .HelpLink = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 2), "")
+                .IconPath = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "")
+            End With
+
+            Return Program
+        End With
+    End Function
+
+    <Extension()>
+    Public Function ToRecords(keys As IEnumerable(Of RawRecord)) As IEnumerable(Of InstalledProgram)
+        Return From k In keys Select uninfo = k.ToRecord Where uninfo IsNot Nothing
+    End Function
+
+#End Region
+
+    Private Function RetrieveInstallDate(keyTokens As IDictionary(Of String, String)) As DateTime
+        Dim installDateRegistryValue As String = Nothing
+        Dim installDate As New DateTime
+
+        If keyTokens.TryGetValue(ResourceStrings.GetString("", 7), installDateRegistryValue) AndAlso
+            Not DateTime.TryParse(installDateRegistryValue, installDate) Then
+            Try
+                Dim year, month, day As Integer
+
+                If Integer.TryParse(installDateRegistryValue.Substring(0, 4), year) AndAlso
+                    Integer.TryParse(installDateRegistryValue.Substring(4, 2), month) AndAlso
+                    Integer.TryParse(installDateRegistryValue.Substring(6, 2), day) Then
+                    installDate = New DateTime(year, month, day)
+                End If
+            Catch ex As ArgumentOutOfRangeException
+                installDate = DateTime.MinValue
+            End Try
+        End If
+        Return installDate
+    End Function
+
+    Private Function RetrieveDisplayVersion(values As IDictionary(Of String, String)) As String
+        Dim HasVersion As Boolean = Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""))
+
+        Return If(HasVersion AndAlso values(ResourceStrings.GetString("", 0)).ToLower.Contains(ResourceStrings.GetString("", 6)),
+            Text.RegularExpressions.Regex.Replace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""), ResourceStrings.GetString("", 7), ResourceStrings.GetString("", 1), Text.RegularExpressions.RegexOptions.IgnoreCase),
+           If(HasVersion,
+            DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""),
+           If(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 1)),
+               DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 3), "") & ResourceStrings.GetString("", 5),
+           If(values(ResourceStrings.GetString("", 0)).ToLower.Contains(ResourceStrings.GetString("", 7)),
+             DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 7), "") & ResourceStrings.GetString("", 3), ""))))
+    End Function
+
+    Private Function RetrieveInstallLocation(key As RawRecord) As String
+        Dim FoundValue As StringEntry = key.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 4))
+        Dim InstallLocation As String = ""
+
+        If FoundValue IsNot Nothing Then
+            If System.IO.File.Exists(FoundValue.Value) OrElse FoundValue.Value.ToLower.Contains(ResourceStrings.GetString("", 5)) Then
+                Return FoundValue.Value
+            End If
+        End If
+
+        FoundValue = key.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 4))
+
+        If FoundValue IsNot Nothing Then
+
+            InstallLocation = FoundValue.Value
+            Dim IndexOfExe As Integer = InstallLocation.IndexOf(ResourceStrings.GetString("", 5), StringComparison.Ordinal)
+
+            If IndexOfExe < 0 Then IndexOfExe = InstallLocation.IndexOf(ResourceStrings.GetString("", 8), StringComparison.Ordinal)
+
+            Dim FoundStringEntry As StringEntry = key.DefaultIconKey.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 2))
+
+            If FoundStringEntry IsNot Nothing Then
+                InstallLocation = FoundStringEntry.Value
+            ElseIf IndexOfExe >= 0 Then
+                InstallLocation = InstallLocation.Substring(0, IndexOfExe + 4).Replace(ResourceStrings.GetString("", 3), "")
+            End If
+        End If
+
+        Return InstallLocation
+    End Function
+
+End Module

@@ -1,0 +1,3 @@
+Friend Structure TextHolder
+    Public Property Text As String
+End Structure

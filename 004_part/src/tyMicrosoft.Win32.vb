@@ -1,0 +1,53 @@
+Imports Microsoft.Win32
+
+Public Module RegistryKeyExtensions
+    <System.Runtime.CompilerServices.Extension> _
+    Public Iterator Function EnumerateSubKeys(ByVal key As RegistryKey, Optional ByVal look As RegistryViewKind = RegistryViewKind.Default, Optional ByVal n As Integer = 1, Optional ByVal lookup As Func(Of String, Boolean) = Nothing) As IEnumerable(Of RegistryKey)
+        If key Is Nothing Then
+            Return
+        End If
+
+        For Each sub_name In key.GetSubKeyNames()
+            Dim child = RegistryHelper.OpenKeyRaw(key, sub_name, False, look)
+
+            If n > 1 Then
+                For Each nested In EnumerateSubKeys(child, look, n - 1, lookup)
+                    Yield nested
+                Next
+            End If
+
+            If lookup IsNot Nothing AndAlso lookup(sub_name) Then
+                Yield child
+            ElseIf lookup Is Nothing Then
+                Yield child
+            End If
+        Next
+    End Function
+
+    <System.Runtime.CompilerServices.Extension> _
+    Public Function GetParentKey(ByVal key As RegistryKey) As RegistryKey
+        Dim i = key.Name.IndexOf("\")
+        Dim j = key.Name.LastIndexOf("\")
+        Dim s = key.Name.Substring(i + 1, j - i)
+        Dim result = Registry.LocalMachine.OpenSubKey(s)
+        If result IsNot Nothing Then
+            Return result
+        End If
+        Return Nothing
+    End Function
+
+    <System.Runtime.CompilerServices.Extension> _
+    Public Sub DeleteKey(ByVal key As RegistryKey)
+        Dim tuple = RegistryHelper.ParsePath(key.Name)
+        If key.GetSubKeyNames().Any() Then
+            tuple.Item1.DeleteSubKeyTree(tuple.Item2)
+        Else
+            tuple.Item1.DeleteSubKey(tuple.Item2)
+        End If
+    End Sub
+
+    <System.Runtime.CompilerServices.Extension> _
+    Public Function HasValueNamed(ByVal key As RegistryKey, ByVal value As String) As Boolean
+        Return key.GetValueNames().Any(Function(name) String.Equals(name, value))
+    End Function
+End Module

@@ -1,0 +1,129 @@
+using System;
+using System.Drawing;
+using System.ServiceProcess;
+using System.Windows.Forms;
+using Microsoft.VisualBasic.CompilerServices;
+using Microsoft.Win32;
+
+public partial class ListLoader
+{
+    private object items;
+
+    private object currentItem;
+
+    private void AddServiceRow(ListView listView, string name, string mode, string status, string info)
+    {
+        string text = status;
+        if (text != null)
+        {
+            if (text == StringLookup.Resolve("", 5))
+            {
+                status = StringLookup.Resolve("", 7);
+            }
+            else if (text == StringLookup.Resolve("", 3))
+            {
+                status = StringLookup.Resolve("", 1);
+            }
+            else if (text == StringLookup.Resolve("", 6))
+            {
+                status = StringLookup.Resolve("", 7);
+            }
+        }
+        ListViewItem listViewItem = new ListViewItem(new string[]
+        {
+            name,
+            mode,
+            status,
+            info,
+            null
+        });
+        if (mode == StringLookup.Resolve("", 8))
+        {
+            listViewItem.Checked = true;
+            listViewItem.SubItems[4].Text = StringLookup.Resolve("", 7);
+        }
+        else
+        {
+            listViewItem.SubItems[4].Text = StringLookup.Resolve("", 4);
+        }
+        if (status == StringLookup.Resolve("", 6))
+        {
+            listViewItem.ForeColor = Color.Maroon;
+        }
+        else
+        {
+            listViewItem.ForeColor = Color.Navy;
+        }
+        listView.Items.Add(listViewItem);
+    }
+
+    public void PopulateServices(ListView G, ImageList H)
+    {
+        ServiceController[] source = ServiceController.GetServices();
+        G.SmallImageList = H;
+        G.BeginUpdate();
+        G.Items.Clear();
+        checked
+        {
+            Bitmap image = ImageLoader.b(StringLookup.Resolve("", 5));
+            H.Images.Add(image);
+            try
+            {
+                foreach (ServiceController serviceController in source)
+                {
+                    ListViewItem item = G.Items.Add(serviceController.DisplayName, 0);
+                    item.SubItems.Add(ListLoader.StatusToText(serviceController.Status));
+                    string text = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5)));
+                    if (Math.Abs(Conversions.ToDouble(text) - 2.0) < 0.01)
+                    {
+                        item.SubItems.Add(StringLookup.Resolve("", 1));
+                    }
+                    else if (Math.Abs(Conversions.ToDouble(text) - 4.0) < 0.01)
+                    {
+                        item.SubItems.Add(StringLookup.Resolve("", 1));
+                    }
+                    else if (Math.Abs(Conversions.ToDouble(text) - 3.0) < 0.01)
+                    {
+                        item.SubItems.Add(StringLookup.Resolve("", 0));
+                    }
+                    string text2 = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 0), StringLookup.Resolve("", 8)));
+                    item.SubItems.Add(text2);
+                    item.SubItems.Add(ListLoader.a(PathResolver2.d(text2)));
+                    this.FillServiceItem(item, serviceController);
+                    item.SubItems.Add("");
+                    item.ImageIndex = H.Images.Count - 1;
+                }
+            }
+            catch (Exception ex)
+            {
+                ProjectData.SetProjectError(ex);
+                MessageBox.Show(StringLookup.Resolve("", 3));
+                ProjectData.ClearProjectError();
+            }
+            G.EndUpdate();
+        }
+    }
+
+    public static string StatusToText(ServiceControllerStatus status)
+    {
+        switch (status)
+        {
+            case ServiceControllerStatus.Stopped:
+                return StringLookup.Resolve("", 5);
+            case ServiceControllerStatus.StartPending:
+                return StringLookup.Resolve("", 2);
+            case ServiceControllerStatus.StopPending:
+                return StringLookup.Resolve("", 8);
+            case ServiceControllerStatus.Running:
+                return StringLookup.Resolve("", 6);
+            case ServiceControllerStatus.ContinuePending:
+                return StringLookup.Resolve("", 5);
+            case ServiceControllerStatus.PausePending:
+                return StringLookup.Resolve("", 0);
+            case ServiceControllerStatus.Paused:
+                return StringLookup.Resolve("", 6);
+            default:
+                return "";
+        }
+    }
+}

@@ -1,0 +1,6 @@
+public enum MessageCode
+{
+    Code0 = 4096,
+    Code1 = 4150,
+    Code2 = 4151
+}

@@ -1,0 +1,169 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+public class PageChartControl : System.Windows.Forms.UserControl
+{
+	private const int ScaleMax = 120;
+
+	private const int PageWidth = 100;
+
+	private const int EdgeMargin = 10;
+
+	private Image meterImage;
+
+	private int meterWidth;
+
+	private int meterHeight;
+
+	private DeviceReport report;
+
+	private float valueScale;
+
+	private bool limitPages;
+
+	private IContainer components;
+
+	private void OnPaintChart(object sender, PaintEventArgs e)
+	{
+		if (base.DesignMode)
+		{
+			return;
+		}
+		if (meterImage == null)
+		{
+			meterImage = (Image)ImageLoader.b(StringLookup.Resolve("DginGru'~y},v|z}blMzm{x", 4));
+			meterWidth = meterImage.Width;
+			meterHeight = meterImage.Height;
+		}
+		if (report == null)
+		{
+			return;
+		}
+		Font font = new Font(FontFamily.GenericSansSerif, 7f);
+		Graphics graphics = e.Graphics;
+		bool flag = SettingsStore.a<bool>(StringLookup.Resolve("", 1), false);
+		int num = ((int)report.q().Length <= 4 || !limitPages ? (int)report.q().Length : 4);
+		int num1 = num;
+		PageChartControl hj = this;
+		hj.Size = new Size(PageWidth * num1, base.Size.Height);
+		Point location = default(Point);
+		for (int i = 0; i < num; i++)
+		{
+			location = new Point(30 + PageWidth * i, 40);
+			int num2 = report.__n5feceb66ffc86f38d952786c();
+			float value = report.q()[i].b();
+			if (valueScale < value)
+			{
+				valueScale = value - value % 500f + 500f;
+			}
+			graphics.DrawImage(meterImage, location);
+			Brush black = new SolidBrush(Color.Black);
+			Brush gray = new SolidBrush(Color.Gray);
+			Brush brush = new SolidBrush(Color.Gray);
+			Font font1 = new Font(this.Font, FontStyle.Bold);
+			graphics.DrawString(string.Concat(StringLookup.Resolve("*a}p", 8), i + 1), font1, black, (float)location.X, (float)(location.Y - 35));
+			string item = string.Concat(value, StringLookup.Resolve("Pw", 6));
+			if (report.q()[i].d() != null)
+			{
+				string str = (!flag ? string.Concat((int)report.q()[i].d().e(), StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.q()[i].d().e()), StringLookup.Resolve("Pw", 7)));
+				item = string.Concat(item, StringLookup.Resolve("Pw", 7), str);
+			}
+			int num3 = TextMeasure.a(font, item);
+			graphics.DrawString(item, font, black, (float)(location.X + 20 - num3 / 2), (float)(location.Y - 23));
+			int num4 = meterHeight / 5;
+			for (int j = 0; j <= 5; j++)
+			{
+				float single = j * valueScale / 5f;
+				string str1 = single.ToString();
+				if (j == 0)
+				{
+					str1 = string.Concat(str1, StringLookup.Resolve("aJR", 3));
+				}
+				int num5 = TextMeasure.a(font, str1);
+				graphics.DrawString(str1, font, gray, (float)(location.X - num5), (float)(meterHeight + location.Y - num4 * j - 5));
+			}
+			if (num2 <= valueScale)
+			{
+				float y = location.Y + meterHeight - num2 * meterHeight / valueScale;
+				graphics.DrawLine(new System.Drawing.Pen(Color.Black, 1f), (float)(location.X + 7), y, (float)(location.X + meterWidth / 2), y);
+			}
+			num4 = meterHeight / 6;
+			for (int k = 0; k <= 6; k++)
+			{
+				int num6 = (int)((float)(k * ScaleMax / 6));
+				int num7 = num6;
+				string item1 = (!flag ? num7.ToString() : ((int)PageChartControl.ToFahrenheit((float)num7)).ToString());
+				if (k == 0)
+				{
+					item1 = string.Concat(item1, (!flag ? StringLookup.Resolve("a", 0) : StringLookup.Resolve("a_", 0)));
+				}
+				graphics.DrawString(item1, font, brush, (float)(location.X + meterWidth + 7), (float)(meterHeight + location.Y - num4 * k - 5));
+			}
+			float y1 = (int)(location.Y + meterHeight - value * meterHeight / valueScale);
+			int num8 = location.X + meterWidth / 2 + 2;
+			graphics.DrawLine(new System.Drawing.Pen(Color.Black, 6f), (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+			if (report.q()[i].d() != null)
+			{
+				float single1 = report.q()[i].d().e();
+				y1 = location.Y + meterHeight - report.q()[i].d().g() * meterHeight / 120f;
+				graphics.DrawLine(new System.Drawing.Pen(Color.Red, 1f), (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawString((!flag ? report.q()[i].d().g() : PageChartControl.ToFahrenheit(report.q()[i].d().g())).ToString(), font, new System.Drawing.SolidBrush(Color.Red), (float)(location.X + meterWidth - 4), y1 - 12f);
+				y1 = location.Y + meterHeight - report.q()[i].d().f() * meterHeight / 120f;
+				graphics.DrawLine(new System.Drawing.Pen(Color.Green, 1f), (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawString((!flag ? report.q()[i].d().f() : PageChartControl.ToFahrenheit(report.q()[i].d().f())).ToString(), font, new System.Drawing.SolidBrush(Color.Green), (float)(location.X + meterWidth - 4), y1);
+				float item2 = (single1 <= 120f ? single1 : 120f);
+				y1 = (int)(location.Y + meterHeight - item2 * meterHeight / 120f);
+				num8 = location.X + meterWidth / 2 + 4;
+				graphics.DrawLine(new System.Drawing.Pen(Color.Red, 2f), (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+			}
+		}
+	}
+
+	private static int ToFahrenheit(float celsius)
+	{
+		return (int)((double)celsius * 9 / 5 + 32);
+	}
+
+	private void OnChartClick(object sender, EventArgs e)
+	{
+		new SettingsForm().ShowDialog();
+	}
+
+	public void SetPages(DeviceReport deviceReport, bool limit = false)
+	{
+		this.limitPages = limit;
+		report = deviceReport;
+		Invalidate();
+	}
+
+	public PageChartControl()
+	{
+		this.InitializeComponent();
+	}
+
+	protected override void Dispose(bool disposing)
+	{
+		if (disposing && components != null)
+		{
+			components.Dispose();
+		}
+		base.Dispose(disposing);
+	}
+
+	private void InitializeComponent()
+	{
+		base.SuspendLayout();
+		base.AutoScaleDimensions = new SizeF(6f, 13f);
+		base.AutoScaleMode = AutoScaleMode.Font;
+		this.BackColor = SystemColors.Control;
+		this.Cursor = Cursors.Hand;
+		base.DoubleBuffered = true;
+		base.Name = StringLookup.Resolve("\"NuBbNWCrM", 5);
+		base.Size = new System.Drawing.Size(410, 248);
+		this.Paint += new PaintEventHandler(this.OnPaintChart);
+		this.Click += new EventHandler(this.OnChartClick);
+		base.ResumeLayout(false);
+	}
+}

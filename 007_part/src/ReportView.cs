@@ -1,0 +1,174 @@
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.XtraEditors;
+
+public class ReportView : BaseUserControl
+{
+  private const int ColumnWidth=425;
+
+  private readonly List<GroupControl> groups;
+
+  private readonly List<ReportRow> rows;
+
+  private IContainer components;
+
+  private Panel panel;
+
+  public ReportView(Catalog catalog)
+  {
+    rows = new List<ReportRow>();
+    InitializeComponent();
+    base.a = true;
+
+    groups = new List<GroupControl>();
+    panel.Layout += OnPanelLayout;
+
+    for(int index = 0; index<catalog.f().Length; index++)
+    {
+      var folder = catalog.f()[index];
+      AddCategory(folder, index, catalog);
+      Height = 27+catalog.f()[index].e().Length*23;
+    }
+  }
+
+  public void RefreshRows(Catalog catalog)
+  {
+    foreach(var row in rows)
+    {
+      row.UpdateValues(catalog);
+    }
+  }
+
+  private void OnPanelLayout(object sender,LayoutEventArgs e)
+  {
+    int columnCount;
+    if(Width/ColumnWidth>0)
+    {
+      columnCount = Width/ColumnWidth;
+    }
+    else
+    {
+      columnCount = 1;
+    }
+    List<Control>[] columns = new List<Control>[columnCount];
+    for(int ue = 0; ue<columnCount; ue++)
+    {
+      columns[ue] = new List<Control>();
+    }
+    foreach(GroupControl group in groups)
+    {
+      int column = GetMaxIndexOfColumn(columns);
+      int top = GetColumnHeight(columns[column]);
+      group.Location = new Point(column*(ColumnWidth+10),top);
+      columns[column].Add(group);
+    }
+    panel.AutoScrollPosition = new Point(0,0);
+  }
+
+  private static int GetMaxIndexOfColumn(List<Control>[] columns)
+  {
+    if(columns.Length==0)
+    {
+      return 0;
+    }
+    int resultIndex = 0;
+    int minHeight = GetColumnHeight(columns[0]);
+    for(int ue = 1; ue<columns.Length; ue++)
+    {
+      int height = GetColumnHeight(columns[ue]);
+      if(minHeight>height)
+      {
+        minHeight = height;
+        resultIndex = ue;
+      }
+    }
+    return resultIndex;
+  }
+
+  private static int GetColumnHeight(IEnumerable<Control> controls)
+  {
+    int height = 0;
+    foreach(var control in controls)
+    {
+      height += control.Height+5;
+    }
+    return height;
+  }
+
+  private void AddCategory(Folder folder,int ai,Catalog catalog)
+  {
+    GroupControl group = new GroupControl();
+    group.Text = folder.a().Replace(StringLookup.Resolve("",8),StringLookup.Resolve("",0));
+    group.Size = new Size(ColumnWidth+5,10);
+    var categoryGroup = group;
+    for(int itemIndex = 0; itemIndex<folder.e().Length; itemIndex++)
+    {
+      ReportRow row = new ReportRow(catalog,ai,itemIndex);
+      rows.Add(row);
+      AddCategoryParameter(categoryGroup,itemIndex,row);
+    }
+    groups.Add(categoryGroup);
+    groups.Sort(Compare);
+    panel.Controls.Add(categoryGroup);
+  }
+
+  private static void AddCategoryParameter(GroupControl categoryGroup,int notAll,ReportRow categoryParameter)
+  {
+    int top = 25+notAll*(categoryParameter.Height+5);
+    categoryParameter.Location = new Point(10,top);
+    categoryGroup.Controls.Add(categoryParameter);
+    categoryGroup.Height = top+27;
+  }
+
+  protected override void Dispose(bool disposing)
+  {
+    if(disposing && components!=null)
+    {
+      components.Dispose();
+    }
+    base.Dispose(disposing);
+  }
+
+  private void InitializeComponent()
+  {
+    panel = new Panel();
+    SuspendLayout();
+    es.Location = new Point(0,0);
+    es.Size = new Size(577,18);
+    es.Text = "";
+    panel.Anchor = ((AnchorStyles.Top|AnchorStyles.Bottom)|AnchorStyles.Left)|AnchorStyles.Right;
+    panel.AutoScroll = true;
+    panel.Location = new Point(3,21);
+    panel.Name = StringLookup.Resolve("",0);
+    panel.Size = new Size(574,351);
+    panel.TabIndex = 6;
+    AutoScaleDimensions = new SizeF(6f,13f);
+    AutoScaleMode = AutoScaleMode.Font;
+    base.c = "";
+    Controls.Add(panel);
+    Name = StringLookup.Resolve("",1);
+    Size = new Size(577,375);
+    Controls.SetChildIndex(panel,0);
+    Controls.SetChildIndex(es,0);
+    ResumeLayout(false);
+  }
+
+  private static int Compare(GroupControl first,GroupControl second)
+  {
+    if(first==null||second==null)
+    {
+      return 0;
+    }
+    if(first==second)
+    {
+      return 0;
+    }
+    if(first.Height<=second.Height)
+    {
+      return 1;
+    }
+    return -1;
+  }
+}

@@ -1,0 +1,119 @@
+using System;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.XtraEditors;
+
+public partial class SystemDrivePanel : LinkLabelPanel
+{
+	System.ComponentModel.IContainer components;
+	Label driveLabel;
+	LabelControl statusValueLabel;
+	LinkLabel actionLink;
+	void OnLinkClicked(object a, System.Windows.Forms.LinkLabelLinkClickedEventArgs A)
+	{
+		if (Palette.__n5feceb66ffc86f38d952786c)
+		{
+			new HelpDialog(StringLookup.Resolve("", 1)).ShowDialog();
+		}
+		else
+		{
+			if (ms == null)
+			{
+				return;
+			}
+			if ((!ms.b))
+			{
+				ms.d();
+				actionLink.Text = StringLookup.Resolve("", 8);
+			}
+			else
+			{
+				if (System.Windows.Forms.MessageBox.Show(StringLookup.Resolve("", 2), StringLookup.Resolve("", 6), System.Windows.Forms.MessageBoxButtons.OKCancel) == System.Windows.Forms.DialogResult.OK)
+				{
+					ms.e();
+				}
+			}
+		}
+	}
+	public SystemDrivePanel() : base()
+	{
+		InitializeComponent();
+		var driveLetter = new string(System.IO.Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.System)).Where(char.IsLetter).ToArray()).ToUpper();
+		base.IsReady = StringLookup.Resolve("", 5);
+		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 5));
+		driveLabel.Text = string.Format(StringLookup.Resolve("", 4), driveLetter);
+	}
+	void OnStatusChanged(object a, StatusChangedArgs A)
+	{
+		((Control)statusValueLabel).Text = string.Format(StringLookup.Resolve("", 3), A.a);
+		actionLink.Text = string.Format(StringLookup.Resolve("", 4), A.b);
+	}
+	void OnStatusCompleted(object a, EventArgs A)
+	{
+		actionLink.Text = StringLookup.Resolve("", 5);
+	}
+	public void SetStatusSource(ScanRequest a)
+	{
+		if (a == null)
+		{
+			return;
+		}
+		ms = a;
+		ms.c += OnStatusChanged;
+		ms.d += OnStatusCompleted;
+	}
+	protected override void Dispose(bool disposing)
+	{
+		if (disposing && components != null)
+		{
+			components.Dispose();
+		}
+		base.Dispose(disposing);
+	}
+	void InitializeComponent()
+	{
+		this.driveLabel = new System.Windows.Forms.Label();
+		this.statusValueLabel = new DevExpress.XtraEditors.LabelControl();
+		this.actionLink = new System.Windows.Forms.LinkLabel();
+		this.SuspendLayout();
+		this.driveLabel.AutoSize = true;
+		this.driveLabel.Font = new System.Drawing.Font(StringLookup.Resolve("", 2), 10F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+		this.driveLabel.Location = new System.Drawing.Point(76, 39);
+		this.driveLabel.Name = StringLookup.Resolve("", 3);
+		this.driveLabel.Size = new System.Drawing.Size(146, 19);
+		this.driveLabel.TabIndex = 10;
+		this.driveLabel.Text = StringLookup.Resolve("", 3);
+		this.statusValueLabel.AllowHtmlString = true;
+		this.statusValueLabel.Appearance.Font = new System.Drawing.Font(StringLookup.Resolve("", 6), 14F);
+		this.statusValueLabel.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far;
+		this.statusValueLabel.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Top;
+		this.statusValueLabel.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.Horizontal;
+		this.statusValueLabel.Location = new System.Drawing.Point(222, 35);
+		this.statusValueLabel.Name = StringLookup.Resolve("", 1);
+		this.statusValueLabel.Size = new System.Drawing.Size(15, 26);
+		this.statusValueLabel.TabIndex = 16;
+		this.statusValueLabel.Text = StringLookup.Resolve("", 6);
+		this.actionLink.AutoSize = true;
+		this.actionLink.Font = new System.Drawing.Font(StringLookup.Resolve("", 8), 10F);
+		this.actionLink.Location = new System.Drawing.Point(76, 68);
+		this.actionLink.Name = StringLookup.Resolve("", 1);
+		this.actionLink.Size = new System.Drawing.Size(55, 19);
+		this.actionLink.TabIndex = 17;
+		this.actionLink.TabStop = true;
+		this.actionLink.Text = StringLookup.Resolve("", 3);
+		this.actionLink.LinkClicked += new System.Windows.Forms.LinkLabelLinkClickedEventHandler(this.OnLinkClicked);
+		this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+		this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+		this.Controls.Add(this.statusValueLabel);
+		this.Controls.Add(this.actionLink);
+		this.Controls.Add(this.driveLabel);
+		this.Name = StringLookup.Resolve("", 4);
+		this.Controls.SetChildIndex(this.driveLabel, 0);
+		this.Controls.SetChildIndex(this.actionLink, 0);
+		this.Controls.SetChildIndex(this.statusValueLabel, 0);
+		this.ResumeLayout(false);
+		this.PerformLayout();
+	}
+}

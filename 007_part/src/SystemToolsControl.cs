@@ -1,0 +1,391 @@
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.IO;
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+using DevExpress.Utils;
+using DevExpress.XtraBars;
+using DevExpress.XtraEditors;
+using DevExpress.XtraTreeList;
+using DevExpress.XtraTreeList.Columns;
+using Interfaces;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using Microsoft.Win32;
+
+public sealed partial class SystemToolsControl : BaseUserControl
+{
+    private readonly ShellIntegration.ShellRegistry _Kernel;
+
+    [MethodImpl(MethodImplOptions.InternalCall)]
+    [DispId(1002)]
+    [return: MarshalAs(UnmanagedType.IDispatch)]
+    public extern object CreateShortcut([In] [MarshalAs(UnmanagedType.BStr)] string pathLink);
+
+    public SystemToolsControl()
+    {
+	Load += _Main_Panel_Program_Activate;
+	_Kernel = new ShellIntegration.ShellRegistry();
+	InitializeComponent();
+	GroupControl1.LookAndFeel.SkinName = Conversions.ToString("Money Twins");
+	GroupControl2.LookAndFeel.SkinName = Conversions.ToString("Onion Sky");
+	PictureEdit2.Image = (Image)ImageLoader.b(Conversions.ToString("a8ebdd05-0e75-44a1-9505-21f2a2be2bd6"));
+	PictureEdit4.Image = (Image)ImageLoader.b(Conversions.ToString("6268e060-1d53-41f8-a3aa-509cac2c0d52"));
+
+    // Shortcuts Menu
+	ContextMenuStrip Cs1;
+	Cs1 = new ContextMenuStrip()
+	{
+		ImageScalingSize = new System.Drawing.Size(24, 24)
+	};
+	Cs1.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351")), new EventHandler(this._UI_Shortcuts));
+	Cs1.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.b(Conversions.ToString("81a2c086-0e49-4e1c-b706-81f7d6268f94")), new EventHandler(this._Shortcut_Click));
+	TreeList1.ContextMenuStrip = Cs1;
+
+    // Disable customization for this control
+	barManager1.AllowQuickCustomization = false;
+	barManager1.AllowCustomization = false;
+	barManager1.ShowFullMenus = false;
+
+    // Set captions
+	ApplyCaptions();
+
+	BarButtonItem1.Glyph = (Image)ImageLoader.b(Conversions.ToString("6610dceb-5487-44f7-8b21-e6fb8939c71a"));
+	BarButtonItem2.Glyph = (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"));
+
+	PanelControl2.AutoScroll = true;
+    }
+
+    private void ApplyCaptions()
+    {
+	bar1.BarName = Conversions.ToString(StringLookup.Resolve("", 4));
+	bar1.Text = Conversions.ToString(StringLookup.Resolve("", 6));
+	BarButtonItem1.Caption = Conversions.ToString(StringLookup.Resolve("", 1));
+	BarButtonItem2.Caption = Conversions.ToString(StringLookup.Resolve("", 6));
+	bar2.BarName = Conversions.ToString("Main menu");
+	bar2.Text = Conversions.ToString("Main menu");
+	BarButtonItem3.Caption = Conversions.ToString(StringLookup.Resolve("", 3));
+	this.BarButtonItem4.Caption = Conversions.ToString(StringLookup.Resolve("", 8));
+	TreeListColumn1.Caption = Conversions.ToString(StringLookup.Resolve("", 6));
+	TreeListColumn2.Caption = Conversions.ToString(StringLookup.Resolve("", 3));
+	Bar3.BarName = Conversions.ToString(StringLookup.Resolve("", 4));
+	Bar3.Text = Conversions.ToString("Remove Tweaks");
+	GroupControl2.Text = Conversions.ToString(StringLookup.Resolve("", 4));
+	this.Button3.Text = Conversions.ToString(StringLookup.Resolve("", 4));
+	this.Button7.Text = Conversions.ToString(StringLookup.Resolve("", 2));
+	this.Button8.Text = Conversions.ToString(StringLookup.Resolve("", 8));
+	this.Button9.Text = Conversions.ToString(StringLookup.Resolve("", 7));
+	Button2.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+	GroupControl1.Text = Conversions.ToString(StringLookup.Resolve("", 3));
+	this.Button12.Text = Conversions.ToString(StringLookup.Resolve("", 6));
+	Button6.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+	this.GroupBox5.Text = Conversions.ToString(StringLookup.Resolve("", 0));
+	Button13.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+	this.GroupBox1.Text = Conversions.ToString(StringLookup.Resolve("", 2));
+	Button4.Text = Conversions.ToString(StringLookup.Resolve("", 0));
+	Button14.Text = Conversions.ToString(StringLookup.Resolve("", 6));
+	GroupBox4.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+	Button10.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+	this.Button11.Text = Conversions.ToString(StringLookup.Resolve("", 0));
+	GroupBox7.Text = Conversions.ToString(StringLookup.Resolve("", 2));
+	this.Button1.Text = Conversions.ToString(StringLookup.Resolve("", 4));
+	Button5.Text = Conversions.ToString(StringLookup.Resolve("", 7));
+	this.GroupBox3.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+    }
+
+    private void _Shortcut_Click(object sender, EventArgs e)
+    {
+	this._Tweak_Delete_All_Click(sender, e as ItemClickEventArgs);
+    }
+
+    private void _UI_Shortcuts(object sender, EventArgs e)
+    {
+	LoadEntries();
+    }
+
+    private void _Main_Panel_Program_Activate(object sender, EventArgs e)
+    {
+	this.LoadEntries();
+    }
+
+    private void LoadEntries()
+    {
+	try {
+	    PanelControl2.Visible = false;
+	    PanelControl2.Enabled = false;
+	    TreeList1.Visible = true;
+	    TreeList1.Enabled = true;
+	    TreeList1.BeginUpdate();
+	    TreeList1.Nodes.Clear();
+	    var _Sys32 = Directory.GetParent(Environment.SystemDirectory).ToString();
+	    var setting = new[] {
+		    StringLookup.Resolve("", 0),
+		    StringLookup.Resolve("", 3),
+		    StringLookup.Resolve("", 0),
+		    StringLookup.Resolve("", 6),
+		    StringLookup.Resolve("", 6),
+		    StringLookup.Resolve("", 4),
+		    StringLookup.Resolve("", 5),
+		    StringLookup.Resolve("", 2),
+		    _Sys32 + StringLookup.Resolve("", 8),
+		    StringLookup.Resolve("", 0)
+	    };
+	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), setting, 0);
+	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), setting, 10);
+	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 7), StringLookup.Resolve("", 0), setting, 2);
+	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 1), StringLookup.Resolve("", 8), setting, 2);
+	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 8), StringLookup.Resolve("", 3), StringLookup.Resolve("", 8), setting, 1);
+	    _Kernel.PopulateUserKeys(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 4), 4);
+	    _Kernel.PopulateSendToFiles(TreeList1, StringLookup.Resolve("", 0), 5, this.ImageList3);
+	    _Kernel.PopulateRegisteredExtensions(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 2), 6, this.ImageList3);
+	    TreeList1.ExpandAll();
+	    TreeList1.EndUpdate();
+	}
+	catch (System.Exception ex) {
+	    ErrorLogger.b(ex);
+	}
+    }
+
+    private void _TreeList_Prop(object sender, FocusedNodeChangedEventArgs e)
+    {
+	if (e.Node != null) {
+	    if (Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString(StringLookup.Resolve("", 6))), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString(StringLookup.Resolve("", 6))), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString("Extra")), "", false)) {
+		BarButtonItem2.Enabled = false;
+	    }
+	    else {
+		BarButtonItem2.Enabled = true;
+	    }
+	}
+    }
+
+    private void _Bar_Btn_Click(object sender, ItemClickEventArgs e)
+    {
+	LoadEntries();
+    }
+
+    private void _Tweak_Delete_All_Click(object sender, ItemClickEventArgs e)
+    {
+	if (TreeList1.FocusedNode == null) {
+	    return;
+	}
+	if (MessageBox.Show(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Conversions.ToString(StringLookup.Resolve("", 6)), TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 3)))), Conversions.ToString(StringLookup.Resolve("", 0)))), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) == DialogResult.Yes) {
+	    try {
+		if (Operators.ConditionalCompareObjectNotEqual(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 1))), "", false)) {
+		    var Regs = TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 0))).ToString();
+		    if (Regs == Conversions.ToString(StringLookup.Resolve("", 0))) {
+			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 6)))));
+		    }
+		    else if (Regs == Conversions.ToString("Current user")) {
+			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString("Current user"))));
+		    }
+		}
+		else {
+		    _Kernel.DeleteFileQuietly(Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 4)))));
+		}
+		TreeList1.Nodes.Remove(TreeList1.FocusedNode);
+	    }
+	    catch (System.Exception ex) {
+		ErrorLogger.b(ex);
+	    }
+	}
+    }
+
+    private void _Main_Panel_Program(object sender, ItemClickEventArgs e)
+    {
+	this.LoadEntries();
+    }
+
+    private void _Panel_Main(object sender, ItemClickEventArgs e)
+    {
+	try {
+	    PanelControl2.Visible = true;
+	    PanelControl2.Enabled = true;
+	    TreeList1.Visible = false;
+	    TreeList1.Enabled = false;
+	    Button5.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 7)));
+	    Button1.Enabled = !_Kernel.KeyExists();
+	    Button11.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 5)));
+	    Button10.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 2)));
+	    Button14.Enabled = !_Kernel.HasRegisteredValue(Conversions.ToString(StringLookup.Resolve("", 7)));
+	    Button4.Enabled = !_Kernel.HasRegisteredValue(Conversions.ToString(StringLookup.Resolve("", 1)));
+	    if (_Kernel.ContextMenuEnabled) {
+		Button6.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+	    }
+	    else {
+		Button6.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+	    }
+
+	    if (_Kernel.ExtendedMenuEnabled) {
+		Button12.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+	    }
+	    else {
+		Button12.Text = Conversions.ToString("Enable");
+	    }
+	}
+	catch (System.Exception ex) {
+	    ErrorLogger.b(ex);
+	}
+    }
+
+    private bool _Find_Program_Name(string a)
+    {
+	var loopTo = (short)(TreeList1.Nodes.Count - 1);
+	for (var index = 0; index <= loopTo; index++) {
+	    var loopTo1 = TreeList1.Nodes[index].Nodes.Count - 1;
+	    for (var index2 = 0; index2 <= loopTo1; index2++) {
+		var Data1 = Environment.ExpandEnvironmentVariables(Conversions.ToString(TreeList1.Nodes[index].Nodes[index2].GetValue(Conversions.ToString(StringLookup.Resolve("", 3)))));
+		if (Data1.ToLower() == a.ToLower()) {
+		    return true;
+		}
+	    }
+	}
+	return false;
+    }
+
+    private void _Extra_MS_DPS_Click(object sender, EventArgs e)
+    {
+	_Kernel.ResetShellKeys();
+	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 6)), Conversions.ToString(StringLookup.Resolve("", 0)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+    }
+
+    private void _Extra_MS_WU_Click(object sender, EventArgs e)
+    {
+	_Kernel.InstallRegistryEntries();
+	_Kernel.InstallContextMenuKeys();
+	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 4)), Conversions.ToString(StringLookup.Resolve("", 6)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+    }
+
+    private void _Extra_MS_AV_Click(object sender, EventArgs e)
+    {
+	_Kernel.InstallFileTypeKeys();
+	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+    }
+
+    private void _Extra_MS_SC_Click(object sender, EventArgs e)
+    {
+	_Kernel.LaunchSetupProcess();
+	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 0)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+    }
+
+    private void _Extra_MS_SH_Click(object sender, EventArgs e)
+    {
+	_Kernel.ApplyShellSettings();
+	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 1)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+    }
+
+    private void _Extra_MS_AU_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 2)), Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 6)), Conversions.ToString(StringLookup.Resolve("", 5)))) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 7)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_FW_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.CreateRootKey()) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 2)), Conversions.ToString(StringLookup.Resolve("", 6)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 8)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_UAC_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 1)), Conversions.ToString(StringLookup.Resolve("", 3)))) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 3)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 8)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_SR_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 1)))) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 4)), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 5)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_LM_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.RegisterExtension(Conversions.ToString(StringLookup.Resolve("", 8)))) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 4)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_MS_Click(object sender, EventArgs e)
+    {
+	if (_Kernel.RegisterExtension(Conversions.ToString(StringLookup.Resolve("", 3)))) {
+	    LoadEntries();
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 0)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 2)), new object[] {
+		false
+	    }, null, null);
+	}
+    }
+
+    private void _Extra_MS_UAC_POL_Click(object sender, EventArgs e)
+    {
+	FolderBrowserDialog1.Description = Conversions.ToString("Browse Folder To Remove");
+	if (this.FolderBrowserDialog1.ShowDialog() == DialogResult.OK) {
+	    try {
+		var SFolder = FolderBrowserDialog1.SelectedPath;
+		var PFolder = Path.GetFileName(SFolder);
+		var SendTo = Environment.GetFolderPath(System.Environment.SpecialFolder.SendTo);
+		Interfaces.IWshShortcut shortcut = (Interfaces.IWshShortcut)CreateShortcut(SendTo + "\\Folder - " + PFolder + ".lnk");
+		var _With2 = shortcut;
+		_With2.TargetPath = SFolder;
+		_With2.Save();
+		MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 7)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    }
+	    catch (System.Exception ex) {
+		ErrorLogger.b(ex);
+	    }
+	}
+    }
+
+    private void _Extra_MS_PR_ON_Click(object sender, EventArgs e)
+    {
+	if (Button6.Text == Conversions.ToString(StringLookup.Resolve("", 5))) {
+	    _Kernel.ContextMenuEnabled = true;
+	    Button6.Text = Conversions.ToString(StringLookup.Resolve("", 0));
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 2)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	}
+	else {
+	    _Kernel.ContextMenuEnabled = false;
+	    Button6.Text = Conversions.ToString(StringLookup.Resolve("", 7));
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	}
+    }
+
+    private void _Extra_System_EXUPD_Click(object sender, EventArgs e)
+    {
+	if (Button12.Text == Conversions.ToString(StringLookup.Resolve("", 8))) {
+	    _Kernel.ExtendedMenuEnabled = true;
+	    Button12.Text = Conversions.ToString(StringLookup.Resolve("", 3));
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	}
+	else {
+	    _Kernel.ExtendedMenuEnabled = false;
+	    Button12.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	}
+    }
+}

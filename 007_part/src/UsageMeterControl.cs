@@ -1,0 +1,129 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.Utils;
+using DevExpress.XtraEditors;
+using MoreLinq;
+
+using System.Linq;
+
+public partial class UsageMeterControl : LinkLabelPanel
+{
+    private const int LocalFixedKind = 512;
+
+    private float? _freePercent;
+    private float? _usedPercent;
+
+    private readonly ToolTipController _toolTipController = new ToolTipController();
+    public UsageMeterControl()
+    {
+        InitializeComponent();
+        IsReady = "Partitions";
+    }
+
+    private static bool IsLocalFixedDrive(Folder folder)
+    {
+        return (int)folder.GetKind() == LocalFixedKind;
+    }
+
+    private static GroupItem GetMaxSizePartition(Folder folder)
+    {
+        return folder.GetItems().Where(HasWarning).MaxBy(GetPartitionData);
+    }
+
+    private static bool HasHddUsage(GroupItem data)
+    {
+        return data.GetName() == StringLookup.Resolve("", 4);
+    }
+
+    private static bool HasSsdUsage(GroupItem data)
+    {
+        return data.GetName() == StringLookup.Resolve("", 8);
+    }
+
+    private static bool HasRecUsage(GroupItem data)
+    {
+        return data.GetName() == StringLookup.Resolve("", 1);
+    }
+
+    private static bool HasWarning(GroupItem data)
+    {
+        return data.GetName() == StringLookup.Resolve("", 5);
+    }
+
+    private static float GetPartitionData(GroupItem data)
+    {
+        return data.GetValue();
+    }
+
+    public void UpdateFromSource(Catalog source)
+    {
+        var hddData = source.GetFolders().Where(IsLocalFixedDrive).ToArray();
+        Visible = (hddData.Length != 0);
+        if (hddData.Length == 0)
+        {
+            return;
+        }
+
+        var worstHdd = hddData.MaxBy(GetMaxSizePartition);
+        GroupItem[] partitions = worstHdd.GetItems();
+
+        var hddUsage = partitions.FirstOrDefault(HasHddUsage);
+        var recUsage = partitions.FirstOrDefault(HasSsdUsage);
+        var ssdUsage = partitions.FirstOrDefault(HasRecUsage);
+
+        _freePercent = hddUsage != null ? hddUsage.GetValue() : 100f;
+        _usedPercent = recUsage != null ? recUsage.GetValue() : 0f;
+        float total = ssdUsage != null ? ssdUsage.GetValue() : 0f;
+
+        _PrcFreeHdd.Text = string.Format(StringLookup.Resolve("", 1), _freePercent);
+        _PrcUsedHdd.Text = string.Format(StringLookup.Resolve("", 0), 100 - _usedPercent);
+        _LabelTotal.Text = string.Format("Total (avg.): {0} %", total);
+
+        if (_usedPercent > 50)
+        {
+            _toolTipController.SetToolTipIconType(this, ToolTipIconType.Asterisk);
+            _toolTipController.SetToolTip(this, "Space is drained. Free up some.");
+        }
+
+        float prc;
+        if (_freePercent.HasValue)
+        {
+            prc = _freePercent.Value;
+            if (_usedPercent.HasValue)
+            {
+                var free = 100 - _usedPercent.Value;
+                if (free < prc)
+                    prc = free;
+            }
+
+            Thumbnail = GetHddImage(prc);
+        }
+
+        ShowWarning = _usedPercent > 50;
+        ShowAlert = _usedPercent > 75;
+    }
+
+    #region Image
+    private Image GetHddImage(float prc)
+    {
+        var img = ImageLoader.GetBitmap("hdd_normal1");
+        if (prc > 80)
+            img = ImageLoader.GetBitmap("hdd_normal3");
+        else if (prc > 50)
+            img = ImageLoader.GetBitmap("hdd_normal2");
+        return img;
+    }
+    #endregion
+
+    #region IDisposable Support
+    protected override void Dispose(bool disposing)
+    {
+        if (disposing && ((components != null)))
+        {
+            components.Dispose();
+        }
+        base.Dispose(disposing);
+    }
+    #endregion
+}
