@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class RegistryBoolTweakOne
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Administrator", 1)
         End Get
@@ -28,7 +28,7 @@ End Class
 
 Public Class RegistryBoolTweakTwo
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Windows Error Reporting", 6)
         End Get
@@ -54,7 +54,7 @@ End Class
 
 Public Class RegistryBoolTweakThree
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Windows Explorer Sidebar", 0)
         End Get
@@ -80,7 +80,7 @@ End Class
 
 Public Class RegistryBoolTweakFour
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Sidebar", 3)
         End Get
@@ -106,7 +106,7 @@ End Class
 
 Public Class RegistryBoolTweakFive
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Windows Media Player - Enable Autoplay", 7)
         End Get
@@ -132,7 +132,7 @@ End Class
 
 Public Class RegistryBoolTweakSix
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Control Process Prioritization", 7)
         End Get
@@ -158,7 +158,7 @@ End Class
 
 Public Class RegistryBoolTweakSeven
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Windows User Account Control", 6)
         End Get
@@ -184,7 +184,7 @@ End Class
 
 Public Class RegistryBoolTweakEight
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Virtual Memory", 7)
         End Get
@@ -210,7 +210,7 @@ End Class
 
 Public Class RegistryBoolTweakNine
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Remote Assistance", 1)
         End Get
@@ -236,7 +236,7 @@ End Class
 
 Public Class RegistryBoolTweakTen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Remote Desktop", 0)
         End Get
@@ -262,7 +262,7 @@ End Class
 
 Friend Class RegistryBoolTweakEleven
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Windows Live Messenger file transfers", 6)
         End Get
@@ -288,7 +288,7 @@ End Class
 
 Public Class RegistryBoolTweakTwelve
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Disk Cleanup Wizard", 6)
         End Get
@@ -314,7 +314,7 @@ End Class
 
 Public Class RegistryBoolTweakThirteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Automatic Updates", 7)
         End Get
@@ -340,7 +340,7 @@ End Class
 
 Public Class RegistryBoolTweakFourteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Keyboard indicators for toggle keys", 2)
         End Get
@@ -366,7 +366,7 @@ End Class
 
 Public Class RegistryBoolTweakFifteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Handle
+    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
             Return StringTable.a("Mouse pointer shadow", 1)
         End Get

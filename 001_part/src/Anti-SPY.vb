@@ -6,14 +6,14 @@ Public Class RegistryFlagTweakOne
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -22,7 +22,7 @@ Public Class RegistryFlagTweakOne
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0),
@@ -41,14 +41,14 @@ Public Class RegistryFlagTweakTwo
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -57,7 +57,7 @@ Public Class RegistryFlagTweakTwo
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1),
@@ -76,14 +76,14 @@ Public Class RegistryFlagTweakThree
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -92,7 +92,7 @@ Public Class RegistryFlagTweakThree
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2),
@@ -111,14 +111,14 @@ Public Class RegistryFlagTweakFour
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -127,7 +127,7 @@ Public Class RegistryFlagTweakFour
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
@@ -146,14 +146,14 @@ Public Class RegistryFlagTweakFive
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -162,7 +162,7 @@ Public Class RegistryFlagTweakFive
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1),
@@ -181,14 +181,14 @@ Public Class RegistryFlagTweakSix
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 7)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -197,7 +197,7 @@ Public Class RegistryFlagTweakSix
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5),
@@ -216,14 +216,14 @@ Public Class RegistryFlagTweakSeven
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -232,7 +232,7 @@ Public Class RegistryFlagTweakSeven
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5),
@@ -251,14 +251,14 @@ Public Class RegistryFlagTweakEight
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -267,7 +267,7 @@ Public Class RegistryFlagTweakEight
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5),
@@ -286,14 +286,14 @@ Public Class RegistryFlagTweakNine
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -302,7 +302,7 @@ Public Class RegistryFlagTweakNine
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
@@ -321,14 +321,14 @@ Public Class LaunchProgramEight
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -348,14 +348,14 @@ Public Class LaunchProgramThree
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -375,14 +375,14 @@ Public Class LaunchProgramTwo
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 1)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -402,14 +402,14 @@ Public Class LaunchProgramOne
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -429,14 +429,14 @@ Public Class LaunchProgramSeven
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -456,14 +456,14 @@ Public Class RegistryFlagTweakTen
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -472,7 +472,7 @@ Public Class RegistryFlagTweakTen
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5),
@@ -491,14 +491,14 @@ Public Class RegistryFlagTweakEleven
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -507,7 +507,7 @@ Public Class RegistryFlagTweakEleven
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1),
@@ -526,14 +526,14 @@ Public Class RegistryFlagTweakTwelve
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -542,7 +542,7 @@ Public Class RegistryFlagTweakTwelve
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1),
@@ -561,14 +561,14 @@ Public Class RegistryFlagTweakThirteen
 
     Private _key As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Key
+    Property Key As String Implements Interfaces.ITweaker.Description
         Get
             Return _key
         End Get
@@ -577,7 +577,7 @@ Public Class RegistryFlagTweakThirteen
         End Set
     End Property
 
-    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
                 RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6),

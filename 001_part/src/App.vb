@@ -20,7 +20,7 @@ Public Class RegistryToggleTweakOne2
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry64)
         End Get
@@ -50,7 +50,7 @@ Public Class RegistryToggleTweakTwo2
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry64)
         End Get
@@ -80,7 +80,7 @@ Public Class RegistryToggleTweakThree2
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), RegistryView.Registry64)
         End Get
@@ -110,7 +110,7 @@ Public Class RegistryToggleTweakFour2
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
         End Get
@@ -140,7 +140,7 @@ Friend Class RegistryToggleTweakFive2
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
         End Get
@@ -170,7 +170,7 @@ Public Class RegistryFlagSetTweak
         End Set
     End Property
 
-    Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
             If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry64) Then

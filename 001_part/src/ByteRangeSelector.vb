@@ -1,7 +1,7 @@
 Public Class ByteRangeSelector
     Implements Interfaces.IUpDownSelector
 
-    Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Title
+    Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Name
         Get
             Return ""
         End Get
@@ -13,19 +13,19 @@ Public Class ByteRangeSelector
         End Get
     End Property
 
-    Public ReadOnly Property MaximumValue As Integer Implements Interfaces.IUpDownSelector.MaximumValue
+    Public ReadOnly Property MaximumValue As Integer Implements Interfaces.IUpDownSelector.MaxValue
         Get
             Return 256
         End Get
     End Property
 
-    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownSelector.MinimumValue
+    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownSelector.MinValue
         Get
             Return 0
         End Get
     End Property
 
-    Public Property Value As Integer Implements Interfaces.IUpDownSelector.Value
+    Public Property Value As Integer Implements Interfaces.IUpDownSelector.SelectedValue
         Get
             Return SystemSettings.GetRangeValue()
         End Get

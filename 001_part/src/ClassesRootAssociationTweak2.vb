@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 
 Public Class ClassesRootAssociationTweak2
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return StringTable.GetString("", 0)
 		End Get
@@ -15,7 +15,7 @@ Public Class ClassesRootAssociationTweak2
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Dim firstValue As String = Convert.ToString(RegistryHelper2.ReadValue(Registry.ClassesRoot, StringTable.GetString("", 3), "", Nothing))
 			Dim secondValue As String = Convert.ToString(RegistryHelper2.ReadValue(Registry.ClassesRoot, StringTable.GetString("", 1), "", Nothing))

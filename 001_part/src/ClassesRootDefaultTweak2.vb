@@ -6,7 +6,7 @@ Imports Microsoft.Win32
 
 Public Class ClassesRootDefaultTweak2
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return L.Tweak_OpenCmdHere
 		End Get
@@ -18,7 +18,7 @@ Public Class ClassesRootDefaultTweak2
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return Convert.ToString(RegistryHelper2.ReadValue(Registry.ClassesRoot, "Directory\shell\runas\command", "", Nothing)) = "cmd.exe /s /k pushd ""%V"""
 		End Get

@@ -16,7 +16,7 @@ Public Class ClassesRootTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return False
         End Get

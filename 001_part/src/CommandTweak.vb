@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class CommandTweak
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return StringTable.GetString("", 7)
 		End Get
@@ -14,7 +14,7 @@ Public Class CommandTweak
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return False
 		End Get

@@ -11,7 +11,7 @@ Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -20,7 +20,7 @@ Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
         End Get
@@ -41,7 +41,7 @@ Public Class LocalMachineValueTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -50,7 +50,7 @@ Public Class LocalMachineValueTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
         End Get
@@ -71,7 +71,7 @@ Public Class LocalMachineStateTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -80,7 +80,7 @@ Public Class LocalMachineStateTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
         End Get
@@ -101,7 +101,7 @@ Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -110,7 +110,7 @@ Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
         End Get
@@ -131,7 +131,7 @@ Public Class ValueCheckTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -140,7 +140,7 @@ Public Class ValueCheckTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
         End Get
@@ -161,7 +161,7 @@ Public Class ByteFlagTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -170,7 +170,7 @@ Public Class ByteFlagTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim data() As Byte = RegistryHelper.b(Of Byte())(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), RegistryView.Registry32)
             Return data(0) = 23

@@ -16,7 +16,7 @@ Public Class CurrentUserDwordTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim current As Integer = Convert.ToInt32(RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0))
             If current = 4 Then

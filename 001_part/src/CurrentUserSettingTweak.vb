@@ -16,7 +16,7 @@ Public Class CurrentUserSettingTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 5), 0, True)
         End Get

@@ -16,7 +16,7 @@ Public Class CurrentUserStartupTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 0), 0, True)
         End Get

@@ -16,7 +16,7 @@ Public Class CurrentUserSwitchTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 7), 0, True)
         End Get

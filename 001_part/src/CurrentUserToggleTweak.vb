@@ -16,7 +16,7 @@ Public Class CurrentUserToggleTweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsApplied
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 4), 0, True)
         End Get

@@ -7,7 +7,7 @@ Public Class RefreshIntervalSelector
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.IUpDownSelector.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownSelector.Description
         Get
             Return ""
         End Get
@@ -44,7 +44,7 @@ Public Class UserRegistryToggle
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.a("Video Classification", 1)
         End Get
@@ -75,7 +75,7 @@ Public Class ScaleUpDownComponent
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.Description
         Get
             Return ""
         End Get
@@ -118,7 +118,7 @@ Public Class UserFlagTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.a("", 4)
         End Get
@@ -147,7 +147,7 @@ Public Class MachineAndUserFlagTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -187,7 +187,7 @@ Public Class CounterUpDownComponent
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.IUpDownBooleanComponent.Description
         Get
             Return ""
         End Get
@@ -230,7 +230,7 @@ Public Class HelperFlagTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return ""
         End Get
@@ -255,7 +255,7 @@ Public Class MachineValueMatchTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.a("", 4)
         End Get
@@ -284,7 +284,7 @@ Public Class DualHiveFlagTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -315,7 +315,7 @@ Public Class MachineFlagTweak
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -371,7 +371,7 @@ Public Class IntervalOptionsComponent
         End Get
     End Property
 
-    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return ""
         End Get
@@ -411,7 +411,7 @@ Public Class IntervalOptionsComponent
             End Get
         End Property
 
-        Public ReadOnly Property Description As String Implements Interfaces.ITweaker.TweakerUID
+        Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
             Get
                 Return m_uid
             End Get

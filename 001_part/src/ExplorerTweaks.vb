@@ -38,7 +38,7 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
             mDescription = Description
         End Sub
 
-        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
                 Return Convert.ToInt32(RegistryDwordHelper.Dword(StringTable.Lookup("", 1), StringTable.Lookup("", 1))) = mAPI
@@ -50,12 +50,12 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
                 End If
             End Set
         End Property
-        Public ReadOnly Property Label() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+        Public ReadOnly Property Label() As String Implements Interfaces.ITweaker.Name
             Get
                 Return mName
             End Get
         End Property
-        Public ReadOnly Property Tip() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+        Public ReadOnly Property Tip() As String Implements Interfaces.ITweaker.Description
             Get
                 Return mDescription
             End Get

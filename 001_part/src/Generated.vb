@@ -22,7 +22,7 @@ Public Class RegistryFlagTweakOne3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
@@ -56,7 +56,7 @@ Public Class RegistryFlagTweakTwo3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
@@ -90,7 +90,7 @@ Public Class RegistryFlagTweakThree3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
@@ -124,7 +124,7 @@ Public Class RegistryFlagTweakFour3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 8), RegistryView.Registry32)
         End Get
@@ -158,7 +158,7 @@ Friend Class RegistryFlagTweakFive3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
@@ -192,7 +192,7 @@ Public Class RegistryFlagTweakSix3
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
@@ -226,7 +226,7 @@ Public Class RegistryFlagTweakSeven2
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
@@ -260,7 +260,7 @@ Public Class RegistryFlagTweakEight2
 
 #Region "Methods"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get

@@ -1,7 +1,7 @@
 Public Class InternalFlagTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -13,7 +13,7 @@ Public Class InternalFlagTweak
         End Get
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return SystemSettings.GetInternalFlag()
         End Get

@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class IntervalTweak2
 	Implements IIntervalSelecter
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return L.Tweak_DesktopWaitTime
 		End Get
@@ -14,7 +14,7 @@ Public Class IntervalTweak2
 		End Get
 	End Property
 
-	Public Property Interval() As Integer Implements IIntervalSelecter.Selected
+	Public Property Interval() As Integer Implements IIntervalSelecter.Interval
 		Get
 			Return Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer", "HungAppTimeout", 20000))
 		End Get
@@ -23,19 +23,19 @@ Public Class IntervalTweak2
 		End Set
 	End Property
 
-	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Min
+	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Minimum
 		Get
 			Return 20000
 		End Get
 	End Property
 
-	Public ReadOnly Property MinimumInterval() As Integer Implements IIntervalSelecter.Max
+	Public ReadOnly Property MinimumInterval() As Integer Implements IIntervalSelecter.Maximum
 		Get
 			Return 2000
 		End Get
 	End Property
 
-	Public ReadOnly Property FallbackInterval() As Integer Implements IIntervalSelecter.Mult
+	Public ReadOnly Property FallbackInterval() As Integer Implements IIntervalSelecter.Increment
 		Get
 			Return 2000
 		End Get

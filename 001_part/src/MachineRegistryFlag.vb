@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Public Class MachineRegistryFlag
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -15,7 +15,7 @@ Public Class MachineRegistryFlag
         End Get
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper2.CheckValue(Registry.LocalMachine, "", "", 0, True)
         End Get

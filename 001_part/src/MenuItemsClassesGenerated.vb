@@ -14,7 +14,7 @@ Public Class MachineFlagTweak2
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 0, True)
         End Get
@@ -41,7 +41,7 @@ Public Class UserIntervalTweak
             Return Nothing
         End Get
     End Property
-    Public Property Interval As Integer Implements IIntervalSelecter.Value
+    Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
             Return Convert.ToInt32(RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 3), 400))
         End Get
@@ -49,17 +49,17 @@ Public Class UserIntervalTweak
             RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryValueKind.String)
         End Set
     End Property
-    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Max
+    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
         Get
             Return 1000
         End Get
     End Property
-    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Min
+    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Minimum
         Get
             Return 0
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Discrete
+    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
         Get
             Return 100
         End Get
@@ -79,7 +79,7 @@ Public Class UserTimeoutTweak
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public Property Timeout As Integer Implements IIntervalSelecter.Value
+    Public Property Timeout As Integer Implements IIntervalSelecter.Interval
         Get
             Return Convert.ToInt32(RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), 5000))
         End Get
@@ -87,17 +87,17 @@ Public Class UserTimeoutTweak
             RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), value, RegistryValueKind.String)
         End Set
     End Property
-    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Max
+    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
         Get
             Return 20000
         End Get
     End Property
-    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Min
+    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Minimum
         Get
             Return 2000
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Discrete
+    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
         Get
             Return 2000
         End Get
@@ -117,7 +117,7 @@ Public Class ServiceToggleTweak
             Return StringTable.a("", 6)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return False
         End Get
@@ -144,7 +144,7 @@ Public Class MachineModeTweak
             Return StringTable.a("", 7)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 3), 0))
             If X = 4 Then
@@ -177,7 +177,7 @@ Public Class VistaModeTweak
             Return StringTable.a("", 6)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 4), 0))
             If X = 4 Then
@@ -209,7 +209,7 @@ Public Class MachineSwitchTweak
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 5), 0, True)
         End Get
@@ -236,7 +236,7 @@ Public Class MachineIntervalTweak
             Return StringTable.a("", 2)
         End Get
     End Property
-    Public Property Interval As Integer Implements IIntervalSelecter.Value
+    Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
             Return Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 20000))
         End Get
@@ -244,17 +244,17 @@ Public Class MachineIntervalTweak
             RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryValueKind.String)
         End Set
     End Property
-    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Max
+    Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
         Get
             Return 20000
         End Get
     End Property
-    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Min
+    Public ReadOnly Property Minimum As Integer Implements IIntervalSelecter.Minimum
         Get
             Return 2000
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Discrete
+    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
         Get
             Return 2000
         End Get
@@ -275,7 +275,7 @@ Public Class VistaLevelTweak
             Return StringTable.a("", 0)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), 0))
 
@@ -327,7 +327,7 @@ Public Class LevelTweak
             Return StringTable.a("", 7)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), 0))
             If X = 4 Then
@@ -359,7 +359,7 @@ Public Class LevelTweakB
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim i = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), 0))
             If i = 4 Then
@@ -391,7 +391,7 @@ Public Class LevelTweakC
             Return StringTable.a("", 3)
         End Get
     End Property
-    Public Property Enabled As Boolean Implements IBooleanTweaker.IsSet
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), 0))
             If X = 4 Then

@@ -11,7 +11,7 @@ Public Class MultiStringValueTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -20,7 +20,7 @@ Public Class MultiStringValueTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
         End Get

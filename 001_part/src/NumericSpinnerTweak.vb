@@ -1,7 +1,7 @@
 Public Class NumericSpinnerTweak
     Implements Interfaces.IUpDownBooleanComponent, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -13,19 +13,19 @@ Public Class NumericSpinnerTweak
         End Get
     End Property
 
-    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownBooleanComponent.MinimumValue
+    Public ReadOnly Property MinimumValue As Integer Implements Interfaces.IUpDownBooleanComponent.MinValue
         Get
             Return 0
         End Get
     End Property
 
-    Public ReadOnly Property DefaultValue As Integer Implements Interfaces.IUpDownBooleanComponent.DefaultValue
+    Public ReadOnly Property DefaultValue As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
         Get
             Return 0
         End Get
     End Property
 
-    Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.Value
+    Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.SelectedValue
         Get
             Return SystemSettings.GetNumericValue()
         End Get
@@ -34,7 +34,7 @@ Public Class NumericSpinnerTweak
         End Set
     End Property
 
-    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.Step
+    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
         Get
             Return 0
         End Get

@@ -11,7 +11,7 @@ Public Class LocalMachineSwitchTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -20,7 +20,7 @@ Public Class LocalMachineSwitchTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), RegistryView.Registry32)
         End Get
@@ -41,7 +41,7 @@ Public Class UnsignedValueTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -50,7 +50,7 @@ Public Class UnsignedValueTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return (RegistryHelper.b(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), RegistryView.Registry32) And &HFFFFFFFFL) = 4030726516L
         End Get
@@ -75,7 +75,7 @@ Public Class CompositeFlagTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -84,7 +84,7 @@ Public Class CompositeFlagTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Dim unpark As Boolean = RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
             Dim cpmem As Boolean = RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
@@ -116,7 +116,7 @@ Public Class LocalMachineOptionTweak : Implements IBooleanTweaker
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Desctiption
+    Public Property Identifier As String Implements ITweaker.Description
         Get
             Return _identifier
         End Get
@@ -125,7 +125,7 @@ Public Class LocalMachineOptionTweak : Implements IBooleanTweaker
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Status
+    Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry32)
         End Get

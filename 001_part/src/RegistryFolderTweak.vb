@@ -5,13 +5,13 @@ Public Class RegistryFolderTweak
 
     Private _CurrentValue As String
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property CurrentValue As String Implements Interfaces.ITweaker.CurrentValue
+    Public Property CurrentValue As String Implements Interfaces.ITweaker.Description
         Get
             Return _CurrentValue
         End Get

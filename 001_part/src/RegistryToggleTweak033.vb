@@ -8,7 +8,7 @@ Public Class RegistryToggleTweak033 : Implements Interfaces.IBooleanTweaker, Int
 	End Property
 
 	Private mStatus As String
-	Public Property Status As String Implements Interfaces.ITweaker.RegistryName
+	Public Property Status As String Implements Interfaces.ITweaker.Description
 		Get
 			Return mStatus
 		End Get
@@ -17,7 +17,7 @@ Public Class RegistryToggleTweak033 : Implements Interfaces.IBooleanTweaker, Int
 		End Set
 	End Property
 
-	Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.State
+	Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0), RegistryView.Registry32)
 		End Get

@@ -20,7 +20,7 @@ Public Class RegistryToggleTweak09
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IBooleanTweaker_Active
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
         End Get

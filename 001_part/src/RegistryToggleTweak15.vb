@@ -20,7 +20,7 @@ Public Class RegistryToggleTweak15
         End Set
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IBooleanTweaker_Active
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), RegistryView.Registry32)
         End Get

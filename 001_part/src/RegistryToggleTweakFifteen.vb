@@ -5,13 +5,13 @@ Friend Class RegistryToggleTweakFifteen
 
     Private _CurrentValue As String
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.DisplayName
+    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public Property CurrentValue As String Implements Interfaces.ITweaker.CurrentValue
+    Public Property CurrentValue As String Implements Interfaces.ITweaker.Description
         Get
             Return _CurrentValue
         End Get
@@ -20,7 +20,7 @@ Friend Class RegistryToggleTweakFifteen
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get

@@ -4,13 +4,13 @@ Imports Interfaces
 Public Class RegistryTweak04
     Implements IBooleanTweaker, ITweaker
     Private _summary As String
-    Public ReadOnly Property Title As String Implements ITweaker.a
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 5)
         End Get
     End Property
 
-    Public Property Summary As String Implements ITweaker.b
+    Public Property Summary As String Implements ITweaker.Description
         Get
             Return _summary
         End Get
@@ -19,7 +19,7 @@ Public Class RegistryTweak04
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.c
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry64)
         End Get

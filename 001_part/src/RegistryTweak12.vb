@@ -4,13 +4,13 @@ Imports Interfaces
 Public Class RegistryTweak12
     Implements IBooleanTweaker, ITweaker
     Private _summary As String
-    Public ReadOnly Property Title As String Implements ITweaker.a
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 1)
         End Get
     End Property
 
-    Public Property Summary As String Implements ITweaker.b
+    Public Property Summary As String Implements ITweaker.Description
         Get
             Return _summary
         End Get
@@ -19,7 +19,7 @@ Public Class RegistryTweak12
         End Set
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.c
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
         End Get

@@ -14,7 +14,7 @@ Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements
 		End Get
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			CurrentRoot = Registry.CurrentUser
 			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
@@ -40,7 +40,7 @@ Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Imple
 		End Get
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			CurrentRoot = Registry.CurrentUser
 			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
@@ -65,7 +65,7 @@ Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implem
 		End Get
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			CurrentRoot = Registry.CurrentUser
 			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
@@ -90,7 +90,7 @@ Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Impl
 		End Get
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			CurrentRoot = Registry.CurrentUser
 			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")

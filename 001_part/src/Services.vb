@@ -9,7 +9,7 @@ Public Class UserTweakOne
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -38,7 +38,7 @@ Public Class UserTweakTwo
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -67,7 +67,7 @@ Public Class MachineTweakOne
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -96,7 +96,7 @@ Public Class UserTweakThree
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -125,7 +125,7 @@ Public Class UserTweakFour
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -154,7 +154,7 @@ Public Class UserTweakFive
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -183,7 +183,7 @@ Public Class UserTweakSix
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -212,7 +212,7 @@ Public Class MachineTweakTwo
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

@@ -9,7 +9,7 @@ Public Class UserTweakSeven
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -38,7 +38,7 @@ Public Class UserTweakEight
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -68,7 +68,7 @@ Public Class VistaMachineTweak
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -97,7 +97,7 @@ Public Class UserTweakNine
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -126,7 +126,7 @@ Public Class UserTweakTen
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -155,7 +155,7 @@ Public Class UserTweakEleven
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.TooltipDescription
+    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

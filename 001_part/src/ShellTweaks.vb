@@ -32,7 +32,7 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
             mDescription = Description
         End Sub
 
-        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
 
             Get
                 Dim APIValue As UInteger = 0UI
@@ -51,12 +51,12 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
             End Set
         End Property
 
-        Public ReadOnly Property Caption() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+        Public ReadOnly Property Caption() As String Implements Interfaces.ITweaker.Name
             Get
                 Return Me.mName
             End Get
         End Property
-        Public ReadOnly Property Notes() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+        Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
             Get
                 Return mDescription
             End Get

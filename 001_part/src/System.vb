@@ -26,7 +26,7 @@ Public Class InvertedDwordTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -76,7 +76,7 @@ Public Class PairedBoolTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -124,7 +124,7 @@ Public Class CombinedStateTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CheckFirstKey()
             CheckSecondKey()
@@ -228,7 +228,7 @@ Public Class LocalMachineValueTweak2
 #End Region
 
 #Region "IBooleanTweak Members"
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -272,7 +272,7 @@ Public Class LocalMachineFlagTweak3
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -316,7 +316,7 @@ Public Class DwordToggleTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -364,7 +364,7 @@ Public Class CurrentUserValueTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
@@ -407,7 +407,7 @@ Public Class LocalMachineBoolTweak
 #End Region
 
 #Region "IBooleanTweak Members"
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
@@ -451,7 +451,7 @@ Public Class CurrentUserBoolTweak
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
@@ -495,7 +495,7 @@ Public Class CurrentUserFlagTweak2
 
 #Region "IBooleanTweak Members"
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentKey = Microsoft.Win32.Registry.CurrentUser
 

@@ -3,7 +3,7 @@ Imports Interfaces
 <VistaOnlyAttribute> _
 Public Class SystemDwordTweak
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return L.Tweak_UserAccessControl
 		End Get
@@ -15,7 +15,7 @@ Public Class SystemDwordTweak
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Dim x = Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
 			Return If(x = 4, True, (If(x = 2, False, False)))

@@ -3,7 +3,7 @@ Imports System.IO
 Public Class TemplateFileTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -15,7 +15,7 @@ Public Class TemplateFileTweak
         End Get
     End Property
 
-    Public Property IsFileMissing As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsFileMissing As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return Not File.Exists(Environment.ExpandEnvironmentVariables("") & "")
         End Get

@@ -27,7 +27,7 @@ Public Class TimeoutTweak
         _options = options
     End Sub
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -39,7 +39,7 @@ Public Class TimeoutTweak
         End Get
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.ISelectBooleanComponent.IsEnabled
+    Public Property IsEnabled As Boolean Implements Interfaces.ISelectBooleanComponent.Value
         Get
             Return SystemSettings.GetTimeoutEnabled()
         End Get
@@ -48,7 +48,7 @@ Public Class TimeoutTweak
         End Set
     End Property
 
-    Public ReadOnly Property TimeoutOptions As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectBooleanComponent.Items
+    Public ReadOnly Property TimeoutOptions As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectBooleanComponent.BoolVals
         Get
             Return _options
         End Get
@@ -67,7 +67,7 @@ Public Class TimeoutTweak
             _ms = ms
         End Sub
 
-        Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Title
+        Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
             Get
                 Return _name
             End Get
@@ -79,7 +79,7 @@ Public Class TimeoutTweak
             End Get
         End Property
 
-        Public Property IsCurrent As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+        Public Property IsCurrent As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 Return SystemSettings.GetTimeout() = _ms
             End Get

@@ -5,13 +5,13 @@ Public Class CompositeRegistryTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 2)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -20,7 +20,7 @@ Public Class CompositeRegistryTweak
         End Set
     End Property
 
-    Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.State
+    Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
             If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
@@ -69,13 +69,13 @@ Public Class FolderPathTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 2)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -84,7 +84,7 @@ Public Class FolderPathTweak
         End Set
     End Property
 
-    Public Property FolderPath As String Implements IFolderTweaker.State
+    Public Property FolderPath As String Implements IFolderTweaker.FolderPath
         Get
             If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
                 Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
@@ -128,13 +128,13 @@ Public Class FeatureOneTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 4)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -143,7 +143,7 @@ Public Class FeatureOneTweak
         End Set
     End Property
 
-    Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
         End Get
@@ -162,13 +162,13 @@ Public Class FeatureTwoTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 7)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -177,7 +177,7 @@ Public Class FeatureTwoTweak
         End Set
     End Property
 
-    Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
         End Get
@@ -196,13 +196,13 @@ Public Class FeatureThreeTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 6)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -211,7 +211,7 @@ Public Class FeatureThreeTweak
         End Set
     End Property
 
-    Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
         End Get
@@ -230,13 +230,13 @@ Public Class FeatureFourTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 1)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -245,7 +245,7 @@ Public Class FeatureFourTweak
         End Set
     End Property
 
-    Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
         End Get
@@ -264,13 +264,13 @@ Public Class FeatureFiveTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 3)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -279,7 +279,7 @@ Public Class FeatureFiveTweak
         End Set
     End Property
 
-    Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
         End Get
@@ -298,13 +298,13 @@ Public Class FeatureSixTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Key
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 7)
         End Get
     End Property
 
-    Public Property Description As String Implements ITweaker.TweakFile
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return _tweakFile
         End Get
@@ -313,7 +313,7 @@ Public Class FeatureSixTweak
         End Set
     End Property
 
-    Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.State
+    Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
         End Get

@@ -20,7 +20,7 @@ Public Class LocalMachineRegistryToggle : Implements IBooleanTweaker
 		End Set
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "DontDisplayLastUsername", RegistryView.Registry32)
 		End Get
@@ -50,7 +50,7 @@ Public Class LocalMachineRegistryValueToggle : Implements IBooleanTweaker
 		End Set
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer", "DisableThumbnails", RegistryView.Registry32)
 		End Get
@@ -80,7 +80,7 @@ Public Class LocalMachineRegistryFlagToggle : Implements IBooleanTweaker
 		End Set
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Winlogon", "ShowSafeMode", RegistryView.Registry32)
 		End Get
@@ -107,7 +107,7 @@ Public Class LocalMachineRegistryOptionToggle : Implements IBooleanTweaker
 		End Set
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", RegistryView.Registry32)
 		End Get
@@ -137,7 +137,7 @@ Public Class LocalMachineRegistryStateToggle : Implements IBooleanTweaker
 		End Set
 	End Property
 
-	Public Property Enabled As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Explorer", "DisableThumbnailsDB", RegistryView.Registry32)
 		End Get

@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Public Class UserDwordToggle
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -15,7 +15,7 @@ Public Class UserDwordToggle
         End Get
     End Property
 
-    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper2.CheckValue(Registry.CurrentUser, "", "", 0, True)
         End Get

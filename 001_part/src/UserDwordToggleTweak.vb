@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class UserDwordToggleTweak
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return L.Tweak_DontShowWithoutThumbnails
 		End Get
@@ -14,7 +14,7 @@ Public Class UserDwordToggleTweak
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Return RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", 0, True)
 		End Get

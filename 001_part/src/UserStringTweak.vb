@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class UserStringTweak
 	Implements IBooleanTweaker
-	Public ReadOnly Property Name() As String Implements ITweaker.Title
+	Public ReadOnly Property Name() As String Implements ITweaker.Name
 		Get
 			Return L.Misc_DontGroupTaskbar
 		End Get
@@ -14,7 +14,7 @@ Public Class UserStringTweak
 		End Get
 	End Property
 
-	Public Property Enabled() As Boolean Implements IBooleanTweaker.State
+	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Dim groupBy As String = TryCast(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", Nothing), String)
 			Return groupBy = "2"

@@ -2,17 +2,17 @@ Public Class UserToggle
     Inherits RegistryTweakBase
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Heading() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
+    Public ReadOnly Property Heading() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.Lookup("", 4)
         End Get
     End Property
-    Public ReadOnly Property Details() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+    Public ReadOnly Property Details() As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.Lookup("", 6)
         End Get
     End Property
-    Public Property UserEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+    Public Property UserEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
             Dim Setting As String = RegistryStringHelper.Text(StringTable.Lookup("", 5), StringTable.Lookup("", 2))

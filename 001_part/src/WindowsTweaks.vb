@@ -136,10 +136,10 @@ Public Class WindowsTweaks
         Protected MustOverride ReadOnly Property TaskbarAnimationsEnabled() As Boolean
         Protected MustOverride ReadOnly Property StartupDelayEnabled() As Boolean
         Protected MustOverride ReadOnly Property LogFileEnabled() As Boolean
-        Public MustOverride ReadOnly Property DisplayName() As String Implements Interfaces.IBooleanTweaker.Name, Interfaces.ITweaker.Name
-        Public MustOverride ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description, Interfaces.ITweaker.Description
+        Public MustOverride ReadOnly Property DisplayName() As String Implements Interfaces.ITweaker.Name
+        Public MustOverride ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
 
-        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Enabled
+        Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 Return WindowsTweaks.ClassicMenuEnabled = ClassicMenuEnabled AndAlso
                     WindowsTweaks.VisualEffectsEnabled = VisualEffectsEnabled AndAlso

@@ -5,7 +5,7 @@ Public Class RegistryToggleOne2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -13,7 +13,7 @@ Public Class RegistryToggleOne2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -23,7 +23,7 @@ Public Class RegistryToggleOne2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry64)
         End Get
@@ -38,7 +38,7 @@ Public Class RegistryToggleTwo2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -46,7 +46,7 @@ Public Class RegistryToggleTwo2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -56,7 +56,7 @@ Public Class RegistryToggleTwo2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 2), RegistryView.Registry64)
         End Get
@@ -71,7 +71,7 @@ Public Class RegistryToggleThree2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -79,7 +79,7 @@ Public Class RegistryToggleThree2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -89,7 +89,7 @@ Public Class RegistryToggleThree2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5), RegistryView.Registry64)
         End Get
@@ -104,7 +104,7 @@ Public Class RegistryToggleFour2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -112,7 +112,7 @@ Public Class RegistryToggleFour2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -122,7 +122,7 @@ Public Class RegistryToggleFour2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Registry64)
         End Get
@@ -137,7 +137,7 @@ Public Class RegistryToggleFive2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -145,7 +145,7 @@ Public Class RegistryToggleFive2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -155,7 +155,7 @@ Public Class RegistryToggleFive2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry64)
         End Get
@@ -170,7 +170,7 @@ Public Class RegistryToggleSix2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -178,7 +178,7 @@ Public Class RegistryToggleSix2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -188,7 +188,7 @@ Public Class RegistryToggleSix2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), RegistryView.Registry64)
         End Get
@@ -203,7 +203,7 @@ Friend Class RegistryToggleSeven2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -211,7 +211,7 @@ Friend Class RegistryToggleSeven2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -221,7 +221,7 @@ Friend Class RegistryToggleSeven2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry64)
         End Get
@@ -236,7 +236,7 @@ Public Class RegistryToggleEight2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -244,7 +244,7 @@ Public Class RegistryToggleEight2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -254,7 +254,7 @@ Public Class RegistryToggleEight2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry64)
         End Get
@@ -269,7 +269,7 @@ Public Class RegistryToggleNine2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -277,7 +277,7 @@ Public Class RegistryToggleNine2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -287,7 +287,7 @@ Public Class RegistryToggleNine2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), RegistryView.Registry64)
         End Get
@@ -302,7 +302,7 @@ Public Class RegistryToggleTen2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -310,7 +310,7 @@ Public Class RegistryToggleTen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -320,7 +320,7 @@ Public Class RegistryToggleTen2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), RegistryView.Registry64)
         End Get
@@ -335,7 +335,7 @@ Public Class RegistryToggleEleven2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -343,7 +343,7 @@ Public Class RegistryToggleEleven2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -353,7 +353,7 @@ Public Class RegistryToggleEleven2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry64)
         End Get
@@ -368,7 +368,7 @@ Friend Class RegistryToggleTwelve2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -376,7 +376,7 @@ Friend Class RegistryToggleTwelve2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -386,7 +386,7 @@ Friend Class RegistryToggleTwelve2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Registry64)
         End Get
@@ -401,7 +401,7 @@ Public Class RegistryToggleThirteen2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -409,7 +409,7 @@ Public Class RegistryToggleThirteen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -419,7 +419,7 @@ Public Class RegistryToggleThirteen2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 0), RegistryView.Registry64)
         End Get
@@ -434,7 +434,7 @@ Public Class RegistryToggleFourteen2
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -442,7 +442,7 @@ Public Class RegistryToggleFourteen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -452,7 +452,7 @@ Public Class RegistryToggleFourteen2
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), RegistryView.Registry64)
         End Get
@@ -467,7 +467,7 @@ Public Class RegistryToggleFifteen
 
     Private _label As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Title
+    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -475,7 +475,7 @@ Public Class RegistryToggleFifteen
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Label
+    Public Property Label As String Implements Interfaces.ITweaker.Description
         Get
             Return _label
         End Get
@@ -485,7 +485,7 @@ Public Class RegistryToggleFifteen
     End Property
 
 
-    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.IsEnabled
+    Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetBooleanValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry64)
         End Get

@@ -2,17 +2,17 @@ Imports Interfaces
 
 Public Class RegistryTweakOne
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 7)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), RegistryView.Registry32)
         End Get
@@ -23,17 +23,17 @@ Public Class RegistryTweakOne
 End Class
 Public Class RegistryTweakTwo
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 6)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry32)
         End Get
@@ -44,17 +44,17 @@ Public Class RegistryTweakTwo
 End Class
 Public Class RegistryTweakThree
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 5)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), RegistryView.Registry32)
         End Get
@@ -65,17 +65,17 @@ Public Class RegistryTweakThree
 End Class
 Public Class RegistryTweakFour
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 0)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), RegistryView.Registry32)
         End Get
@@ -86,17 +86,17 @@ Public Class RegistryTweakFour
 End Class
 Public Class RegistryTweakFive
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 3)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry32)
         End Get
@@ -107,17 +107,17 @@ Public Class RegistryTweakFive
 End Class
 Public Class RegistryTweakSix
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 1)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry32)
         End Get
@@ -128,17 +128,17 @@ Public Class RegistryTweakSix
 End Class
 Public Class RegistryTweakSeven
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 3)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
         End Get
@@ -149,17 +149,17 @@ Public Class RegistryTweakSeven
 End Class
 Public Class RegistryTweakEight
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 2)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), RegistryView.Registry32)
         End Get
@@ -170,17 +170,17 @@ Public Class RegistryTweakEight
 End Class
 Public Class RegistryTweakNine
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 3)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry32)
         End Get
@@ -191,17 +191,17 @@ Public Class RegistryTweakNine
 End Class
 Public Class RegistryTweakTen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 2)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), RegistryView.Registry32)
         End Get
@@ -212,17 +212,17 @@ Public Class RegistryTweakTen
 End Class
 Public Class RegistryTweakEleven
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 6)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), RegistryView.Registry32)
         End Get
@@ -233,17 +233,17 @@ Public Class RegistryTweakEleven
 End Class
 Public Class RegistryTweakTwelve
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry32)
         End Get
@@ -254,17 +254,17 @@ Public Class RegistryTweakTwelve
 End Class
 Public Class RegistryTweakThirteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 4)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry32)
         End Get
@@ -275,17 +275,17 @@ Public Class RegistryTweakThirteen
 End Class
 Public Class RegistryTweakFourteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 2)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry32)
         End Get
@@ -296,17 +296,17 @@ Public Class RegistryTweakFourteen
 End Class
 Public Class RegistryTweakFifteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 1)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
         End Get
@@ -317,17 +317,17 @@ Public Class RegistryTweakFifteen
 End Class
 Public Class RegistryTweakSixteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 1)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
         End Get
@@ -338,17 +338,17 @@ Public Class RegistryTweakSixteen
 End Class
 Public Class RegistryTweakSeventeen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 7)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
         End Get
@@ -359,17 +359,17 @@ Public Class RegistryTweakSeventeen
 End Class
 Public Class RegistryTweakEighteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Category
+    Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
             Return StringTable.a("", 0)
         End Get
     End Property
-    Public ReadOnly Property Description() As String Implements ITweaker.Name
+    Public ReadOnly Property Description() As String Implements ITweaker.Description
         Get
             Return ""
         End Get
     End Property
-    Property Enabled() As Boolean Implements IBooleanTweaker.State
+    Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
         End Get

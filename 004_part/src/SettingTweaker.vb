@@ -25,19 +25,19 @@ Public Class SettingTweaker
         _resetValue = resetValue
     End Sub
 
-    Public ReadOnly Property Note As String
+    Public ReadOnly Property Note As String Implements ITweaker.Description
         Get
             Return _resetValue
         End Get
     End Property
 
-    Public ReadOnly Property Title As String Implements ITweaker.Tweak
+    Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
             Return _tweak
         End Get
     End Property
 
-    Public Property Enabled As Boolean Implements IBooleanTweaker.Checked
+    Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
             Return SettingsStore.GetValue(Of Boolean)(_tweakReg, _defval)
         End Get
