@@ -260,7 +260,7 @@ Public Class RegistryBoolTweakTen
     End Property
 End Class
 
-Friend Class RegistryBoolTweakEleven
+Public Class RegistryBoolTweakEleven
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get

@@ -120,7 +120,7 @@ Public Class RegistryToggleTweakFour2
     End Property
 End Class
 
-Friend Class RegistryToggleTweakFive2
+Public Class RegistryToggleTweakFive2
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
     Private descriptionValue As String

@@ -137,7 +137,7 @@ Public Class RegistryFlagTweakFour3
 
 End Class
 
-Friend Class RegistryFlagTweakFive3
+Public Class RegistryFlagTweakFive3
     Implements Interfaces.IBooleanTweaker
 
 #Region "Properties"

@@ -72,7 +72,7 @@ Public Module IconExtractor
 	Private Declare Auto Function SHGetFileInfo Lib "shell32" (ByVal pszPath As String, ByVal dwFileAttributes As Int32, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Int32, ByVal uFlagsn As ShellIconFlags) As Int32
 
 	<StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)>
-	Private Structure ShellFileInfo
+	Friend Structure ShellFileInfo
 		Public HIcon As IntPtr
 		Public IconIndex As Int32
 		Public Attributes As Int32
@@ -87,11 +87,16 @@ Public Module IconExtractor
 			Me.DisplayName = Nothing
 			Me.TypeName = Nothing
 		End Sub
+		Public ReadOnly Property a As IntPtr
+			Get
+				Return HIcon
+			End Get
+		End Property
 	End Structure
 
 
 	<Flags>
-	Private Enum ShellIconFlags As Int32
+	Friend Enum ShellIconFlags As Int32
 		IconLocation = &H200
 		Icon = &H100
 		LargeIcon = &H0
@@ -99,6 +104,8 @@ Public Module IconExtractor
 		SysIconIndex = &H4000
 		TypeName = &H400
 		UseFileAttributes = &H10
+		SHGFI_ICON = Icon
+		SHGFI_USEFILEATTRIBUTES = UseFileAttributes
 	End Enum
 	Public Enum IconSize As Int32
 		Large = 0

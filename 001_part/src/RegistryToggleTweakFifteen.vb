@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-Friend Class RegistryToggleTweakFifteen
+Public Class RegistryToggleTweakFifteen
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
     Private _CurrentValue As String

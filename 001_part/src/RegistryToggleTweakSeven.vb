@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-Friend Class RegistryToggleTweakSeven
+Public Class RegistryToggleTweakSeven
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
     Private _CurrentValue As String

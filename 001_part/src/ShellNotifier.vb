@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Friend Class ShellNotifier
+Public Class ShellNotifier
 
     <DllImport("shell32.dll", CharSet:=CharSet.Auto)>
     Public Shared Sub SHChangeNotify(ByVal wEventId As UInteger, ByVal uFlags As UInteger, ByVal dwItem1 As IntPtr, ByVal dwItem2 As IntPtr)

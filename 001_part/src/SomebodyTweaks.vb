@@ -17,13 +17,13 @@ Public Class ShellStartMenuLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 2),
-                .i = StringTable.a("", 7),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 2),
+                .Parameters = StringTable.a("", 7),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -45,13 +45,13 @@ End Class
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 1),
-                .i = StringTable.a("", 4),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 1),
+                .Parameters = StringTable.a("", 4),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -73,13 +73,13 @@ Public Class ShellDesktopLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 4),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 4),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -101,13 +101,13 @@ Public Class ShellRecycleLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 5),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 5),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -129,13 +129,13 @@ Public Class ShellTempLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 7),
-                .i = StringTable.a("", 8),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 7),
+                .Parameters = StringTable.a("", 8),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -157,13 +157,13 @@ Public Class ShellDocumentsLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 0),
-                .i = StringTable.a("", 2),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 0),
+                .Parameters = StringTable.a("", 2),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -185,13 +185,13 @@ Public Class ShellSystemLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 8),
-                .i = StringTable.a("", 5),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 8),
+                .Parameters = StringTable.a("", 5),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -213,13 +213,13 @@ Public Class ShellFontsLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 7),
-                .i = StringTable.a("", 4),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 7),
+                .Parameters = StringTable.a("", 4),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -241,13 +241,13 @@ Public Class ShellNetworkLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 1),
-                .i = StringTable.a("", 2),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 1),
+                .Parameters = StringTable.a("", 2),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -269,13 +269,13 @@ End Class
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 5),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 5),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -297,13 +297,13 @@ Public Class ShellPrinterLauncher
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 1),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 1),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -325,13 +325,13 @@ End Class
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 7),
-                .i = StringTable.a("", 0),
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 7),
+                .Parameters = StringTable.a("", 0),
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -353,13 +353,13 @@ End Class
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 5),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 5),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class
@@ -381,13 +381,13 @@ End Class
         Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
-                .f = IntPtr.Zero,
-                .g = Nothing,
-                .h = StringTable.a("", 4),
-                .i = Nothing,
-                .j = buf.ToString,
-                .k = ShellExecuteInfo.ShowCommand.Show}
-            info.a()
+                .WindowHandle = IntPtr.Zero,
+                .Verb = Nothing,
+                .File = StringTable.a("", 4),
+                .Parameters = Nothing,
+                .Directory = buf.ToString,
+                .Show = ShellExecuteInfo.ShowCommand.Show}
+            info.Execute()
         End If
     End Sub
 End Class

@@ -198,7 +198,7 @@ Public Class RegistryToggleSix2
     End Property
 End Class
 
-Friend Class RegistryToggleSeven2
+Public Class RegistryToggleSeven2
     Implements Interfaces.IBooleanTweaker
 
     Private _label As String
@@ -363,7 +363,7 @@ Public Class RegistryToggleEleven2
     End Property
 End Class
 
-Friend Class RegistryToggleTwelve2
+Public Class RegistryToggleTwelve2
     Implements Interfaces.IBooleanTweaker
 
     Private _label As String
