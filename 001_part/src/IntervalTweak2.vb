@@ -23,13 +23,13 @@ Public Class IntervalTweak2
 		End Set
 	End Property
 
-	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Minimum
+	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Maximum
 		Get
 			Return 20000
 		End Get
 	End Property
 
-	Public ReadOnly Property MinimumInterval() As Integer Implements IIntervalSelecter.Maximum
+	Public ReadOnly Property MinimumInterval() As Integer Implements IIntervalSelecter.Minimum
 		Get
 			Return 2000
 		End Get

@@ -28,7 +28,7 @@ Public Class RestorePointCreator : Implements IProgramsLauncher
 		End Try
 
 		If (result <> "0") Then Throw New ApplicationException("System was not able to create a restore point")
-		RegistryStorage.Store(LastRestorePointValue, Date.Now)
+		SettingsStore.SetValue(LastRestorePointValue, Date.Now)
 	End Sub
 
 	Public ReadOnly Property Note As String Implements ITweaker.Description

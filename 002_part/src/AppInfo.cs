@@ -65,7 +65,7 @@ public class AppInfo
 
     public static readonly DateTime BuildDate = new DateTime(2015, 7, 30, 12, 39, 26);
     public static readonly string BuildDateText = BuildDate.ToString(StringDecoder.DecodeString("", 4));
-    public static readonly Guid ProductGuid = new Guid(StringDecoder.DecodeString("", 7));
+    public static readonly Guid ProductGuid = Guid.TryParse(StringDecoder.DecodeString("", 7), out Guid productGuid) ? productGuid : Guid.Empty;
     public static readonly bool IsPreviewEnabled = false;
     public static readonly bool IsBetaBuild = false;
     public static readonly Color HeaderTextColor = SystemColors.ControlText;
@@ -79,7 +79,7 @@ public class AppInfo
     public static readonly Color ControlFaceColor = SystemColors.Control;
     public static readonly Color LabelTextColor = SystemColors.ControlText;
     public static readonly Color HintTextColor = SystemColors.ControlText;
-    public static readonly int BuildVersionNumber = int.Parse(StringDecoder.DecodeString("", 8).Replace(StringDecoder.DecodeString("", 1), ""));
+    public static readonly int BuildVersionNumber = int.TryParse(System.Text.RegularExpressions.Regex.Replace(StringDecoder.DecodeString("", 8), System.Text.RegularExpressions.Regex.Escape(StringDecoder.DecodeString("", 1)), ""), out int buildVersion) ? buildVersion : 0;
     public static readonly string DataFolderPath = string.Concat(EnvironmentRootPath, StringDecoder.DecodeString("", 3));
     public static readonly string LogFolderPath = string.Concat(DataFolderPath, StringDecoder.DecodeString("", 0));
 }

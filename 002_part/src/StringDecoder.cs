@@ -4,7 +4,7 @@ using Microsoft.Win32;
 using System.Security.Principal;
 using System.Security.Permissions;
 
-class StringDecoder
+partial class StringDecoder
 {
     [MethodImpl(MethodImplOptions.NoInlining)]
 	internal static string DecodeString(string value, int offset)

@@ -137,7 +137,7 @@ public class HardwareMonitor : IDisposable
                 if (_frequency < 0.1f)
                 {
                     float fcFrequencyMHz = _frequency * 1000;
-                    foProcessorInfo.Weight = fcFrequencyMHz + 0.5f;
+                    foProcessorInfo.Weight = (int)(fcFrequencyMHz + 0.5f);
                     foProcessorInfo.Category = StringDecoder.Decode("", 1);
                 }
                 else
@@ -163,7 +163,7 @@ public class HardwareMonitor : IDisposable
             for (int fnCacheIndex = 0; fnCacheIndex < fnCacheCount; fnCacheIndex++)
             {
                 Item foCacheInfo = new Item();
-                foCacheInfo.b = (float)(((int)this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
+                foCacheInfo.b = (float)((int)(this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
                 foCacheInfo.c = this.monitor.d(fnSocketIndex, fnCacheIndex);
                 foProcessorInfo.Parts[fnCacheIndex] = foCacheInfo;
 
@@ -677,13 +677,13 @@ public class HardwareMonitor : IDisposable
                     ref cas,
                     ref trcd,
                     ref tmpRLmEtc,
-                    ref fnModuleType,
+                    ref fnMultiplier,
                     ref tras);
 
             for (int fnPeriodIndex = 0; fnPeriodIndex < this.monitor.f(index, fnModuleIndex); fnPeriodIndex++)
             {
                 float frequency = 0f;
-                float tras2 = cas = NativeMonitor.f8;
+                float tras2 = NativeMonitor.f8;
                 this.monitor.a(
                         index,
                         fnModuleIndex,

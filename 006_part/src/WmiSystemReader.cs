@@ -58,6 +58,7 @@ public static class WmiSystemReader
 
 
         // Win32_SystemEnclosureから筐体情報を取得する
+        moScope = new ManagementScope("\\\\.\\root\\cimv2");
         moQuery = new ObjectQuery("SELECT * FROM Win32_SystemEnclosure");
         moSearch = new ManagementObjectSearcher(moScope, moQuery);
         moCollection = moSearch.Get();
@@ -162,7 +163,7 @@ public static class WmiSystemReader
     #endregion
 }
 
-internal class StringDecoder
+internal partial class StringDecoder
 {
     [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
     internal static string Decode(string value, int key)

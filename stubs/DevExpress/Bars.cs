@@ -73,7 +73,7 @@ namespace DevExpress.XtraBars
 				if (LargeWidth > 0)
 				{
 					t.AutoSize = false;
-					t.Size = new Size(LargeWidth, 64);
+					t.Size = new Size(LargeWidth, 62);
 				}
 			}
 			t.Click += (s, e) => PerformClick();
@@ -229,7 +229,7 @@ namespace DevExpress.XtraBars
 	public class Bar : Component
 	{
 		internal BarManager Manager;
-		internal readonly ToolStrip Strip = new ToolStrip { Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden };
+		internal readonly ToolStrip Strip = new ToolStrip { Dock = System.Windows.Forms.DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden };
 
 		public Bar()
 		{
@@ -256,13 +256,22 @@ namespace DevExpress.XtraBars
 		public BarManager(IContainer container)
 		{
 			container?.Add(this);
-			Bars.Changed = Build;
+			Bars.Changed = delegate
+			{
+				foreach (Bar bar in Bars)
+				{
+					bar.Manager = this;
+				}
+				Build();
+			};
 		}
+
+		private Control form;
 
 		public ItemList<Bar> Bars { get; } = new ItemList<Bar>();
 		public ItemList<BarItem> Items { get; } = new ItemList<BarItem>();
 		public ItemList<BarDockControl> DockControls { get; } = new ItemList<BarDockControl>();
-		public Control Form { get; set; }
+		public Control Form { get => form; set { form = value; Build(); } }
 		public Bar MainMenu { get; set; }
 		public BarAndDockingController Controller { get; set; }
 		public int MaxItemId { get; set; }
@@ -289,7 +298,6 @@ namespace DevExpress.XtraBars
 			int height = 0;
 			foreach (Bar bar in Bars.OrderBy(b => b.DockRow).ThenBy(b => b.DockCol))
 			{
-				bar.Manager = this;
 				BarItem.Fill(bar.Strip.Items, bar.LinksPersistInfo.Select(l => l.Item), false, false);
 				bar.Strip.Visible = bar.LinksPersistInfo.Count > 0;
 				if (bar.Strip.Parent != host)

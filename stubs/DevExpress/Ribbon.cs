@@ -88,7 +88,7 @@ namespace DevExpress.XtraBars.Ribbon
 	public class RibbonControl : Panel, ISupportInitialize
 	{
 		private readonly ToolStrip header = new ToolStrip { Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden };
-		private readonly ToolStrip page = new ToolStrip { Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden, ImageScalingSize = new Size(32, 32) };
+		private readonly ToolStrip page = new ToolStrip { Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden, ImageScalingSize = new Size(32, 32), AutoSize = false, Height = 66 };
 		private RibbonPage selected;
 		private ShowPageHeadersMode headersMode;
 		private bool initializing;
@@ -174,7 +174,7 @@ namespace DevExpress.XtraBars.Ribbon
 				}
 			}
 			page.Visible = page.Items.Count > 0;
-			Height = header.PreferredSize.Height + (page.Visible ? page.PreferredSize.Height : 0);
+			Height = header.PreferredSize.Height + (page.Visible ? page.Height : 0);
 		}
 	}
 }

@@ -9,9 +9,9 @@ using System.Runtime.CompilerServices;
 using System.Resources;
 using System.Runtime.Versioning;
 
-public class MainForm : Form
+public class BaseForm : Form
 {
-    public MainForm()
+    public BaseForm()
     {
         this.InitializeComponent();
         this.BackColor = AppInfo.BackgroundColor;
@@ -29,7 +29,7 @@ public class MainForm : Form
     
     private void InitializeComponent()
     {
-        var resources = new System.ComponentModel.ComponentResourceManager(typeof(MainForm));
+        var resources = new System.ComponentModel.ComponentResourceManager(typeof(BaseForm));
         this.ContentPanel = new System.Windows.Forms.Panel();
         this.SuspendLayout();
         //
@@ -58,4 +58,6 @@ public class MainForm : Form
 
 	private System.ComponentModel.IContainer components;
     protected Panel ContentPanel;
+    protected Panel contentPanel => this.ContentPanel;
+    protected Panel b => this.ContentPanel;
 }

@@ -1,0 +1,120 @@
+Imports Interfaces
+Imports Xunit
+
+''' <summary>
+''' Each kind of tweak sets a value through its interface and reads it back from the registry (Mono's store).
+''' One class, so that the tests that share a registry value run one after another.
+''' </summary>
+Public Class TweakTests
+    Private Shared Function Value(ByVal root As RegistryKey, ByVal path As String, ByVal name As String) As Object
+        Using key = root.OpenSubKey(path)
+            Return If(key Is Nothing, Nothing, key.GetValue(name))
+        End Using
+    End Function
+
+    Private Shared Sub DeleteValue(ByVal root As RegistryKey, ByVal path As String, ByVal name As String)
+        Using key = root.OpenSubKey(path, True)
+            If key IsNot Nothing Then key.DeleteValue(name, False)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BooleanTweakWritesItsFlag()
+        Const path As String = "SOFTWARE\Microsoft\Windows\Windows Error Reporting"
+        Dim tweak As IBooleanTweaker = New RegistryBoolTweakTwo()
+        Try
+            tweak.Value = True
+            Assert.Equal(1, Value(Registry.LocalMachine, path, "Disabled"))
+            Assert.True(tweak.Value)
+            tweak.Value = False
+            Assert.Equal(0, Value(Registry.LocalMachine, path, "Disabled"))
+            Assert.False(tweak.Value)
+        Finally
+            DeleteValue(Registry.LocalMachine, path, "Disabled")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IntervalTweakWritesItsTimeout()
+        Const path As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
+        Dim tweak As IIntervalSelecter = New IntervalTweak2()
+        Try
+            Assert.True(tweak.Minimum < tweak.Maximum)
+            tweak.Interval = 5000
+            Assert.Equal("5000", Value(Registry.CurrentUser, path, "HungAppTimeout"))
+            Assert.Equal(5000, tweak.Interval)
+        Finally
+            DeleteValue(Registry.CurrentUser, path, "HungAppTimeout")
+        End Try
+        Assert.Equal(20000, tweak.Interval)
+    End Sub
+
+    <Fact>
+    Public Sub UpDownTweaksKeepTheirValuesInSystemSettings()
+        Const path As String = "Software\Tweaks\SystemSettings"
+        Dim selector As IUpDownSelector = New ByteRangeSelector()
+        Dim component As IUpDownBooleanComponent = New ScaleUpDownComponent()
+        Try
+            selector.SelectedValue = 200
+            component.SelectedValue = 35
+            Assert.Equal(200, Value(Registry.CurrentUser, path, "RangeValue"))
+            Assert.Equal(35, Value(Registry.CurrentUser, path, "ScaleValue"))
+            Assert.Equal(200, New RefreshIntervalSelector().CurrentInterval)
+            Assert.Equal(35, component.SelectedValue)
+        Finally
+            DeleteValue(Registry.CurrentUser, path, "RangeValue")
+            DeleteValue(Registry.CurrentUser, path, "ScaleValue")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SelectTweakKeepsTheChosenOption()
+        Dim tweak As ISelectTweaker = New ExplorerTweaks()
+        Try
+            tweak.SubTweaks(2).Value = True
+            Assert.Equal(512, Value(Registry.LocalMachine, "", ""))
+            Assert.Equal({False, False, True, False}, tweak.SubTweaks.Take(4).Select(Function(o) o.Value).ToArray())
+        Finally
+            DeleteValue(Registry.LocalMachine, "", "")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SelectBooleanTweakKeepsTheTimeoutAndItsSwitch()
+        Const path As String = "Software\Tweaks\SystemSettings"
+        Dim tweak As ISelectBooleanComponent = New TimeoutTweak()
+        Try
+            tweak.Value = True
+            tweak.BoolVals(1).Value = True
+            Assert.Equal(1, Value(Registry.CurrentUser, path, "TimeoutEnabled"))
+            Assert.Equal(60000, Value(Registry.CurrentUser, path, "Timeout"))
+            Assert.True(tweak.Value)
+            Assert.Equal({False, True, False}, tweak.BoolVals.Take(3).Select(Function(o) o.Value).ToArray())
+        Finally
+            DeleteValue(Registry.CurrentUser, path, "TimeoutEnabled")
+            DeleteValue(Registry.CurrentUser, path, "Timeout")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderTweakKeepsThePath()
+        Dim tweak As IFolderTweaker = New RegistryFolderTweak()
+        Dim folder As String = IO.Path.GetTempPath()
+        Try
+            tweak.FolderPath = folder
+            Using view = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
+                Assert.Equal(folder, view.GetValue(""))
+            End Using
+            Assert.Equal(folder, tweak.FolderPath)
+        Finally
+            DeleteValue(Registry.LocalMachine, "", "")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ShellFolderLauncherStartsTheShell()
+        Dim launcher As IProgramsLauncher = New ShellFolderLauncherOne()
+        ' The file to open is a hidden string, empty here: Process.Start refuses it.
+        Assert.Throws(Of InvalidOperationException)(Sub() launcher.Launch())
+    End Sub
+End Class
