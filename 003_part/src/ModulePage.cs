@@ -74,31 +74,31 @@ internal class ModulePage : RibbonPage
         if (tool.Owner.c() != null && tool.Owner.c().Length == 1)
         {
             ModuleContent content = tool.Owner.c()[0];
-            if (content.b() != null)
+            if (content.Commands != null)
             {
-                foreach (rg item in content.b())
+                foreach (CommandItem item in content.Commands)
                 {
                     var checkItem = new BarCheckItem();
                     if (item != null)
                     {
                         var command = item;
                         checkItem.ItemClick +=
-                            delegate { command.g(); };
+                            delegate { command.Run(); };
                         var refresh = new Action(delegate
                                           {
-                                              if (command.f())
+                                              if (command.IsActive)
                                               {
                                                   checkItem.ButtonStyle = BarButtonStyle.Check;
                                               }
-                                              checkItem.Checked = command.f();
-                                              checkItem.Caption = command.a();
-                                              checkItem.Enabled = command.d();
-                                              checkItem.Glyph = command.c();
-                                              checkItem.Caption = command.a();
-                                              checkItem.Description = checkItem.Hint = command.b();
+                                              checkItem.Checked = command.IsActive;
+                                              checkItem.Caption = command.Caption;
+                                              checkItem.Enabled = command.CanExecute;
+                                              checkItem.Glyph = command.Icon;
+                                              checkItem.Caption = command.Caption;
+                                              checkItem.Description = checkItem.Hint = command.Hint;
                                           });
                         refresh();
-                        command.a((s,
+                        command.Changed += ((s,
                                S) => refresh());
                     }
                     else

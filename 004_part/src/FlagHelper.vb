@@ -1,5 +1,5 @@
 Public Module FlagHelper
-    Public Function HasFlagSet(Of T As IConvertible)(ByVal v1 As T,
+    Public Function HasFlag(Of T As IConvertible)(ByVal v1 As T,
                                                      ByVal v2 As T) As Boolean
 
         Dim l1 As ULong = Convert.ToUInt64(v1)

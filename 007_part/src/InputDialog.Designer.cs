@@ -26,7 +26,7 @@ public class InputDialog : DevExpress.XtraEditors.XtraForm {
         // 
         // BtnCancel
         // 
-        this.BtnCancel.DialogResult = System.Windows.Forms.DialogResult.Yes;
+        this.BtnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
         this.BtnCancel.Location = new System.Drawing.Point(247, 61);
         this.BtnCancel.LookAndFeel.SkinName = "WXI";
         this.BtnCancel.LookAndFeel.UseDefaultLookAndFeel = false;
@@ -44,7 +44,7 @@ public class InputDialog : DevExpress.XtraEditors.XtraForm {
         // 
         // BtnOk
         // 
-        this.BtnOk.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+        this.BtnOk.DialogResult = System.Windows.Forms.DialogResult.OK;
         this.BtnOk.Location = new System.Drawing.Point(92, 61);
         this.BtnOk.LookAndFeel.SkinName = "WXI";
         this.BtnOk.LookAndFeel.UseDefaultLookAndFeel = false;
@@ -56,10 +56,10 @@ public class InputDialog : DevExpress.XtraEditors.XtraForm {
         // 
         // GroupForm
         // 
-        this.AcceptButton = this.BtnCancel;
+        this.AcceptButton = this.BtnOk;
         this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
         this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-        this.CancelButton = this.BtnOk;
+        this.CancelButton = this.BtnCancel;
         this.ClientSize = new System.Drawing.Size(482, 105);
         this.Controls.Add(this.BtnOk);
         this.Controls.Add(this.BtnCancel);

@@ -32,8 +32,8 @@ public class OptionsDialog : BaseForm
 	{
 		InitializeComponent();
 		DisplayFlags settings = DirectoryScanner.GetFlags();
-		checkBox0.Checked = FlagHelper.HasFlag<DisplayFlags>(settings, (DisplayFlags)0);
-		checkBox0.Tag = (DisplayFlags)0;
+		checkBox0.Checked = FlagHelper.HasFlag<DisplayFlags>(settings, (DisplayFlags)8192);
+		checkBox0.Tag = (DisplayFlags)8192;
 		checkBox0.CheckedChanged += checkBox0_CheckedChanged;
 		checkBox2.Checked = FlagHelper.HasFlag<DisplayFlags>(settings, (DisplayFlags)1);
 		checkBox2.Tag = (DisplayFlags)1;

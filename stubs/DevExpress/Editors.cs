@@ -271,7 +271,7 @@ namespace DevExpress.XtraEditors
 			base.ApplyProperties();
 			while (Controls.Count < Properties.Buttons.Count)
 			{
-				Button b = new Button { Text = "...", Dock = DockStyle.Right, Width = 22, Cursor = Cursors.Default };
+				Button b = new Button { Text = "...", Bounds = new Rectangle(ClientSize.Width - 22, 0, 22, ClientSize.Height), Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Right, Cursor = Cursors.Default };
 				b.Click += (s, e) => OnClick(e);
 				Controls.Add(b);
 			}

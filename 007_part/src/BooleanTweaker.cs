@@ -1,0 +1,2 @@
+// BooleanTweaker (007) is SettingTweaker (004).
+global using BooleanTweaker = SettingTweaker;

@@ -1,0 +1,2 @@
+// ControlGroup (003) is ColumnLayoutPanel.
+global using ControlGroup = ColumnLayoutPanel;

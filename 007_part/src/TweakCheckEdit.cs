@@ -1,0 +1,51 @@
+using System;
+using DevExpress.XtraEditors;
+using Interfaces;
+
+// A check box bound to a boolean tweak: shows the tweak's value (turned over when Inverted) and, with AutoApply,
+// writes a change back to the tweak. 007 reaches Tweaker, Inverted and AutoApply also as b, c and a.
+public class TweakCheckEdit : CheckEdit
+{
+	private IBooleanTweaker tweaker;
+	private bool loading;
+
+	public IBooleanTweaker Tweaker
+	{
+		get => tweaker;
+		set
+		{
+			tweaker = value;
+			ReadTweak();
+		}
+	}
+
+	public bool Inverted { get; set; }
+
+	public bool AutoApply { get; set; } = true;
+
+	public IBooleanTweaker b { get => Tweaker; set => Tweaker = value; }
+
+	public bool c { get => Inverted; set => Inverted = value; }
+
+	public bool a { get => AutoApply; set => AutoApply = value; }
+
+	private void ReadTweak()
+	{
+		if (tweaker == null)
+		{
+			return;
+		}
+		loading = true;
+		Checked = tweaker.Value != Inverted;
+		loading = false;
+	}
+
+	protected override void OnCheckedChanged(EventArgs e)
+	{
+		base.OnCheckedChanged(e);
+		if (!loading && AutoApply && tweaker != null)
+		{
+			tweaker.Value = Checked != Inverted;
+		}
+	}
+}
