@@ -349,7 +349,7 @@ public class CopyProfileForm : BaseForm
     {
         bool flag = false;
         string dirpath = "";
-        string systemDrive = Path.GetPathRoot(Environment.SystemDirectory) + StringLookup.Resolve("", 5) + Environment.UserName;
+        string systemDrive = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 5) + Environment.UserName;
         name = name.ToLower();
         switch (name)
         {
@@ -570,7 +570,7 @@ public class CopyProfileForm : BaseForm
     {
         string regpath = "";
         string filepath = "";
-        string systemDrive = Path.GetPathRoot(Environment.SystemDirectory) + StringLookup.Resolve("", 1) + Environment.UserName;
+        string systemDrive = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 1) + Environment.UserName;
         dirname = dirname.ToLower();
         if (regname == StringLookup.Resolve("4", 5))
         {
