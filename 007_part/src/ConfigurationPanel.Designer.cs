@@ -7,6 +7,8 @@ public class ConfigurationPanel : BaseUserControl {
 
     private void InitializeObjects() {
         Appearance = StringLookup.Resolve("", 5);
+        foreach (var box in new[] { GrbApperance, GrbBrowser })
+            box.Controls.Add(new SkinPreviewPanel(new ProductInfo(box.Text, "", "")) { Location = new System.Drawing.Point(6, 19), Width = box.Width - 12 });
     }
 
     protected override void Dispose(bool disposing) {

@@ -44,7 +44,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
 
         recordsPanel.Completed += (s, A) => checkCompleted();
         diskUsagePanel.Completed += (s, A) => checkCompleted();
-        recordSelectionPanel.Completed += (s, A) => checkCompleted();
+        recordSelectionPanel.SelectionCommitted += (s, A) => checkCompleted();
 
         recordsPanel.ShowWarning += (s, A) => OnWarningRaised();
         diskUsagePanel.ShowWarning += (s, A) => OnWarningRaised();

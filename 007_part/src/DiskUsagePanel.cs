@@ -42,6 +42,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         {
             return base.IsReady || ((ItemBuffer<DiskItem>)this.processor).IsChecking();
         }
+        set { base.IsReady = value; }
     }
 
     public DiskUsagePanel()

@@ -30,6 +30,8 @@ public partial class LinkLabelPanel : UserControl
         }
     }
 
+    public string Title { get { return IsReady; } set { IsReady = value; } }
+
     /// <summary>
     /// Gets or sets a value indicating whether mark current item was visited
     /// </summary>

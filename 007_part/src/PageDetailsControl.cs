@@ -90,7 +90,7 @@ public class PageDetailsControl : BaseUserControl {
             this.secondDegreeLabel.Text = StringResources.ST_CurrentInfo;
         }
         public void ShowPageDetails(PageInfo[] pages) {
-            if (this.Parent == null || this.Parent.Parent == null) {
+            if (pages == null) {
                 return;
             }
             PageInfo page = pages[pageIndex];

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using DevExpress.Utils;
-using SysInf = SystemInformer;
 using System.Threading;
 using MoreLinq;
 using Alvatix.UIComponents.Utils;

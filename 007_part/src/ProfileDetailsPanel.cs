@@ -888,7 +888,7 @@ public class ProfileDetailsPanel : BaseUserControl
     {
         try
         {
-            if (Parent!=null && Parent.Parent!=null)
+            if (catalog != null)
             {
                 nameTextEdit.Text = catalog.b().a();
                 versionTextEdit.Text = catalog.b().b();

@@ -12,6 +12,12 @@ public abstract class ResultSourceBase<T> : LinkLabelPanel where T : EventArgs, 
 
     public event EventHandler ShowAlert;
 
+    public event EventHandler Cleaned;
+
+    protected virtual void ApplyChanges(T[] batch)
+    {
+    }
+
     protected ImmutableList<T> items = ImmutableList<T>.Empty;
 
     protected ResultSourceBase()
@@ -53,5 +59,6 @@ public abstract class ResultSourceBase<T> : LinkLabelPanel where T : EventArgs, 
             items = items.Clear();
             Completed(null, EventArgs.Empty);
         }
+        Cleaned?.Invoke(this, EventArgs.Empty);
     }
 }

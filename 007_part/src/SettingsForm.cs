@@ -1,7 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.Drawing;
-using Smart;
 using System.Windows.Forms;
 
 public class SettingsForm : Form {

@@ -11,6 +11,8 @@ public partial class SystemDrivePanel : LinkLabelPanel
 	Label driveLabel;
 	LabelControl statusValueLabel;
 	LinkLabel actionLink;
+	ScanRequest ms;
+	public event EventHandler LinkClicked { add { Click += value; } remove { Click -= value; } }
 	void OnLinkClicked(object a, System.Windows.Forms.LinkLabelLinkClickedEventArgs A)
 	{
 		if (Palette.__n5feceb66ffc86f38d952786c)
@@ -25,7 +27,7 @@ public partial class SystemDrivePanel : LinkLabelPanel
 			}
 			if ((!ms.b))
 			{
-				ms.d();
+				ms.Start();
 				actionLink.Text = StringLookup.Resolve("", 8);
 			}
 			else

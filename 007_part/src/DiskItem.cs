@@ -1,0 +1,33 @@
+using System;
+
+// An item that a scan finds or drops: f() is true when it was added (TweakerListPanel and DiskUsagePanel
+// read it first to know whether a batch adds or removes).
+public interface IResultItem
+{
+	bool f();
+}
+
+// A file the folder-usage scan found: its path and size in bytes.
+public class DiskItem : EventArgs, IResultItem
+{
+	public readonly string Path;
+	public readonly long Size;
+	private readonly bool added;
+
+	public DiskItem(string path, long size, bool added)
+	{
+		Path = path;
+		Size = size;
+		this.added = added;
+	}
+
+	public bool IsAdded()
+	{
+		return added;
+	}
+
+	public bool f()
+	{
+		return added;
+	}
+}

@@ -1,0 +1,144 @@
+using System;
+using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
+using DevExpress.XtraEditors;
+using Microsoft.Win32;
+using Xunit;
+
+public class DialogTests
+{
+	// The program's own hidden-string lookup: the values the dialogs compare with.
+	private static string Hidden(string value, int seed)
+	{
+		return (string)typeof(CopyProfileForm).Assembly.GetType("StringLookup").GetMethod("Resolve", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, new object[] { value, seed });
+	}
+
+	private static T Field<T>(object owner, string name)
+	{
+		return (T)owner.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(owner);
+	}
+
+	[Fact]
+	public void CopyProfileForm_MovesFolderWritesItsValueAndRestoresTheDefault()
+	{
+		string root = Path.Combine(Path.GetTempPath(), "h9-" + Guid.NewGuid().ToString("N"));
+		string source = Path.Combine(root, "Docs"), target = Path.Combine(root, "Moved");
+		Directory.CreateDirectory(Path.Combine(source, "sub"));
+		File.WriteAllText(Path.Combine(source, "sub", "a.txt"), "a");
+		string value = "h9test" + Guid.NewGuid().ToString("N");
+		try
+		{
+			CopyProfileForm.ActiveHost = new ProfileHost();
+			using (CopyProfileForm form = new CopyProfileForm())
+			{
+				form.ApplyOperation(Hidden("5", 2), Hidden("4", 7), value, source, target);
+
+				Assert.False(Directory.Exists(source));
+				// The code joins paths with hidden separators, so the copies land where those lead.
+				Assert.Equal("a", File.ReadAllText(target + Hidden("\\", 5) + "sub" + Hidden("\\", 3) + "a.txt"));
+				using (RegistryKey key = Registry.CurrentUser.OpenSubKey(Hidden("1", 8)))
+				{
+					Assert.Equal(target, key.GetValue(value));
+				}
+
+				form.ApplySetting(Hidden("5", 2), Hidden("4", 5), value, target);
+
+				using (RegistryKey key = Registry.CurrentUser.OpenSubKey(Hidden("4", 2)))
+				{
+					Assert.Equal("", key.GetValue(value));
+				}
+				Assert.True(Directory.Exists(target));
+			}
+		}
+		finally
+		{
+			Registry.CurrentUser.CreateSubKey(Hidden("1", 8)).DeleteValue(value, false);
+			Registry.CurrentUser.CreateSubKey(Hidden("4", 2)).DeleteValue(value, false);
+			Directory.Delete(root, true);
+		}
+	}
+
+	[Fact]
+	public void LicenseManager_RefusesKeyAndCountsTrialDaysFromFirstRun()
+	{
+		string key = "TrialStart" + Palette.z;
+		string before = SettingsStore.GetValue<string>(key, null);
+		try
+		{
+			Assert.ThrowsAny<Exception>(() => LicenseManager.Activate("user", "ABCDE-FGHIJ-KLMNO"));
+			Assert.False(LicenseManager.IsValidated);
+
+			SettingsStore.SetValue<string>(key, DateTime.Now.AddDays(-10).ToString("o"));
+			LicenseManager.RefreshStatus(true);
+			Assert.Equal(5, LicenseManager.CurrentValidationDelta);
+			Assert.False(LicenseManager.IsTrialActive());
+
+			SettingsStore.SetValue<string>(key, DateTime.Now.AddDays(-16).ToString("o"));
+			LicenseManager.RefreshStatus(true);
+			Assert.Equal(0, LicenseManager.CurrentValidationDelta);
+			Assert.True(LicenseManager.IsTrialActive());
+
+			SettingsStore.SetValue<string>(key, DateTime.Now.AddDays(30).ToString("o"));
+			LicenseManager.RefreshStatus(true);
+			Assert.True(LicenseManager.IsTrialActive());
+		}
+		finally
+		{
+			if (before == null)
+			{
+				Registry.CurrentUser.CreateSubKey("Software\\Tweaks").DeleteValue(key, false);
+			}
+			else
+			{
+				SettingsStore.SetValue<string>(key, before);
+			}
+		}
+	}
+
+	[Fact]
+	public void OptionsDialog_KeepsFlagsAndPassesAcrossReopen()
+	{
+		DisplayFlags flags = DirectoryScanner.GetFlags();
+		int passes = DirectoryScanner.GetPassCount();
+		try
+		{
+			DirectoryScanner.SetFlags((DisplayFlags)8192);
+			using (OptionsDialog dialog = new OptionsDialog())
+			{
+				Assert.True(Field<CheckEdit>(dialog, "checkBox0").Checked);
+				Field<CheckEdit>(dialog, "checkBox0").Checked = false;
+				Field<CheckEdit>(dialog, "checkBox5").Checked = true;
+				Field<SpinEdit>(dialog, "spinEdit0").Value = 7;
+			}
+			using (OptionsDialog dialog = new OptionsDialog())
+			{
+				Assert.False(Field<CheckEdit>(dialog, "checkBox0").Checked);
+				Assert.True(Field<CheckEdit>(dialog, "checkBox5").Checked);
+				Assert.False(Field<CheckEdit>(dialog, "checkBox2").Checked);
+				Assert.Equal(7m, Field<SpinEdit>(dialog, "spinEdit0").Value);
+			}
+		}
+		finally
+		{
+			DirectoryScanner.SetFlags(flags);
+			DirectoryScanner.SetPassCount(passes);
+		}
+	}
+
+	[Fact]
+	public void InputDialog_ReturnsTypedTextOnOk()
+	{
+		using (InputDialog dialog = new InputDialog())
+		{
+			dialog.Shown += (s, e) =>
+			{
+				dialog.InputText.Text = "New group";
+				Field<SimpleButton>(dialog, "BtnOk").PerformClick();
+			};
+
+			Assert.Equal(DialogResult.OK, dialog.ShowDialog());
+			Assert.Equal("New group", dialog.InputText.Text);
+		}
+	}
+}
