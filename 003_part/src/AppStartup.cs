@@ -66,7 +66,7 @@ internal static class AppStartup
                 var form = new MainForm(pages);
                 progress.Close();
                 Application.DoEvents();
-                BackgroundRunner.a = form;
+                BackgroundRunner.ParentForm = form;
                 Application.Run(form);
                 AppLifecycle.b();
             }

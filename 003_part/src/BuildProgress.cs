@@ -108,6 +108,13 @@ internal sealed class BuildProgress : Form
         }
     }
 
+    // The name SettingsPageBuilder sets the progress by.
+    public int a
+    {
+        get => Progress;
+        set => Progress = value;
+    }
+
     protected override void Dispose(bool disposing)
     {
         if (disposing && (components != null)) components.Dispose();

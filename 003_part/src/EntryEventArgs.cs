@@ -15,4 +15,6 @@ internal class EntryEventArgs : EventArgs
             this.tool = value;
         }
     }
+
+    public ModuleEntry a => this.tool;
 }

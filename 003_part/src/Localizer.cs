@@ -16,4 +16,6 @@ class Localizer
         }
         return String.Intern(new string(data));
     }
+
+    internal static string a(string text, int seed) => DecodeString(text, seed);
 }

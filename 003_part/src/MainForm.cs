@@ -133,7 +133,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		set
 		{
-			SettingsStore.b<bool>("ShowBoostMessage", value);
+			SettingsStore.b<bool>("ConfirmAppExit", value);
 		}
 	}
 
@@ -215,7 +215,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			{
 				page.Text = page.Text.ToUpperInvariant();
 				this.ribbonControl.Pages.Add(page);
-				page.a += new EventHandler<EntryEventArgs>(this.OnEntrySelected);
+				page.ToolSelected += new EventHandler<EntryEventArgs>(this.OnEntrySelected);
 				this.ribbonControl.Items.AddRange(page.bk.ToArray());
 			}
 		}
@@ -305,8 +305,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
-				page.a(entry);
-				ribbonControl.Items.Add(page.bk[page.bk.Count - 1]);
+				int added = page.bk.Count;
+				page.AddTool(entry);
+				ribbonControl.Items.AddRange(page.bk.Skip(added).ToArray());
 			}
 		}
 		catch (Exception ex)
@@ -452,7 +453,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			{
 				this.moduleList.c();
 			}
-			MainForm.startedBefore = SettingsStore.a<bool>("FirstWorkFlag", false);
+			MainForm.startedBefore = SettingsStore.a<bool>("FirstRunMessageShown", false);
 			if (!MainForm.startedBefore)
 			{
 				MessageBoxes.d("enh_1_05");
@@ -472,12 +473,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						};
 						Process.Start(startInfo);
 					}
-					SettingsStore.b<bool>("FirstWorkFlag", true);
+					SettingsStore.b<bool>("ScalingMessageShown", true);
 				}
 			}
 			if (Environment.MachineName.ToLower() == "devbox.example")
 			{
-				Logger.a(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.a).TotalMilliseconds}"));
+				Logger.a(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.StartTime).TotalMilliseconds}"));
 			}
 			this.Activate();
 			shown = true;

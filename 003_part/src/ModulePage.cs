@@ -8,7 +8,7 @@ using DevExpress.XtraBars.Ribbon;
 internal class ModulePage : RibbonPage
 {
     public readonly List<BarItem> Items;
-    private int nextItemId;
+    private static int nextItemId = 39;
     private List<ModuleEntry> entries;
 
     public ModulePage(string text, params ModuleEntry[] tools)
@@ -58,7 +58,7 @@ internal class ModulePage : RibbonPage
             {
                 group.Text = "Extended";
             }
-            button.Id = this.nextItemId++;
+            button.Id = nextItemId++;
             this.Items.Add(button);
             group.ItemLinks.Add(button);
             this.AddCommandItems(tool, group);
@@ -105,7 +105,7 @@ internal class ModulePage : RibbonPage
                     {
                         checkItem.Enabled = false;
                     }
-                    checkItem.Id = this.nextItemId++;
+                    checkItem.Id = nextItemId++;
                     this.Items.Add(checkItem);
                     group.ItemLinks.Add(checkItem);
                 }
@@ -161,4 +161,9 @@ internal class ModulePage : RibbonPage
     }
 
     public event EventHandler<EntryEventArgs> ToolSelected;
+
+    // The names MainForm calls them by.
+    public List<ModuleEntry> a => this.Entries;
+    public List<BarItem> bk => this.Items;
+    public void c(ModuleEntry tool) => this.RaiseToolSelected(tool);
 }

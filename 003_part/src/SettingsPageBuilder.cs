@@ -11,19 +11,19 @@ internal static class SettingsPageBuilder
 		string text = Localizer.a("뵛ᄒ", 1);
 		ModuleEntry[] array = new ModuleEntry[2];
 		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new NavigatorContent() }), Localizer.a("춻ﰅ줯", 2), Localizer.a("跰폃첲僶", 7), Localizer.a("䷿䢐樟㣓", 4), false);
-		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new t1() }), Localizer.a("陡猱", 1), Localizer.a("跰폃첲僶", 4), Localizer.a("춻ﰅ줯", 2), false);
+		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileDetailsPanel(MainForm.Data) }), Localizer.a("陡猱", 1), Localizer.a("跰폃첲僶", 4), Localizer.a("춻ﰅ줯", 2), false);
 		ModulePage page1 = new ModulePage(text, array);
 		progress.a = 40;
 		string text2 = Localizer.a("뵛ᄒ", 1);
 		ModuleEntry[] array2 = new ModuleEntry[8];
 		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ub() }), Localizer.a("죧쁯嘿悶", 3), Localizer.a("跰폃첲僶", 4), Localizer.a("陡猱", 1), false);
-		array2[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new uj() }), Localizer.a("몜銐", 6), Localizer.a("◨彈晉竇", 8), Localizer.a("녓㮮㘈", 5), false);
+		array2[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ReportView(MainForm.Data) }), Localizer.a("몜銐", 6), Localizer.a("◨彈晉竇", 8), Localizer.a("녓㮮㘈", 5), false);
 		array2[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tc() }), typeof(tc), Localizer.a("陡猱", 1), Localizer.a("陡猱", 1), Localizer.a("跰폃첲僶", 4), false);
 		array2[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tb() }), typeof(tb), Localizer.a("춉㶇", 7), Localizer.a("⛚躶㵐", 0), Localizer.a("屷聂", 2), true);
 		array2[4] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new s6() }), Localizer.a("죧쁯嘿悶", 3), Localizer.a("◨彈晉竇", 8), Localizer.a("跰폃첲僶", 4), false);
 		array2[5] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ViewContent() }), typeof(ViewContent), Localizer.a("죧쁯嘿悶", 3), Localizer.a("죧쁯嘿悶", 3), Localizer.a("跰폃첲僶", 4), true);
 		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new r8() }), typeof(r8), Localizer.a("몜銐", 6), Localizer.a("녓㮮㘈", 5), Localizer.a("녓㮮㘈", 5), true);
-		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new sb() }), typeof(sb), Localizer.a("넃", 8), Localizer.a("屷聂", 2), Localizer.a("陡猱", 1), true);
+		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(DetailView), Localizer.a("넃", 8), Localizer.a("屷聂", 2), Localizer.a("陡猱", 1), true);
 		ModulePage page2 = new ModulePage(text2, array2);
 		progress.a = 60;
 		if (AppPaths.__n5feceb66ffc86f38d952786c)
@@ -100,7 +100,7 @@ internal static class SettingsPageBuilder
 		ModulePage page3 = new ModulePage(text3, array3);
 		progress.a = 90;
 		string text9 = Localizer.a("陡猱", 1);
-		ModuleEntry[] array9 = new ModuleEntry[4];
+		ModuleEntry[] array9 = new ModuleEntry[3];
 		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tf() }), Localizer.a("몜銐", 6), Localizer.a("춻ﰅ줯", 4), "", false);
 		ModuleContent[] groups4 = new ModuleContent[2]
 		{
@@ -115,11 +115,10 @@ internal static class SettingsPageBuilder
 			new ControlGroup(Localizer.a("", 2), TweakerAdapter.a(n1.b()))
 		};
 		array9[2] = new ModuleEntry(new ContentGroup(groups5), Localizer.a("", 0), Localizer.a("", 6), "", true);
-		array9[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new t3() }), Localizer.a("⚇䣊煽㶿", 3), Localizer.a("⻀ⶃ", 0), Localizer.a("춉㶇", 7), true);
 		ModulePage page4 = new ModulePage(text9, array9);
 		progress.a = 95;
 		string text11 = Localizer.a("〿좃", 6);
-		ModuleEntry[] array11 = new ModuleEntry[4];
+		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
 		{
 			new ControlGroup(Localizer.a("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ne()) }),
@@ -138,12 +137,10 @@ internal static class SettingsPageBuilder
 			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new nd()), TweakerAdapter.a((IProgramsLauncher)new l1(), 150) })
 		};
 		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.a("障奬", 5), Localizer.a("輶㢗ꌛ", 5), "", false);
-		ModuleContent[] groups9 = new ModuleContent[1] { new uh() };
-		array11[3] = new ModuleEntry(new ContentGroup(groups9), Localizer.a("輶㢗ꌛ", 5), Localizer.a("⻀ⶃ", 3), "", true);
 		ModulePage page5 = new ModulePage(text11, array11);
 		progress.a = 97;
 		string text12 = Localizer.a("μ⺗狗먰", 4);
-		ModuleEntry[] array12 = new ModuleEntry[3];
+		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
 			new ControlGroup(Localizer.a("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new lr()) }),
@@ -152,8 +149,7 @@ internal static class SettingsPageBuilder
 			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new m5()), TweakerAdapter.a((IBooleanTweaker)new m7()) })
 		};
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.a("⮦㭿䃣塷", 4), Localizer.a("㼬铰", 8), "", false);
-		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tu() }), Localizer.a("障奬", 2), Localizer.a("춉㶇", 3), Localizer.a("녓㮮㘈", 5), true);
-		array12[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.a("㼬铰", 8), Localizer.a("輶㢗ꌛ", 7), "", true);
+		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.a("㼬铰", 8), Localizer.a("輶㢗ꌛ", 7), "", true);
 		ModulePage page6 = new ModulePage(text12, array12);
 		progress.a = 100;
 		ModulePage[] array13 = new ModulePage[6];

@@ -1,10 +1,13 @@
 using System;
+using System.Windows.Forms;
 
 // An item that a scan finds or drops: f() is true when it was added (TweakerListPanel and DiskUsagePanel
-// read it first to know whether a batch adds or removes).
+// read it first to know whether a batch adds or removes); d() is its context menu in TweakerListPanel's list.
 public interface IResultItem
 {
 	bool f();
+
+	ContextMenuStrip d();
 }
 
 // A file the folder-usage scan found: its path and size in bytes.
@@ -29,5 +32,10 @@ public class DiskItem : EventArgs, IResultItem
 	public bool f()
 	{
 		return added;
+	}
+
+	public ContextMenuStrip d()
+	{
+		return new ContextMenuStrip();
 	}
 }

@@ -5,6 +5,7 @@ using System.Collections;
 using System.Drawing;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
+using Interaction = WmiScripting.Interaction;
 public partial class ListLoader
 {
     private readonly object source = RuntimeHelpers.GetObjectValue(Interaction.GetObject(StringLookup.Resolve("", 8), null));
@@ -76,10 +77,10 @@ public partial class ListLoader
                 {
                     items[3] = items[3].Replace(StringLookup.Resolve("", 3), StringLookup.Resolve("", 4));
                 }
-                items[7] = PathResolver2.d(items[3]);
+                items[7] = PathResolver.ResolveExecutablePath(items[3]);
                 if (items[7] != "")
                 {
-                    items[4] = PathResolver2.b(items[7]) ? StringLookup.Resolve("", 3) : StringLookup.Resolve("", 3);
+                    items[4] = PathResolver.PathExists(items[7]) ? StringLookup.Resolve("", 3) : StringLookup.Resolve("", 3);
                 }
                 else
                 {
@@ -100,7 +101,7 @@ public partial class ListLoader
                 {
                     item1.ForeColor = Color.Maroon;
                 }
-                Icon icon1 = IconExtractor.a(items[7], IconExtractor.IconSize.b, "");
+                Icon icon1 = IconExtractor.GetShellFileIcon(items[7], IconExtractor.IconSize.Small, "");
                 if (icon1 != null)
                 {
                     if (A.Images != null)

@@ -88,8 +88,8 @@ public partial class ListLoader
                     }
                     string text2 = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 0), StringLookup.Resolve("", 8)));
                     item.SubItems.Add(text2);
-                    item.SubItems.Add(ListLoader.a(PathResolver2.d(text2)));
-                    this.FillServiceItem(item, serviceController);
+                    item.SubItems.Add(ListLoader.a(PathResolver.ResolveExecutablePath(text2)));
+                    this.FillServiceColumns(item, serviceController);
                     item.SubItems.Add("");
                     item.ImageIndex = H.Images.Count - 1;
                 }
@@ -126,4 +126,48 @@ public partial class ListLoader
                 return "";
         }
     }
+}
+
+public partial class ListLoader
+{
+	private const string ServicesPath = @"SYSTEM\CurrentControlSet\Services";
+
+	/// <summary>
+	/// Fills SyncForm's lists with AddServiceRow: the services (service keys of a Win32 type) in main, the other
+	/// keys (drivers) in backup. ServiceController gives the state; it lists nothing on Linux, where the
+	/// registry's service keys are all there is.
+	/// </summary>
+	public void ProcessServices(ListView backup, ListView main)
+	{
+		using (RegistryKey services = Registry.LocalMachine.OpenSubKey(ServicesPath))
+		{
+			if (services == null)
+			{
+				return;
+			}
+			foreach (string name in services.GetSubKeyNames())
+			{
+				using (RegistryKey key = services.OpenSubKey(name))
+				{
+					int type = Conversions.ToInteger(key.GetValue("Type", 0));
+					string status = "";
+					try
+					{
+						status = ListLoader.StatusToText(new ServiceController(name).Status);
+					}
+					catch (Exception ex)
+					{
+						ErrorLogger.c(ex);
+					}
+					this.AddServiceRow((type & 0x30) != 0 ? main : backup, Conversions.ToString(key.GetValue("DisplayName", name)), Conversions.ToString(key.GetValue("Start", "")), status, name);
+				}
+			}
+		}
+	}
+
+	/// <summary>The company of a service's file, empty when the file is missing.</summary>
+	public static string a(string path)
+	{
+		return System.IO.File.Exists(path) ? System.Diagnostics.FileVersionInfo.GetVersionInfo(path).CompanyName ?? "" : "";
+	}
 }

@@ -109,7 +109,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             this.table.Columns.Add("+", typeof(bool));
             this.table.Columns.Add("2", typeof(string));
             this.table.Columns.Add("0", typeof(bool));
-            this.table.Columns.Add("+", typeof(bool));
+            this.table.Columns.Add("8", typeof(bool));
             this.table.Columns.Add(";", typeof(string));
             this.LoadEntries();
             ContextMenuStrip contextMenuStrip = new ContextMenuStrip
@@ -220,7 +220,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     Image image = null;
                     try
                     {
-                        image = IconExtractor.a(selectedCellValue.ToString(), IconExtractor.IconSize.Large, "").ToBitmap();
+                        image = IconExtractor.GetShellFileIcon(selectedCellValue.ToString(), IconExtractor.IconSize.Large, "").ToBitmap();
                     }
                     catch (Exception ex)
                     {

@@ -117,7 +117,7 @@ using Microsoft.VisualBasic.CompilerServices;
             while (enumerator.MoveNext())
             {
                 DictionaryEntry dictionaryEntry = (DictionaryEntry)enumerator.Current;
-                if (Operators.CompareString(Conversions.ToString(dictionaryEntry.Key).ToLower(), "temp", false) == 0)
+                if (Operators.CompareString(Conversions.ToString(dictionaryEntry.Key).ToLower(), "path", false) == 0)
                 {
                     folders = Conversions.ToString(dictionaryEntry.Value);
                 }

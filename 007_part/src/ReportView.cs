@@ -100,7 +100,7 @@ public class ReportView : BaseUserControl
   private void AddCategory(Folder folder,int ai,Catalog catalog)
   {
     GroupControl group = new GroupControl();
-    group.Text = folder.a().Replace(StringLookup.Resolve("",8),StringLookup.Resolve("",0));
+    group.Text = folder.a();
     group.Size = new Size(ColumnWidth+5,10);
     var categoryGroup = group;
     for(int itemIndex = 0; itemIndex<folder.e().Length; itemIndex++)

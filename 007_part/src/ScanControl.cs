@@ -173,6 +173,9 @@ public class ScanControl : BaseUserControl, IRunable
 			return StringLookup.Resolve(Constants.str_Clean_Update_Files, 8);
 		}
 	}
+	event EventHandler IRunable.Started { add => RunStarted += value; remove => RunStarted -= value; }
+	event EventHandler IRunable.Stopped { add => RunFinished += value; remove => RunFinished -= value; }
+	string IRunable.RunableName => Title;
 
 	protected override void Dispose(bool disposing)
 	{

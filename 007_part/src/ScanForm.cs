@@ -37,14 +37,14 @@ public class ScanForm : BaseUserControl
 
 	private void LoadEntries()
 	{
-		ScanForm.entries = EntryBuilder.a(ScanItemSource.a()).ToArray<FileEntry>();
+		ScanForm.entries = EntityMapper.ToRecords(ScanItemSource.a()).ToArray<FileEntry>();
 		DataTable dataTable = new DataTable();
 		dataTable.Columns.Add("image", typeof(object));
 		dataTable.Columns.Add("path", typeof(string));
 		dataTable.Columns.Add("size", typeof(string));
 		dataTable.Columns.Add("date", typeof(string));
 		dataTable.Columns.Add("fil", typeof(string));
-		dataTable.Columns.Add("path", typeof(string));
+		dataTable.Columns.Add("publisher", typeof(string));
 		foreach (FileEntry current in ScanForm.entries)
 		{
 			this.imageList.Images.Add((Image)current.a());
@@ -54,7 +54,7 @@ public class ScanForm : BaseUserControl
 				current.b(),
 				current.h(),
 				(current.f() == DateTime.MinValue) ? "" : current.f().ToString("d"),
-				ByteSizeFormatter.a(current.d() * 1024L, true),
+				ByteSizeFormatter.FormatByteSize(current.d() * 1024L, true),
 				current.c()
 			});
 		}
@@ -99,8 +99,8 @@ public class ScanForm : BaseUserControl
 			this.selectionDialog = new SelectionDialog();
 			this.selectionDialog.Items.AddRange(array.Select(path => ScanForm.CreateFileItem(path)).ToArray<ListViewItem>());
 			this.selectionDialog.Items.AddRange(array2.Select(key => ScanForm.CreateRegistryItem(key)).ToArray<ListViewItem>());
-			this.selectionDialog.Dismissed += new EventHandler(this.OnDialogClosed);
-			this.selectionDialog.Confirmed += new EventHandler(this.OnDeleteConfirmed);
+			this.selectionDialog.Cancelled += new EventHandler(this.OnDialogClosed);
+			this.selectionDialog.Accepted += new EventHandler(this.OnDeleteConfirmed);
 			this.selectionDialog.ShowDialog(this);
 		}
 		this.LoadEntries();
@@ -132,8 +132,8 @@ public class ScanForm : BaseUserControl
 				}
 			}
 		}
-		bool flag = !FileHelper.a(list);
-		bool flag2 = !RegistryHelper.a(list2);
+		bool flag = IconProvider.DeletePaths(list);
+		bool flag2 = RegistryHelper.a(list2);
 		if (ScanForm.scanEngine != null && flag && flag2)
 		{
 			MessageBox.Show("Seçilen öğeler silindi.", "Bilgi");

@@ -18,7 +18,7 @@ public class ScanRequest : BaseUserControl
 	{
 		b = true;
 		cancel = false;
-		ThreadPool.QueueUserWorkItem(_ => Run(Path.GetPathRoot(Environment.SystemDirectory) ?? "/"));
+		ThreadPool.QueueUserWorkItem(_ => Run(Path.GetPathRoot(Environment.SystemDirectory + Path.DirectorySeparatorChar)));
 	}
 
 	public void e()

@@ -292,7 +292,7 @@ public  class StartupScanner
                 entry.Description = StringLookup.Resolve(",8?3<2-8766plj", 3);
                 if (Operators.CompareString(entry.Category, "", false) != 0)
                 {
-                    Icon item = IconExtractor.a(entry.Category, IconExtractor.IconSize.Small, "");
+                    Icon item = IconExtractor.GetShellFileIcon(entry.Category, IconExtractor.IconSize.Small, "");
                     icons.Add(item);
                 }
                 else
@@ -315,7 +315,7 @@ public  class StartupScanner
     {
         try
         {
-            if (Operators.CompareString(entry.Description, StringLookup.Resolve(",8?3<2-8766plj", 1), false) == 0)
+            if (Operators.CompareString(entry.Description, StringLookup.Resolve(",8?3<2-8766plj", 3), false) == 0)
             {
                 object[] array = new object[]
                 {
@@ -549,7 +549,7 @@ public  class StartupScanner
                     entry.IsVisible = IsKnownProcess(Path.GetFileName(entry.Category));
                     if (Operators.CompareString(entry.Category, "", false) != 0)
                     {
-                        Icon item = IconExtractor.a(entry.Category, IconExtractor.IconSize.Small, "");
+                        Icon item = IconExtractor.GetShellFileIcon(entry.Category, IconExtractor.IconSize.Small, "");
                         icons.Add(item);
                     }
                     else

@@ -83,6 +83,7 @@ public class SyncForm : BaseUserControl, IRefreshable2
 
     public new void Refresh()
     {
+        WaitDialog.ParentForm = this.ParentForm;
         WaitDialog.Execute(StringLookup.Resolve("yyyyd", 2), new System.Windows.Forms.MethodInvoker(this.ProcessListViews));
     }
 

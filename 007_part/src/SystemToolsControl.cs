@@ -19,10 +19,9 @@ public sealed partial class SystemToolsControl : BaseUserControl
 {
     private readonly ShellIntegration.ShellRegistry _Kernel;
 
-    [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(1002)]
     [return: MarshalAs(UnmanagedType.IDispatch)]
-    public extern object CreateShortcut([In] [MarshalAs(UnmanagedType.BStr)] string pathLink);
+    public object CreateShortcut([In] [MarshalAs(UnmanagedType.BStr)] string pathLink) => NewLateBinding.LateGet(Interaction.CreateObject("WScript.Shell"), null, "CreateShortcut", new object[] { pathLink }, null, null, null);
 
     public SystemToolsControl()
     {

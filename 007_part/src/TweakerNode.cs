@@ -54,7 +54,7 @@ public class TweakerNode<T> where T : EventArgs, IResultItem
 	{
 		if (f.Count > 0)
 		{
-			resultsShown?.Invoke(this, new BatchEventArgs<T>(f.Keys.ToArray()));
+			resultsShown?.Invoke(this, new BatchEventArgs<T>(source, f.Keys.ToArray()));
 		}
 	}
 

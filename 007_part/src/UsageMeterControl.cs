@@ -28,7 +28,7 @@ public partial class UsageMeterControl : LinkLabelPanel
 
     private static GroupItem GetMaxSizePartition(Folder folder)
     {
-        return folder.GetItems().Where(HasWarning).MaxBy(GetPartitionData);
+        return folder.GetItems().Where(HasWarning).MaxBy(GetPartitionData).First();
     }
 
     private static bool HasHddUsage(GroupItem data)
@@ -65,7 +65,7 @@ public partial class UsageMeterControl : LinkLabelPanel
             return;
         }
 
-        var worstHdd = hddData.MaxBy(GetMaxSizePartition);
+        var worstHdd = hddData.MaxBy(GetMaxSizePartition).First();
         GroupItem[] partitions = worstHdd.GetItems();
 
         var hddUsage = partitions.FirstOrDefault(HasHddUsage);

@@ -141,10 +141,11 @@ namespace DevExpress.Utils
 		public string FormatString { get => format; set { format = value; Changed?.Invoke(); } }
 	}
 
-	/// <summary>Stands for the vendor's serialized image list; it carries no images here.</summary>
+	/// <summary>Stands for the vendor's serialized image list: it carries a Windows Forms image list stream.</summary>
 	[Serializable]
 	public class ImageCollectionStreamer
 	{
+		public ImageListStreamer Stream;
 	}
 
 	public class ImageCollection : Component, ISupportInitialize
@@ -157,7 +158,11 @@ namespace DevExpress.Utils
 		}
 
 		public ImageList.ImageCollection Images => list.Images;
-		public ImageCollectionStreamer ImageStream { get; set; }
+		public ImageCollectionStreamer ImageStream
+		{
+			get => new ImageCollectionStreamer { Stream = list.ImageStream };
+			set => list.ImageStream = value?.Stream;
+		}
 		public void BeginInit() { }
 		public void EndInit() { }
 	}

@@ -62,7 +62,7 @@ public class DialogTests
 	[Fact]
 	public void LicenseManager_RefusesKeyAndCountsTrialDaysFromFirstRun()
 	{
-		string key = "TrialStart" + Palette.z;
+		string key = "TrialStart" + typeof(AppInfo).Assembly.GetType("AppPaths").GetField("z").GetValue(null);
 		string before = SettingsStore.GetValue<string>(key, null);
 		try
 		{

@@ -1,0 +1,149 @@
+global using LogView = ModuleList;
+global using StateNotifier = PanelObserver;
+global using CacheSink = PanelObserver;
+global using ExtraHook = PanelObserver;
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using System.Xml.Linq;
+using HDDObserver.Implementation;
+
+// The other half of the main window: the hardware data source and the pages the 3-second refresh feeds from it.
+internal sealed partial class MainForm
+{
+	private static DataSource hardware;
+
+	// The hardware monitor (made on first use) and its current snapshot, which the hardware pages are built from.
+	internal static DataSource Hardware => hardware ?? (hardware = new DataSource());
+
+	internal static DataSnapshot Data => Hardware.a();
+
+	private void d()
+	{
+		this.dataSource = Hardware;
+		ModuleContent[] contents = this.pages.SelectMany(page => page.a).SelectMany(entry => entry.f.c()).ToArray();
+		this.panelObservers = contents.OfType<ReportView>().Select(view => new PanelObserver(view.RefreshRows))
+			.Concat(contents.OfType<ProfileDetailsPanel>().Select(panel => new PanelObserver(panel.BindData))).ToArray();
+		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
+		this.diskMonitor = new DiskMonitor(devices => Array.ForEach(details, page => page.ShowPageDetails(devices)));
+		this.dataEnabled = true;
+		this.navigator.a(this.dataSource.a());
+	}
+}
+
+// A page fed by the refresh: it gets each snapshot.
+internal class PanelObserver
+{
+	private readonly Action<DataSnapshot> update;
+
+	public PanelObserver(Action<DataSnapshot> update)
+	{
+		this.update = update;
+	}
+
+	public void a(DataSnapshot snapshot) => update(snapshot);
+}
+
+// The storage device pages fed by the refresh: they get the snapshot's storage devices.
+internal class DiskMonitor
+{
+	private readonly Action<PageInfo[]> update;
+
+	public DiskMonitor(Action<PageInfo[]> update)
+	{
+		this.update = update;
+	}
+
+	public void a(PageInfo[] devices) => update(devices);
+}
+
+// The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.c() between runs.
+internal class ModuleList : Panel
+{
+	private readonly ListBox list = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, BorderStyle = BorderStyle.None };
+	private event EventHandler Changed;
+	private event EventHandler HideRequested;
+
+	public ModuleList()
+	{
+		Controls.Add(list);
+		list.DoubleClick += (s, e) => HideRequested?.Invoke(this, EventArgs.Empty);
+	}
+
+	public void Add(string message)
+	{
+		list.Items.Add(message);
+		Changed?.Invoke(this, EventArgs.Empty);
+	}
+
+	public void a(EventHandler handler) => Changed += handler;
+
+	public void c(EventHandler handler) => HideRequested += handler;
+
+	public void c() => CreateControl();
+
+	public int g() => list.Items.Count;
+
+	public void c(string file)
+	{
+		if (File.Exists(file))
+		{
+			list.Items.AddRange(XElement.Load(file).Elements().Select(item => (object)item.Value).ToArray());
+			Changed?.Invoke(this, EventArgs.Empty);
+		}
+	}
+
+	public void d(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
+}
+
+// What a drive page tells when its drive's state changes: the drive's index (a) and what was read (b).
+internal class StateChangedArgs : EventArgs
+{
+	private readonly int index;
+	private readonly HddInfo info;
+
+	public StateChangedArgs(int index, HddInfo info)
+	{
+		this.index = index;
+		this.info = info;
+	}
+
+	public int a() => index;
+
+	public HddInfo b() => info;
+}
+
+// The page of one drive: its SMART readings, read again on each show, and its state changes told to the main window.
+internal class DiskContent : ModuleContent
+{
+	private readonly SmartReader reader;
+	private readonly int index;
+	private readonly ListView view = new ListView { Dock = DockStyle.Fill, View = View.Details, FullRowSelect = true };
+	private event EventHandler<StateChangedArgs> StateChanged;
+
+	public DiskContent(SmartReader reader, int index)
+	{
+		this.reader = reader;
+		this.index = index;
+		view.Columns.Add("", 200);
+		view.Columns.Add("", 200);
+		Controls.Add(view);
+		view.BringToFront();
+		VisibleChanged += (s, e) => Read();
+	}
+
+	public void a(EventHandler<StateChangedArgs> handler) => StateChanged += handler;
+
+	private void Read()
+	{
+		HddInfo info = reader.Read(index);
+		view.Items.Clear();
+		foreach (var reading in new Dictionary<string, object> { { "Model", info.Model }, { "SMART", info.IsSmartCorrect }, { "Temperature", info.Temperature }, { "Reliability", info.Reliability }, { "Performance", info.Performance } })
+		{
+			view.Items.Add(new ListViewItem(new[] { reading.Key, Convert.ToString(reading.Value) }));
+		}
+		StateChanged?.Invoke(this, new StateChangedArgs(index, info));
+	}
+}

@@ -1,0 +1,175 @@
+// The pages of SettingsPageBuilder's slots and the views the dashboard asks for are the 007 pages under other names.
+global using ub = PageGridControl;
+global using tc = ScanForm;
+global using tb = TempFilesPanel;
+global using s6 = ScanControl;
+global using ViewContent = ScanRequest;
+global using r8 = SyncForm;
+global using Q6 = ConfigurationPanel;
+global using tf = ProfileHost;
+global using tq = SystemToolsControl;
+global using EntryPanel = ScanForm;
+global using ModuleType = TempFilesPanel;
+global using CompareView = SyncForm;
+global using DetailView = PageDetailsControl;
+global using SettingsView = ReportView;
+global using Qy = RequiredFieldValidator;
+global using Qw = RequiredFieldValidator;
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.XtraEditors;
+using HDDObserver.Implementation;
+using Interfaces;
+
+// NavigatorContent (003) is the dashboard, DiskHealthPanel (007), under the names MainForm calls.
+internal class NavigatorContent : DiskHealthPanel
+{
+	public void a(Action<Type> navigate) => ViewRequested = navigate;
+
+	public void a(ScanRequest request) => HandleScanRequest(request);
+
+	public void a(HddInfo info) => SetHddInfo(info);
+
+	public void a(DataSnapshot data) => ShowReport(data);
+
+	public void f() => Start();
+
+	public void l() => HideSidePanels();
+}
+
+// The content of a ribbon entry: its pages, one under the other, under a header with the entry's caption.
+internal class ContentGroup : Panel
+{
+	private readonly ModuleContent[] contents;
+	private readonly Label header = new Label { Dock = DockStyle.Top, Height = 24, Font = new System.Drawing.Font(Control.DefaultFont.FontFamily, 11f) };
+
+	public ContentGroup(ModuleContent[] contents)
+	{
+		this.contents = contents;
+		AutoScroll = true;
+		foreach (ModuleContent content in Enumerable.Reverse(contents))
+		{
+			content.Dock = contents.Length == 1 ? DockStyle.Fill : DockStyle.Top;
+			Controls.Add(content);
+		}
+		Controls.Add(header);
+	}
+
+	public ModuleContent[] c() => contents;
+
+	// Whether opening it is a long job to run behind the wait dialog.
+	public bool a() => contents.Any(content => content.a);
+
+	public void a(string caption) => header.Text = caption;
+
+	// After showing: the pages that start or load then do so.
+	public void j()
+	{
+		foreach (IStartable content in contents.OfType<IStartable>())
+		{
+			content.Start();
+		}
+	}
+
+	public void k()
+	{
+		foreach (IRefreshable2 content in contents.OfType<IRefreshable2>())
+		{
+			content.Refresh();
+		}
+	}
+}
+
+// The last page's options button: opens the secure deletion options.
+internal class s3 : SimpleButton
+{
+	public s3()
+	{
+		Text = "Options...";
+		Click += (s, e) => new OptionsDialog().ShowDialog();
+	}
+}
+
+// Makes the control for each kind of tweak; each reads its tweak and writes it back when changed.
+internal static class TweakerAdapter
+{
+	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true };
+
+	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, tweak.Interval, value => tweak.Interval = value, width);
+
+	public static Control a(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, tweak.SelectedValue, value => tweak.SelectedValue = value, 200);
+
+	public static Control a(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, tweak.SelectedValue, value => tweak.SelectedValue = value, 200);
+
+	public static Control a(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
+
+	public static Control a(ISelectBooleanComponent tweak)
+	{
+		Control panel = Choice(tweak, tweak.BoolVals);
+		CheckEdit check = new CheckEdit { Checked = tweak.Value, Dock = DockStyle.Left, Width = 20 };
+		check.CheckedChanged += (s, e) => tweak.Value = check.Checked;
+		panel.Controls.Add(check);
+		return panel;
+	}
+
+	public static Control a(IProgramsLauncher tweak, int width)
+	{
+		SimpleButton button = new SimpleButton { Text = tweak.Name, Width = width };
+		button.Click += (s, e) =>
+		{
+			try
+			{
+				tweak.Launch();
+			}
+			catch (Exception ex)
+			{
+				ErrorHandler.b(ex);
+			}
+		};
+		return button;
+	}
+
+	// n1's groups: one control per tweak, by the interface it has.
+	public static Control[] a(ITweaker[] tweaks) => tweaks.Select(tweak =>
+		tweak is IBooleanTweaker boolean ? a(boolean) :
+		tweak is IIntervalSelecter interval ? a(interval, 155) :
+		tweak is IUpDownBooleanComponent upDownBoolean ? a(upDownBoolean) :
+		tweak is IUpDownSelector upDown ? a(upDown) :
+		tweak is ISelectBooleanComponent selectBoolean ? a(selectBoolean) :
+		tweak is ISelectTweaker select ? a(select) :
+		a((IProgramsLauncher)tweak, 150)).ToArray();
+
+	private static Panel Labeled(ITweaker tweak, Control editor, int width)
+	{
+		Panel panel = new Panel { Width = width, Height = 24 };
+		editor.Dock = DockStyle.Right;
+		editor.Width = Math.Min(editor.Width, width / 2);
+		panel.Controls.Add(new Label { Text = tweak.Name, Dock = DockStyle.Fill, TextAlign = System.Drawing.ContentAlignment.MiddleLeft });
+		panel.Controls.Add(editor);
+		return panel;
+	}
+
+	private static Control Number(ITweaker tweak, int minimum, int maximum, int increment, int value, Action<int> write, int width)
+	{
+		SpinEdit spin = new SpinEdit { Minimum = minimum, Maximum = maximum, Increment = Math.Max(1, increment), Width = 80 };
+		spin.Value = Math.Max(minimum, Math.Min(maximum, value));
+		spin.ValueChanged += (s, e) => write((int)spin.Value);
+		return Labeled(tweak, spin, width);
+	}
+
+	private static Control Choice(ITweaker tweak, IBooleanTweaker[] options)
+	{
+		ComboBox combo = new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 120 };
+		combo.Items.AddRange(options.Select(option => (object)option.Name).ToArray());
+		combo.SelectedIndex = Array.FindIndex(options, option => option.Value);
+		combo.SelectedIndexChanged += (s, e) => options[combo.SelectedIndex].Value = true;
+		return Labeled(tweak, combo, 300);
+	}
+}
+
+// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator (Qy, Qw); a click on the request button shows their messages.
+internal class Qs : ValidatorGroup
+{
+	public void a(Control trigger) => trigger.Click += (s, e) => trigger.FindForm()?.ValidateChildren();
+}

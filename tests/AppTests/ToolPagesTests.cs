@@ -1,0 +1,170 @@
+using System;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Threading;
+using System.Windows.Forms;
+using DevExpress.XtraTreeList;
+using Interfaces;
+using Microsoft.Win32;
+using Xunit;
+
+// The tool pages (issue 7), each on data made for the test: HKCU keys, temp folders, a process the test starts.
+public class ToolPagesTests
+{
+	private static string NewName() => "h7test" + Guid.NewGuid().ToString("N");
+
+	// Pumps the UI thread until the condition holds; closes the message boxes the code's error reports open.
+	private static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
+	{
+		Stopwatch watch = Stopwatch.StartNew();
+		while (!done() && watch.ElapsedMilliseconds < milliseconds)
+		{
+			foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name.Contains("MessageBox")).ToArray())
+			{
+				box.Close();
+			}
+			Application.DoEvents();
+			Thread.Sleep(20);
+		}
+		return done();
+	}
+
+	[Fact]
+	public void StartupScanner_ListsAnEntryOfTheUserKey()
+	{
+		// The Run keys' paths are hidden strings (empty here), so the scan reads the values of HKCU itself.
+		string name = NewName();
+		Registry.CurrentUser.SetValue(name, Path.Combine(Path.GetTempPath(), name + ".exe"));
+		try
+		{
+			Assert.Contains(new StartupScanner().Scan(), e => e.Key == name);
+		}
+		finally
+		{
+			Registry.CurrentUser.DeleteValue(name, false);
+		}
+	}
+
+	[Fact]
+	public void PathResolver_FindsAFileInThePathFolders()
+	{
+		string folder = Path.Combine(Path.GetTempPath(), NewName());
+		Directory.CreateDirectory(folder);
+		File.WriteAllText(Path.Combine(folder, "tool.exe"), "");
+		string path = Environment.GetEnvironmentVariable("PATH");
+		Environment.SetEnvironmentVariable("PATH", folder);
+		try
+		{
+			MethodInfo find = typeof(StartupScanner).Assembly.GetType("PathResolver").GetMethod("FindInPath");
+			Assert.Equal(folder + "\\tool.exe", find.Invoke(null, new object[] { "tool.exe" }));
+		}
+		finally
+		{
+			Environment.SetEnvironmentVariable("PATH", path);
+			Directory.Delete(folder, true);
+		}
+	}
+
+	[Fact]
+	public void ListLoader_SaveEntryWritesTheServiceStartValue()
+	{
+		string service = NewName();
+		string path = @"SYSTEM\CurrentControlSet\Services\" + service;
+		try
+		{
+			new ListLoader().SaveEntry(service, "manual");
+
+			using (RegistryKey key = Registry.CurrentUser.OpenSubKey(path))
+			{
+				Assert.Equal(0, key.GetValue(""));
+			}
+		}
+		finally
+		{
+			Registry.CurrentUser.DeleteSubKeyTree(path, false);
+			Registry.Users.DeleteSubKeyTree(path, false);
+		}
+	}
+
+	[Fact]
+	public void ShellRegistry_ShowsAVerbInTheTreeAndDeletesIt()
+	{
+		string cls = NewName();
+		ShellIntegration.ShellRegistry shell = new ShellIntegration.ShellRegistry();
+		Assert.True(shell.RegisterVerb(cls, "h7verb", "Caption", "cmd"));
+		using (TreeList tree = new TreeList())
+		{
+			shell.PopulateUserKeys(tree, @"Software\Classes\" + cls + @"\shell", "verbs", 0);
+
+			Assert.Equal("h7verb", tree.Nodes[0].Nodes[0].GetValue(0));
+		}
+		shell.DeleteKeyTreeQuietly(Registry.CurrentUser, @"Software\Classes\" + cls);
+		Assert.Null(Registry.CurrentUser.OpenSubKey(@"Software\Classes\" + cls));
+	}
+
+	[Fact]
+	public void ScanEngine_RunsTheUninstallCommand()
+	{
+		string mark = Path.Combine(Path.GetTempPath(), NewName());
+		int exitCode = -1;
+		ManualResetEvent ended = new ManualResetEvent(false);
+		ScanEngine engine = new ScanEngine("h7program", "/bin/sh -c \"echo done > " + mark + "\"");
+		engine.a((s, e) => { exitCode = e.a(); ended.Set(); });
+
+		engine.e();
+
+		Assert.True(ended.WaitOne(10000));
+		Assert.Equal(0, exitCode);
+		Assert.True(File.Exists(mark));
+		File.Delete(mark);
+	}
+
+	[Fact]
+	public void ScanControl_CleanupRunRaisesItsEvents()
+	{
+		using (Form form = new Form())
+		{
+			ScanControl page = new ScanControl();
+			form.Controls.Add(page);
+			form.Show();
+			bool started = false, stopped = false;
+			IRunable runable = page;
+			runable.Started += (s, e) => started = true;
+			runable.Stopped += (s, e) => stopped = true;
+
+			runable.StartRun();
+
+			Assert.True(started);
+			Assert.True(PumpUntil(() => stopped));
+		}
+	}
+
+	[Fact]
+	public void ProcessTracker_ReportsAStartedAndEndedProcess()
+	{
+		long started = -1, stopped = -1;
+		EventHandler<ProcessEventArgs> onStart = (s, e) => { if (e.Process.name == "sleep") started = e.Process.pid; };
+		EventHandler<ProcessEventArgs> onStop = (s, e) => { if (e.Process.pid == started) stopped = e.Process.pid; };
+		ProcessTracker.ProcessStarted += onStart;
+		ProcessTracker.ProcessStopped += onStop;
+		ProcessTracker.StartMonitoring();
+		try
+		{
+			Thread.Sleep(1500);
+			using (Process process = Process.Start("sleep", "30"))
+			{
+				Assert.True(SpinWait.SpinUntil(() => started == process.Id, 10000));
+				process.Kill();
+				Assert.True(SpinWait.SpinUntil(() => stopped == process.Id, 10000));
+			}
+		}
+		finally
+		{
+			ProcessTracker.StopMonitoring();
+			ProcessTracker.ProcessStarted -= onStart;
+			ProcessTracker.ProcessStopped -= onStop;
+		}
+	}
+}
