@@ -1045,11 +1045,6 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		barController.PropertiesBar.DefaultGlyphSize = new Size(16, 16);
 		barController.PropertiesBar.DefaultLargeGlyphSize = new Size(32, 32);
 		smallImages.ImageStream = (DevExpress.Utils.ImageCollectionStreamer)resources.GetObject("ribbonControl1.Images.ImageStream");
-		smallImages.Images.SetKeyName(0, "Applications_32x32.png");
-		smallImages.Images.SetKeyName(1, "BO_Validation_Formula_Issue_Fix_16x16.png");
-		smallImages.Images.SetKeyName(2, "About.png");
-		smallImages.Images.SetKeyName(3, "About_32x32.png");
-		smallImages.Images.SetKeyName(4, "Applications.png");
 		linkContainerItem.Caption = "barLinkContainerItem1";
 		linkContainerItem.Id = 20;
 		linkContainerItem.Name = "barLinkContainerItem1";
@@ -1064,15 +1059,6 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		updateItem.ItemClick += OnUpdateClick;
 		largeImages.ImageStream = (ImageListStreamer)resources.GetObject("ADISLargeImageList.ImageStream");
 		largeImages.TransparentColor = Color.Transparent;
-		largeImages.Images.SetKeyName(0, "Applications.png");
-		largeImages.Images.SetKeyName(1, "BO_Validation_Formula_Issue_Fix.png");
-		largeImages.Images.SetKeyName(2, "Calendar.png");
-		largeImages.Images.SetKeyName(3, "About.png");
-		largeImages.Images.SetKeyName(4, "BO_Validation_Formula_Issue_Fix_16x16.png");
-		largeImages.Images.SetKeyName(5, "About.png");
-		largeImages.Images.SetKeyName(6, "About-Edit_16x16.png");
-		largeImages.Images.SetKeyName(7, "Applications_32x32.png");
-		largeImages.Images.SetKeyName(8, "Android_32x32_gray.png");
 		memoEditItem.Name = "repositoryItemMemoEdit1";
 		statusBar.ForeColor = Color.FromArgb(21, 66, 139);
 		statusBar.ItemLinks.Add(calendarItem);

@@ -141,11 +141,10 @@ namespace DevExpress.Utils
 		public string FormatString { get => format; set { format = value; Changed?.Invoke(); } }
 	}
 
-	/// <summary>Stands for the vendor's serialized image list: it carries a Windows Forms image list stream.</summary>
+	/// <summary>Stands for the vendor's serialized image list; it carries no images here.</summary>
 	[Serializable]
 	public class ImageCollectionStreamer
 	{
-		public ImageListStreamer Stream;
 	}
 
 	public class ImageCollection : Component, ISupportInitialize
@@ -158,11 +157,7 @@ namespace DevExpress.Utils
 		}
 
 		public ImageList.ImageCollection Images => list.Images;
-		public ImageCollectionStreamer ImageStream
-		{
-			get => new ImageCollectionStreamer { Stream = list.ImageStream };
-			set => list.ImageStream = value?.Stream;
-		}
+		public ImageCollectionStreamer ImageStream { get; set; }
 		public void BeginInit() { }
 		public void EndInit() { }
 	}
