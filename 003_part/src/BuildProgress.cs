@@ -108,6 +108,26 @@ internal sealed class BuildProgress : Form
         }
     }
 
+    // Mono hands window texts to X11 as UTF-8: decoded texts are shown through Localizer.Displayable.
+    protected override CreateParams CreateParams
+    {
+        get
+        {
+            CreateParams parameters = base.CreateParams;
+            parameters.Caption = Localizer.Displayable(parameters.Caption);
+            return parameters;
+        }
+    }
+
+    protected override void OnHandleCreated(EventArgs e)
+    {
+        foreach (Control control in Controls)
+        {
+            control.Text = Localizer.Displayable(control.Text);
+        }
+        base.OnHandleCreated(e);
+    }
+
     // The name SettingsPageBuilder sets the progress by.
     public int a
     {

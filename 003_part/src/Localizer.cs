@@ -1,5 +1,6 @@
 using System;
 using System.Runtime.CompilerServices;
+using System.Text;
 
 // ReSharper disable once CheckNamespace
 class Localizer
@@ -18,4 +19,7 @@ class Localizer
     }
 
     internal static string a(string text, int seed) => DecodeString(text, seed);
+
+    // A decoded text as a window may show it: a lone surrogate, which X11's UTF-8 cannot carry, becomes a replacement character.
+    internal static string Displayable(string text) => Encoding.UTF8.GetString(Encoding.UTF8.GetBytes(text ?? ""));
 }

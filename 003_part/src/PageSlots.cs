@@ -61,7 +61,7 @@ internal class ContentGroup : Panel
 	// Whether opening it is a long job to run behind the wait dialog.
 	public bool a() => contents.Any(content => content.a);
 
-	public void a(string caption) => header.Text = caption;
+	public void a(string caption) => header.Text = Localizer.Displayable(caption);
 
 	// After showing: the pages that start or load then do so.
 	public void j()

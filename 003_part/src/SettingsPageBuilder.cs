@@ -35,65 +35,65 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array3 = new ModuleEntry[4];
 		ModuleContent[] groups = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new lo()), TweakerAdapter.a((IBooleanTweaker)new ly()), TweakerAdapter.a((IBooleanTweaker)new l5()), TweakerAdapter.a((IBooleanTweaker)new ls()), TweakerAdapter.a((IBooleanTweaker)new lp()), TweakerAdapter.a((IBooleanTweaker)new lv()), TweakerAdapter.a((IBooleanTweaker)new lq()), TweakerAdapter.a((IProgramsLauncher)new l1(), 150) }),
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new l0()), TweakerAdapter.a((IBooleanTweaker)new lx()), TweakerAdapter.a((IBooleanTweaker)new l3()), TweakerAdapter.a((IBooleanTweaker)new lw()), TweakerAdapter.a((IBooleanTweaker)new l2()), TweakerAdapter.a((IBooleanTweaker)new l4()), TweakerAdapter.a((IBooleanTweaker)new lm()) }),
+			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
+			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak14()) }),
 			null,
 			null
 		};
 		string text4 = Localizer.a("빠䅌", 2);
 		Control[] array4 = new Control[4];
-		array4[0] = TweakerAdapter.a((IIntervalSelecter)new lz(), 155);
-		array4[1] = TweakerAdapter.a((IIntervalSelecter)new ln(), 155);
-		array4[2] = TweakerAdapter.a((IIntervalSelecter)new lu(), 155);
-		array4[3] = TweakerAdapter.a((IIntervalSelecter)new lt(), 155);
+		array4[0] = TweakerAdapter.a((IIntervalSelecter)new DelaySetting(), 155);
+		array4[1] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak2(), 155);
+		array4[2] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak3(), 155);
+		array4[3] = TweakerAdapter.a((IIntervalSelecter)new LimitSetting(), 155);
 		groups[2] = new ControlGroup(155, text4, array4);
 		string text5 = Localizer.a("陬媠婇", 3);
 		Control[] array5 = new Control[5];
-		array5[0] = TweakerAdapter.a((ISelectTweaker)new m2());
-		array5[1] = TweakerAdapter.a((IBooleanTweaker)new m6());
-		array5[2] = TweakerAdapter.a((IUpDownSelector)new m4());
-		array5[3] = TweakerAdapter.a((IBooleanTweaker)new m8());
-		array5[4] = TweakerAdapter.a((IBooleanTweaker)new m3());
+		array5[0] = TweakerAdapter.a((ISelectTweaker)new WindowsTweaks());
+		array5[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak15());
+		array5[2] = TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector());
+		array5[3] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak16());
+		array5[4] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak17());
 		groups[3] = new ControlGroup(text5, array5);
 		array3[0] = new ModuleEntry(new ContentGroup(groups), Localizer.a("陬媠婇", 3), Localizer.a("Ⱗ牢", 0), Localizer.a("陬媠婇", 3), true);
 		ModuleContent[] groups2 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new mp()), TweakerAdapter.a((IBooleanTweaker)new mb()), TweakerAdapter.a((IBooleanTweaker)new mt()), TweakerAdapter.a((IBooleanTweaker)new ml()), TweakerAdapter.a((IBooleanTweaker)new mx()), TweakerAdapter.a((IBooleanTweaker)new mc()), TweakerAdapter.a((IBooleanTweaker)new mo()), TweakerAdapter.a((IBooleanTweaker)new mg()), TweakerAdapter.a((IBooleanTweaker)new mi()), TweakerAdapter.a((IBooleanTweaker)new l7()) }),
+			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.a((IBooleanTweaker)new UserTweakEight()) }),
 			null,
 			null,
 			null
 		};
 		string text6 = Localizer.a("陬媠婇", 3);
 		Control[] array6 = new Control[4];
-		array6[0] = TweakerAdapter.a((IBooleanTweaker)new mh());
-		array6[1] = TweakerAdapter.a((IBooleanTweaker)new mq());
-		array6[2] = TweakerAdapter.a((IBooleanTweaker)new l9());
-		array6[3] = TweakerAdapter.a((IBooleanTweaker)new mf());
+		array6[0] = TweakerAdapter.a((IBooleanTweaker)new VistaMachineTweak());
+		array6[1] = TweakerAdapter.a((IBooleanTweaker)new UserTweakNine());
+		array6[2] = TweakerAdapter.a((IBooleanTweaker)new UserTweakTen());
+		array6[3] = TweakerAdapter.a((IBooleanTweaker)new UserTweakEleven());
 		groups2[1] = new ControlGroup(text6, array6);
 		string text7 = Localizer.a("僔ṏ[", 6);
 		Control[] array7 = new Control[10];
-		array7[0] = TweakerAdapter.a((IBooleanTweaker)new l8());
-		array7[1] = TweakerAdapter.a((IBooleanTweaker)new ma());
-		array7[2] = TweakerAdapter.a((IBooleanTweaker)new mj());
-		array7[3] = TweakerAdapter.a((IBooleanTweaker)new mk());
-		array7[4] = TweakerAdapter.a((IBooleanTweaker)new ms());
-		array7[5] = TweakerAdapter.a((IBooleanTweaker)new mn());
-		array7[6] = TweakerAdapter.a((IBooleanTweaker)new mm());
-		array7[7] = TweakerAdapter.a((IBooleanTweaker)new mr());
-		array7[8] = TweakerAdapter.a((IBooleanTweaker)new me());
-		array7[9] = TweakerAdapter.a((IBooleanTweaker)new md());
+		array7[0] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleAlpha());
+		array7[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleBeta());
+		array7[2] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleGamma());
+		array7[3] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleDelta());
+		array7[4] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleEpsilon());
+		array7[5] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleZeta());
+		array7[6] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleEta());
+		array7[7] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTheta());
+		array7[8] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleIota());
+		array7[9] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleKappa());
 		groups2[2] = new ControlGroup(text7, array7);
 		string text8 = Localizer.a("障奬", 2);
 		Control[] array8 = new Control[3];
-		array8[0] = TweakerAdapter.a((IBooleanTweaker)new mv());
-		array8[1] = TweakerAdapter.a((IBooleanTweaker)new mw());
-		array8[2] = TweakerAdapter.a((IBooleanTweaker)new mu());
+		array8[0] = TweakerAdapter.a((IBooleanTweaker)new DeletableValueTweak());
+		array8[1] = TweakerAdapter.a((IBooleanTweaker)new MultiStringValueTweak());
+		array8[2] = TweakerAdapter.a((IBooleanTweaker)new TemplateFileTweak());
 		groups2[3] = new ControlGroup(text8, array8);
 		array3[1] = new ModuleEntry(new ContentGroup(groups2), Localizer.a("䘳ⰵ", 7), Localizer.a("⏝私", 5), Localizer.a("障奬", 2), true);
 		ModuleContent[] groups3 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new kl()), TweakerAdapter.a((IBooleanTweaker)new kn()), TweakerAdapter.a((IBooleanTweaker)new kp()), TweakerAdapter.a((IBooleanTweaker)new kr()), TweakerAdapter.a((IBooleanTweaker)new ks()), TweakerAdapter.a((IBooleanTweaker)new kv()), TweakerAdapter.a((IBooleanTweaker)new kw()), TweakerAdapter.a((IBooleanTweaker)new kx()), TweakerAdapter.a((IBooleanTweaker)new j9()), TweakerAdapter.a((IBooleanTweaker)new ka()), TweakerAdapter.a((IBooleanTweaker)new kb()), TweakerAdapter.a((IUpDownSelector)new kc()), TweakerAdapter.a((IBooleanTweaker)new kh()), TweakerAdapter.a((IBooleanTweaker)new kk()), TweakerAdapter.a((IBooleanTweaker)new ke()), TweakerAdapter.a((IBooleanTweaker)new km()), TweakerAdapter.a((IBooleanTweaker)new kf()), TweakerAdapter.a((IBooleanTweaker)new kg()), TweakerAdapter.a((IUpDownSelector)new ko()), TweakerAdapter.a((IUpDownBooleanComponent)new kq()), TweakerAdapter.a((IUpDownBooleanComponent)new kt()), TweakerAdapter.a((IBooleanTweaker)new ku()), TweakerAdapter.a((ISelectBooleanComponent)new ky()), TweakerAdapter.a((ISelectBooleanComponent)new kz()), TweakerAdapter.a((IUpDownBooleanComponent)new k1()), TweakerAdapter.a((IUpDownSelector)new k2()), TweakerAdapter.a((IBooleanTweaker)new k3()) }),
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new k5()), TweakerAdapter.a((IBooleanTweaker)new k6()), TweakerAdapter.a((IBooleanTweaker)new k7()), TweakerAdapter.a((IBooleanTweaker)new k8()), TweakerAdapter.a((IBooleanTweaker)new k9()), TweakerAdapter.a((IBooleanTweaker)new la()), TweakerAdapter.a((IBooleanTweaker)new lb()), TweakerAdapter.a((IBooleanTweaker)new lc()), TweakerAdapter.a((IBooleanTweaker)new le()), TweakerAdapter.a((IBooleanTweaker)new lf()), TweakerAdapter.a((IBooleanTweaker)new lg()), TweakerAdapter.a((IBooleanTweaker)new lh()), TweakerAdapter.a((IBooleanTweaker)new li()), TweakerAdapter.a((IBooleanTweaker)new lj()), TweakerAdapter.a((IBooleanTweaker)new lk()), TweakerAdapter.a((IBooleanTweaker)new ll()) })
+			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.a((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.a((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.a((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.a((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.a((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.a((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.a((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new InternalFlagTweak()) }),
+			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.a((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.a((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.a((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineOptionTweak()) })
 		};
 		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.a("⻀ⶃ", 0), Localizer.a("Ⱗ牢", 5), Localizer.a("생峓", 6), true);
 		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new Q6() }), Localizer.a("듥䪔湡", 4), Localizer.a("Ⱗ牢", 5), Localizer.a("ウ佡", 8), false);
@@ -121,20 +121,20 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ne()) }),
-			new ControlGroup(Localizer.a("〿좃", 6), new Control[] { TweakerAdapter.a((ISelectTweaker)new nf()) })
+			new ControlGroup(Localizer.a("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ExplorerTweaks()) }),
+			new ControlGroup(Localizer.a("〿좃", 6), new Control[] { TweakerAdapter.a((ISelectTweaker)new ShellTweaks()) })
 		};
 		array11[0] = new ModuleEntry(new ContentGroup(groups6), Localizer.a("녓㮮㘈", 5), Localizer.a("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups7 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.a((IBooleanTweaker)new nl()), TweakerAdapter.a((IBooleanTweaker)new nm()), TweakerAdapter.a((IBooleanTweaker)new nn()), TweakerAdapter.a((IBooleanTweaker)new no()), TweakerAdapter.a((IBooleanTweaker)new np()), TweakerAdapter.a((IBooleanTweaker)new nk()) }),
-			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ng()), TweakerAdapter.a((IIntervalSelecter)new nh(), 200), TweakerAdapter.a((IIntervalSelecter)new ni(), 200), TweakerAdapter.a((IIntervalSelecter)new nj(), 200) })
+			new ControlGroup(Localizer.a("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaLevelTweak()) }),
+			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.a((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new MachineIntervalTweak(), 200) })
 		};
 		array11[1] = new ModuleEntry(new ContentGroup(groups7), Localizer.a("障奬", 2), Localizer.a("녓㮮㘈", 4), "", false);
 		ModuleContent[] groups8 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("〿좃", 6), 2, new Control[] { TweakerAdapter.a((IBooleanTweaker)new na()), TweakerAdapter.a((IBooleanTweaker)new nb()), TweakerAdapter.a((IBooleanTweaker)new nc()) }),
-			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new nd()), TweakerAdapter.a((IProgramsLauncher)new l1(), 150) })
+			new ControlGroup(Localizer.a("〿좃", 6), 2, new Control[] { TweakerAdapter.a((IBooleanTweaker)new LevelTweak()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakC()) }),
+			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
 		};
 		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.a("障奬", 5), Localizer.a("輶㢗ꌛ", 5), "", false);
 		ModulePage page5 = new ModulePage(text11, array11);
@@ -143,10 +143,10 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new lr()) }),
-			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new bt()), TweakerAdapter.a((IBooleanTweaker)new bu()), TweakerAdapter.a((IBooleanTweaker)new bv()), TweakerAdapter.a((IBooleanTweaker)new bw()), TweakerAdapter.a((IBooleanTweaker)new bx()), TweakerAdapter.a((IBooleanTweaker)new by()), TweakerAdapter.a((IBooleanTweaker)new bz()), TweakerAdapter.a((IBooleanTweaker)new b0()), TweakerAdapter.a((IBooleanTweaker)new b1()) }),
-			new ControlGroup(Localizer.a("줄헲丟", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new b2()), TweakerAdapter.a((IBooleanTweaker)new b3()), TweakerAdapter.a((IBooleanTweaker)new b4()), TweakerAdapter.a((IBooleanTweaker)new b5()), TweakerAdapter.a((IBooleanTweaker)new b6()), TweakerAdapter.a((IBooleanTweaker)new b7()) }),
-			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new m5()), TweakerAdapter.a((IBooleanTweaker)new m7()) })
+			new ControlGroup(Localizer.a("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new ShellIconPolicyTweak()) }),
+			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
+			new ControlGroup(Localizer.a("줄헲丟", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.a((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.a((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.a((IBooleanTweaker)new UserToggle()) }),
+			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.a((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
 		};
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.a("⮦㭿䃣塷", 4), Localizer.a("㼬铰", 8), "", false);
 		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.a("㼬铰", 8), Localizer.a("輶㢗ꌛ", 7), "", true);
