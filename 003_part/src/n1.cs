@@ -15,7 +15,8 @@ internal static class n1
 			new ShellFolderLauncherOne(), new ShellFolderLauncherTwo(), new ShellFolderLauncherThree(), new ShellFolderLauncherFour(), new ShellFolderLauncherFive(), new ShellFolderLauncherSix(), new ShellFolderLauncherSeven(), new ShellFolderLauncherEight(), new ShellFolderLauncherNine(), new ShellFolderLauncherTen(), new ShellFolderLauncherEleven(), new ShellFolderLauncherTwelve(), new ShellFolderLauncherThirteen(), new ShellFolderLauncherFourteen(), new ShellFolderLauncherFifteen(), new ShellFolderLauncherSixteen(),
 			new ShellStartMenuLauncher(), new VistaStartMenuLauncher(), new ShellDesktopLauncher(), new ShellRecycleLauncher(), new ShellTempLauncher(), new ShellDocumentsLauncher(), new ShellSystemLauncher(),
 			new ShellFontsLauncher(), new ShellNetworkLauncher(), new VistaNetworkLauncher(), new ShellPrinterLauncher(), new VistaPrinterLauncher(), new VistaFavoritesLauncher(), new VistaHistoryLauncher(),
-			new LaunchProgramEight(), new LaunchProgramThree(), new LaunchProgramTwo(), new LaunchProgramOne(), new LaunchProgramSeven()
+			new LaunchProgramEight(), new LaunchProgramThree(), new LaunchProgramTwo(), new LaunchProgramOne(), new LaunchProgramSeven(),
+			new ConfirmedFileLauncher(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), "exe"), new RestorePointCreator(AppInfo.ProductName)
 		};
 	}
 
