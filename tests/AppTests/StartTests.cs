@@ -81,7 +81,7 @@ public class StartTests
 		using (var form = new MainForm(pages))
 		{
 			var navigator = (NavigatorContent)pages[0].a[0].f.c()[0];
-			navigator.ViewRequested(typeof(EntryPanel));
+			navigator.ViewRequested(typeof(ScanForm));
 			Assert.NotNull(pages[1].a[2].f.Parent);
 			Assert.Same(pages[1], form.Ribbon.SelectedPage);
 		}
