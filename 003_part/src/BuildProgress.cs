@@ -21,7 +21,7 @@ internal sealed class BuildProgress : Form
 
         ShowInTaskbar = false;
 
-        Stream stream = Assembly.GetEntryAssembly().GetManifestResourceStream(Localizer.DecodeString("[800AB1", 2));
+        Stream stream = typeof(BuildProgress).Assembly.GetManifestResourceStream(Localizer.DecodeString("[800AB1", 2));
         if (stream != null)
         {
             background = new Bitmap(stream);

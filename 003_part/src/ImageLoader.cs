@@ -8,11 +8,22 @@ internal static class ImageLoader
 
 	public static Icon a(string name) => ResourceImages.GetIcon(name);
 
-	public static Bitmap b(string name) => ResourceImages.GetBitmap(name);
+	// A name the program holds no image for (most come from hidden strings) gets the blank placeholder.
+	public static Bitmap b(string name)
+	{
+		try
+		{
+			return ResourceImages.GetBitmap(name);
+		}
+		catch (System.Exception)
+		{
+			return ResourceImages.GetBitmap("");
+		}
+	}
 
-	public static Bitmap GetBitmap(string name) => ResourceImages.GetBitmap(name);
+	public static Bitmap GetBitmap(string name) => b(name);
 
-	public static Bitmap Load(string name) => ResourceImages.GetBitmap(name);
+	public static Bitmap Load(string name) => b(name);
 
-	public static object getObject(string name) => ResourceImages.GetBitmap(name);
+	public static object getObject(string name) => b(name);
 }

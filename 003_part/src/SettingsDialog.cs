@@ -21,7 +21,7 @@ internal class SettingsDialog : Form
     public SettingsDialog(bool productRegistered)
     {
         this.InitializeComponent();
-        this.background = new Bitmap(Assembly.GetEntryAssembly().GetManifestResourceStream("Alvatix.pcsuite.png"));
+        this.background = new Bitmap(typeof(SettingsDialog).Assembly.GetManifestResourceStream("Alvatix.pcsuite.png"));
         var validator = new Qs();
         validator.a(new Qy(this.nameEdit, "The first name cannot be empty. Please specify it."));
         validator.a(this.requestButton);

@@ -25,7 +25,7 @@ internal sealed class SplashForm : BaseForm
         this.InitializeComponent();
         this.Text = Resources.UpdateForm_UpdateForm_New_version_available_;
         this.messageLabel.Text = loc;
-        Stream manifestResourceStream = Assembly.GetEntryAssembly().GetManifestResourceStream(Resources.UpdateForm_UpdateForm_VCU_New_version_since_jpg);
+        Stream manifestResourceStream = typeof(SplashForm).Assembly.GetManifestResourceStream(Resources.UpdateForm_UpdateForm_VCU_New_version_since_jpg);
         if (manifestResourceStream != null)
         {
             base.b.BackgroundImage = new Bitmap(manifestResourceStream);
