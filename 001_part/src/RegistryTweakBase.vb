@@ -97,7 +97,8 @@ Public MustInherit Class RegistryTweakBase
     ''' <summary>A setting that is on while the value holds the given data.</summary>
     Protected Class RegistryKeyValueHelper
         Public Shared Function KeyValue(ByVal path As String, ByVal name As String, ByVal data As String) As Boolean
-            Return Convert.ToString(Read(path, name)) = data
+            Dim value As Object = Read(path, name)
+            Return If(value Is Nothing, Nothing, value.ToString()) = data
         End Function
 
         ''' <summary>On writes the data, off deletes the value.</summary>
@@ -122,7 +123,8 @@ Public MustInherit Class RegistryTweakBase
 
     Protected Class RegistryStringHelper
         Public Shared Function Text(ByVal path As String, ByVal name As String) As String
-            Return Convert.ToString(Read(path, name))
+            Dim value As Object = Read(path, name)
+            Return If(value Is Nothing, Nothing, value.ToString())
         End Function
 
         Public Shared Sub Text(ByVal path As String, ByVal name As String, ByVal value As String)

@@ -96,18 +96,18 @@ internal static class TweakerAdapter
 {
 	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true };
 
-	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, tweak.Interval, value => tweak.Interval = value, width);
+	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
 
-	public static Control a(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, tweak.SelectedValue, value => tweak.SelectedValue = value, 200);
+	public static Control a(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
-	public static Control a(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, tweak.SelectedValue, value => tweak.SelectedValue = value, 200);
+	public static Control a(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
 	public static Control a(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
 
 	public static Control a(ISelectBooleanComponent tweak)
 	{
 		Control panel = Choice(tweak, tweak.BoolVals);
-		CheckEdit check = new CheckEdit { Checked = tweak.Value, Dock = DockStyle.Left, Width = 20 };
+		CheckEdit check = new CheckEdit { Checked = Read(() => tweak.Value), Dock = DockStyle.Left, Width = 20 };
 		check.CheckedChanged += (s, e) => tweak.Value = check.Checked;
 		panel.Controls.Add(check);
 		return panel;
@@ -130,6 +130,13 @@ internal static class TweakerAdapter
 		return button;
 	}
 
+	public static Control a(IFolderTweaker tweak)
+	{
+		TextEdit path = new TextEdit { Text = Read(() => tweak.FolderPath), Width = 200 };
+		path.Validated += (s, e) => tweak.FolderPath = path.Text;
+		return Labeled(tweak, path, 400);
+	}
+
 	// n1's groups: one control per tweak, by the interface it has.
 	public static Control[] a(ITweaker[] tweaks) => tweaks.Select(tweak =>
 		tweak is IBooleanTweaker boolean ? a(boolean) :
@@ -138,7 +145,22 @@ internal static class TweakerAdapter
 		tweak is IUpDownSelector upDown ? a(upDown) :
 		tweak is ISelectBooleanComponent selectBoolean ? a(selectBoolean) :
 		tweak is ISelectTweaker select ? a(select) :
+		tweak is IFolderTweaker folder ? a(folder) :
 		a((IProgramsLauncher)tweak, 150)).ToArray();
+
+	// A value this machine's settings don't hold reads as the default; the failure goes to the log.
+	private static T Read<T>(Func<T> read)
+	{
+		try
+		{
+			return read();
+		}
+		catch (Exception ex)
+		{
+			ErrorHandler.a(ex);
+			return default(T);
+		}
+	}
 
 	private static Panel Labeled(ITweaker tweak, Control editor, int width)
 	{
@@ -162,7 +184,7 @@ internal static class TweakerAdapter
 	{
 		ComboBox combo = new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 120 };
 		combo.Items.AddRange(options.Select(option => (object)option.Name).ToArray());
-		combo.SelectedIndex = Array.FindIndex(options, option => option.Value);
+		combo.SelectedIndex = Array.FindIndex(options, option => Read(() => option.Value));
 		combo.SelectedIndexChanged += (s, e) => options[combo.SelectedIndex].Value = true;
 		return Labeled(tweak, combo, 300);
 	}

@@ -36,7 +36,15 @@ public class TweakCheckEdit : CheckEdit
 			return;
 		}
 		loading = true;
-		Checked = tweaker.Value != Inverted;
+		try
+		{
+			Checked = tweaker.Value != Inverted;
+		}
+		catch (Exception ex)
+		{
+			// A tweak whose setting this machine lacks shows unchecked; the failure goes to the log.
+			ErrorHandler.a(ex);
+		}
 		loading = false;
 	}
 
