@@ -15,18 +15,25 @@ public class ToolPagesTests
 {
 	private static string NewName() => "h7test" + Guid.NewGuid().ToString("N");
 
-	// Pumps the UI thread until the condition holds; closes the message boxes the code's error reports open.
+	// Pumps the UI thread until the condition holds; a timer closes the message boxes the code's error reports open.
 	private static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
 	{
-		Stopwatch watch = Stopwatch.StartNew();
-		while (!done() && watch.ElapsedMilliseconds < milliseconds)
+		using (System.Windows.Forms.Timer closer = new System.Windows.Forms.Timer { Interval = 200 })
 		{
-			foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name.Contains("MessageBox")).ToArray())
+			closer.Tick += (s, e) =>
 			{
-				box.Close();
+				foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name.Contains("MessageBox")).ToArray())
+				{
+					box.Close();
+				}
+			};
+			closer.Start();
+			Stopwatch watch = Stopwatch.StartNew();
+			while (!done() && watch.ElapsedMilliseconds < milliseconds)
+			{
+				Application.DoEvents();
+				Thread.Sleep(20);
 			}
-			Application.DoEvents();
-			Thread.Sleep(20);
 		}
 		return done();
 	}
