@@ -18,6 +18,9 @@ public class BaseForm : Form
         this.ForeColor = AppInfo.ForegroundColor;
     }
 
+    // Mono hands window titles to X11 as UTF-8: decoded titles are shown through Localizer.Displayable.
+    public override string Text { get => base.Text; set => base.Text = Localizer.Displayable(value); }
+
     protected override void Dispose(bool disposing)
     {
 		if(disposing && this.components != null)

@@ -133,7 +133,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		set
 		{
-			SettingsStore.b<bool>("ConfirmAppExit", value);
+			SettingsStore.b<bool>("ShowBoostMessage", value);
 		}
 	}
 

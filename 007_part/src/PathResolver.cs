@@ -125,7 +125,7 @@ using Microsoft.VisualBasic.CompilerServices;
 
             string[] parts = folders.Split(new char[]
             {
-                ';'
+                Path.PathSeparator
             });
             for (int i = 0; i < parts.Length; i++)
             {
@@ -136,7 +136,7 @@ using Microsoft.VisualBasic.CompilerServices;
                 }
                 else
                 {
-                    candidate = folder + "\\" + fileName;
+                    candidate = Path.Combine(folder, fileName);
                 }
 
                 if (PathResolver.PathExists(candidate))

@@ -158,6 +158,9 @@ namespace DevExpress.XtraEditors
 	public class XtraForm : Form
 	{
 		public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+
+		// Mono hands window titles to X11 as UTF-8: a lone surrogate in a title becomes a replacement character.
+		public override string Text { get => base.Text; set => base.Text = System.Text.Encoding.UTF8.GetString(System.Text.Encoding.UTF8.GetBytes(value ?? "")); }
 	}
 
 	public class LabelControl : Label

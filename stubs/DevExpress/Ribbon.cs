@@ -151,7 +151,8 @@ namespace DevExpress.XtraBars.Ribbon
 			{
 				header.Items.Insert(0, new ToolStripDropDownButton("\u2630") { DropDown = ApplicationButtonDropDownControl.Menu, ShowDropDownArrow = false });
 			}
-			if (headersMode != ShowPageHeadersMode.Hide)
+			// The stand-in has no other way to a page than its header: several pages always show theirs.
+			if (headersMode != ShowPageHeadersMode.Hide || Pages.Count > 1)
 			{
 				int i = header.Items.Count > 0 && ApplicationButtonDropDownControl != null ? 1 : 0;
 				foreach (RibbonPage p in Pages)
@@ -174,7 +175,7 @@ namespace DevExpress.XtraBars.Ribbon
 				}
 			}
 			page.Visible = page.Items.Count > 0;
-			Height = header.PreferredSize.Height + (page.Visible ? page.Height : 0);
+			Height = header.PreferredSize.Height + (page.Items.Count > 0 ? page.Height : 0);
 		}
 	}
 }
