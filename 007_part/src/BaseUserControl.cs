@@ -33,7 +33,7 @@ public class BaseUserControl : UserControl
 	public string Appearance
 	{
 		get => panelTitle.Text;
-		set => panelTitle.Text = value;
+		set => panelTitle.Text = Localizer.Displayable(value);
 	}
 
 	public string c

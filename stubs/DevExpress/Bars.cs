@@ -114,10 +114,13 @@ namespace DevExpress.XtraBars
 			}
 		}
 
+		// Mono hands window texts (titles, tips) to X11 as UTF-8: a lone surrogate in a text becomes a replacement character.
+		internal static string Displayable(string text) => System.Text.Encoding.UTF8.GetString(System.Text.Encoding.UTF8.GetBytes(text ?? ""));
+
 		protected virtual void UpdateLink(ToolStripItem t)
 		{
-			t.Text = caption;
-			t.ToolTipText = hint ?? description;
+			t.Text = Displayable(caption);
+			t.ToolTipText = Displayable(hint ?? description);
 			t.Enabled = enabled;
 			t.Available = visibility != BarItemVisibility.Never;
 			t.Alignment = alignment == BarItemLinkAlignment.Right ? ToolStripItemAlignment.Right : ToolStripItemAlignment.Left;

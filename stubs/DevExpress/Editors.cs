@@ -159,8 +159,8 @@ namespace DevExpress.XtraEditors
 	{
 		public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
 
-		// Mono hands window titles to X11 as UTF-8: a lone surrogate in a title becomes a replacement character.
-		public override string Text { get => base.Text; set => base.Text = System.Text.Encoding.UTF8.GetString(System.Text.Encoding.UTF8.GetBytes(value ?? "")); }
+		// A title goes to X11 as UTF-8 (see BarItem.Displayable).
+		public override string Text { get => base.Text; set => base.Text = XtraBars.BarItem.Displayable(value); }
 	}
 
 	public class LabelControl : Label

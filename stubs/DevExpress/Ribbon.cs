@@ -158,7 +158,7 @@ namespace DevExpress.XtraBars.Ribbon
 				foreach (RibbonPage p in Pages)
 				{
 					RibbonPage target = p;
-					header.Items.Insert(i++, new ToolStripButton(p.Text) { Checked = p == selected, Tag = false, Font = new Font(header.Font, FontStyle.Bold) });
+					header.Items.Insert(i++, new ToolStripButton(BarItem.Displayable(p.Text)) { Checked = p == selected, Tag = false, Font = new Font(header.Font, FontStyle.Bold) });
 					header.Items[i - 1].Click += (s, e) => SelectedPage = target;
 				}
 			}

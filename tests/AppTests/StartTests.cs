@@ -1,9 +1,12 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Net;
+using System.Net.Sockets;
 using System.Reflection;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
+using Microsoft.Win32;
 using Xunit;
 
 // The program's start path: the pages SettingsPageBuilder builds and the main window made from them.
@@ -40,37 +43,103 @@ public class StartTests
 		}
 	}
 
-	[Fact]
-	public void BooleanTweakControl_TogglesItsValueAndShowsItAfterAReload()
+	// Runs a test that writes HKCU\path\name through a tweak, then puts back what was there (keys it made too).
+	private static void RestoringUserValue(string path, string name, Action test)
 	{
-		TweakCheckEdit check = Find<TweakCheckEdit>(Build()[2].a[0].f).First();
-		bool before = check.Tweaker.Value;
+		string kept = path;
+		while (kept.Length > 0 && Registry.CurrentUser.OpenSubKey(kept) == null)
+		{
+			kept = kept.Substring(0, Math.Max(0, kept.LastIndexOf('\\')));
+		}
+		object before = Registry.CurrentUser.OpenSubKey(path)?.GetValue(name);
+		RegistryValueKind kind = before == null ? RegistryValueKind.Unknown : Registry.CurrentUser.OpenSubKey(path).GetValueKind(name);
 		try
 		{
-			check.Checked = !check.Checked;
-			Assert.Equal(!before, check.Tweaker.Value);
-			Assert.Equal(!before, Find<TweakCheckEdit>(Build()[2].a[0].f).First().Checked);
+			test();
 		}
 		finally
 		{
-			check.Tweaker.Value = before;
+			if (kept != path)
+			{
+				Registry.CurrentUser.DeleteSubKeyTree(path.Substring(0, (path + "\\").IndexOf('\\', kept.Length + (kept.Length > 0 ? 1 : 0))));
+			}
+			else if (before == null)
+			{
+				Registry.CurrentUser.OpenSubKey(path, true).DeleteValue(name, false);
+			}
+			else
+			{
+				Registry.CurrentUser.OpenSubKey(path, true).SetValue(name, before, kind);
+			}
 		}
+	}
+
+	[Fact]
+	public void BooleanTweakControl_TogglesItsValueAndShowsItAfterAReload()
+	{
+		const string path = @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced";
+		Func<TweakCheckEdit> find = () => Find<TweakCheckEdit>(Build()[5].a[0].f).Single(check => check.Tweaker is UserDwordToggleTweak);
+		RestoringUserValue(path, "DisableThumbnailOnNetworkFolders", () =>
+		{
+			TweakCheckEdit check = find();
+			bool before = check.Checked;
+			check.Checked = !before;
+			Assert.Equal(before ? 0 : 1, Registry.CurrentUser.OpenSubKey(path).GetValue("DisableThumbnailOnNetworkFolders"));
+			Assert.Equal(!before, find().Checked);
+		});
 	}
 
 	[Fact]
 	public void IntervalControl_WritesItsValue()
 	{
-		SpinEdit spin = Find<SpinEdit>(Build()[2].a[0].f.c()[2]).First();
-		decimal before = spin.Value;
-		decimal value = spin.Value == spin.Maximum ? spin.Minimum : spin.Maximum;
+		const string path = @"Software\Microsoft\Windows\CurrentVersion\Explorer";
+		Func<SpinEdit> find = () => Find<SpinEdit>(Build()[2].a[0].f.c()[2]).ElementAt(1);
+		RestoringUserValue(path, "HungAppTimeout", () =>
+		{
+			SpinEdit spin = find();
+			decimal value = spin.Value == spin.Maximum ? spin.Minimum : spin.Maximum;
+			spin.Value = value;
+			Assert.Equal(value.ToString(), Registry.CurrentUser.OpenSubKey(path).GetValue("HungAppTimeout"));
+			Assert.Equal(value, find().Value);
+		});
+	}
+
+	[Fact]
+	public void FirstRunDialog_SendsItsTwoRequests()
+	{
+		var free = new TcpListener(IPAddress.Loopback, 0);
+		free.Start();
+		int port = ((IPEndPoint)free.LocalEndpoint).Port;
+		free.Stop();
+		var listener = new HttpListener();
+		listener.Prefixes.Add($"http://*:{port}/");
+		listener.Start();
+		IWebProxy proxy = WebRequest.DefaultWebProxy;
 		try
 		{
-			spin.Value = value;
-			Assert.Equal(value, Find<SpinEdit>(Build()[2].a[0].f.c()[2]).First().Value);
+			WebRequest.DefaultWebProxy = new WebProxy($"http://127.0.0.1:{port}/");
+			using (var dialog = new SettingsDialog(false))
+			{
+				dialog.Show();
+				((TextEdit)typeof(SettingsDialog).GetField("nameEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).Text = "Ann";
+				((TextEdit)typeof(SettingsDialog).GetField("emailEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).Text = "ann@example.com";
+				((SimpleButton)typeof(SettingsDialog).GetField("requestButton", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).PerformClick();
+				var urls = new List<string>();
+				for (int i = 0; i < 2; i++)
+				{
+					IAsyncResult next = listener.BeginGetContext(null, null);
+					Assert.True(next.AsyncWaitHandle.WaitOne(10000));
+					HttpListenerContext context = listener.EndGetContext(next);
+					urls.Add(context.Request.Url.Query);
+					context.Response.Close();
+				}
+				Assert.Equal(new[] { "?downloadName=PcSuite&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=true", "?downloadName=PcSuite_Portable&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=false" }, urls.OrderBy(url => url));
+			}
 		}
 		finally
 		{
-			spin.Value = before;
+			WebRequest.DefaultWebProxy = proxy;
+			listener.Close();
 		}
 	}
 
