@@ -65,7 +65,7 @@ public class ToolPagesTests
 		try
 		{
 			MethodInfo find = typeof(StartupScanner).Assembly.GetType("PathResolver").GetMethod("FindInPath");
-			Assert.Equal(folder + "\\tool.exe", find.Invoke(null, new object[] { "tool.exe" }));
+			Assert.Equal(Path.Combine(folder, "tool.exe"), find.Invoke(null, new object[] { "tool.exe" }));
 		}
 		finally
 		{
