@@ -449,7 +449,8 @@ public  class StartupScanner
     {
         try
         {
-            string text = Conversions.ToString(GetLocation(StringLookup.Resolve("", 1), true));
+            // The location names are hidden strings (empty here, so a registry key answers first): a folder falls back to the Startup folder.
+            string text = GetLocation(StringLookup.Resolve("", 1), true) as string ?? Environment.GetFolderPath(Environment.SpecialFolder.Startup);
             if (Directory.Exists(text))
             {
                 this.AddFileEntries(Directory.GetFiles(text, StringLookup.Resolve("", 2)), true, StringLookup.Resolve("", 8));
@@ -461,7 +462,7 @@ public  class StartupScanner
         }
         try
         {
-            string text2 = Conversions.ToString(GetLocation(StringLookup.Resolve("", 1), false));
+            string text2 = GetLocation(StringLookup.Resolve("", 1), false) as string ?? "";
             if (Directory.Exists(text2))
             {
                 this.AddFileEntries(Directory.GetFiles(text2, StringLookup.Resolve("", 3)), false, StringLookup.Resolve("", 7));
@@ -479,7 +480,7 @@ public  class StartupScanner
         {
             object obj = GetLocation(StringLookup.Resolve("", 4), true);
             string text;
-            text = Conversions.ToString(obj);
+            text = obj as string ?? Environment.GetFolderPath(Environment.SpecialFolder.CommonStartup);
             if (Directory.Exists(text))
             {
                 this.AddFileEntries(Directory.GetFiles(text, StringLookup.Resolve("", 4)), true, StringLookup.Resolve("", 3));
@@ -494,7 +495,7 @@ public  class StartupScanner
         {
             object obj = GetLocation(StringLookup.Resolve("", 7), false);
             string text2;
-            text2 = Conversions.ToString(obj);
+            text2 = obj as string ?? "";
             if (Directory.Exists(text2))
             {
                 this.AddFileEntries(Directory.GetFiles(text2, StringLookup.Resolve("", 7)), false, StringLookup.Resolve("", 8));

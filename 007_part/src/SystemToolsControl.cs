@@ -118,7 +118,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    TreeList1.Enabled = true;
 	    TreeList1.BeginUpdate();
 	    TreeList1.Nodes.Clear();
-	    var _Sys32 = Directory.GetParent(Environment.SystemDirectory).ToString();
+	    var _Sys32 = Environment.GetFolderPath(Environment.SpecialFolder.Windows);
 	    var setting = new[] {
 		    StringLookup.Resolve("", 0),
 		    StringLookup.Resolve("", 3),

@@ -150,6 +150,37 @@ public class DashboardTests
 	}
 
 	[Fact]
+	public void SettingChange_ShowsTheCardsCatalogAgain()
+	{
+		// The item card redraws when the temperature unit changes (its key is a hidden string, empty here).
+		var card = new ItemSummaryPanel();
+		Snapshot snapshot = DiskSnapshot(50);
+		card.SetCatalog(snapshot);
+		snapshot.f[0].e = new[] { new Row(), new Row() };
+		object unit = Registry.CurrentUser.OpenSubKey(@"Software\Tweaks")?.GetValue("");
+		try
+		{
+			SettingsStore.SaveParameter("", !SettingsStore.LoadParameter("", false));
+			Assert.Equal("2", Get<Control>(card, "countLabel").Text);
+		}
+		finally
+		{
+			// A key opened before the change holds the values read then (Mono's store): the setting is put back through a new one.
+			using (RegistryKey store = Registry.CurrentUser.CreateSubKey(@"Software\Tweaks"))
+			{
+				if (unit == null)
+				{
+					store.DeleteValue("", false);
+				}
+				else
+				{
+					store.SetValue("", unit);
+				}
+			}
+		}
+	}
+
+	[Fact]
 	public void TileClick_AsksForItsViewType()
 	{
 		var panel = new DiskHealthPanel();

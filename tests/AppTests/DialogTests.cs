@@ -27,6 +27,8 @@ public class DialogTests
 		Directory.CreateDirectory(Path.Combine(source, "sub"));
 		File.WriteAllText(Path.Combine(source, "sub", "a.txt"), "a");
 		string value = "h9test" + Guid.NewGuid().ToString("N");
+		string[] keys = { Hidden("1", 8), Hidden("4", 2) };
+		bool[] made = Array.ConvertAll(keys, key => Registry.CurrentUser.OpenSubKey(key) == null);
 		try
 		{
 			CopyProfileForm.ActiveHost = new ProfileHost();
@@ -53,8 +55,18 @@ public class DialogTests
 		}
 		finally
 		{
-			Registry.CurrentUser.CreateSubKey(Hidden("1", 8)).DeleteValue(value, false);
-			Registry.CurrentUser.CreateSubKey(Hidden("4", 2)).DeleteValue(value, false);
+			// The keys the code names by hidden strings go if the test made them.
+			for (int i = 0; i < keys.Length; i++)
+			{
+				if (made[i])
+				{
+					Registry.CurrentUser.DeleteSubKeyTree(keys[i], false);
+				}
+				else
+				{
+					Registry.CurrentUser.CreateSubKey(keys[i]).DeleteValue(value, false);
+				}
+			}
 			Directory.Delete(root, true);
 		}
 	}

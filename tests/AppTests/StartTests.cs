@@ -6,6 +6,7 @@ using System.Net.Sockets;
 using System.Reflection;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
+using Interfaces;
 using Microsoft.Win32;
 using Xunit;
 
@@ -156,15 +157,47 @@ public class StartTests
 		}
 	}
 
-	[Fact]
-	public void TimerRefresh_PutsTheSnapshotOnTheDashboard()
+	[Theory]
+	[InlineData(typeof(PageGridControl))]
+	[InlineData(typeof(SyncForm))]
+	[InlineData(typeof(SystemToolsControl))]
+	[InlineData(typeof(ScanForm))]
+	[InlineData(typeof(ScanControl))]
+	[InlineData(typeof(ProfileDetailsPanel))]
+	[InlineData(typeof(ReportView))]
+	[InlineData(typeof(PageDetailsControl))]
+	[InlineData(typeof(TempFilesPanel))]
+	public void ShowModule_OpensThePageInTheMainWindow(Type type)
 	{
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
+			ModuleEntry entry = pages.SelectMany(page => page.a).Single(item => item.f.c()[0].GetType() == type);
+			bool stopped = !(entry.f.c()[0] is IRunable);
+			if (entry.f.c()[0] is IRunable runable)
+			{
+				// A page that runs when opened (the update-file cleanup) ends its run before the window goes.
+				runable.Stopped += (s, e) => stopped = true;
+			}
+			Call(form, "ShowModule", type);
+			Assert.NotNull(entry.f.Parent);
+			Assert.True(ToolPagesTests.PumpUntil(() => stopped));
+		}
+	}
+
+	[Fact]
+	public void TimerRefresh_PutsTheSnapshotOnTheDashboardAndTheHardwarePageShown()
+	{
+		ModulePage[] pages = Build();
+		using (var form = new MainForm(pages))
+		{
+			Call(form, "ShowModule", typeof(ProfileDetailsPanel));
+			var name = (TextEdit)typeof(ProfileDetailsPanel).GetField("nameTextEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(pages[0].a[1].f.c()[0]);
+			name.Text = "";
 			typeof(MainForm).GetField("shown", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, true);
 			Call(form, "OnTimerTick", form, EventArgs.Empty);
 			Assert.Equal(MainForm.Data.GetDevices()[0].Label, Find<DeviceStatusPanel>(pages[0].a[0].f).Single().Title);
+			Assert.Equal(MainForm.Data.b.a, name.Text);
 		}
 	}
 

@@ -16,7 +16,7 @@ public class ToolPagesTests
 	private static string NewName() => "h7test" + Guid.NewGuid().ToString("N");
 
 	// Pumps the UI thread until the condition holds; a timer closes the message boxes the code's error reports open.
-	private static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
+	internal static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
 	{
 		using (System.Windows.Forms.Timer closer = new System.Windows.Forms.Timer { Interval = 200 })
 		{
@@ -100,15 +100,43 @@ public class ToolPagesTests
 	{
 		string cls = NewName();
 		ShellIntegration.ShellRegistry shell = new ShellIntegration.ShellRegistry();
-		Assert.True(shell.RegisterVerb(cls, "h7verb", "Caption", "cmd"));
-		using (TreeList tree = new TreeList())
+		try
 		{
-			shell.PopulateUserKeys(tree, @"Software\Classes\" + cls + @"\shell", "verbs", 0);
+			Assert.True(shell.RegisterVerb(cls, "h7verb", "Caption", "cmd"));
+			using (TreeList tree = new TreeList())
+			{
+				shell.PopulateUserKeys(tree, @"Software\Classes\" + cls + @"\shell", "verbs", 0);
 
-			Assert.Equal("h7verb", tree.Nodes[0].Nodes[0].GetValue(0));
+				Assert.Equal("h7verb", tree.Nodes[0].Nodes[0].GetValue(0));
+			}
+			shell.DeleteKeyTreeQuietly(Registry.CurrentUser, @"Software\Classes\" + cls);
+			Assert.Null(Registry.CurrentUser.OpenSubKey(@"Software\Classes\" + cls));
 		}
-		shell.DeleteKeyTreeQuietly(Registry.CurrentUser, @"Software\Classes\" + cls);
-		Assert.Null(Registry.CurrentUser.OpenSubKey(@"Software\Classes\" + cls));
+		finally
+		{
+			Registry.CurrentUser.DeleteSubKeyTree(@"Software\Classes\" + cls, false);
+		}
+	}
+
+	[Fact]
+	public void SystemToolsControl_FillsItsTreeWhenShown()
+	{
+		using (Form form = new Form())
+		{
+			SystemToolsControl page = new SystemToolsControl();
+			form.Controls.Add(page);
+			TreeList tree = (TreeList)typeof(SystemToolsControl).GetField("TreeList1", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(page);
+
+			// Shown inside the pump, whose timer closes the error box a failed load opens.
+			Assert.True(PumpUntil(() =>
+			{
+				if (!form.Visible)
+				{
+					form.Show();
+				}
+				return tree.Nodes.Count > 0;
+			}, 3000));
+		}
 	}
 
 	[Fact]
