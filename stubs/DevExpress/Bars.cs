@@ -355,7 +355,7 @@ namespace DevExpress.XtraBars
 		public BarAndDockingController Controller { get; } = new BarAndDockingController(null);
 	}
 
-	/// <summary>A drop-down menu of its item links, made anew each time it opens.</summary>
+	/// <summary>A drop-down menu of its item links, made anew each time they change (a drop-down button opens only a menu that has items).</summary>
 	public class PopupMenu : Component, ISupportInitialize
 	{
 		internal readonly ContextMenuStrip Menu = new ContextMenuStrip();
@@ -363,7 +363,7 @@ namespace DevExpress.XtraBars
 		public PopupMenu(IContainer container)
 		{
 			container?.Add(this);
-			Menu.Opening += (s, e) => BarItem.Fill(Menu.Items, ItemLinks, true, false);
+			ItemLinks.Changed = () => BarItem.Fill(Menu.Items, ItemLinks, true, false);
 		}
 
 		public ItemList<BarItem> ItemLinks { get; } = new ItemList<BarItem>();
