@@ -313,7 +313,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    protected override void Dispose(bool disposing)
    {
-      if (isInitialized)
+      if (disposing && isInitialized)
          StopRun();
 
       base.Dispose(disposing);

@@ -226,4 +226,22 @@ public class StartTests
 			SettingsStore.b<int>("MainWindowHeight", height);
 		}
 	}
+
+	// A page the window no longer shows is finalized, not disposed: its finalizer (Dispose(false)) leaves its run and controls alone.
+	[Fact]
+	public void ScannerPageLeftAfterItsRun_IsFinalizedWithoutStoppingAgain()
+	{
+		ModulePage[] pages = Build();
+		using (var form = new MainForm(pages))
+		{
+			var page = (TempFilesPanel)pages[1].a[3].f.c()[0];
+			int stops = 0;
+			page.Stopped += (s, e) => stops++;
+			Call(form, "ShowModule", typeof(TempFilesPanel));
+			Assert.True(ToolPagesTests.PumpUntil(() => stops == 1));
+			Call(form, "ShowModule", typeof(ScanForm));
+			typeof(Control).GetMethod("Dispose", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(page, new object[] { false });
+			Assert.Equal(1, stops);
+		}
+	}
 }
