@@ -104,6 +104,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
     {
         try
         {
+            this.table.Reset();
             this.table.Columns.Add("#", typeof(int));
             this.table.Columns.Add("1", typeof(string));
             this.table.Columns.Add("+", typeof(bool));

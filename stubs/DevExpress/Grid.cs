@@ -1,5 +1,5 @@
 // Stand-in for DevExpress (XtraGrid): GridControl is a DataGridView; its GridView fills it with one row per
-// row of the DataTable given as DataSource, asking CustomUnboundColumnData for unbound columns.
+// row of the DataTable given as DataSource, asking CustomUnboundColumnData for unbound columns whose field it lacks.
 using System;
 using System.ComponentModel;
 using System.Data;
@@ -205,12 +205,13 @@ namespace DevExpress.XtraGrid.Views.Base
 
 		protected DataTable Table => GridControl?.DataSource as DataTable ?? (GridControl?.DataSource as DataView)?.Table;
 
-		/// <summary>The value of a cell: the DataTable's field of that name; for an unbound column, what CustomUnboundColumnData gives.</summary>
+		/// <summary>The value of a cell: the DataTable's field of that name; for an unbound column whose field the table lacks, what CustomUnboundColumnData gives.</summary>
 		internal object CellValue(int rowHandle, GridColumn column)
 		{
 			DataTable table = Table;
-			object value = table != null && table.Columns.Contains(column.FieldName ?? "") ? table.Rows[rowHandle][column.FieldName] : null;
-			if (column.UnboundType != UnboundColumnType.Bound && CustomUnboundColumnData != null)
+			bool bound = table != null && table.Columns.Contains(column.FieldName ?? "");
+			object value = bound ? table.Rows[rowHandle][column.FieldName] : null;
+			if (!bound && column.UnboundType != UnboundColumnType.Bound && CustomUnboundColumnData != null)
 			{
 				CustomColumnDataEventArgs e = new CustomColumnDataEventArgs(column, rowHandle, value);
 				CustomUnboundColumnData(this, e);

@@ -14,7 +14,7 @@ public class DialogTests
 		return (string)typeof(CopyProfileForm).Assembly.GetType("StringLookup").GetMethod("Resolve", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, new object[] { value, seed });
 	}
 
-	private static T Field<T>(object owner, string name)
+	internal static T Field<T>(object owner, string name)
 	{
 		return (T)owner.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(owner);
 	}

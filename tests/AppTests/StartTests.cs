@@ -15,9 +15,9 @@ public class StartTests
 {
 	private static IEnumerable<T> Find<T>(Control root) => root.Controls.Cast<Control>().SelectMany(c => (c is T t ? new[] { t } : new T[0]).Concat(Find<T>(c)));
 
-	private static object Call(object target, string name, params object[] args) => target.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(target, args);
+	internal static object Call(object target, string name, params object[] args) => target.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(target, args);
 
-	private static ModulePage[] Build()
+	internal static ModulePage[] Build()
 	{
 		using (var progress = new BuildProgress())
 		{

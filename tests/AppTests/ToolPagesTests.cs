@@ -5,6 +5,8 @@ using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
+using DevExpress.XtraGrid;
+using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraTreeList;
 using Interfaces;
 using Microsoft.Win32;
@@ -15,26 +17,38 @@ public class ToolPagesTests
 {
 	private static string NewName() => "h7test" + Guid.NewGuid().ToString("N");
 
-	// Pumps the UI thread until the condition holds; a timer closes the message boxes the code's error reports open.
-	internal static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
+	// Runs the action while a timer gives the answer to the message boxes it opens (the code's error reports close); returns how many it answered.
+	internal static int Answering(Action action, DialogResult answer = DialogResult.Cancel)
 	{
+		int answered = 0;
 		using (System.Windows.Forms.Timer closer = new System.Windows.Forms.Timer { Interval = 200 })
 		{
 			closer.Tick += (s, e) =>
 			{
 				foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name.Contains("MessageBox")).ToArray())
 				{
-					box.Close();
+					box.DialogResult = answer;
+					answered++;
 				}
 			};
 			closer.Start();
+			action();
+		}
+		return answered;
+	}
+
+	// Pumps the UI thread until the condition holds, closing the message boxes the code's error reports open.
+	internal static bool PumpUntil(Func<bool> done, int milliseconds = 15000)
+	{
+		Answering(() =>
+		{
 			Stopwatch watch = Stopwatch.StartNew();
 			while (!done() && watch.ElapsedMilliseconds < milliseconds)
 			{
 				Application.DoEvents();
 				Thread.Sleep(20);
 			}
-		}
+		});
 		return done();
 	}
 
@@ -47,6 +61,34 @@ public class ToolPagesTests
 		try
 		{
 			Assert.Contains(new StartupScanner().Scan(), e => e.Key == name);
+		}
+		finally
+		{
+			Registry.CurrentUser.DeleteValue(name, false);
+		}
+	}
+
+	[Fact]
+	public void StartupManager_ShowsAnEntryAndOpensAgainWithoutAnError()
+	{
+		string name = NewName();
+		Registry.CurrentUser.SetValue(name, Path.Combine(Path.GetTempPath(), name + ".exe"));
+		try
+		{
+			ModulePage[] pages = StartTests.Build();
+			using (MainForm form = new MainForm(pages))
+			{
+				PageGridControl page = (PageGridControl)pages[1].a[0].f.c()[0];
+				// Opened as the ribbon opens it, then again from the dashboard's tile after another page: no error box.
+				Assert.Equal(0, Answering(() =>
+				{
+					StartTests.Call(form, "ShowModule", typeof(PageGridControl));
+					StartTests.Call(form, "ShowModule", typeof(ReportView));
+					((NavigatorContent)pages[0].a[0].f.c()[0]).ViewRequested(typeof(PageGridControl));
+				}));
+				GridView view = DialogTests.Field<GridView>(page, "gridView");
+				Assert.Contains(DialogTests.Field<GridControl>(page, "gridControl").Rows.Cast<DataGridViewRow>(), row => Equals(view.GetRowCellValue((int)row.Tag, "1"), name));
+			}
 		}
 		finally
 		{
