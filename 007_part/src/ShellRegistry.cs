@@ -20,7 +20,7 @@ namespace ShellIntegration
 		private const string AdvancedPath = @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced";
 		private const string RootKey = @"Directory\Background\shell\SystemTools";
 
-		/// <summary>A node per verb under HKCR\keyPath\shellKey (those in hidden left out): its name and command.</summary>
+		/// <summary>A node per verb under HKCR\keyPath\shellKey (those in hidden left out): its name, command (the tree's two Data columns) and key (Extra).</summary>
 		public void PopulateShellTree(TreeList tree, string keyPath, string shellKey, string caption, string[] hidden, int image)
 		{
 			AddKeys(tree, Registry.ClassesRoot, Path.Combine(keyPath, shellKey), caption, hidden, image);
@@ -32,7 +32,7 @@ namespace ShellIntegration
 			AddKeys(tree, Registry.CurrentUser, keyPath, caption, new string[0], image);
 		}
 
-		/// <summary>A node per file of the Send To folder: its name and path.</summary>
+		/// <summary>A node per file of the Send To folder: its name and path (Data, Data and Extra).</summary>
 		public void PopulateSendToFiles(TreeList tree, string caption, int image, ImageList images)
 		{
 			string folder = Environment.GetFolderPath(Environment.SpecialFolder.SendTo);
@@ -43,7 +43,7 @@ namespace ShellIntegration
 			TreeListNode parent = tree.AppendNode(new object[] { caption, folder }, null);
 			foreach (string file in Directory.GetFiles(folder))
 			{
-				tree.AppendNode(new object[] { Path.GetFileNameWithoutExtension(file), file }, parent).ImageIndex = image;
+				tree.AppendNode(new object[] { Path.GetFileNameWithoutExtension(file), file, file, file }, parent).ImageIndex = image;
 			}
 		}
 
@@ -68,7 +68,7 @@ namespace ShellIntegration
 					using (RegistryKey verb = key.OpenSubKey(name))
 					{
 						object data = command?.GetValue("") ?? verb?.GetValue("") ?? "";
-						tree.AppendNode(new object[] { name, data }, parent).ImageIndex = image;
+						tree.AppendNode(new object[] { name, data, data, verb?.Name }, parent).ImageIndex = image;
 					}
 				}
 			}

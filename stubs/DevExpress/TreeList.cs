@@ -66,7 +66,7 @@ namespace DevExpress.XtraTreeList.Nodes
 
 		public TreeListNode this[int i] => (TreeListNode)nodes[i];
 		public int Count => nodes.Count;
-		public void Remove(TreeListNode node) => nodes.Remove(node);
+		public void Remove(TreeListNode node) => node.Remove();
 		public void Clear() => nodes.Clear();
 	}
 }

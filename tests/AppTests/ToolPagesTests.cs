@@ -5,6 +5,7 @@ using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
+using DevExpress.XtraBars;
 using DevExpress.XtraGrid;
 using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraTreeList;
@@ -178,6 +179,46 @@ public class ToolPagesTests
 				}
 				return tree.Nodes.Count > 0;
 			}, 3000));
+		}
+	}
+
+	[Fact]
+	public void SystemToolsControl_FocusedVerbEnablesDeleteAndLeavesTheTreeAfterIt()
+	{
+		// The page's shell keys are hidden strings (empty here), so its user group lists the keys at the root of HKCU.
+		string name = NewName();
+		Registry.CurrentUser.CreateSubKey(name + @"\command").SetValue("", "cmd");
+		try
+		{
+			using (Form form = new Form())
+			{
+				SystemToolsControl page = (SystemToolsControl)StartTests.Build()[5].a.Last().f.c()[0];
+				form.Controls.Add(page);
+				TreeList tree = DialogTests.Field<TreeList>(page, "TreeList1");
+				BarItem delete = DialogTests.Field<BarItem>(page, "BarButtonItem2");
+				Func<TreeNode> find = () => ((TreeView)tree).Nodes.Cast<TreeNode>().SelectMany(group => group.Nodes.Cast<TreeNode>()).FirstOrDefault(node => node.Text == name);
+				Assert.True(PumpUntil(() =>
+				{
+					if (!form.Visible)
+					{
+						form.Show();
+					}
+					return find() != null;
+				}, 3000));
+				TreeNode verb = find();
+				tree.SelectedNode = verb.Parent;
+				Assert.False(delete.Enabled);
+
+				tree.SelectedNode = verb;
+				Assert.True(delete.Enabled);
+
+				Answering(() => typeof(BarItem).GetMethod("PerformClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(delete, null), DialogResult.Yes);
+				Assert.Null(find());
+			}
+		}
+		finally
+		{
+			Registry.CurrentUser.DeleteSubKeyTree(name, false);
 		}
 	}
 
