@@ -17,6 +17,7 @@ public class ProfileHost : BaseUserControl
 		listView1.Columns.Add("Value", 120);
 		listView1.Columns.Add("Hive", 40);
 		listView1.DoubleClick += (s, e) => ChangeLocation();
+		listView1.SelectedIndexChanged += (s, e) => Commands[0].RaiseChanged();
 		Controls.Add(listView1);
 		listView1.BringToFront();
 		Commands = new CommandItem[] { new CommandItem("Change location", "Moves or copies the selected folder", ChangeLocation, () => listView1.SelectedItems.Count != 0) };

@@ -1,7 +1,9 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
+using DevExpress.XtraBars;
 using DevExpress.XtraEditors;
 using Microsoft.Win32;
 using Xunit;
@@ -68,6 +70,43 @@ public class DialogTests
 				}
 			}
 			Directory.Delete(root, true);
+		}
+	}
+
+	[Fact]
+	public void ProfileHost_SelectingAFolderEnablesItsCommand()
+	{
+		// The page lists the values of the user key the code names by a hidden string.
+		string key = Hidden("Version", 4), value = "h13test" + Guid.NewGuid().ToString("N");
+		bool made = Registry.CurrentUser.OpenSubKey(key) == null;
+		Registry.CurrentUser.CreateSubKey(key).SetValue(value, Path.GetTempPath());
+		try
+		{
+			ModulePage page = StartTests.Build().Single(p => p.a.Any(entry => entry.f.c()[0] is ProfileHost));
+			ProfileHost host = (ProfileHost)page.a.Select(entry => entry.f.c()[0]).Single(content => content is ProfileHost);
+			// The page's command follows its button on the ribbon page.
+			BarItem command = page.bk[page.bk.FindIndex(item => item.Tag is ModuleEntry entry && entry.f.c()[0] == host) + 1];
+			using (Form form = new Form())
+			{
+				form.Controls.Add(host);
+				form.Show();
+				Assert.False(command.Enabled);
+
+				host.listView1.Items.Cast<ListViewItem>().Single(item => item.SubItems[2].Text == value).Selected = true;
+
+				Assert.True(command.Enabled);
+			}
+		}
+		finally
+		{
+			if (made)
+			{
+				Registry.CurrentUser.DeleteSubKeyTree(key, false);
+			}
+			else
+			{
+				Registry.CurrentUser.OpenSubKey(key, true).DeleteValue(value, false);
+			}
 		}
 	}
 
