@@ -91,10 +91,11 @@ internal class s3 : SimpleButton
 	}
 }
 
-// Makes the control for each kind of tweak; each reads its tweak and writes it back when changed.
+// Makes the control for each kind of tweak; each reads its tweak and writes it back when changed. A Vista-only tweak's
+// control is disabled where VistaOnlyAttribute.IsDisabled says so.
 internal static class TweakerAdapter
 {
-	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true };
+	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 
 	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
 
@@ -115,7 +116,7 @@ internal static class TweakerAdapter
 
 	public static Control a(IProgramsLauncher tweak, int width)
 	{
-		SimpleButton button = new SimpleButton { Text = tweak.Name, Width = width };
+		SimpleButton button = new SimpleButton { Text = tweak.Name, Width = width, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 		button.Click += (s, e) =>
 		{
 			try
@@ -164,7 +165,7 @@ internal static class TweakerAdapter
 
 	private static Panel Labeled(ITweaker tweak, Control editor, int width)
 	{
-		Panel panel = new Panel { Width = width, Height = 24 };
+		Panel panel = new Panel { Width = width, Height = 24, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 		editor.Dock = DockStyle.Right;
 		editor.Width = Math.Min(editor.Width, width / 2);
 		panel.Controls.Add(new Label { Text = tweak.Name, Dock = DockStyle.Fill, TextAlign = System.Drawing.ContentAlignment.MiddleLeft });

@@ -91,6 +91,24 @@ public class StartTests
 	}
 
 	[Fact]
+	public void VistaOnlyTweakControl_IsDisabledUnlessOnVista()
+	{
+		Func<TweakCheckEdit> find = () => Build().SelectMany(page => page.a).SelectMany(entry => Find<TweakCheckEdit>(entry.f)).Single(check => check.Tweaker is VistaMachineTweak);
+		bool before = VistaOnlyAttribute.IsOnVista;
+		try
+		{
+			VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
+			Assert.False(find().Enabled);
+			VistaOnlyAttribute.IsOnVista = true;
+			Assert.True(find().Enabled);
+		}
+		finally
+		{
+			VistaOnlyAttribute.IsOnVista = before;
+		}
+	}
+
+	[Fact]
 	public void IntervalControl_WritesItsValue()
 	{
 		const string path = @"Software\Microsoft\Windows\CurrentVersion\Explorer";
