@@ -117,4 +117,21 @@ Public Class TweakTests
         ' The file to open is a hidden string, empty here: Process.Start refuses it.
         Assert.Throws(Of InvalidOperationException)(Sub() launcher.Launch())
     End Sub
+
+    <Fact>
+    Public Sub ShortcutLauncherWritesToTheDesktopNotTheWorkingFolder()
+        ' Mono reads HOME once, XDG_DESKTOP_DIR on each call: the test's HOME gives its desktop through the latter.
+        Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim desktop As String = IO.Directory.CreateDirectory(IO.Path.Combine(home, "Desktop")).FullName
+        Dim before As String = Environment.GetEnvironmentVariable("XDG_DESKTOP_DIR")
+        Try
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", desktop)
+            Call New LaunchProgramThree().Launch()
+            Assert.True(IO.File.Exists(IO.Path.Combine(desktop, Application.ProductName & ".url")))
+            Assert.False(IO.File.Exists(Application.ProductName & ".url"))
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", before)
+            IO.Directory.Delete(home, True)
+        End Try
+    End Sub
 End Class
