@@ -18,8 +18,14 @@ public class BaseForm : Form
         this.ForeColor = AppInfo.ForegroundColor;
     }
 
-    // Mono hands window titles to X11 as UTF-8: decoded titles are shown through Localizer.Displayable.
+    // Mono hands window texts to X11 as UTF-8: decoded titles and control texts are shown through Localizer.Displayable.
     public override string Text { get => base.Text; set => base.Text = Localizer.Displayable(value); }
+
+    protected override void OnHandleCreated(System.EventArgs e)
+    {
+        Localizer.Displayable(this);
+        base.OnHandleCreated(e);
+    }
 
     protected override void Dispose(bool disposing)
     {

@@ -121,10 +121,7 @@ internal sealed class BuildProgress : Form
 
     protected override void OnHandleCreated(EventArgs e)
     {
-        foreach (Control control in Controls)
-        {
-            control.Text = Localizer.Displayable(control.Text);
-        }
+        Localizer.Displayable(this);
         base.OnHandleCreated(e);
     }
 

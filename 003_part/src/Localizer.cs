@@ -1,6 +1,7 @@
 using System;
 using System.Runtime.CompilerServices;
 using System.Text;
+using System.Windows.Forms;
 
 // ReSharper disable once CheckNamespace
 class Localizer
@@ -22,4 +23,15 @@ class Localizer
 
     // A decoded text as a window may show it: a lone surrogate, which X11's UTF-8 cannot carry, becomes a replacement character.
     internal static string Displayable(string text) => Encoding.UTF8.GetString(Encoding.UTF8.GetBytes(text ?? ""));
+
+    // The texts of a form's or page's controls, before their windows are made (its own handle comes first).
+    internal static void Displayable(Control parent)
+    {
+        foreach (Control control in parent.Controls)
+        {
+            string text = Displayable(control.Text);
+            if (text != control.Text) control.Text = text;
+            Displayable(control);
+        }
+    }
 }

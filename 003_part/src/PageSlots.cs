@@ -191,8 +191,13 @@ internal static class TweakerAdapter
 	}
 }
 
-// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator (Qy, Qw); a click on the request button shows their messages.
+// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator (Qy, Qw); the request button is refused while a field is empty.
 internal class Qs : ValidatorGroup
 {
-	public void a(Control trigger) => trigger.Click += (s, e) => trigger.FindForm()?.ValidateChildren();
+	public void a(Control trigger)
+	{
+		this.trigger = trigger;
+		// Only the request is refused: the dialog closes whatever its fields hold.
+		trigger.FindForm().FormClosing += (s, e) => e.Cancel = false;
+	}
 }

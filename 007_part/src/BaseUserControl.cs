@@ -43,4 +43,11 @@ public class BaseUserControl : UserControl
 	}
 
 	public bool a;
+
+	// Mono hands window texts to X11 as UTF-8: the page's decoded texts are shown through Localizer.Displayable.
+	protected override void OnHandleCreated(System.EventArgs e)
+	{
+		Localizer.Displayable(this);
+		base.OnHandleCreated(e);
+	}
 }

@@ -7,9 +7,17 @@ public class ValidatorGroup
 {
 	private readonly ErrorProvider provider = new ErrorProvider();
 
+	// The control whose click the group refuses while a field is empty (the click has the focus on it); without one, the messages only show.
+	protected Control trigger;
+
 	public void a(RequiredFieldValidator validator)
 	{
-		validator.Edit.Validating += (s, e) => provider.SetError(validator.Edit, validator.Edit.Text.Trim().Length == 0 ? validator.Message : "");
+		validator.Edit.Validating += (s, e) =>
+		{
+			bool empty = validator.Edit.Text.Trim().Length == 0;
+			provider.SetError(validator.Edit, empty ? validator.Message : "");
+			e.Cancel = empty && trigger != null && trigger.Focused;
+		};
 	}
 }
 

@@ -238,6 +238,14 @@ namespace DevExpress.XtraEditors
 
 		public AppearanceObject Appearance { get; } = new AppearanceObject();
 		public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+
+		// As on Windows, a click takes the focus first and is dropped while the form's validation is cancelled
+		// (Mono's ContainerControl.Validate always passes, so the form's children are validated).
+		protected override void OnClick(EventArgs e)
+		{
+			if (CausesValidation) Focus();
+			if (!CausesValidation || FindForm()?.ValidateChildren() != false) base.OnClick(e);
+		}
 	}
 
 	public class TextEdit : TextBox

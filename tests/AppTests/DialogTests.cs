@@ -1,4 +1,5 @@
 using System;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -143,6 +144,71 @@ public class DialogTests
 			else
 			{
 				SettingsStore.SetValue<string>(key, before);
+			}
+		}
+	}
+
+	// The Update item of an unregistered copy opens the activation dialog (its decoded texts shown); the licence-key
+	// stand-in refuses the key typed in it, and an empty key is refused by the dialog's own check.
+	[Fact]
+	public void UpdateItem_OpensCredentialsDialogThatRefusesAKeyAndAnEmptyKey()
+	{
+		var shown = new System.Collections.Generic.List<string>();
+		int step = 0;
+		using (var form = new MainForm(StartTests.Build()))
+		using (var timer = new Timer { Interval = 300 })
+		{
+			timer.Tick += (s, e) =>
+			{
+				Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.GetType().Name.Contains("MessageBox"));
+				if (box != null)
+				{
+					shown.Add((string)box.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(box));
+					box.DialogResult = DialogResult.OK;
+					return;
+				}
+				CredentialsDialog dialog = Application.OpenForms.OfType<CredentialsDialog>().SingleOrDefault();
+				if (dialog == null)
+				{
+					return;
+				}
+				Field<TextEdit>(dialog, "userNameEdit").Text = "Ann";
+				Field<TextEdit>(dialog, "passwordEdit").Text = step == 0 ? "ABCDE-FGHIJ-KLMNO" : "";
+				if (step++ < 2)
+				{
+					dialog.BeginInvoke(new MethodInvoker(Field<SimpleButton>(dialog, "loginButton").PerformClick));
+				}
+				else
+				{
+					dialog.Close();
+				}
+			};
+			timer.Start();
+			typeof(BarItem).GetMethod("PerformClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(Field<BarItem>(form, "updateItem"), null);
+		}
+		// The refusal's text is what the licence check's exception holds; the empty key gets the dialog's own message.
+		Assert.Equal(2, shown.Count);
+		Assert.Equal(Hidden("Не введен пароль пользователя.", 4), shown[1]);
+		Assert.False(LicenseManager.IsValidated);
+	}
+
+	[Fact]
+	public void LegendDialog_ShowsItsColorMapColours()
+	{
+		using (LegendDialog dialog = new LegendDialog())
+		{
+			Panel panel = Field<Panel>(dialog, "ContentPanel");
+			Bitmap shot = new Bitmap(panel.Width, panel.Height);
+			dialog.Shown += (s, e) =>
+			{
+				panel.DrawToBitmap(shot, new Rectangle(Point.Empty, panel.Size));
+				dialog.Close();
+			};
+			dialog.ShowDialog();
+			foreach (ModeKind mode in new[] { ModeKind.Mode0, ModeKind.Mode1, ModeKind.Mode2, ModeKind.Mode3, ModeKind.Mode4, ModeKind.Mode5, ModeKind.Mode6 })
+			{
+				Label label = Field<Label>(dialog, mode.ToString().ToLower() + "Label");
+				Assert.Equal(ColorMap.a(mode).ToArgb(), shot.GetPixel(label.Left - 20, label.Top + 8).ToArgb());
 			}
 		}
 	}

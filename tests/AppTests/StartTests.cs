@@ -123,8 +123,9 @@ public class StartTests
 		});
 	}
 
+	// The first-run download request refuses an empty name (it stays open, nothing is sent), then sends once both fields are filled.
 	[Fact]
-	public void FirstRunDialog_SendsItsTwoRequests()
+	public void FirstRunDialog_RefusesAnEmptyNameThenSendsItsTwoRequests()
 	{
 		var free = new TcpListener(IPAddress.Loopback, 0);
 		free.Start();
@@ -137,23 +138,42 @@ public class StartTests
 		try
 		{
 			WebRequest.DefaultWebProxy = new WebProxy($"http://127.0.0.1:{port}/");
-			using (var dialog = new SettingsDialog(false))
+			bool openAfterRefusal = false;
+			int step = 0;
+			using (var timer = new Timer { Interval = 300 })
 			{
-				dialog.Show();
-				((TextEdit)typeof(SettingsDialog).GetField("nameEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).Text = "Ann";
-				((TextEdit)typeof(SettingsDialog).GetField("emailEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).Text = "ann@example.com";
-				((SimpleButton)typeof(SettingsDialog).GetField("requestButton", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(dialog)).PerformClick();
-				var urls = new List<string>();
-				for (int i = 0; i < 2; i++)
+				timer.Tick += (s, e) =>
 				{
-					IAsyncResult next = listener.BeginGetContext(null, null);
-					Assert.True(next.AsyncWaitHandle.WaitOne(10000));
-					HttpListenerContext context = listener.EndGetContext(next);
-					urls.Add(context.Request.Url.Query);
-					context.Response.Close();
-				}
-				Assert.Equal(new[] { "?downloadName=PcSuite&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=true", "?downloadName=PcSuite_Portable&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=false" }, urls.OrderBy(url => url));
+					SettingsDialog dialog = Application.OpenForms.OfType<SettingsDialog>().SingleOrDefault();
+					if (dialog == null)
+					{
+						return;
+					}
+					if (step++ == 0)
+					{
+						DialogTests.Field<TextEdit>(dialog, "emailEdit").Text = "ann@example.com";
+					}
+					else
+					{
+						openAfterRefusal = dialog.Visible && dialog.DialogResult == DialogResult.None;
+						DialogTests.Field<TextEdit>(dialog, "nameEdit").Text = "Ann";
+					}
+					DialogTests.Field<SimpleButton>(dialog, "requestButton").PerformClick();
+				};
+				timer.Start();
+				Assert.True((bool)typeof(MainForm).GetMethod("ShowFirstRunDialog", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, null));
 			}
+			Assert.True(openAfterRefusal);
+			var urls = new List<string>();
+			for (int i = 0; i < 2; i++)
+			{
+				IAsyncResult next = listener.BeginGetContext(null, null);
+				Assert.True(next.AsyncWaitHandle.WaitOne(10000));
+				HttpListenerContext context = listener.EndGetContext(next);
+				urls.Add(context.Request.Url.Query);
+				context.Response.Close();
+			}
+			Assert.Equal(new[] { "?downloadName=PcSuite&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=true", "?downloadName=PcSuite_Portable&firstName=Ann&lastName=&email=ann@example.com&message=&subscribe=false" }, urls.OrderBy(url => url));
 		}
 		finally
 		{
