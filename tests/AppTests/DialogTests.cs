@@ -186,9 +186,9 @@ public class DialogTests
 			timer.Start();
 			typeof(BarItem).GetMethod("PerformClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(Field<BarItem>(form, "updateItem"), null);
 		}
-		// The refusal's text is what the licence check's exception holds; the empty key gets the dialog's own message.
-		Assert.Equal(2, shown.Count);
-		Assert.Equal(Hidden("Не введен пароль пользователя.", 4), shown[1]);
+		// The refusal shows what the licence check's exception holds; the empty key gets the dialog's own message.
+		string refusal = Assert.Throws<ApplicationException>(() => LicenseManager.Activate("Ann", "ABCDE-FGHIJ-KLMNO")).Message;
+		Assert.Equal(new[] { refusal, Hidden("Не введен пароль пользователя.", 4) }, shown);
 		Assert.False(LicenseManager.IsValidated);
 	}
 
