@@ -13,7 +13,7 @@ Public Class NumericColumnComparer
             Dim s1 As Double = Double.Parse(CType(x, System.Windows.Forms.ListViewItem).SubItems(_col).Text)
             Dim s2 As Double = Double.Parse(CType(y, System.Windows.Forms.ListViewItem).SubItems(_col).Text)
 
-            result = If(s1 > s2, -1, 1)
+            result = s1.CompareTo(s2)
         Catch
             result = String.Compare(CType(x, System.Windows.Forms.ListViewItem).SubItems(_col).Text, CType(y, System.Windows.Forms.ListViewItem).SubItems(_col).Text, StringComparison.Ordinal)
         End Try

@@ -73,13 +73,13 @@ Public Module EntityMapper
     Private Function RetrieveDisplayVersion(values As IDictionary(Of String, String)) As String
         Dim HasVersion As Boolean = Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""))
 
-        Return If(HasVersion AndAlso values(ResourceStrings.GetString("", 0)).ToLower.Contains(ResourceStrings.GetString("", 6)),
+        Return If(HasVersion AndAlso DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 6)),
             Text.RegularExpressions.Regex.Replace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""), ResourceStrings.GetString("", 7), ResourceStrings.GetString("", 1), Text.RegularExpressions.RegexOptions.IgnoreCase),
            If(HasVersion,
             DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""),
            If(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 1)),
                DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 3), "") & ResourceStrings.GetString("", 5),
-           If(values(ResourceStrings.GetString("", 0)).ToLower.Contains(ResourceStrings.GetString("", 7)),
+           If(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 7)),
              DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 7), "") & ResourceStrings.GetString("", 3), ""))))
     End Function
 

@@ -35,7 +35,9 @@ Public Module ResourceImages
             End If
             Dim imgStream As Stream = _mainAsm.GetManifestResourceStream(imgRes)
             If imgStream IsNot Nothing Then
-                image = New Bitmap(imgStream)
+                Using loaded As New Bitmap(imgStream)
+                    image = New Bitmap(loaded)
+                End Using
                 imgStream.Close()
                 s_imagestorage(imgRes) = image
 
@@ -57,7 +59,9 @@ Public Module ResourceImages
             End If
             Dim imgStream As Stream = asm.GetManifestResourceStream(resourceName)
             If imgStream IsNot Nothing Then
-                image = New Bitmap(imgStream)
+                Using loaded As New Bitmap(imgStream)
+                    image = New Bitmap(loaded)
+                End Using
                 imgStream.Close()
                 s_imagestorage(resourceName) = image
 

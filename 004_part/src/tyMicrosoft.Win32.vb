@@ -20,6 +20,8 @@ Public Module RegistryKeyExtensions
                 Yield child
             ElseIf lookup Is Nothing Then
                 Yield child
+            Else
+                child?.Dispose()
             End If
         Next
     End Function
@@ -29,7 +31,7 @@ Public Module RegistryKeyExtensions
         Dim i = key.Name.IndexOf("\")
         Dim j = key.Name.LastIndexOf("\")
         Dim s = key.Name.Substring(i + 1, j - i)
-        Dim result = Registry.LocalMachine.OpenSubKey(s)
+        Dim result = RegistryHelper.ParsePath(key.Name).Item1.OpenSubKey(s)
         If result IsNot Nothing Then
             Return result
         End If

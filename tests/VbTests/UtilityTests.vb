@@ -66,6 +66,19 @@ Public Class UtilityTests
     End Sub
 
     <Fact>
+    Public Sub GetParentKeyOpensTheParentInTheKeysOwnHive()
+        Dim path As String = "Software\VbTests." & Guid.NewGuid().ToString("N")
+        Registry.CurrentUser.CreateSubKey(path & "\child").Close()
+        Try
+            Using child As RegistryKey = Registry.CurrentUser.OpenSubKey(path & "\child"), parent As RegistryKey = child.GetParentKey()
+                Assert.Equal(Registry.CurrentUser.Name & "\" & path, parent.Name.TrimEnd("\"c), ignoreCase:=True)
+            End Using
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EntityMapperDropsRegistryRecordsItCannotName()
         Dim path As String = "Software\VbTests." & Guid.NewGuid().ToString("N")
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(path)
