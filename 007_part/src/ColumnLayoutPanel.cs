@@ -96,20 +96,20 @@ public class ColumnLayoutPanel : BaseUserControl
             {
                 var firstHeight = controls[index].Height;
                 var secondHeight = 0;
-                if (controls.Length > index + 1 && controls[index + 1] != null)
+                for (var next = index + 1; next < controls.Length && next < index + columnCount; next++)
                 {
-                    secondHeight = controls[index + 1].Height;
+                    secondHeight = Math.Max(secondHeight, (controls[next] != null) ? controls[next].Height : 0);
                 }
                 totalHeight += (firstHeight > secondHeight) ? firstHeight : secondHeight;
             }
         }
         for (var row = 0; row < table.RowCount; row++)
         {
-            var firstHeight = controls[row * 2].Height;
+            var firstHeight = controls[row * columnCount].Height;
             var secondHeight = 0;
-            if (controls.Length > row * 2 + 1)
+            for (var next = row * columnCount + 1; next < controls.Length && next < (row + 1) * columnCount; next++)
             {
-                secondHeight = controls[(row * 2) + 1].Height;
+                secondHeight = Math.Max(secondHeight, controls[next].Height);
             }
             var rowHeight = (firstHeight > secondHeight) ? firstHeight : secondHeight;
             table.RowStyles.Add(new RowStyle(SizeType.Percent, rowHeight / ((float)totalHeight)));

@@ -77,7 +77,7 @@ public class CopyProfileForm : BaseForm
             }
             
             else {
-                buttonEdit1.Text = newpath + ActiveHost.listView1.SelectedItems[0].Text;
+                buttonEdit1.Text = newpath + label1.Text;
             }
         }
     }
@@ -211,6 +211,7 @@ public class CopyProfileForm : BaseForm
         catch (Exception q)
         {
             ErrorLogger.Log(q);
+            return;
         }
 
         if (regname == StringLookup.Resolve("4", 7))
@@ -486,6 +487,7 @@ public class CopyProfileForm : BaseForm
         catch (Exception q)
         {
             ErrorLogger.Log(q);
+            throw;
         }
     }
 
@@ -503,6 +505,7 @@ public class CopyProfileForm : BaseForm
             catch (Exception q)
             {
                 ErrorLogger.Log(q);
+                throw;
             }
 
             Application.DoEvents();
@@ -520,6 +523,7 @@ public class CopyProfileForm : BaseForm
             catch (Exception q)
             {
                 ErrorLogger.Log(q);
+                throw;
             }
 
             Application.DoEvents();

@@ -19,7 +19,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             primaryColor = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -32,7 +32,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             secondaryColor = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -45,7 +45,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             gradientDirection = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -58,7 +58,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             borderLineStyle = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -71,7 +71,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             borderColor = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -84,7 +84,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             borderWidth = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -97,7 +97,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             cornerRadius = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 
@@ -110,7 +110,7 @@ public class GradientBorderPanel : UserControl
         set
         {
             curveStyle = value;
-            if (DesignMode) Invalidate();
+            Invalidate();
         }
     }
 

@@ -27,7 +27,7 @@ using Microsoft.VisualBasic.CompilerServices;
                     else if (path.StartsWith("syswow64") && Operators.CompareString(path, "syswow64", false) != 0)
                     {
                         path = path.Replace("syswow64", "");
-                        path = Strings.Trim(Regex.Split(path, "syswow64")[1]);
+                        path = Strings.Trim(path);
                     }
                     else if (path.StartsWith(Environment.SystemDirectory.ToLower() + "\\") && Operators.CompareString(path, Environment.SystemDirectory.ToLower() + "\\", false) != 0)
                     {
@@ -71,7 +71,7 @@ using Microsoft.VisualBasic.CompilerServices;
 
                     if (Strings.InStr(result, "\\", CompareMethod.Binary) == 0)
                     {
-                        result += "\\system32";
+                        result = Environment.SystemDirectory + "\\" + result;
                     }
 
                     return result;

@@ -23,7 +23,7 @@ public class DialogTests
 	}
 
 	[Fact]
-	public void CopyProfileForm_MovesFolderWritesItsValueAndRestoresTheDefault()
+	public void CopyProfileForm_MovesFolderWritesItsValueAndRestoresTheDefault_AndKeepsBothWhenTheCopyFails()
 	{
 		string root = Path.Combine(Path.GetTempPath(), "h9-" + Guid.NewGuid().ToString("N"));
 		string source = Path.Combine(root, "Docs"), target = Path.Combine(root, "Moved");
@@ -54,6 +54,19 @@ public class DialogTests
 					Assert.Equal("", key.GetValue(value));
 				}
 				Assert.True(Directory.Exists(target));
+
+				// A move whose copy fails (a file stands where a folder goes) keeps the source and leaves the value as it was.
+				string failing = Path.Combine(root, "Failing");
+				Directory.CreateDirectory(Path.Combine(target, "sub"));
+				File.WriteAllText(Path.Combine(target, "sub", "b.txt"), "b");
+				File.WriteAllText(failing + Hidden("\\", 5) + "sub", "");
+				form.ApplyOperation(Hidden("5", 2), Hidden("4", 7), value, target, failing);
+
+				Assert.Equal("b", File.ReadAllText(Path.Combine(target, "sub", "b.txt")));
+				using (RegistryKey key = Registry.CurrentUser.OpenSubKey(Hidden("1", 8)))
+				{
+					Assert.Equal(target, key.GetValue(value));
+				}
 			}
 		}
 		finally

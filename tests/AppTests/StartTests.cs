@@ -123,6 +123,23 @@ public class StartTests
 		});
 	}
 
+	// A group's rows are as tall as their tallest control, in any column; one column takes any number of controls.
+	[Fact]
+	public void ColumnLayoutPanel_SizesItsRowsByTheTallestControlOfEachRow()
+	{
+		Func<int, Control> box = height => new Panel { Height = height };
+		using (var group = new ColumnLayoutPanel("", box(20), box(20), box(80), box(20), box(30)))
+		{
+			Assert.Equal((int)((80 + 30) * 1.2), group.Controls.OfType<TableLayoutPanel>().Single().Height);
+		}
+		using (var group = new ColumnLayoutPanel("", 1, box(20), box(30), box(40)))
+		{
+			TableLayoutPanel table = group.Controls.OfType<TableLayoutPanel>().Single();
+			Assert.Equal(3, table.RowCount);
+			Assert.Equal((int)((20 + 30 + 40) * 1.2), table.Height);
+		}
+	}
+
 	// The first-run download request refuses an empty name (it stays open, nothing is sent), then sends once both fields are filled.
 	[Fact]
 	public void FirstRunDialog_RefusesAnEmptyNameThenSendsItsTwoRequests()

@@ -98,7 +98,7 @@ public class ToolPagesTests
 	}
 
 	[Fact]
-	public void PathResolver_FindsAFileInThePathFolders()
+	public void PathResolver_FindsAFileInThePathFoldersAndNormalisesSystemPaths()
 	{
 		string folder = Path.Combine(Path.GetTempPath(), NewName());
 		Directory.CreateDirectory(folder);
@@ -109,6 +109,11 @@ public class ToolPagesTests
 		{
 			MethodInfo find = typeof(StartupScanner).Assembly.GetType("PathResolver").GetMethod("FindInPath");
 			Assert.Equal(Path.Combine(folder, "tool.exe"), find.Invoke(null, new object[] { "tool.exe" }));
+
+			// A command line after syswow64 keeps its path; a bare file name lands in the system folder.
+			MethodInfo normalize = find.DeclaringType.GetMethod("NormalizeSystemPath", BindingFlags.Static | BindingFlags.NonPublic);
+			Assert.Equal("\\tool.exe", normalize.Invoke(null, new object[] { "SysWOW64\\tool.exe, 1" }));
+			Assert.Equal(Environment.SystemDirectory + "\\tool.exe", normalize.Invoke(null, new object[] { "syswow64 tool.exe" }));
 		}
 		finally
 		{
