@@ -39,8 +39,8 @@ internal sealed class SplashForm : BaseForm
 
     private void LocalizeButtons()
     {
-        this.browseButton.Text = Resources.UpdateForm_UpdateForm_Later;
-        this.closeButton.Text = Resources.UpdateForm_UpdateForm_Download;
+        this.browseButton.Text = Resources.UpdateForm_UpdateForm_Download;
+        this.closeButton.Text = Resources.UpdateForm_UpdateForm_Later;
     }
 
     private void OnBrowseClick(object sender, System.EventArgs e)
@@ -48,7 +48,7 @@ internal sealed class SplashForm : BaseForm
         base.Close();
         try
         {
-            Process.Start(Resources.UpdateForm_UpdateForm_Later, Resources.product_release_url);
+            Process.Start(Resources.product_release_url);
         }
         catch (System.Exception x)
         {

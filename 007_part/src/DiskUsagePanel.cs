@@ -188,6 +188,10 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         {
             this.components.Dispose();
         }
+        if (disposing)
+        {
+            SettingsStore.Changed -= this.DiskUsagePanel_FSChanged;
+        }
         base.Dispose(disposing);
     }
 

@@ -104,7 +104,9 @@ public partial class LinkLabelPanel : UserControl
     #region Events
     private void OnMouseEnter(object sender, EventArgs e)
     {
-        _title.Font = new Font(_title.Font, FontStyle.Underline);
+        Font font = _title.Font;
+        _title.Font = new Font(font, FontStyle.Underline);
+        if (_title.Font != font) font.Dispose();
         _title.ForeColor = Color.Navy;
     }
 
@@ -113,7 +115,9 @@ public partial class LinkLabelPanel : UserControl
         Rectangle clientRectangle = this.ClientRectangle;
         if (!clientRectangle.Contains(this.PointToClient(Control.MousePosition)))
         {
-            _title.Font = new Font(_title.Font, FontStyle.Regular);
+            Font font = _title.Font;
+            _title.Font = new Font(font, FontStyle.Regular);
+            if (_title.Font != font) font.Dispose();
             _title.ForeColor = SystemColors.ControlText;
         }
     }
@@ -221,7 +225,7 @@ public partial class LinkLabelPanel : UserControl
     /// <param name="e">Event parameters</param>
     private void ControlClick(object sender, EventArgs e)
     {
-        this.OnClick(EventArgs.Empty);
+        label1_Click(sender, e);
     }
     #endregion
 }

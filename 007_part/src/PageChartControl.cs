@@ -59,11 +59,12 @@ public class PageChartControl : System.Windows.Forms.UserControl
 				valueScale = value - value % 500f + 500f;
 			}
 			graphics.DrawImage(meterImage, location);
-			Brush black = new SolidBrush(Color.Black);
-			Brush gray = new SolidBrush(Color.Gray);
-			Brush brush = new SolidBrush(Color.Gray);
+			Brush black = Brushes.Black;
+			Brush gray = Brushes.Gray;
+			Brush brush = Brushes.Gray;
 			Font font1 = new Font(this.Font, FontStyle.Bold);
 			graphics.DrawString(string.Concat(StringLookup.Resolve("*a}p", 8), i + 1), font1, black, (float)location.X, (float)(location.Y - 35));
+			font1.Dispose();
 			string item = string.Concat(value, StringLookup.Resolve("Pw", 6));
 			if (report.q()[i].d() != null)
 			{
@@ -87,7 +88,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			if (num2 <= valueScale)
 			{
 				float y = location.Y + meterHeight - num2 * meterHeight / valueScale;
-				graphics.DrawLine(new System.Drawing.Pen(Color.Black, 1f), (float)(location.X + 7), y, (float)(location.X + meterWidth / 2), y);
+				graphics.DrawLine(Pens.Black, (float)(location.X + 7), y, (float)(location.X + meterWidth / 2), y);
 			}
 			num4 = meterHeight / 6;
 			for (int k = 0; k <= 6; k++)
@@ -103,22 +104,29 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			}
 			float y1 = (int)(location.Y + meterHeight - value * meterHeight / valueScale);
 			int num8 = location.X + meterWidth / 2 + 2;
-			graphics.DrawLine(new System.Drawing.Pen(Color.Black, 6f), (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+			using (System.Drawing.Pen pen = new System.Drawing.Pen(Color.Black, 6f))
+			{
+				graphics.DrawLine(pen, (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+			}
 			if (report.q()[i].d() != null)
 			{
 				float single1 = report.q()[i].d().e();
 				y1 = location.Y + meterHeight - report.q()[i].d().g() * meterHeight / 120f;
-				graphics.DrawLine(new System.Drawing.Pen(Color.Red, 1f), (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.q()[i].d().g() : PageChartControl.ToFahrenheit(report.q()[i].d().g())).ToString(), font, new System.Drawing.SolidBrush(Color.Red), (float)(location.X + meterWidth - 4), y1 - 12f);
+				graphics.DrawLine(Pens.Red, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawString((!flag ? report.q()[i].d().g() : PageChartControl.ToFahrenheit(report.q()[i].d().g())).ToString(), font, Brushes.Red, (float)(location.X + meterWidth - 4), y1 - 12f);
 				y1 = location.Y + meterHeight - report.q()[i].d().f() * meterHeight / 120f;
-				graphics.DrawLine(new System.Drawing.Pen(Color.Green, 1f), (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.q()[i].d().f() : PageChartControl.ToFahrenheit(report.q()[i].d().f())).ToString(), font, new System.Drawing.SolidBrush(Color.Green), (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawLine(Pens.Green, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawString((!flag ? report.q()[i].d().f() : PageChartControl.ToFahrenheit(report.q()[i].d().f())).ToString(), font, Brushes.Green, (float)(location.X + meterWidth - 4), y1);
 				float item2 = (single1 <= 120f ? single1 : 120f);
 				y1 = (int)(location.Y + meterHeight - item2 * meterHeight / 120f);
 				num8 = location.X + meterWidth / 2 + 4;
-				graphics.DrawLine(new System.Drawing.Pen(Color.Red, 2f), (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+				using (System.Drawing.Pen pen = new System.Drawing.Pen(Color.Red, 2f))
+				{
+					graphics.DrawLine(pen, (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+				}
 			}
 		}
+		font.Dispose();
 	}
 
 	private static int ToFahrenheit(float celsius)

@@ -165,7 +165,11 @@ public class ReportView : BaseUserControl
     {
       return 0;
     }
-    if(first.Height<=second.Height)
+    if(first.Height==second.Height)
+    {
+      return 0;
+    }
+    if(first.Height<second.Height)
     {
       return 1;
     }

@@ -102,6 +102,13 @@ public class TemperatureCard : LinkLabelPanel
                 )
             );
         }
+        else
+        {
+            this.toolTip.SetToolTip(
+                this,
+                null
+            );
+        }
         base.ShowWarning = this.temperature > 80 ||
         this.reliability < 30 ||
         this.performance < 30;
@@ -111,6 +118,10 @@ public class TemperatureCard : LinkLabelPanel
         if (disposing && this.components != null)
         {
             this.components.Dispose();
+        }
+        if (disposing)
+        {
+            SettingsStore.Changed -= this.Handler;
         }
         base.Dispose(disposing);
     }

@@ -85,6 +85,10 @@ public partial class UsageMeterControl : LinkLabelPanel
             _toolTipController.SetToolTipIconType(this, ToolTipIconType.Asterisk);
             _toolTipController.SetToolTip(this, "Space is drained. Free up some.");
         }
+        else
+        {
+            _toolTipController.SetToolTip(this, null);
+        }
 
         float prc;
         if (_freePercent.HasValue)

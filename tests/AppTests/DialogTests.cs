@@ -243,6 +243,23 @@ public class DialogTests
 		}
 	}
 
+	// The update splash: Download tries to open the release page (no browser here, so the code's error report shows); Later only closes.
+	[Fact]
+	public void SplashForm_DownloadOpensTheReleasePageAndLaterOnlyCloses()
+	{
+		var reports = new System.Collections.Generic.List<int>();
+		foreach (string caption in new[] { "Download", "Later" })
+		{
+			using (SplashForm form = new SplashForm(""))
+			{
+				SimpleButton button = new[] { Field<SimpleButton>(form, "browseButton"), Field<SimpleButton>(form, "closeButton") }.Single(b => b.Text == caption);
+				form.Shown += (s, e) => reports.Add(ToolPagesTests.Answering(button.PerformClick));
+				form.ShowDialog();
+			}
+		}
+		Assert.Equal(new[] { 1, 0 }, reports);
+	}
+
 	[Fact]
 	public void InputDialog_ReturnsTypedTextOnOk()
 	{
