@@ -18,7 +18,7 @@ Public Class RegistryBoolTweakOne
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\LanmanWorkstation\Parameters", 3), StringTable.a("AllowInsecureGuestAuth", 1), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 3), StringTable.a("LimitBlankPasswordUse", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
             RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 7), StringTable.a("LimitBlankPasswordUse", 8), Value, RegistryView.Registry32)
@@ -44,10 +44,10 @@ Public Class RegistryBoolTweakTwo
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.a("Disabled", 6), RegistryView.Registry32)
+            Return Not RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.a("Disabled", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.a("Disabled", 1), Value, RegistryView.Registry32)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.a("Disabled", 1), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -73,7 +73,7 @@ Public Class RegistryBoolTweakThree
             Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Windows Search Enabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Policies\Microsoft\Internet Explorer\Main", 4), StringTable.a("Start Searching", 5), Value, RegistryView.Registry32)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 4), StringTable.a("Windows Search Enabled", 5), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -122,7 +122,7 @@ Public Class RegistryBoolTweakFive
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Player\Settings", 4), StringTable.a("AutoStart", 2), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 4), StringTable.a("AutoStartEnabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
             RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 6), StringTable.a("AutoStartEnabled", 7), Value, RegistryView.Registry32)
@@ -252,10 +252,10 @@ Public Class RegistryBoolTweakTen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.a("fDenyTSConnections", 2), RegistryView.Registry32)
+            Return Not RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.a("fDenyTSConnections", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.a("fDenyTSConnections", 7), Value, RegistryView.Registry32)
+            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.a("fDenyTSConnections", 7), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -304,7 +304,7 @@ Public Class RegistryBoolTweakTwelve
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer", 1), StringTable.a("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 1), StringTable.a("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
             RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 0), StringTable.a("NoDriveTypeAutoRun", 1), Value, RegistryView.Registry32)
@@ -330,7 +330,7 @@ Public Class RegistryBoolTweakThirteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\Windows\CurrentVersion\WindowsUpdate\Auto Update", 2), StringTable.a("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 2), StringTable.a("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
             RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 8), StringTable.a("DetectionFrequencyEnabled", 3), Value, RegistryView.Registry32)
@@ -356,10 +356,10 @@ Public Class RegistryBoolTweakFourteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Control Panel\Accessibility\Keyboard Response", 7), StringTable.a("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 7), StringTable.a("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("System\CurrentControlSet\Control\Keyboard Layout", 3), StringTable.a("Scancode Map", 6), Value, RegistryView.Registry32)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 3), StringTable.a("TimeToWaitBeforeAcceptance", 6), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -382,10 +382,10 @@ Public Class RegistryBoolTweakFifteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Control Panel\Mouse", 7), StringTable.a("MouseTrailsEnabled", 5), RegistryView.Registry32)
+            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 7), StringTable.a("Shadow", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Control Panel\Cursors", 6), StringTable.a("Shadow", 8), Value, RegistryView.Registry32)
+            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 6), StringTable.a("Shadow", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class

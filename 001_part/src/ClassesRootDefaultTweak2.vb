@@ -30,6 +30,7 @@ Public Class ClassesRootDefaultTweak2
 				RegistryHelper2.WriteValue(Registry.ClassesRoot, "Directory\Background\shell\runas\command", StringTable.GetString("", 4), "cmd.exe /s /k pushd ""%V""", RegistryValueKind.String)
 			Else
 				RegistryHelper2.DeleteKey(Registry.ClassesRoot, "Directory\shell\runas")
+				RegistryHelper2.DeleteKey(Registry.ClassesRoot, "Directory\Background\shell\runas")
 			End If
 		End Set
 	End Property

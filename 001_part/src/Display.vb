@@ -352,7 +352,7 @@ Public Class IntervalOptionsComponent
             New IntervalOption(7200000, StringTable.a("2 hour", 1), ""),
             New IntervalOption(10800000, StringTable.a("3 hour", 5), ""),
             New IntervalOption(21600000, StringTable.a("6 hour", 8), ""),
-            New IntervalOption(28000000, StringTable.a("8 hour", 8), ""),
+            New IntervalOption(28800000, StringTable.a("8 hour", 8), ""),
             New IntervalOption(43200000, StringTable.a("12 hour", 0), ""),
             New IntervalOption(57600000, StringTable.a("16 hour", 4), ""),
             New IntervalOption(64800000, StringTable.a("18 hour", 8), ""),

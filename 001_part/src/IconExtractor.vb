@@ -5,10 +5,10 @@ Imports System.Text
 
 Public Module IconExtractor
 
-	Public Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As Int32) As Int32
+	Public Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Int32
 
 	Private Declare Function ExtractIcon Lib "shell32.dll" Alias "ExtractIconA" (ByVal hInst As IntPtr, ByVal lpszExeFileName As String, ByVal nIconIndex As Integer) As IntPtr
-	Private Declare Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef lphIconLarge As Integer, ByRef lphIconSmall As Integer, ByVal nIcons As Integer) As Integer
+	Private Declare Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef lphIconLarge As IntPtr, ByRef lphIconSmall As IntPtr, ByVal nIcons As Integer) As Integer
 	Public Declare Unicode Function GetIconResourceInfo Lib "shell32.dll" Alias "#62" (ByVal lpszFile As IntPtr, ByVal szIconPath As StringBuilder, ByVal bufferSize As Integer, ByRef pIconIndex As Integer) As Integer
 
 
@@ -16,7 +16,10 @@ Public Module IconExtractor
 		Try
 			Dim module1 As [Module] = Assembly.GetExecutingAssembly().GetModules()(0)
 			Dim hInstance As IntPtr = Marshal.GetHINSTANCE(module1)
-			Return Bitmap.FromHicon(ExtractIcon(hInstance, fileName, index))
+			Dim hIcon As IntPtr = ExtractIcon(hInstance, fileName, index)
+			Dim toReturn = Bitmap.FromHicon(hIcon)
+			DestroyIcon(hIcon)
+			Return toReturn
 		Catch
 		End Try
 		Return Nothing
@@ -41,13 +44,13 @@ Public Module IconExtractor
 			Dim flags As ShellIconFlags = ShellIconFlags.Icon Or ShellIconFlags.UseFileAttributes
 			flags += size
 			SHGetFileInfo(filePath, 256, info, cb, flags)
-			Dim shellIcon As Icon = Icon.FromHandle(info.HIcon)
+			Dim shellIcon As Icon = CType(Icon.FromHandle(info.HIcon).Clone(), Icon)
+			DestroyIcon(info.HIcon)
 			If Not String.IsNullOrEmpty(exportToFile) Then
 				Dim fs = New FileStream(exportToFile, FileMode.Create)
 				shellIcon.Save(fs)
 				fs.Close()
 			End If
-			AssociatedIcons.Add(shellIcon)
 			Return shellIcon
 		Catch
 		End Try
@@ -56,10 +59,10 @@ Public Module IconExtractor
 
 	Public Function GetIndexedIconBitmap(ByVal filePath As String, ByVal iconIndex As Int16, ByVal large As Boolean) As Bitmap
 		Try
-			Dim hICONsmall As Int32 = Nothing
-			Dim hICONlarge As Int32 = Nothing
+			Dim hICONsmall As IntPtr = Nothing
+			Dim hICONlarge As IntPtr = Nothing
 			If (ExtractIconEx(filePath, iconIndex, hICONlarge, hICONsmall, 1) <= 0) Then Return Nothing
-			Dim pHandle As IntPtr = If(large, New IntPtr(hICONlarge), New IntPtr(hICONsmall))
+			Dim pHandle As IntPtr = If(large, hICONlarge, hICONsmall)
 			Dim toReturn = Bitmap.FromHicon(pHandle)
 			If Not (hICONsmall = Nothing) Then DestroyIcon(hICONsmall)
 			If Not (hICONlarge = Nothing) Then DestroyIcon(hICONlarge)
@@ -111,7 +114,6 @@ Public Module IconExtractor
 		Large = 0
 		Small = 1
 	End Enum
-	Private ReadOnly AssociatedIcons As List(Of Icon) = New List(Of Icon)()
 	Public Function ToIcon(ByVal source As Image) As Icon
 		Dim iconBitmap = New Bitmap(source)
 		Dim hIcon = iconBitmap.GetHicon()

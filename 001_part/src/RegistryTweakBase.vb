@@ -98,7 +98,7 @@ Public MustInherit Class RegistryTweakBase
     Protected Class RegistryKeyValueHelper
         Public Shared Function KeyValue(ByVal path As String, ByVal name As String, ByVal data As String) As Boolean
             Dim value As Object = Read(path, name)
-            Return If(value Is Nothing, Nothing, value.ToString()) = data
+            Return value IsNot Nothing AndAlso value.ToString() = data
         End Function
 
         ''' <summary>On writes the data, off deletes the value.</summary>

@@ -21,7 +21,7 @@ Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements
 		End Get
 		Set(value As Boolean)
 			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\NewShortcutHandlers\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
+			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
 		End Set
 	End Property
 End Class
@@ -97,7 +97,7 @@ Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Impl
 		End Get
 		Set(value As Boolean)
 			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer", "ExtendedUIHoverTime", value)
+			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
 		End Set
 	End Property
 End Class

@@ -32,10 +32,10 @@ Public Class InvertedDwordTweak
 
             Dim value As Integer = RegistryDwordHelper.DwordValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled")
 
-            Return Not Convert.ToBoolean(value)
+            Return Convert.ToBoolean(value)
         End Get
         Set(ByVal value As Boolean)
-            Dim enable As Boolean = Not value
+            Dim enable As Boolean = value
 
             Dim enValue As Integer = Convert.ToInt32(enable)
 
@@ -237,7 +237,7 @@ Public Class LocalMachineValueTweak2
         Set(ByVal value As Boolean)
             CurrentKey = Microsoft.Win32.Registry.LocalMachine
 
-            RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "ForceQueue", "", value)
+            RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "", value)
         End Set
     End Property
 
@@ -409,14 +409,14 @@ Public Class LocalMachineBoolTweak
 #Region "IBooleanTweak Members"
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue("SOFTWARE\Policies\Microsoft\Windows NT\Windows File Protection", "SFCDisable")
+            Return RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue("SOFTWARE\Policies\Microsoft\Windows NT\Windows File Protection", "SFCDisable", value)
+            RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion", value)
         End Set
     End Property
 
@@ -499,12 +499,12 @@ Public Class CurrentUserFlagTweak2
         Get
             CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\DWM", "EnableAeroPeek")
+            Return RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d")
         End Get
         Set(ByVal value As Boolean)
             CurrentKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\DWM", "EnableAeroPeek", value)
+            RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", value)
         End Set
     End Property
 

@@ -18,13 +18,13 @@ Public Class SystemDwordTweak
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
 			Dim x = Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
-			Return If(x = 4, True, (If(x = 2, False, False)))
+			Return If(x = 1, True, (If(x = 0, False, False)))
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(4), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(2), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property

@@ -15,7 +15,7 @@ Public Class TimeoutTweak
         options(7) = New TimeoutOption(7200000, "", "")
         options(8) = New TimeoutOption(10800000, "", "")
         options(9) = New TimeoutOption(21600000, "", "")
-        options(10) = New TimeoutOption(28000000, "", "")
+        options(10) = New TimeoutOption(28800000, "", "")
         options(11) = New TimeoutOption(43200000, "", "")
         options(12) = New TimeoutOption(57600000, "", "")
         options(13) = New TimeoutOption(64800000, "", "")

@@ -17,6 +17,7 @@ Public Class WindowsTweaks
         Set(ByVal value As Byte())
             Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.Lookup("", 6), True)
             MyReg.SetValue(StringTable.Lookup("", 1), value, Microsoft.Win32.RegistryValueKind.Binary)
+            MyReg.Close()
         End Set
     End Property
     Public Shared Property ClassicMenuEnabled() As Boolean

@@ -18,25 +18,50 @@ Public Class TweakTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub BooleanTweakWritesItsFlag()
-        Const path As String = "SOFTWARE\Microsoft\Windows\Windows Error Reporting"
-        Dim tweak As IBooleanTweaker = New RegistryBoolTweakTwo()
+    ''' <summary>The tweak turned on and off stores the given data and reads back what it wrote.</summary>
+    Private Shared Sub AssertTurnsOnAndOff(ByVal tweak As IBooleanTweaker, ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal onData As Object, ByVal offData As Object)
         Try
             tweak.Value = True
-            Assert.Equal(1, Value(Registry.LocalMachine, path, "Disabled"))
-            Assert.True(tweak.Value)
+            Assert.Equal(onData, Value(root, path, name))
+            Assert.True(tweak.Value, tweak.GetType().Name)
             tweak.Value = False
-            Assert.Equal(0, Value(Registry.LocalMachine, path, "Disabled"))
-            Assert.False(tweak.Value)
+            Assert.Equal(offData, Value(root, path, name))
+            Assert.False(tweak.Value, tweak.GetType().Name)
         Finally
-            DeleteValue(Registry.LocalMachine, path, "Disabled")
+            DeleteValue(root, path, name)
         End Try
     End Sub
 
     <Fact>
+    Public Sub BooleanTweakWritesItsFlag()
+        ' Each tweak, where its setting lives, and what on and off store there.
+        AssertTurnsOnAndOff(New RegistryBoolTweakOne(), Registry.LocalMachine, "SYSTEM\CurrentControlSet\Services\Lsa", "LimitBlankPasswordUse", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakTwo(), Registry.LocalMachine, "SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled", 0, 1)
+        AssertTurnsOnAndOff(New InvertedDwordTweak(), Registry.LocalMachine, "SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled", 1, 0)
+        AssertTurnsOnAndOff(New LocalMachineValueTweak2(), Registry.LocalMachine, "SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "", Nothing)
+        AssertTurnsOnAndOff(New RegistryBoolTweakThree(), Registry.LocalMachine, "SOFTWARE\Microsoft\Internet Explorer\Main", "Windows Search Enabled", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakFive(), Registry.LocalMachine, "Software\Microsoft\MediaPlayer\Preferences", "AutoStartEnabled", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakTen(), Registry.LocalMachine, "SYSTEM\CurrentControlSet\Control\Terminal Server", "fDenyTSConnections", 0, 1)
+        AssertTurnsOnAndOff(New RegistryBoolTweakTwelve(), Registry.LocalMachine, "SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoDriveTypeAutoRun", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakThirteen(), Registry.LocalMachine, "Software\Policies\Microsoft\Windows\WindowsUpdate\AU", "DetectionFrequencyEnabled", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakFourteen(), Registry.CurrentUser, "Control Panel\Accessibility\Keyboard Response", "TimeToWaitBeforeAcceptance", 1, 0)
+        AssertTurnsOnAndOff(New RegistryBoolTweakFifteen(), Registry.CurrentUser, "Control Panel\Cursors", "Shadow", 1, 0)
+        AssertTurnsOnAndOff(New SystemDwordTweak(), Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 1, 0)
+        AssertTurnsOnAndOff(New CurrentUserRegistryToggle(), Registry.CurrentUser, "Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", 1, 0)
+        AssertTurnsOnAndOff(New CurrentUserRegistryOptionToggle(), Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", 1, 0)
+        AssertTurnsOnAndOff(New LocalMachineBoolTweak(), Registry.CurrentUser, "Control Panel\Desktop", "PaintDesktopVersion", 1, 0)
+        AssertTurnsOnAndOff(New CurrentUserFlagTweak2(), Registry.CurrentUser, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", 1, 0)
+        ' Turned off, the command-window tweak takes away every key it made.
+        Dim command As IBooleanTweaker = New ClassesRootDefaultTweak2()
+        command.Value = True
+        command.Value = False
+        Assert.False(command.Value)
+        Assert.Null(Registry.ClassesRoot.OpenSubKey("Directory\Background\shell\runas"))
+    End Sub
+
+    <Fact>
     Public Sub IntervalTweakWritesItsTimeout()
-        Const path As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
+        Const path As String = "Control Panel\Desktop"
         Dim tweak As IIntervalSelecter = New IntervalTweak2()
         Try
             Assert.True(tweak.Minimum < tweak.Maximum)
@@ -90,6 +115,9 @@ Public Class TweakTests
             Assert.Equal(60000, Value(Registry.CurrentUser, path, "Timeout"))
             Assert.True(tweak.Value)
             Assert.Equal({False, True, False}, tweak.BoolVals.Take(3).Select(Function(o) o.Value).ToArray())
+            tweak.BoolVals(10).Value = True
+            Assert.Equal(8 * 3600000, Value(Registry.CurrentUser, path, "Timeout"))
+            Assert.True(New IntervalOptionsComponent().Options(10).Value)
         Finally
             DeleteValue(Registry.CurrentUser, path, "TimeoutEnabled")
             DeleteValue(Registry.CurrentUser, path, "Timeout")
