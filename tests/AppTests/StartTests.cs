@@ -111,7 +111,7 @@ public class StartTests
 	[Fact]
 	public void IntervalControl_WritesItsValue()
 	{
-		const string path = @"Software\Microsoft\Windows\CurrentVersion\Explorer";
+		const string path = @"Control Panel\Desktop";
 		Func<SpinEdit> find = () => Find<SpinEdit>(Build()[2].a[0].f.c()[2]).ElementAt(1);
 		RestoringUserValue(path, "HungAppTimeout", () =>
 		{
