@@ -32,6 +32,9 @@ public static class ProcessTracker
     
     static readonly ManualResetEvent exit = new ManualResetEvent(false);
     
+    // The watchdog, a look-up of an unknown pid and a path refresh each replace the map: one at a time.
+    static readonly object mapLock = new object();
+    
     #region public API 
     
     /// <summary>
@@ -68,24 +71,27 @@ public static class ProcessTracker
     
     static void ProcessesWatchdogIteration()
     {
-        var newActualProcessList = GetNewProcessInfo();
         IEnumerable<ProcessInfo> createdProcesses;
         IEnumerable<ProcessInfo> removedProcesses;
-        List.Adjust(
-            newActualProcessList,
-            processes.Values,
-            new ProcessIdComparer(), 
-            out createdProcesses,
-            out removedProcesses);
+        lock (mapLock)
+        {
+            var newActualProcessList = GetNewProcessInfo();
+            List.Adjust(
+                newActualProcessList,
+                processes.Values,
+                new ProcessIdComparer(), 
+                out createdProcesses,
+                out removedProcesses);
 
-        if (removedProcesses.Any())
-        {
-            processes = processes.Values.Except(removedProcesses).ToDictionary(p => p.pid);
-        }
-        
-        if (createdProcesses.Any())
-        {
-            processes = processes.Values.Concat(createdProcesses).ToDictionary(p => p.pid);
+            if (removedProcesses.Any())
+            {
+                processes = processes.Values.Except(removedProcesses).ToDictionary(p => p.pid);
+            }
+            
+            if (createdProcesses.Any())
+            {
+                processes = processes.Values.Concat(createdProcesses).ToDictionary(p => p.pid);
+            }
         }
         foreach (var findexingProcess in removedProcesses)
         {
@@ -207,7 +213,9 @@ public static class ProcessTracker
                         break;
                     }
                 }
-                processes = processes.Values.Where(a => a.pid != p.pid).Concat(p).ToDictionary(p1 => p1.pid);
+                lock (mapLock)
+                    if (processes.ContainsKey(p.pid)) // not when it has ended meanwhile
+                        processes = processes.Values.Where(a => a.pid != p.pid).Concat(p).ToDictionary(p1 => p1.pid);
             }
             catch(Exception ex)
             {

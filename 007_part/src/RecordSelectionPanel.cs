@@ -66,14 +66,8 @@ public class RecordSelectionPanel : LinkLabelPanel
 		StartupScanner.Faulted += OnScannerChanged;
 		StartupScanner.Refreshed += OnScannerChanged;
 		StartupScanner.ItemChanged += OnScannerChanged;
-		if (ShowWarning != null)
-		{
-			scanner.ScanStarted += ShowWarning;
-		}
-		if (ShowAlert != null)
-		{
-			scanner.ScanCompleted += ShowAlert;
-		}
+		scanner.ScanStarted += (s, e) => ShowWarning?.Invoke(s, e);
+		scanner.ScanCompleted += (s, e) => ShowAlert?.Invoke(s, e);
 	}
 	protected override void Dispose(bool disposing)
 	{

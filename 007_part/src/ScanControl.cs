@@ -80,7 +80,6 @@ public class ScanControl : BaseUserControl, IRunable
 		DataTable dataTable = new DataTable();
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_Location, 1), typeof(string));
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_Size, 5), typeof(string));
-		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_Location, 1), typeof(string));
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_SizeNumber, 2), typeof(string));
 		foreach (SampleItem i in this.samples)
 		{

@@ -47,10 +47,10 @@ public class ScanForm : BaseUserControl
 		dataTable.Columns.Add("publisher", typeof(string));
 		foreach (FileEntry current in ScanForm.entries)
 		{
-			this.imageList.Images.Add((Image)current.a());
+			this.imageList.Images.Add((Image)current.a() ?? new Bitmap(16, 16));
 			dataTable.Rows.Add(new object[]
 			{
-				current.a(),
+				this.imageList.Images.Count - 1,
 				current.b(),
 				current.h(),
 				(current.f() == DateTime.MinValue) ? "" : current.f().ToString("d"),
@@ -250,7 +250,7 @@ public class ScanForm : BaseUserControl
 		this.pictureEdit.Name = "ımg";
 		this.pictureEdit.SizeMode = PictureSizeMode.Squeeze;
 		this.nameColumn.Caption = "Temizlik Görevleri";
-		this.nameColumn.FieldName = "image";
+		this.nameColumn.FieldName = "path";
 		this.nameColumn.Name = "colsil";
 		this.nameColumn.OptionsColumn.AllowEdit = false;
 		this.nameColumn.OptionsEditForm.UseEditorColRowSpan = false;
@@ -284,7 +284,7 @@ public class ScanForm : BaseUserControl
 		this.dateColumn.VisibleIndex = 4;
 		this.dateColumn.Width = 70;
 		this.publisherColumn.Caption = "İsim";
-		this.publisherColumn.FieldName = "image";
+		this.publisherColumn.FieldName = "publisher";
 		this.publisherColumn.Name = "col";
 		this.publisherColumn.OptionsColumn.AllowEdit = false;
 		this.publisherColumn.UnboundType = UnboundColumnType.String;

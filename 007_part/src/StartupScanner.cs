@@ -73,9 +73,9 @@ public  class StartupScanner
         }
         entries.Clear();
         icons.Clear();
+        this.LoadRunningProcesses();
         this.ScanPrimaryFolders();
         this.ScanSecondaryFolders();
-        this.LoadRunningProcesses();
         this.ScanMachineKeys1();
         this.ScanMachineKeys2();
         this.ScanMachineKeys3();

@@ -235,8 +235,11 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
    {
       if (!e())
       {
-         foreach (var com in comps)
-            com.c().Enabled = false;
+         OnUiThread(() =>
+         {
+            foreach (var com in comps)
+               com.c().Enabled = false;
+         });
       }
 
       foreach (var com in comps)
@@ -256,11 +259,23 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
       if (!e())
       {
-         foreach (var com in comps)
-            com.c().Enabled = true;
+         OnUiThread(() =>
+         {
+            foreach (var com in comps)
+               com.c().Enabled = true;
+         });
       }
 
-      UpdateStatus();
+      OnUiThread(UpdateStatus);
+   }
+
+   // The nodes run on a pool thread unless e(): the page's controls change on the thread that made them.
+   void OnUiThread(MethodInvoker action)
+   {
+      if (InvokeRequired)
+         Invoke(action);
+      else
+         action();
    }
 
    void OnNodeFinished()
@@ -401,6 +416,6 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    bool RunCommand_CanExecute()
    {
-      return isRunning;
+      return true; // the command starts a run and stops it
    }
 }

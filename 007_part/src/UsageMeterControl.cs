@@ -77,7 +77,7 @@ public partial class UsageMeterControl : LinkLabelPanel
         float total = ssdUsage != null ? ssdUsage.GetValue() : 0f;
 
         _PrcFreeHdd.Text = string.Format(StringLookup.Resolve("", 1), _freePercent);
-        _PrcUsedHdd.Text = string.Format(StringLookup.Resolve("", 0), 100 - _usedPercent);
+        _PrcUsedHdd.Text = string.Format(StringLookup.Resolve("", 0), _usedPercent);
         _LabelTotal.Text = string.Format("Total (avg.): {0} %", total);
 
         if (_usedPercent > 50)

@@ -120,7 +120,12 @@ public class DashboardTests
 		try
 		{
 			var panel = new RecordSelectionPanel();
+			bool warned = false, alerted = false;
+			panel.ShowWarning += (s, e) => warned = true;
+			panel.ShowAlert += (s, e) => alerted = true;
 			panel.Refresh(true);
+			// The scan's start and end reach the dashboard through the card's ShowWarning and ShowAlert.
+			Assert.True(warned && alerted);
 			int total = int.Parse(Get<Control>(panel, "totalCountLabel").Text);
 			int disabled = int.Parse(Get<Control>(panel, "disabledCountLabel").Text);
 			using (RegistryKey key = Registry.CurrentUser.CreateSubKey(runKey))

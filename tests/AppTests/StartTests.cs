@@ -282,4 +282,39 @@ public class StartTests
 			Assert.Equal(1, stops);
 		}
 	}
+
+	// The scanner page's ribbon command starts a run while the page is idle; the run's pool thread changes the page's check boxes through the window's thread.
+	[Fact]
+	public void ScannerPageRibbonCommand_StartsARunThatChangesItsBoxesOnTheWindowsThread()
+	{
+		ModulePage[] pages = Build();
+		using (var form = new MainForm(pages))
+		{
+			var page = (TempFilesPanel)pages[1].a[3].f.c()[0];
+			var box = (CheckEdit)DialogTests.Field<List<TweakerNode<DiskItem>>>(page, "nodes")[0].c();
+			bool was = box.Checked;
+			var threads = new List<int>();
+			int stops = 0;
+			box.EnabledChanged += (s, e) => threads.Add(System.Threading.Thread.CurrentThread.ManagedThreadId);
+			page.Stopped += (s, e) => stops++;
+			try
+			{
+				box.Checked = true;
+				Assert.NotEqual(IntPtr.Zero, page.Handle); // its window made, as when the main window shows it
+				Call(form, "ShowModule", typeof(TempFilesPanel));
+				Assert.True(ToolPagesTests.PumpUntil(() => stops == 1));
+				var command = pages[1].bk.OfType<DevExpress.XtraBars.BarCheckItem>().Single();
+				Assert.True(command.Enabled);
+
+				typeof(DevExpress.XtraBars.BarItem).GetMethod("PerformClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(command, null);
+				Assert.True(ToolPagesTests.PumpUntil(() => stops == 2));
+				Assert.NotEmpty(threads);
+				Assert.All(threads, id => Assert.Equal(System.Threading.Thread.CurrentThread.ManagedThreadId, id));
+			}
+			finally
+			{
+				box.Checked = was;
+			}
+		}
+	}
 }

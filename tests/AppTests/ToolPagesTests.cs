@@ -1,4 +1,5 @@
 using System;
+using System.Data;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
@@ -6,6 +7,7 @@ using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using DevExpress.XtraBars;
+using DevExpress.XtraEditors;
 using DevExpress.XtraGrid;
 using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraTreeList;
@@ -219,6 +221,46 @@ public class ToolPagesTests
 		finally
 		{
 			Registry.CurrentUser.DeleteSubKeyTree(name, false);
+		}
+	}
+
+	[Fact]
+	public void SystemToolsControl_CreateShortcutSavesAShortcutToTheFolder()
+	{
+		// What the send-to folder action does with the folder the user picks, here in the temp folder.
+		string link = Path.Combine(Path.GetTempPath(), NewName() + ".lnk");
+		Interfaces.IWshShortcut shortcut = (Interfaces.IWshShortcut)new SystemToolsControl().CreateShortcut(link);
+		shortcut.TargetPath = Path.GetTempPath();
+		shortcut.Save();
+
+		Assert.Equal(Path.GetTempPath(), new Interfaces.IWshShortcut(link).TargetPath);
+		File.Delete(link);
+	}
+
+	[Fact]
+	public void ScanForm_UninstallRunsTheSelectedProgramsCommand()
+	{
+		// No uninstall key makes a record here (the value names are hidden strings, empty): the page gets one made for the test, in LoadEntries' columns.
+		string name = NewName(), mark = Path.Combine(Path.GetTempPath(), name);
+		using (Form form = new Form())
+		{
+			ScanForm page = new ScanForm();
+			form.Controls.Add(page);
+			form.Show();
+			typeof(ScanForm).GetField("entries", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, new[] { new InstalledProgram { DisplayName = name, UninstallString = "/bin/sh -c \"echo done > " + mark + "\"" } });
+			DataTable table = new DataTable();
+			Array.ForEach(new[] { "image", "path", "size", "date", "fil", "publisher" }, column => table.Columns.Add(column, typeof(object)));
+			table.Rows.Add(0, name, "", "", "", "");
+			GridControl grid = DialogTests.Field<GridControl>(page, "gridControl");
+			grid.DataSource = table;
+			grid.Rows[0].Selected = true;
+
+			DialogTests.Field<SimpleButton>(page, "uninstallButton").PerformClick();
+
+			// The run ends with the page loading its list again.
+			Assert.True(PumpUntil(() => grid.DataSource != table));
+			Assert.True(File.Exists(mark));
+			File.Delete(mark);
 		}
 	}
 
