@@ -1,13 +1,13 @@
 using System;
 using System.Windows.Forms;
 
-// An item that a scan finds or drops: f() is true when it was added (TweakerListPanel and DiskUsagePanel
-// read it first to know whether a batch adds or removes); d() is its context menu in TweakerListPanel's list.
+// An item that a scan finds or drops: IsAdded() is true when it was added (TweakerListPanel and DiskUsagePanel
+// read it first to know whether a batch adds or removes); GetContextMenu() is its context menu in TweakerListPanel's list.
 public interface IResultItem
 {
-	bool f();
+	bool IsAdded();
 
-	ContextMenuStrip d();
+	ContextMenuStrip GetContextMenu();
 }
 
 // A file the folder-usage scan found: its path and size in bytes.
@@ -29,12 +29,7 @@ public class DiskItem : EventArgs, IResultItem
 		return added;
 	}
 
-	public bool f()
-	{
-		return added;
-	}
-
-	public ContextMenuStrip d()
+	public ContextMenuStrip GetContextMenu()
 	{
 		return new ContextMenuStrip();
 	}

@@ -105,11 +105,6 @@ public class BatchEventArgs<T> : EventArgs where T : EventArgs, IResultItem
 	{
 		return batch;
 	}
-
-	public T[] a()
-	{
-		return batch;
-	}
 }
 
 // The sources the dashboard cards collect from.

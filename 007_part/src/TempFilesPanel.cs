@@ -5,7 +5,7 @@ using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
 
-// The tweak scanner page the program shows (TweakerListPanel has no subclass in the first commit): one node per
+// The tweak scanner page the program shows: one node per
 // folder the system keeps temporary files in, each scanned by a DirectoryScanner as the dashboard's DiskUsagePanel
 // does; the run's time is kept under the key the dashboard shows as the last run.
 public class TempFilesPanel : TweakerListPanel<DiskItem>
@@ -24,30 +24,30 @@ public class TempFilesPanel : TweakerListPanel<DiskItem>
 		list.Columns.Add("", 420);
 		list.Columns.Add("", 100, HorizontalAlignment.Right);
 		var bar = new FlowLayoutPanel { Dock = DockStyle.Top, Height = 30 };
-		bar.Controls.AddRange(nodes.Select(p => p.c()).Concat(new Control[] { checkButton, runButton, backButton }).ToArray());
+		bar.Controls.AddRange(nodes.Select(p => p.GetCheckBox()).Concat(new Control[] { checkButton, runButton, backButton }).ToArray());
 		Controls.Add(list);
 		Controls.Add(bar);
 		list.BringToFront();
 		InitializeItems();
 	}
 
-	protected override List<TweakerNode<DiskItem>> a() => nodes;
+	protected override List<TweakerNode<DiskItem>> GetNodes() => nodes;
 
-	protected override string b() => GetType().Name;
+	protected override string GetNodeSettingsName() => GetType().Name;
 
-	protected override Control c() => checkButton;
+	protected override Control GetCheckButton() => checkButton;
 
-	protected override Control d() => runButton;
+	protected override Control GetRunButton() => runButton;
 
-	protected override bool e() => false;
+	protected override bool RunsInline() => false;
 
-	protected override IEnumerable<string> k() => new[] { StringLookup.Resolve("ZVUAL/]Jp/Z_ba", 3) };
+	protected override IEnumerable<string> GetLastRunSettings() => new[] { StringLookup.Resolve("ZVUAL/]Jp/Z_ba", 3) };
 
-	protected override ListView r() => list;
+	protected override ListView GetResultsList() => list;
 
-	protected override Control s() => backButton;
+	protected override Control GetBackButton() => backButton;
 
-	protected override string a(DiskItem item) => item.Path;
+	protected override string GetItemKey(DiskItem item) => item.Path;
 
-	protected override ListViewItem b(DiskItem item) => new ListViewItem(new[] { item.Path, ByteSizeFormatter.FormatByteSize(item.Size) }) { Tag = item };
+	protected override ListViewItem CreateListItem(DiskItem item) => new ListViewItem(new[] { item.Path, ByteSizeFormatter.FormatByteSize(item.Size) }) { Tag = item };
 }

@@ -19,23 +19,23 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    protected void InitializeItems()
    {
-      comps = a();
+      comps = GetNodes();
 
-      btnCheck = c();
-      btnRun = d();
+      btnCheck = GetCheckButton();
+      btnRun = GetRunButton();
 
       int i;
       i = 0;
       foreach (var com in comps)
       {
          // event handlers
-         com.a(new EventHandler<BatchEventArgs<T>>(list_OnItemsAdded));
-         com.c(new EventHandler(list_OnFinishedRunning));
-         com.c(new EventHandler<BatchEventArgs<T>>(list_OnResultsChanged));
+         com.AddItemsAddedHandler(new EventHandler<BatchEventArgs<T>>(list_OnItemsAdded));
+         com.AddFinishedHandler(new EventHandler(list_OnFinishedRunning));
+         com.AddResultsShownHandler(new EventHandler<BatchEventArgs<T>>(list_OnResultsChanged));
 
-         var checkEdit = (TweakCheckEdit)com.c();
+         var checkEdit = (TweakCheckEdit)com.GetCheckBox();
          var format = StringLookup.Resolve("", 6);
-         var name = b();
+         var name = GetNodeSettingsName();
          checkEdit.b = new BooleanTweaker(string.Format(format, name, i++));
       }
 
@@ -44,13 +44,13 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       isInitialized = true;
       UpdateStatus();
 
-      globalTasks = r();
+      globalTasks = GetResultsList();
       globalTasks.ShowItemToolTips = true;
 
       // event handlers
       globalTasks.ItemCheck += globalTasks_ItemCheck;
       globalTasks.MouseClick += globalTasks_MouseClick;
-      s().Click += BackButton_Click;
+      GetBackButton().Click += BackButton_Click;
 
       CreateRunCommand();
    }
@@ -92,20 +92,20 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          {
             var first = items.First();
 
-            if (first.f())
+            if (first.IsAdded())
             {
                int i = 0;
                foreach (var entry in items)
                {
-                  var item = b(entry);
-                  var key = a(entry);
+                  var item = CreateListItem(entry);
+                  var key = GetItemKey(entry);
                   Cache = Cache.SetItem(key, item);
                   lvis[i++] = item;
                }
             }
             else
             {
-               var keys = items.Select(p => a(p));
+               var keys = items.Select(p => GetItemKey(p));
                int i = 0;
                foreach (var key in keys)
                {
@@ -116,7 +116,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
             MethodInvoker applyView = () =>
             {
-               if (items.First().f())
+               if (items.First().IsAdded())
                {
                   Console.WriteLine(StringLookup.Resolve("", 2), lvis.Length);
                   globalTasks.Items.AddRange(lvis);
@@ -153,18 +153,18 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    void list_OnResultsChanged(object sender, BatchEventArgs<T> ev)
    {
-      ResetMainLayout_ItemsChanged((TweakerNode<T>)sender, ev.a());
+      ResetMainLayout_ItemsChanged((TweakerNode<T>)sender, ev.GetBatch());
    }
 
    void list_OnItemsAdded(object sender, BatchEventArgs<T> ev)
    {
-      AddItems(sender, ev.a());
+      AddItems(sender, ev.GetBatch());
    }
 
    void btnCheck_Click(object sender, EventArgs e)
    {
       foreach (var com in comps)
-         com.g();
+         com.ShowResults();
    }
 
    void btnRun_Click(object sender, EventArgs e)
@@ -195,7 +195,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    void UpdateStatus()
    {
-      int i = comps.Sum(p => p.e());
+      int i = comps.Sum(p => p.FoundCount());
       btnCheck.Text = StringLookup.Resolve("", 3);
       btnCheck.Enabled = i > 0;
 
@@ -207,14 +207,14 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    bool IsAnyChecked()
    {
-      return comps.Any(p => ((TweakCheckEdit)p.c()).Checked);
+      return comps.Any(p => ((TweakCheckEdit)p.GetCheckBox()).Checked);
    }
 
    protected virtual void BeginRun()
    {
       if (IsAnyChecked())
       {
-         foreach (var path in k())
+         foreach (var path in GetLastRunSettings())
          {
             SettingsStore.b<DateTime>(path, DateTime.Now);
             ActivityTracker.a(path);
@@ -222,7 +222,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
          btnRun.Text = StringLookup.Resolve("", 5);
 
-         if (e())
+         if (RunsInline())
             RunNodes(null);
          else
             ThreadPool.QueueUserWorkItem(RunNodes);
@@ -233,19 +233,19 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    void RunNodes(object state)
    {
-      if (!e())
+      if (!RunsInline())
       {
          OnUiThread(() =>
          {
             foreach (var com in comps)
-               com.c().Enabled = false;
+               com.GetCheckBox().Enabled = false;
          });
       }
 
       foreach (var com in comps)
       {
-         if (((TweakCheckEdit)com.c()).Checked)
-            com.a(true);
+         if (((TweakCheckEdit)com.GetCheckBox()).Checked)
+            com.SetRunning(true);
       }
 
       foreach (var com in comps)
@@ -253,23 +253,23 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          if (!isRunning)
             break; // aborted
 
-         if (((TweakCheckEdit)com.c()).Checked)
-            com.b(e());
+         if (((TweakCheckEdit)com.GetCheckBox()).Checked)
+            com.Run(RunsInline());
       }
 
-      if (!e())
+      if (!RunsInline())
       {
          OnUiThread(() =>
          {
             foreach (var com in comps)
-               com.c().Enabled = true;
+               com.GetCheckBox().Enabled = true;
          });
       }
 
       OnUiThread(UpdateStatus);
    }
 
-   // The nodes run on a pool thread unless e(): the page's controls change on the thread that made them.
+   // The nodes run on a pool thread unless RunsInline(): the page's controls change on the thread that made them.
    void OnUiThread(MethodInvoker action)
    {
       if (InvokeRequired)
@@ -280,7 +280,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
    void OnNodeFinished()
    {
-      if (comps.Any(p => p.d()))
+      if (comps.Any(p => p.IsRunning()))
          return;
 
       isRunning = false;
@@ -293,13 +293,13 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       btnRun.Text = StringLookup.Resolve("", 0);
 
       foreach (var com in comps)
-         com.c().Enabled = true;
+         com.GetCheckBox().Enabled = true;
    }
 
    void StopRun()
    {
       foreach (var com in comps)
-         com.i();
+         com.Stop();
 
       ResetButtons();
       UpdateStatus();
@@ -352,14 +352,14 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       if (focused == null)
       {
          foreach (var lvis in comps.Select(p =>
-            ToListViewItems(p.f.Keys.ToArray())))
+            ToListViewItems(p.Found.Keys.ToArray())))
 
             globalTasks.Items.AddRange(lvis);
 
       }
       else
       {
-         var lvis = ToListViewItems(focused.f.Keys);
+         var lvis = ToListViewItems(focused.Found.Keys);
          globalTasks.Items.AddRange(lvis);
       }
 
@@ -372,8 +372,8 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
       foreach (var entity in es)
       {
-         var item = b(entity);
-         Cache = Cache.Add(a(entity), item);
+         var item = CreateListItem(entity);
+         Cache = Cache.Add(GetItemKey(entity), item);
          items.Add(item);
       }
 
@@ -405,7 +405,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
 
          var lvi = globalTasks.SelectedItems[0];
          var entry = (T)lvi.Tag;
-         entry.d().Show(globalTasks, new Point(ev.X, ev.Y));
+         entry.GetContextMenu().Show(globalTasks, new Point(ev.X, ev.Y));
       }
    }
 

@@ -3,12 +3,12 @@ using System.Collections.Immutable;
 using System.Linq;
 using System.Windows.Forms;
 
-// One scanner of a TweakerListPanel: its check box (c), the results its source found (f), and the events the panel
+// One scanner of a TweakerListPanel: its check box, the results its source found (Found), and the events the panel
 // listens to. The source (an ItemBuffer, as DiskUsagePanel uses DirectoryScanner) reports batches of items found
-// (f() true) or gone (f() false); the node keeps them and passes them on.
+// (IsAdded() true) or gone (IsAdded() false); the node keeps them and passes them on.
 public class TweakerNode<T> where T : EventArgs, IResultItem
 {
-	public ImmutableDictionary<T, bool> f = ImmutableDictionary<T, bool>.Empty;
+	public ImmutableDictionary<T, bool> Found = ImmutableDictionary<T, bool>.Empty;
 
 	private readonly ItemBuffer<T> source;
 	private readonly TweakCheckEdit check = new TweakCheckEdit { AutoSize = true };
@@ -24,22 +24,22 @@ public class TweakerNode<T> where T : EventArgs, IResultItem
 		source.AddBatchHandler(OnBatch);
 	}
 
-	public void a(EventHandler<BatchEventArgs<T>> handler) => itemsAdded += handler;
+	public void AddItemsAddedHandler(EventHandler<BatchEventArgs<T>> handler) => itemsAdded += handler;
 
-	public void c(EventHandler handler) => finished += handler;
+	public void AddFinishedHandler(EventHandler handler) => finished += handler;
 
-	public void c(EventHandler<BatchEventArgs<T>> handler) => resultsShown += handler;
+	public void AddResultsShownHandler(EventHandler<BatchEventArgs<T>> handler) => resultsShown += handler;
 
-	public Control c() => check;
+	public Control GetCheckBox() => check;
 
-	public bool d() => running;
+	public bool IsRunning() => running;
 
-	public int e() => f.Count;
+	public int FoundCount() => Found.Count;
 
-	public void a(bool value) => running = value;
+	public void SetRunning(bool value) => running = value;
 
 	// Runs the scan (on the calling thread) unless stopped before it starts.
-	public void b(bool inline)
+	public void Run(bool inline)
 	{
 		if (running)
 		{
@@ -50,20 +50,20 @@ public class TweakerNode<T> where T : EventArgs, IResultItem
 	}
 
 	// Check: lists what this node has found.
-	public void g()
+	public void ShowResults()
 	{
-		if (f.Count > 0)
+		if (Found.Count > 0)
 		{
-			resultsShown?.Invoke(this, new BatchEventArgs<T>(source, f.Keys.ToArray()));
+			resultsShown?.Invoke(this, new BatchEventArgs<T>(source, Found.Keys.ToArray()));
 		}
 	}
 
-	public void i() => running = false;
+	public void Stop() => running = false;
 
 	private void OnBatch(object sender, BatchEventArgs<T> e)
 	{
-		T[] items = e.a();
-		f = items.Length > 0 && items[0].f() ? f.SetItems(items.Select(p => new System.Collections.Generic.KeyValuePair<T, bool>(p, true))) : f.RemoveRange(items);
+		T[] items = e.GetBatch();
+		Found = items.Length > 0 && items[0].IsAdded() ? Found.SetItems(items.Select(p => new System.Collections.Generic.KeyValuePair<T, bool>(p, true))) : Found.RemoveRange(items);
 		itemsAdded?.Invoke(this, e);
 	}
 }

@@ -308,7 +308,7 @@ public class StartTests
 		using (var form = new MainForm(pages))
 		{
 			var page = (TempFilesPanel)pages[1].a[3].f.c()[0];
-			var box = (CheckEdit)DialogTests.Field<List<TweakerNode<DiskItem>>>(page, "nodes")[0].c();
+			var box = (CheckEdit)DialogTests.Field<List<TweakerNode<DiskItem>>>(page, "nodes")[0].GetCheckBox();
 			bool was = box.Checked;
 			var threads = new List<int>();
 			int stops = 0;

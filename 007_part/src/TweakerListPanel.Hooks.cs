@@ -33,14 +33,14 @@ public abstract partial class TweakerListPanel<T> where T : EventArgs, IResultIt
    // The hooks a page fills in: its nodes, the name their check boxes' settings are keyed by, the Check and
    // Run buttons, whether the nodes run on the calling thread, the settings that keep the last-run time,
    // the results list, the Back button, and an item's key and row.
-   protected abstract List<TweakerNode<T>> a();
-   protected abstract string b();
-   protected abstract Control c();
-   protected abstract Control d();
-   protected abstract bool e();
-   protected abstract IEnumerable<string> k();
-   protected abstract ListView r();
-   protected abstract Control s();
-   protected abstract string a(T item);
-   protected abstract ListViewItem b(T item);
+   protected abstract List<TweakerNode<T>> GetNodes();
+   protected abstract string GetNodeSettingsName();
+   protected abstract Control GetCheckButton();
+   protected abstract Control GetRunButton();
+   protected abstract bool RunsInline();
+   protected abstract IEnumerable<string> GetLastRunSettings();
+   protected abstract ListView GetResultsList();
+   protected abstract Control GetBackButton();
+   protected abstract string GetItemKey(T item);
+   protected abstract ListViewItem CreateListItem(T item);
 }
