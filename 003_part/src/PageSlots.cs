@@ -59,7 +59,7 @@ internal class ContentGroup : Panel
 	public ModuleContent[] c() => contents;
 
 	// Whether opening it is a long job to run behind the wait dialog.
-	public bool a() => contents.Any(content => content.a);
+	public bool a() => contents.Any(content => content.OpensSlowly);
 
 	public void a(string caption) => header.Text = Localizer.Displayable(caption);
 

@@ -17,18 +17,7 @@ public class BaseUserControl : UserControl
 		Appearance = title;
 	}
 
-	// The title strip under the names the pages' designers give it.
-	protected Label es => panelTitle;
-	protected Label canalT => panelTitle;
-	protected Label scMain => panelTitle;
-
 	public CommandItem[] Commands { get; set; }
-
-	public CommandItem[] b
-	{
-		get => Commands;
-		set => Commands = value;
-	}
 
 	public string Appearance
 	{
@@ -36,13 +25,8 @@ public class BaseUserControl : UserControl
 		set => panelTitle.Text = Localizer.Displayable(value);
 	}
 
-	public string c
-	{
-		get => Appearance;
-		set => Appearance = value;
-	}
-
-	public bool a;
+	// Whether opening the page is a long job to run behind the wait dialog.
+	public bool OpensSlowly;
 
 	// Mono hands window texts to X11 as UTF-8: the page's decoded texts are shown through Localizer.Displayable.
 	protected override void OnHandleCreated(System.EventArgs e)

@@ -86,7 +86,7 @@ public class ColumnLayoutPanel : BaseUserControl
         {
             table.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 100f / columnCount));
         }
-        table.Location = new Point(OuterMargin, InnerMargin + es.Height);
+        table.Location = new Point(OuterMargin, InnerMargin + panelTitle.Height);
         table.RowCount = controls.Length / columnCount + ((controls.Length % columnCount > 0) ? 1 : 0);
         var totalHeight = 0;
         for (var index = 0; index < controls.Length; index++)
@@ -118,7 +118,7 @@ public class ColumnLayoutPanel : BaseUserControl
         table.Height = tableHeight;
         if (!fixedHeight)
         {
-            Height = tableHeight + OuterMargin + es.Height;
+            Height = tableHeight + OuterMargin + panelTitle.Height;
         }
         if (columnCount == 1)
         {
@@ -146,7 +146,7 @@ public class ColumnLayoutPanel : BaseUserControl
     private void InitializeComponent()
     {
         SuspendLayout();
-        es.Size = new Size(528, 18);
+        panelTitle.Size = new Size(528, 18);
         AutoScaleDimensions = new SizeF(6F, 13F);
         Name = StringLookup.Resolve("", 0);
         Size = new Size(526, 303);

@@ -23,10 +23,10 @@ public class ConfigurationPanel : BaseUserControl {
         GrbBrowser = new System.Windows.Forms.GroupBox();
         SuspendLayout();
         // 
-        // canalT
+        // panelTitle
         // 
-        this.canalT.Location = new System.Drawing.Point(0, 0);
-        this.canalT.Size = new System.Drawing.Size(526, 18);
+        this.panelTitle.Location = new System.Drawing.Point(0, 0);
+        this.panelTitle.Size = new System.Drawing.Size(526, 18);
         // 
         // GrbApperance
         // 
@@ -55,7 +55,7 @@ public class ConfigurationPanel : BaseUserControl {
         Size = new System.Drawing.Size(524, 397);
         this.Controls.SetChildIndex(GrbBrowser, 0);
         this.Controls.SetChildIndex(GrbApperance, 0);
-        this.Controls.SetChildIndex(this.canalT, 0);
+        this.Controls.SetChildIndex(this.panelTitle, 0);
         ResumeLayout(false);
     }
 

@@ -42,10 +42,10 @@ public class PageDetailsControl : BaseUserControl {
         public PageDetailsControl(Catalog catalog, int pageIndex) {
             this.InitializeComponent();
             this.SetLabelTexts();
-            this.a = true;
+            this.OpensSlowly = true;
             this.pageIndex = pageIndex;
             PageInfo page = catalog.e()[pageIndex];
-            this.c = page.a();
+            this.Appearance = page.a();
             this.nameEdit.Text = page.a();
             this.descriptionEdit.Text = page.b();
             if (page.c() != null) {
@@ -186,11 +186,11 @@ public class PageDetailsControl : BaseUserControl {
             ((System.ComponentModel.ISupportInitialize)(this.countEdit.Properties)).BeginInit();
             this.SuspendLayout();
             // 
-            // es
+            // panelTitle
             // 
-            this.es.Location = new System.Drawing.Point(0, 0);
-            this.es.Size = new System.Drawing.Size(891, 18);
-            this.es.Text = StringLookup.Resolve("", 3);
+            this.panelTitle.Location = new System.Drawing.Point(0, 0);
+            this.panelTitle.Size = new System.Drawing.Size(891, 18);
+            this.panelTitle.Text = StringLookup.Resolve("", 3);
             // 
             // nameEdit
             // 
@@ -553,7 +553,7 @@ public class PageDetailsControl : BaseUserControl {
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.c = StringLookup.Resolve("", 1);
+            this.Appearance = StringLookup.Resolve("", 1);
             this.Controls.Add(this.subPagesPanel);
             this.Controls.Add(this.secondReadingsGroup);
             this.Controls.Add(this.readingsGroup);
@@ -580,7 +580,7 @@ public class PageDetailsControl : BaseUserControl {
             this.Controls.SetChildIndex(this.activeItemEdit, 0);
             this.Controls.SetChildIndex(this.extraEdit, 0);
             this.Controls.SetChildIndex(this.descriptionEdit, 0);
-            this.Controls.SetChildIndex(this.es, 0);
+            this.Controls.SetChildIndex(this.panelTitle, 0);
             this.Controls.SetChildIndex(this.detailLabel, 0);
             this.Controls.SetChildIndex(this.detailEdit, 0);
             this.Controls.SetChildIndex(this.secondDetailLabel, 0);

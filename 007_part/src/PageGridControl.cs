@@ -131,7 +131,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
 
     private void ApplyTexts()
     {
-        this.es.Text = "WindowsDefenderShedCntrlDescr";
+        this.panelTitle.Text = "WindowsDefenderShedCntrlDescr";
         this.checkColumn.Caption = "000";
         this.checkColumn.FieldName = "+";
         this.checkColumn.Name = "#";
@@ -163,7 +163,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         this.launchButton.Caption = "WindowsDefenderShellEntDescr";
         this.mainMenuBar.BarName = "00";
         this.mainMenuBar.Text = "00";
-        base.c = "0";
+        base.Appearance = "0";
     }
 
     private void OnLaunch(object sender, EventArgs e)
@@ -428,12 +428,12 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         this.barAndDockingController.BeginInit();
         this.SuspendLayout();
         // 
-        // es
+        // panelTitle
         // 
-        this.es.ForeColor = System.Drawing.SystemColors.ControlText;
-        this.es.Location = new System.Drawing.Point(0, 0);
-        this.es.Size = new System.Drawing.Size(900, 18);
-        this.es.Text = "0";
+        this.panelTitle.ForeColor = System.Drawing.SystemColors.ControlText;
+        this.panelTitle.Location = new System.Drawing.Point(0, 0);
+        this.panelTitle.Size = new System.Drawing.Size(900, 18);
+        this.panelTitle.Text = "0";
         // 
         // gridControl
         // 
@@ -694,7 +694,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         // PageGridControl
         // 
         this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
-        base.c = "1";
+        base.Appearance = "1";
         this.Controls.Add(this.gridControl);
         this.Controls.Add(this.barDockControlLeft);
         this.Controls.Add(this.barDockControlRight);
@@ -707,7 +707,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         this.Controls.SetChildIndex(this.barDockControlRight, 0);
         this.Controls.SetChildIndex(this.barDockControlLeft, 0);
         this.Controls.SetChildIndex(this.gridControl, 0);
-        this.Controls.SetChildIndex(this.es, 0);
+        this.Controls.SetChildIndex(this.panelTitle, 0);
         this.gridControl.EndInit();
         this.gridView.EndInit();
         this.pictureEdit.EndInit();

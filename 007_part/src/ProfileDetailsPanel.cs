@@ -64,7 +64,7 @@ public class ProfileDetailsPanel : BaseUserControl
     public ProfileDetailsPanel(Catalog catalog)
     {
         InitializeComponent();
-        base.a = true;
+        base.OpensSlowly = true;
         BindData(catalog);
         LocalizeCaptions();
     }
@@ -167,11 +167,11 @@ public class ProfileDetailsPanel : BaseUserControl
         ((System.ComponentModel.ISupportInitialize)adapterNameTextEdit.Properties).BeginInit();
         SuspendLayout();
         // 
-        // es
+        // panelTitle
         // 
-        es.Location = new System.Drawing.Point(0, 0);
-        es.Size = new System.Drawing.Size(914, 18);
-        es.Text = StringLookup.Resolve("", 6);
+        panelTitle.Location = new System.Drawing.Point(0, 0);
+        panelTitle.Size = new System.Drawing.Size(914, 18);
+        panelTitle.Text = StringLookup.Resolve("", 6);
         // 
         // computerGroupControl
         // 
@@ -799,7 +799,7 @@ public class ProfileDetailsPanel : BaseUserControl
         // 
         AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
         AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-        base.c = StringLookup.Resolve("computerInformationUserControl", 4);
+        base.Appearance = StringLookup.Resolve("computerInformationUserControl", 4);
         Controls.Add(computerGroupControl);
         Controls.Add(monitorsGroupControl);
         Controls.Add(networkGroupControl);
@@ -812,7 +812,7 @@ public class ProfileDetailsPanel : BaseUserControl
         Controls.SetChildIndex(networkGroupControl, 0);
         Controls.SetChildIndex(monitorsGroupControl, 0);
         Controls.SetChildIndex(computerGroupControl, 0);
-        Controls.SetChildIndex(es, 0);
+        Controls.SetChildIndex(panelTitle, 0);
         ((System.ComponentModel.ISupportInitialize)computerGroupControl).EndInit();
         computerGroupControl.ResumeLayout(false);
         ((System.ComponentModel.ISupportInitialize)osTextEdit.Properties).EndInit();
@@ -851,7 +851,7 @@ public class ProfileDetailsPanel : BaseUserControl
     }
     private void LocalizeCaptions()
     {
-        es.Text = StringLookup.Resolve("softwareInformationCaptionLabelControl", 6);
+        panelTitle.Text = StringLookup.Resolve("softwareInformationCaptionLabelControl", 6);
 
         computerGroupControl.Text = StringLookup.Resolve("computerCaptionLabelControl", 2);
         osCaptionLabelControl.Text = StringLookup.Resolve("versionCaptionLabelControl", 0);
@@ -882,7 +882,7 @@ public class ProfileDetailsPanel : BaseUserControl
         adapterDistanceCaptionLabelControl.Text = StringLookup.Resolve("networkInformationCaptionLabelControl", 2);
         adapterLinkCaptionLabelControl.Text = StringLookup.Resolve("networkInformationCaptionLabelControl", 0);
         adapterNameCaptionLabelControl.Text = StringLookup.Resolve("networkInformationCaptionLabelControl", 2);
-        base.c = StringLookup.Resolve("computerInformationUserControl", 1);
+        base.Appearance = StringLookup.Resolve("computerInformationUserControl", 1);
     }
     public void BindData(Catalog catalog)
     {

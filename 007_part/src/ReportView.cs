@@ -20,7 +20,7 @@ public class ReportView : BaseUserControl
   {
     rows = new List<ReportRow>();
     InitializeComponent();
-    base.a = true;
+    base.OpensSlowly = true;
 
     groups = new List<GroupControl>();
     panel.Layout += OnPanelLayout;
@@ -135,9 +135,9 @@ public class ReportView : BaseUserControl
   {
     panel = new Panel();
     SuspendLayout();
-    es.Location = new Point(0,0);
-    es.Size = new Size(577,18);
-    es.Text = "";
+    panelTitle.Location = new Point(0,0);
+    panelTitle.Size = new Size(577,18);
+    panelTitle.Text = "";
     panel.Anchor = ((AnchorStyles.Top|AnchorStyles.Bottom)|AnchorStyles.Left)|AnchorStyles.Right;
     panel.AutoScroll = true;
     panel.Location = new Point(3,21);
@@ -146,12 +146,12 @@ public class ReportView : BaseUserControl
     panel.TabIndex = 6;
     AutoScaleDimensions = new SizeF(6f,13f);
     AutoScaleMode = AutoScaleMode.Font;
-    base.c = "";
+    base.Appearance = "";
     Controls.Add(panel);
     Name = StringLookup.Resolve("",1);
     Size = new Size(577,375);
     Controls.SetChildIndex(panel,0);
-    Controls.SetChildIndex(es,0);
+    Controls.SetChildIndex(panelTitle,0);
     ResumeLayout(false);
   }
 

@@ -203,8 +203,8 @@ public class ScanControl : BaseUserControl, IRunable
 		((global::System.ComponentModel.ISupportInitialize)(this.gridView)).BeginInit();
 		((global::System.ComponentModel.ISupportInitialize)(this.pictureEdit)).BeginInit();
 		this.SuspendLayout();
-		this.es.Location = new global::System.Drawing.Point(0, 0);
-		this.es.Size = new global::System.Drawing.Size(803, 18);
+		this.panelTitle.Location = new global::System.Drawing.Point(0, 0);
+		this.panelTitle.Size = new global::System.Drawing.Size(803, 18);
 		this.cleanButton.Location = new global::System.Drawing.Point(6, 27);
 		this.cleanButton.Name = StringLookup.Resolve(Constants.str_ts1, 3);
 		this.cleanButton.Size = new global::System.Drawing.Size(157, 31);
@@ -348,7 +348,7 @@ public class ScanControl : BaseUserControl, IRunable
 		this.Size = new global::System.Drawing.Size(803, 433);
 		this.Controls.SetChildIndex(this.cleanButton, 0);
 		this.Controls.SetChildIndex(this.gridControl, 0);
-		this.Controls.SetChildIndex(this.es, 0);
+		this.Controls.SetChildIndex(this.panelTitle, 0);
 		this.Controls.SetChildIndex(this.lastCleanupLabel, 0);
 		((global::System.ComponentModel.ISupportInitialize)(this.gridControl)).EndInit();
 		((global::System.ComponentModel.ISupportInitialize)(this.gridView)).EndInit();

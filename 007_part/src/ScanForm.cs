@@ -179,8 +179,8 @@ public class ScanForm : BaseUserControl
 		((ISupportInitialize)this.gridView).BeginInit();
 		((ISupportInitialize)this.pictureEdit).BeginInit();
 		SuspendLayout();
-		this.es.Location = new Point(0, 0);
-		this.es.Size = new Size(928, 18);
+		this.panelTitle.Location = new Point(0, 0);
+		this.panelTitle.Size = new Size(928, 18);
 		this.uninstallButton.Location = new Point(6, 21);
 		this.uninstallButton.Name = "simpleButton1";
 		this.uninstallButton.Size = new Size(157, 31);
@@ -310,7 +310,7 @@ public class ScanForm : BaseUserControl
 		Controls.SetChildIndex(this.uninstallButton, 0);
 		Controls.SetChildIndex(this.refreshButton, 0);
 		Controls.SetChildIndex(this.gridControl, 0);
-		Controls.SetChildIndex(this.es, 0);
+		Controls.SetChildIndex(this.panelTitle, 0);
 		((ISupportInitialize)this.gridControl).EndInit();
 		((ISupportInitialize)this.gridView).EndInit();
 		((ISupportInitialize)this.pictureEdit).EndInit();

@@ -265,8 +265,8 @@ public class SyncForm : BaseUserControl, IRefreshable2
         ((System.ComponentModel.ISupportInitialize)this.barManager).BeginInit();
         ((System.ComponentModel.ISupportInitialize)this.barAndDockingController).BeginInit();
         base.SuspendLayout();
-        this.es.Location = new System.Drawing.Point(0, 0);
-        this.es.Size = new System.Drawing.Size(951, 18);
+        this.panelTitle.Location = new System.Drawing.Point(0, 0);
+        this.panelTitle.Size = new System.Drawing.Size(951, 18);
         this.panel.Controls.Add(this.MainList);
         this.panel.Controls.Add(this.BackupList);
         this.panel.Dock = System.Windows.Forms.DockStyle.Fill;
@@ -416,7 +416,7 @@ public class SyncForm : BaseUserControl, IRefreshable2
         base.Controls.SetChildIndex(this.barDockControlRight, 0);
         base.Controls.SetChildIndex(this.barDockControlLeft, 0);
         base.Controls.SetChildIndex(this.panel, 0);
-        base.Controls.SetChildIndex(this.es, 0);
+        base.Controls.SetChildIndex(this.panelTitle, 0);
         this.panel.ResumeLayout(false);
         ((System.ComponentModel.ISupportInitialize)this.barManager).EndInit();
         ((System.ComponentModel.ISupportInitialize)this.barAndDockingController).EndInit();

@@ -101,10 +101,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		this.GroupBox3.SuspendLayout();
 		this.SuspendLayout();
 		//
-		//scMain
+		//panelTitle
 		//
-		this.scMain.Location = new System.Drawing.Point(0, 0);
-		this.scMain.Size = new System.Drawing.Size(863, 18);
+		this.panelTitle.Location = new System.Drawing.Point(0, 0);
+		this.panelTitle.Size = new System.Drawing.Size(863, 18);
 		//
 		//barManager1
 		//
@@ -760,7 +760,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		this.Controls.SetChildIndex(this.barDockControl3, 0);
 		this.Controls.SetChildIndex(this.TreeList1, 0);
 		this.Controls.SetChildIndex(this.PanelControl2, 0);
-		this.Controls.SetChildIndex(this.scMain, 0);
+		this.Controls.SetChildIndex(this.panelTitle, 0);
 		((System.ComponentModel.ISupportInitialize)this.barManager1).EndInit();
 		((System.ComponentModel.ISupportInitialize)this.TreeList1).EndInit();
 		((System.ComponentModel.ISupportInitialize)this.DefaultBarAndDockingController1.Controller).EndInit();

@@ -60,7 +60,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       var command = new CommandItem(StringLookup.Resolve("", 0), StringLookup.Resolve("", 6), RunCommand_Execute, RunCommand_CanExecute);
       command.Icon = (Image)ImageLoader.b(StringLookup.Resolve("", 1));
       runCommand = command;
-      base.b = new CommandItem[] { runCommand };
+      base.Commands = new CommandItem[] { runCommand };
    }
 
    void globalTasks_ItemCheck(object sender, ItemCheckEventArgs e)
