@@ -5,7 +5,7 @@ using System.Drawing;
 /// </summary>
 public static class ColorMap
 {
-	public static Color a(ModeKind mode)
+	public static Color LevelColor(ModeKind mode)
 	{
 		switch (mode)
 		{

@@ -57,7 +57,7 @@ public class LegendDialog : BaseForm
 	private static void DrawColorBox(Graphics graphics, Label label, ModeKind mode)
 	{
 		Pen pen = new Pen(Color.Black);
-		Brush brush = new Pen(ColorMap.a(mode)).Brush;
+		Brush brush = new Pen(ColorMap.LevelColor(mode)).Brush;
 		float x = (float)(label.Location.X - 30);
 		Point location = label.Location;
 		float y = (float)(location.Y + 3);

@@ -17,13 +17,13 @@ public partial class ListLoader
         {
             if (A == StringLookup.Resolve("", 0))
             {
-                RegistryWriter.a(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.e);
-                RegistryWriter.a(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.a, RegistryWriter.ValueKind.a);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.e);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.a, RegistryWriter.ValueKind.a);
             }
             else
             {
-                RegistryWriter.a(StringLookup.Resolve("", 3), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.c);
-                RegistryWriter.a(StringLookup.Resolve("", 2), a, RegistryWriter.RegistryHive.b, RegistryWriter.ValueKind.a);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 3), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.c);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 2), a, RegistryWriter.RegistryHive.b, RegistryWriter.ValueKind.a);
             }
         }
         catch (Exception exception1)
@@ -36,7 +36,7 @@ public partial class ListLoader
     {
         a.ForeColor = Color.Navy;
         string text1 = "";
-        text1 = (A == "") ? ValueFormatter.a(a.SubItems[3].Text) : ValueFormatter.a(A);
+        text1 = (A == "") ? ValueFormatter.FileDescription(a.SubItems[3].Text) : ValueFormatter.FileDescription(A);
         if (string.IsNullOrEmpty(text1))
         {
             a.SubItems[7].Text = StringLookup.Resolve("", 6);
@@ -61,7 +61,7 @@ public partial class ListLoader
         object obj1 = this.source;
         string text1 = StringLookup.Resolve("", 0);
         object[] args = new object[1];
-        args[0] = StringLookup.Resolve("", 5) + RegistryWriter.aff;
+        args[0] = StringLookup.Resolve("", 5) + RegistryWriter.WmiClassName;
         ui1.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, null, text1, args, null, null, null));
         enumerator1 = ((IEnumerable)this.items).GetEnumerator();
         while (enumerator1.MoveNext())
@@ -88,7 +88,7 @@ public partial class ListLoader
                 }
                 try
                 {
-                    items[5] = ListLoader.a(items[7]);
+                    items[5] = ListLoader.FileCompany(items[7]);
                 }
                 catch (Exception exception1)
                 {

@@ -88,7 +88,7 @@ public partial class ListLoader
                     }
                     string text2 = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 0), StringLookup.Resolve("", 8)));
                     item.SubItems.Add(text2);
-                    item.SubItems.Add(ListLoader.a(PathResolver.ResolveExecutablePath(text2)));
+                    item.SubItems.Add(ListLoader.FileCompany(PathResolver.ResolveExecutablePath(text2)));
                     this.FillServiceColumns(item, serviceController);
                     item.SubItems.Add("");
                     item.ImageIndex = H.Images.Count - 1;
@@ -166,7 +166,7 @@ public partial class ListLoader
 	}
 
 	/// <summary>The company of a service's file, empty when the file is missing.</summary>
-	public static string a(string path)
+	public static string FileCompany(string path)
 	{
 		return System.IO.File.Exists(path) ? System.Diagnostics.FileVersionInfo.GetVersionInfo(path).CompanyName ?? "" : "";
 	}

@@ -71,7 +71,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 				string str = (!flag ? string.Concat((int)report.q()[i].d().e(), StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.q()[i].d().e()), StringLookup.Resolve("Pw", 7)));
 				item = string.Concat(item, StringLookup.Resolve("Pw", 7), str);
 			}
-			int num3 = TextMeasure.a(font, item);
+			int num3 = TextMeasure.TextWidth(font, item);
 			graphics.DrawString(item, font, black, (float)(location.X + 20 - num3 / 2), (float)(location.Y - 23));
 			int num4 = meterHeight / 5;
 			for (int j = 0; j <= 5; j++)
@@ -82,7 +82,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 				{
 					str1 = string.Concat(str1, StringLookup.Resolve("aJR", 3));
 				}
-				int num5 = TextMeasure.a(font, str1);
+				int num5 = TextMeasure.TextWidth(font, str1);
 				graphics.DrawString(str1, font, gray, (float)(location.X - num5), (float)(meterHeight + location.Y - num4 * j - 5));
 			}
 			if (num2 <= valueScale)

@@ -1,6 +1,6 @@
 using System.Windows.Forms;
 
-// The moving bar of WaitDialog: a() starts it, b() stops it (b is called from the worker thread).
+// The moving bar of WaitDialog: Start() starts it, Stop() stops it (Stop is called from the worker thread).
 public class ProgressPanel : Panel
 {
 	private readonly ProgressBar bar = new ProgressBar { Dock = DockStyle.Fill, Style = ProgressBarStyle.Marquee, MarqueeAnimationSpeed = 0 };
@@ -10,16 +10,16 @@ public class ProgressPanel : Panel
 		Controls.Add(bar);
 	}
 
-	public void a()
+	public void Start()
 	{
 		bar.MarqueeAnimationSpeed = 30;
 	}
 
-	public void b()
+	public void Stop()
 	{
 		if (bar.InvokeRequired)
 		{
-			bar.BeginInvoke(new MethodInvoker(b));
+			bar.BeginInvoke(new MethodInvoker(Stop));
 			return;
 		}
 		bar.MarqueeAnimationSpeed = 0;

@@ -1,6 +1,6 @@
 using Microsoft.Win32;
 
-// Writes a service's start mode (ListLoader.SaveEntry): a(valueName, service, hive, kind) sets that value of
+// Writes a service's start mode (ListLoader.SaveEntry): SetServiceValue(valueName, service, hive, kind) sets that value of
 // the service's key in the hive to the kind's number. The hives follow Microsoft.Win32.RegistryHive's order.
 public static class RegistryWriter
 {
@@ -9,11 +9,11 @@ public static class RegistryWriter
 	public enum ValueKind { a, b, c, d, e }
 
 	/// <summary>The class the service list asks WMI for, after its hidden prefix.</summary>
-	public static string aff = "";
+	public static string WmiClassName = "";
 
 	private const string ServicesPath = @"SYSTEM\CurrentControlSet\Services\";
 
-	public static void a(string valueName, string service, RegistryHive hive, ValueKind kind)
+	public static void SetServiceValue(string valueName, string service, RegistryHive hive, ValueKind kind)
 	{
 		RegistryKey root = hive == RegistryHive.a ? Registry.ClassesRoot : hive == RegistryHive.b ? Registry.CurrentUser : hive == RegistryHive.c ? Registry.LocalMachine : Registry.Users;
 		using (RegistryKey key = root.CreateSubKey(ServicesPath + service))

@@ -14,7 +14,7 @@ public class SkinPreviewPanel : UserControl
             this.Tweaker.Properties.LookAndFeel.SkinName = "Sharp Plus";
             this.SecondButton.LookAndFeel.SkinName = "Sharp Plus";
             this.lblText.Text = string.Format("{0} ({1}) - {2}", details.a(), details.d(), details.b());
-            this.Tweaker.b = new BooleanTweaker(string.Format("{0}", details.a()));
+            this.Tweaker.Tweaker = new BooleanTweaker(string.Format("{0}", details.a()));
             this.Tweaker.Text = details.a();
         }
 
@@ -73,7 +73,7 @@ public class SkinPreviewPanel : UserControl
             this.SecondButton.Size = new Size(99, 19);
             this.SecondButton.TabIndex = 10;
             this.SecondButton.Text = "Recommended";
-            this.Tweaker.c = false;
+            this.Tweaker.Inverted = false;
             this.Tweaker.Location = new Point(0, 0);
             this.Tweaker.Name = "chkStatus";
             this.Tweaker.Properties.Appearance.BackColor = Color.Transparent;
@@ -86,8 +86,8 @@ public class SkinPreviewPanel : UserControl
             this.Tweaker.Properties.LookAndFeel.UseDefaultLookAndFeel = false;
             this.Tweaker.Size = new Size(48, 18);
             this.Tweaker.TabIndex = 7;
-            this.Tweaker.b = null;
-            this.Tweaker.a = true;
+            this.Tweaker.Tweaker = null;
+            this.Tweaker.AutoApply = true;
             this.FooterLabel.AutoEllipsis = true;
             this.FooterLabel.ForeColor = SystemColors.ControlDarkDark;
             this.FooterLabel.Location = new Point(-3, 90);

@@ -3,7 +3,7 @@ using DevExpress.XtraEditors;
 using Interfaces;
 
 // A check box bound to a boolean tweak: shows the tweak's value (turned over when Inverted) and, with AutoApply,
-// writes a change back to the tweak. 007 reaches Tweaker, Inverted and AutoApply also as b, c and a.
+// writes a change back to the tweak.
 public class TweakCheckEdit : CheckEdit
 {
 	private IBooleanTweaker tweaker;
@@ -22,12 +22,6 @@ public class TweakCheckEdit : CheckEdit
 	public bool Inverted { get; set; }
 
 	public bool AutoApply { get; set; } = true;
-
-	public IBooleanTweaker b { get => Tweaker; set => Tweaker = value; }
-
-	public bool c { get => Inverted; set => Inverted = value; }
-
-	public bool a { get => AutoApply; set => AutoApply = value; }
 
 	private void ReadTweak()
 	{

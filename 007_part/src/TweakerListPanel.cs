@@ -36,7 +36,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          var checkEdit = (TweakCheckEdit)com.GetCheckBox();
          var format = StringLookup.Resolve("", 6);
          var name = GetNodeSettingsName();
-         checkEdit.b = new BooleanTweaker(string.Format(format, name, i++));
+         checkEdit.Tweaker = new BooleanTweaker(string.Format(format, name, i++));
       }
 
       btnRun.Click += btnRun_Click;
@@ -217,7 +217,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          foreach (var path in GetLastRunSettings())
          {
             SettingsStore.b<DateTime>(path, DateTime.Now);
-            ActivityTracker.a(path);
+            ActivityTracker.CountRun(path);
          }
 
          btnRun.Text = StringLookup.Resolve("", 5);

@@ -4,7 +4,7 @@ using System.IO;
 // ListLoader's text for a service's file: its description, empty when the file is missing.
 public static class ValueFormatter
 {
-	public static string a(string path)
+	public static string FileDescription(string path)
 	{
 		return File.Exists(path) ? FileVersionInfo.GetVersionInfo(path).FileDescription ?? "" : "";
 	}

@@ -93,7 +93,7 @@ public class WaitDialog : BaseForm
     {
         try
         {
-            this.progressPanel.a();
+            this.progressPanel.Start();
             var thread = this.workerThread = new Thread(this.RunCallback);
             thread.Priority = ThreadPriority.Normal;
             thread.IsBackground = true;
@@ -153,7 +153,7 @@ public class WaitDialog : BaseForm
         {
             try
             {
-                this.progressPanel.b();
+                this.progressPanel.Stop();
                 Invoke(new System.Windows.Forms.MethodInvoker(Close));
             }
             catch (System.Exception ex)

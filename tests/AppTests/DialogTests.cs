@@ -221,7 +221,7 @@ public class DialogTests
 			foreach (ModeKind mode in new[] { ModeKind.Mode0, ModeKind.Mode1, ModeKind.Mode2, ModeKind.Mode3, ModeKind.Mode4, ModeKind.Mode5, ModeKind.Mode6 })
 			{
 				Label label = Field<Label>(dialog, mode.ToString().ToLower() + "Label");
-				Assert.Equal(ColorMap.a(mode).ToArgb(), shot.GetPixel(label.Left - 20, label.Top + 8).ToArgb());
+				Assert.Equal(ColorMap.LevelColor(mode).ToArgb(), shot.GetPixel(label.Left - 20, label.Top + 8).ToArgb());
 			}
 		}
 	}
