@@ -57,21 +57,21 @@ public partial class ListLoader
         listView.Items.Add(listViewItem);
     }
 
-    public void PopulateServices(ListView G, ImageList H)
+    public void PopulateServices(ListView list, ImageList images)
     {
         ServiceController[] source = ServiceController.GetServices();
-        G.SmallImageList = H;
-        G.BeginUpdate();
-        G.Items.Clear();
+        list.SmallImageList = images;
+        list.BeginUpdate();
+        list.Items.Clear();
         checked
         {
             Bitmap image = ImageLoader.b(StringLookup.Resolve("", 5));
-            H.Images.Add(image);
+            images.Images.Add(image);
             try
             {
                 foreach (ServiceController serviceController in source)
                 {
-                    ListViewItem item = G.Items.Add(serviceController.DisplayName, 0);
+                    ListViewItem item = list.Items.Add(serviceController.DisplayName, 0);
                     item.SubItems.Add(ListLoader.StatusToText(serviceController.Status));
                     string text = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5)));
                     if (Math.Abs(Conversions.ToDouble(text) - 2.0) < 0.01)
@@ -91,7 +91,7 @@ public partial class ListLoader
                     item.SubItems.Add(ListLoader.FileCompany(PathResolver.ResolveExecutablePath(text2)));
                     this.FillServiceColumns(item, serviceController);
                     item.SubItems.Add("");
-                    item.ImageIndex = H.Images.Count - 1;
+                    item.ImageIndex = images.Images.Count - 1;
                 }
             }
             catch (Exception ex)
@@ -100,7 +100,7 @@ public partial class ListLoader
                 MessageBox.Show(StringLookup.Resolve("", 3));
                 ProjectData.ClearProjectError();
             }
-            G.EndUpdate();
+            list.EndUpdate();
         }
     }
 

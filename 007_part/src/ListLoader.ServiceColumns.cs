@@ -710,14 +710,12 @@ public partial class ListLoader
             }
 			else
 			{
-				string d = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 2) + service.ServiceName, StringLookup.Resolve("", 8), StringLookup.Resolve("", 2)));
-				item.SubItems.Add(d);
+				item.SubItems.Add(Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 2) + service.ServiceName, StringLookup.Resolve("", 8), StringLookup.Resolve("", 2))));
 				item.SubItems.Add(StringLookup.Resolve("", 2));
 			}
             if (Palette.ShowExtendedInfo)
             {
-                string e = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 7) + service.ServiceName, StringLookup.Resolve("", 1), StringLookup.Resolve("", 8)));
-                item.SubItems[5].Text = e;
+                item.SubItems[5].Text = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 7) + service.ServiceName, StringLookup.Resolve("", 1), StringLookup.Resolve("", 8)));
             }
 		}
 		catch (Exception ex)

@@ -10,20 +10,19 @@ public partial class ListLoader
 {
     private readonly object source = RuntimeHelpers.GetObjectValue(Interaction.GetObject(StringLookup.Resolve("", 8), null));
 
-    // Methods
-    public void SaveEntry(string a, string A)
+    public void SaveEntry(string service, string mode)
     {
         try
         {
-            if (A == StringLookup.Resolve("", 0))
+            if (mode == StringLookup.Resolve("", 0))
             {
-                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.e);
-                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), a, RegistryWriter.RegistryHive.a, RegistryWriter.ValueKind.a);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), service, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.e);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 7), service, RegistryWriter.RegistryHive.a, RegistryWriter.ValueKind.a);
             }
             else
             {
-                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 3), a, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.c);
-                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 2), a, RegistryWriter.RegistryHive.b, RegistryWriter.ValueKind.a);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 3), service, RegistryWriter.RegistryHive.d, RegistryWriter.ValueKind.c);
+                RegistryWriter.SetServiceValue(StringLookup.Resolve("", 2), service, RegistryWriter.RegistryHive.b, RegistryWriter.ValueKind.a);
             }
         }
         catch (Exception exception1)
@@ -32,37 +31,35 @@ public partial class ListLoader
         }
     }
 
-    public static void ShowItemDetail(ListViewItem a, string A)
+    public static void ShowItemDetail(ListViewItem item, string path)
     {
-        a.ForeColor = Color.Navy;
+        item.ForeColor = Color.Navy;
         string text1 = "";
-        text1 = (A == "") ? ValueFormatter.FileDescription(a.SubItems[3].Text) : ValueFormatter.FileDescription(A);
+        text1 = (path == "") ? ValueFormatter.FileDescription(item.SubItems[3].Text) : ValueFormatter.FileDescription(path);
         if (string.IsNullOrEmpty(text1))
         {
-            a.SubItems[7].Text = StringLookup.Resolve("", 6);
-            a.ForeColor = Color.Maroon;
+            item.SubItems[7].Text = StringLookup.Resolve("", 6);
+            item.ForeColor = Color.Maroon;
         }
         else
         {
-            a.SubItems[7].Text = text1;
-            a.ForeColor = Color.Navy;
+            item.SubItems[7].Text = text1;
+            item.ForeColor = Color.Navy;
         }
         Application.DoEvents();
     }
 
-    public void PopulateList(ListView a, ImageList A)
+    public void PopulateList(ListView list, ImageList images)
     {
-        a.SmallImageList = A;
-        a.BeginUpdate();
+        list.SmallImageList = images;
+        list.BeginUpdate();
         IEnumerator enumerator1;
         string[] items = new string[9];
-        a.Items.Clear();
-        ListLoader ui1 = this;
-        object obj1 = this.source;
+        list.Items.Clear();
         string text1 = StringLookup.Resolve("", 0);
         object[] args = new object[1];
         args[0] = StringLookup.Resolve("", 5) + RegistryWriter.WmiClassName;
-        ui1.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, null, text1, args, null, null, null));
+        this.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(this.source, null, text1, args, null, null, null));
         enumerator1 = ((IEnumerable)this.items).GetEnumerator();
         while (enumerator1.MoveNext())
         {
@@ -104,13 +101,13 @@ public partial class ListLoader
                 Icon icon1 = IconExtractor.GetShellFileIcon(items[7], IconExtractor.IconSize.Small, "");
                 if (icon1 != null)
                 {
-                    if (A.Images != null)
+                    if (images.Images != null)
                     {
-                        A.Images.Add(icon1);
+                        images.Images.Add(icon1);
                     }
-                    item1.ImageIndex = A.Images.Count - 1;
+                    item1.ImageIndex = images.Images.Count - 1;
                 }
-                a.Items.Add(item1);
+                list.Items.Add(item1);
                 Application.DoEvents();
             }
             catch (Exception exception2)
@@ -119,6 +116,6 @@ public partial class ListLoader
                 ProjectData.ClearProjectError();
             }
         }
-        a.EndUpdate();
+        list.EndUpdate();
     }
 }
