@@ -1,4 +1,4 @@
-// A product a SkinPreviewPanel row shows: its name (a), description (b) and version (d); the row's toggle keeps
+// A product a SkinPreviewPanel row shows: its name, description and version; the row's toggle keeps
 // its setting under the name.
 public class ProductInfo
 {
@@ -13,9 +13,9 @@ public class ProductInfo
 		this.version = version;
 	}
 
-	public string a() => name;
+	public string GetName() => name;
 
-	public string b() => description;
+	public string GetDescription() => description;
 
-	public string d() => version;
+	public string GetVersion() => version;
 }

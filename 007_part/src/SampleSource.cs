@@ -11,7 +11,7 @@ public class SampleSource
 	private double chrome;
 	private DateTime lastCleanup;
 
-	public static SampleSource a()
+	public static SampleSource Read()
 	{
 		string windowsFolder = Folder(Environment.SpecialFolder.Windows, @"SoftwareDistribution\Download");
 		SampleSource source = new SampleSource
@@ -43,35 +43,33 @@ public class SampleSource
 		}
 	}
 
-	public double d() => windows;
+	public double WindowsSize() => windows;
 
-	public double e() => windows + office + chrome;
+	public double TotalSize() => windows + office + chrome;
 
-	public double f() => office;
+	public double OfficeSize() => office;
 
-	public double g() => chrome;
+	public double ChromeSize() => chrome;
 
-	public double h() => e();
-
-	public DateTime i() => lastCleanup;
+	public DateTime LastCleanup() => lastCleanup;
 }
 
-// A row of ScanControl's size table: a(string) its place, a(double) its size, b(string) its group.
+// A row of ScanControl's size table: its place, its size and its group.
 public class SampleItem
 {
 	private string name;
 	private double size;
 	private string group;
 
-	public void a(string value) => name = value;
+	public void SetName(string value) => name = value;
 
-	public void a(double value) => size = value;
+	public void SetSize(double value) => size = value;
 
-	public void b(string value) => group = value;
+	public void SetGroup(string value) => group = value;
 
-	public string a() => name;
+	public string GetName() => name;
 
-	public double b() => size;
+	public double GetSize() => size;
 
-	public string c() => group;
+	public string GetGroup() => group;
 }

@@ -32,32 +32,32 @@ public class ScanControl : BaseUserControl, IRunable
 
 	private void LoadData()
 	{
-		this.sampleSource = SampleSource.a();
+		this.sampleSource = SampleSource.Read();
 
 		SampleItem allItem = new SampleItem();
-		allItem.a(StringLookup.Resolve(Constants.str_All, 4));
-		allItem.a(this.sampleSource.e());
-		allItem.b(StringLookup.Resolve(Constants.str_Size, 7));
+		allItem.SetName(StringLookup.Resolve(Constants.str_All, 4));
+		allItem.SetSize(this.sampleSource.TotalSize());
+		allItem.SetGroup(StringLookup.Resolve(Constants.str_Size, 7));
 
 		SampleItem windowsItem = new SampleItem();
-		windowsItem.a(StringLookup.Resolve(Constants.str_Windows, 5));
-		windowsItem.a(this.sampleSource.d());
-		windowsItem.b(StringLookup.Resolve(Constants.str_Windows, 5));
+		windowsItem.SetName(StringLookup.Resolve(Constants.str_Windows, 5));
+		windowsItem.SetSize(this.sampleSource.WindowsSize());
+		windowsItem.SetGroup(StringLookup.Resolve(Constants.str_Windows, 5));
 
 		SampleItem officeItem = new SampleItem();
-		officeItem.a(StringLookup.Resolve(Constants.str_Office, 0));
-		officeItem.a(this.sampleSource.f());
-		officeItem.b(StringLookup.Resolve(Constants.str_Windows, 5));
+		officeItem.SetName(StringLookup.Resolve(Constants.str_Office, 0));
+		officeItem.SetSize(this.sampleSource.OfficeSize());
+		officeItem.SetGroup(StringLookup.Resolve(Constants.str_Windows, 5));
 
 		SampleItem chromeItem = new SampleItem();
-		chromeItem.a(StringLookup.Resolve(Constants.str_Chrome, 3));
-		chromeItem.a(this.sampleSource.g());
-		chromeItem.b(StringLookup.Resolve(Constants.str_Chrome, 3));
+		chromeItem.SetName(StringLookup.Resolve(Constants.str_Chrome, 3));
+		chromeItem.SetSize(this.sampleSource.ChromeSize());
+		chromeItem.SetGroup(StringLookup.Resolve(Constants.str_Chrome, 3));
 
 		SampleItem totalItem = new SampleItem();
-		totalItem.a(StringLookup.Resolve(Constants.str_All, 4));
-		totalItem.a(this.sampleSource.h());
-		totalItem.b(StringLookup.Resolve(Constants.str_Size_par, 2));
+		totalItem.SetName(StringLookup.Resolve(Constants.str_All, 4));
+		totalItem.SetSize(this.sampleSource.TotalSize());
+		totalItem.SetGroup(StringLookup.Resolve(Constants.str_Size_par, 2));
 
 		this.samples = new List<SampleItem>
 		{
@@ -74,27 +74,24 @@ public class ScanControl : BaseUserControl, IRunable
 		Font font = new Font(family, 48f, FontStyle.Bold, GraphicsUnit.Pixel);
 		SolidBrush brush = new SolidBrush(Color.FromArgb(255, 255, 255));
 		graphics.TextRenderingHint = TextRenderingHint.AntiAlias;
-		graphics.DrawString(this.samples.Min((SampleItem item) => item.b()).ToString(StringLookup.Resolve(Constants.str_N1, 3)), font, brush, new PointF(-2f, 5f));
+		graphics.DrawString(this.samples.Min((SampleItem item) => item.GetSize()).ToString(StringLookup.Resolve(Constants.str_N1, 3)), font, brush, new PointF(-2f, 5f));
 		this.imageList.Images.Clear();
 		this.imageList.Images.Add(image);
 		DataTable dataTable = new DataTable();
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_Location, 1), typeof(string));
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_Size, 5), typeof(string));
 		dataTable.Columns.Add(StringLookup.Resolve(Constants.str_SizeNumber, 2), typeof(string));
-		foreach (SampleItem i in this.samples)
+		foreach (SampleItem sample in this.samples)
 		{
-			System.Data.DataRowCollection rows = dataTable.Rows;
-
-			object[] items = new object[]
+			dataTable.Rows.Add(new object[]
 			{
-				i.a(),
-				i.c(),
-				i.b().ToString(StringLookup.Resolve(Constants.str_D2, 2))
-			};
-			rows.Add(items);
+				sample.GetName(),
+				sample.GetGroup(),
+				sample.GetSize().ToString(StringLookup.Resolve(Constants.str_D2, 2))
+			});
 		}
 		this.gridControl.DataSource = dataTable;
-		this.lastCleanupLabel.Text = ((!(this.sampleSource.i() != default(DateTime))) ? StringLookup.Resolve(Constants.str_No, 7) : string.Format(StringLookup.Resolve(Constants.str_Last_Cleanup_00, 3), this.sampleSource.i()));
+		this.lastCleanupLabel.Text = ((!(this.sampleSource.LastCleanup() != default(DateTime))) ? StringLookup.Resolve(Constants.str_No, 7) : string.Format(StringLookup.Resolve(Constants.str_Last_Cleanup_00, 3), this.sampleSource.LastCleanup()));
 		this.cleanButton.Appearance.Options.UseForeColor = true;
 		this.cleanButton.LookAndFeel.UseDefaultLookAndFeel = false;
 		this.cleanButton.Appearance.ForeColor = Palette.__ne7f6c011776e8db7cd330b54;
@@ -130,7 +127,7 @@ public class ScanControl : BaseUserControl, IRunable
 		if (flag)
 		{
 			string text = e.CellValue.ToString();
-			double min_val = this.samples.Min(item => item.b());
+			double min_val = this.samples.Min(item => item.GetSize());
 			bool flag2 = text == min_val.ToString(StringLookup.Resolve(Constants.str_SizeNumber, 8));
 			if (flag2)
 			{

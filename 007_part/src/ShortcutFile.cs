@@ -2,8 +2,8 @@ using Interfaces;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
-// A shortcut of the start-up folders (StartupScanner), through WSH's shell object: f() its target,
-// d(target) sets it, j() saves it.
+// A shortcut of the start-up folders (StartupScanner), through WSH's shell object: its target, which
+// can be set and saved.
 public class ShortcutFile
 {
 	private readonly IWshShortcut shortcut;
@@ -13,17 +13,17 @@ public class ShortcutFile
 		shortcut = (IWshShortcut)NewLateBinding.LateGet(Interaction.CreateObject("WScript.Shell"), null, "CreateShortcut", new object[] { path }, null, null, null);
 	}
 
-	public string f()
+	public string GetTarget()
 	{
 		return shortcut.TargetPath;
 	}
 
-	public void d(string target)
+	public void SetTarget(string target)
 	{
 		shortcut.TargetPath = target;
 	}
 
-	public void j()
+	public void Save()
 	{
 		shortcut.Save();
 	}

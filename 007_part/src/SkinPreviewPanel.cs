@@ -13,9 +13,9 @@ public class SkinPreviewPanel : UserControl
             this.FirstButton.LookAndFeel.SkinName = "Sharp Plus";
             this.Tweaker.Properties.LookAndFeel.SkinName = "Sharp Plus";
             this.SecondButton.LookAndFeel.SkinName = "Sharp Plus";
-            this.lblText.Text = string.Format("{0} ({1}) - {2}", details.a(), details.d(), details.b());
-            this.Tweaker.Tweaker = new BooleanTweaker(string.Format("{0}", details.a()));
-            this.Tweaker.Text = details.a();
+            this.lblText.Text = string.Format("{0} ({1}) - {2}", details.GetName(), details.GetVersion(), details.GetDescription());
+            this.Tweaker.Tweaker = new BooleanTweaker(string.Format("{0}", details.GetName()));
+            this.Tweaker.Text = details.GetName();
         }
 
         protected override void Dispose(bool disposing)

@@ -397,8 +397,8 @@ public  class StartupScanner
          
 
             ShortcutFile shortcut = new ShortcutFile(Conversions.ToString(location) + Path.DirectorySeparatorChar.ToString() + name + StringLookup.Resolve("jt|dt|w.dL", 7));
-            shortcut.d(value);
-            shortcut.j();
+            shortcut.SetTarget(value);
+            shortcut.Save();
 
             ErrorLogger.a(ex);
 
@@ -529,7 +529,7 @@ public  class StartupScanner
                     if (Operators.CompareString(Path.GetExtension(file).ToLower(), StringLookup.Resolve("jt|dt|w.rCep]YVcXVWc", 1), false) == 0)
                     {
                         ShortcutFile shortcut = new ShortcutFile(file);
-                        entry.Label = shortcut.f();
+                        entry.Label = shortcut.GetTarget();
                     }
                     else
                     {
