@@ -19,18 +19,18 @@ public class ScanEngine
 		this.command = command;
 	}
 
-	public string a()
+	public string GetName()
 	{
 		return name;
 	}
 
-	public void a(EventHandler<ScanProgressEventArgs> handler)
+	public void AddFinishedHandler(EventHandler<ScanProgressEventArgs> handler)
 	{
 		finished += handler;
 	}
 
 	/// <summary>Starts the uninstall command; the handlers hear its exit code when it ends.</summary>
-	public void e()
+	public void Start()
 	{
 		string[] parts = SplitCommand(command);
 		Process process = new Process { StartInfo = new ProcessStartInfo(parts[0], parts[1]) { UseShellExecute = false }, EnableRaisingEvents = true };
@@ -39,7 +39,7 @@ public class ScanEngine
 	}
 
 	/// <summary>The program's folders that are still there.</summary>
-	public IEnumerable<string> g()
+	public IEnumerable<string> RemainingFolders()
 	{
 		return new[] { Environment.SpecialFolder.ProgramFiles, Environment.SpecialFolder.ProgramFilesX86, Environment.SpecialFolder.ApplicationData, Environment.SpecialFolder.LocalApplicationData, Environment.SpecialFolder.CommonApplicationData }
 			.Select(Environment.GetFolderPath)
@@ -50,7 +50,7 @@ public class ScanEngine
 	}
 
 	/// <summary>The program's keys under Software that are still there.</summary>
-	public IEnumerable<RegistryKey> f()
+	public IEnumerable<RegistryKey> RemainingKeys()
 	{
 		return new[] { Registry.CurrentUser, Registry.LocalMachine }
 			.Select(root => root.OpenSubKey(@"Software\" + name))
@@ -79,7 +79,7 @@ public class ScanProgressEventArgs : EventArgs
 		this.exitCode = exitCode;
 	}
 
-	public int a()
+	public int ExitCode()
 	{
 		return exitCode;
 	}

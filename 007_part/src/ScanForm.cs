@@ -37,7 +37,7 @@ public class ScanForm : BaseUserControl
 
 	private void LoadEntries()
 	{
-		ScanForm.entries = EntityMapper.ToRecords(ScanItemSource.a()).ToArray<FileEntry>();
+		ScanForm.entries = EntityMapper.ToRecords(ScanItemSource.ReadRecords()).ToArray<InstalledProgram>();
 		DataTable dataTable = new DataTable();
 		dataTable.Columns.Add("image", typeof(object));
 		dataTable.Columns.Add("path", typeof(string));
@@ -45,17 +45,17 @@ public class ScanForm : BaseUserControl
 		dataTable.Columns.Add("date", typeof(string));
 		dataTable.Columns.Add("fil", typeof(string));
 		dataTable.Columns.Add("publisher", typeof(string));
-		foreach (FileEntry current in ScanForm.entries)
+		foreach (InstalledProgram current in ScanForm.entries)
 		{
-			this.imageList.Images.Add((Image)current.a() ?? new Bitmap(16, 16));
+			this.imageList.Images.Add(current.Icon ?? new Bitmap(16, 16));
 			dataTable.Rows.Add(new object[]
 			{
 				this.imageList.Images.Count - 1,
-				current.b(),
-				current.h(),
-				(current.f() == DateTime.MinValue) ? "" : current.f().ToString("d"),
-				ByteSizeFormatter.FormatByteSize(current.d() * 1024L, true),
-				current.c()
+				current.DisplayName,
+				current.Version,
+				(current.InstallDate == DateTime.MinValue) ? "" : current.InstallDate.ToString("d"),
+				ByteSizeFormatter.FormatByteSize(current.SizeBytes * 1024L, true),
+				current.Publisher
 			});
 		}
 		this.gridControl.DataSource = dataTable;
@@ -76,13 +76,13 @@ public class ScanForm : BaseUserControl
 		int rowHandle = ((ColumnView)this.gridView).GetSelectedRows()[0];
 		string text = ((ColumnView)this.gridView).GetRowCellDisplayText(rowHandle, this.nameColumn);
 
-		FileEntry selected = ScanForm.entries.FirstOrDefault<FileEntry>(entry => entry.b() == text);
-		if (selected != null && !string.IsNullOrWhiteSpace(selected.i()))
+		InstalledProgram selected = ScanForm.entries.FirstOrDefault<InstalledProgram>(entry => entry.DisplayName == text);
+		if (selected != null && !string.IsNullOrWhiteSpace(selected.UninstallString))
 		{
-			ScanForm.scanEngine = new ScanEngine(selected.b(), selected.i());
-			ScanForm.scanEngine.a(
+			ScanForm.scanEngine = new ScanEngine(selected.DisplayName, selected.UninstallString);
+			ScanForm.scanEngine.AddFinishedHandler(
 				new EventHandler<ScanProgressEventArgs>(this.OnScanProgress));
-			ScanForm.scanEngine.e();
+			ScanForm.scanEngine.Start();
 		}
 	}
 
@@ -92,9 +92,9 @@ public class ScanForm : BaseUserControl
 		{
 			MessageBox.Show("Kaldırma işlemi hata ile sonuçlandı.", "Hata");
 		}
-		string[] array = ScanForm.scanEngine.g().ToArray<string>();
-		RegistryKey[] array2 = ScanForm.scanEngine.f().ToArray<RegistryKey>();
-		if ((array.Any<string>() || array2.Any<RegistryKey>()) && this.IsRemoved(ScanForm.scanEngine.a()))
+		string[] array = ScanForm.scanEngine.RemainingFolders().ToArray<string>();
+		RegistryKey[] array2 = ScanForm.scanEngine.RemainingKeys().ToArray<RegistryKey>();
+		if ((array.Any<string>() || array2.Any<RegistryKey>()) && this.IsRemoved(ScanForm.scanEngine.GetName()))
 		{
 			this.selectionDialog = new SelectionDialog();
 			this.selectionDialog.Items.AddRange(array.Select(path => ScanForm.CreateFileItem(path)).ToArray<ListViewItem>());
@@ -147,7 +147,7 @@ public class ScanForm : BaseUserControl
 
 	private bool IsRemoved(string name)
 	{
-		return ScanItemSource.a().All(item => item.b() != name);
+		return ScanItemSource.ReadRecords().All(item => item.DisplayName() != name);
 	}
 
 	protected override void Dispose(bool disposing)
@@ -321,7 +321,7 @@ public class ScanForm : BaseUserControl
 	{
 		this.gridControl.Invoke(new MethodInvoker(delegate()
 		{
-			this.OnScanFinished(e.a());
+			this.OnScanFinished(e.ExitCode());
 		}));
 	}
 
@@ -360,7 +360,7 @@ public class ScanForm : BaseUserControl
 
 	private const string RegistryKeyTag = "RegistryKey";
 
-	private static IEnumerable<FileEntry> entries;
+	private static IEnumerable<InstalledProgram> entries;
 
 	private static ScanEngine scanEngine;
 

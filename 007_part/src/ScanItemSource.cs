@@ -1,4 +1,3 @@
-global using FileEntry = InstalledProgram;
 using System.Collections.Generic;
 using System.Linq;
 using Microsoft.Win32;
@@ -8,7 +7,7 @@ public static class ScanItemSource
 {
 	private const string UninstallPath = @"Software\Microsoft\Windows\CurrentVersion\Uninstall";
 
-	public static IEnumerable<RawRecord> a()
+	public static IEnumerable<RawRecord> ReadRecords()
 	{
 		List<RawRecord> records = new List<RawRecord>();
 		foreach (RegistryKey root in new[] { Registry.CurrentUser, Registry.LocalMachine })
@@ -51,20 +50,9 @@ public static class ScanItemSource
 	}
 
 	/// <summary>The program's name, as ScanForm compares it after an uninstall.</summary>
-	public static string b(this RawRecord record)
+	public static string DisplayName(this RawRecord record)
 	{
 		return record.ToRecord()?.DisplayName;
 	}
 }
 
-// The uninstaller's names for EntityMapper's records (FileEntry is InstalledProgram, EntryBuilder is EntityMapper).
-public static class FileEntryMembers
-{
-	public static System.Drawing.Bitmap a(this InstalledProgram p) => p.Icon;
-	public static string b(this InstalledProgram p) => p.DisplayName;
-	public static string c(this InstalledProgram p) => p.Publisher;
-	public static long d(this InstalledProgram p) => p.SizeBytes;
-	public static System.DateTime f(this InstalledProgram p) => p.InstallDate;
-	public static string h(this InstalledProgram p) => p.Version;
-	public static string i(this InstalledProgram p) => p.UninstallString;
-}

@@ -2,26 +2,26 @@ using System;
 using System.IO;
 using System.Threading;
 
-// The system-drive check that SystemDrivePanel starts and cancels (b: running, Start, e: cancel) and whose
-// progress it shows (c: percent done and files checked, d: finished); DiskHealthPanel asks for it as a view.
+// The system-drive check that SystemDrivePanel starts and cancels (IsRunning, Start, Cancel) and whose
+// progress it shows (ProgressChanged: percent done and files checked; Finished); DiskHealthPanel asks for it as a view.
 public class ScanRequest : BaseUserControl
 {
 	private volatile bool cancel;
 
-	public bool b { get; private set; }
+	public bool IsRunning { get; private set; }
 
-	public event EventHandler<StatusChangedArgs> c;
+	public event EventHandler<StatusChangedArgs> ProgressChanged;
 
-	public event EventHandler d;
+	public event EventHandler Finished;
 
 	public void Start()
 	{
-		b = true;
+		IsRunning = true;
 		cancel = false;
 		ThreadPool.QueueUserWorkItem(_ => Run(Path.GetPathRoot(Environment.SystemDirectory + Path.DirectorySeparatorChar)));
 	}
 
-	public void e()
+	public void Cancel()
 	{
 		cancel = true;
 	}
@@ -41,23 +41,23 @@ public class ScanRequest : BaseUserControl
 		for (int i = 0; i < top.Length && !cancel; i++)
 		{
 			var scanner = new DirectoryScanner(top[i]);
-			scanner.AddBatchHandler((s, A) => files += A.GetBatch().Length);
+			scanner.AddBatchHandler((s, e) => files += e.GetBatch().Length);
 			scanner.RefreshEntries(false);
-			c?.Invoke(this, new StatusChangedArgs((i + 1) * 100 / top.Length, files));
+			ProgressChanged?.Invoke(this, new StatusChangedArgs((i + 1) * 100 / top.Length, files));
 		}
-		b = false;
-		d?.Invoke(this, EventArgs.Empty);
+		IsRunning = false;
+		Finished?.Invoke(this, EventArgs.Empty);
 	}
 }
 
 public class StatusChangedArgs : EventArgs
 {
-	public readonly int a;
-	public readonly int b;
+	public readonly int Percent;
+	public readonly int Files;
 
 	public StatusChangedArgs(int percent, int files)
 	{
-		a = percent;
-		b = files;
+		Percent = percent;
+		Files = files;
 	}
 }

@@ -11,9 +11,9 @@ public partial class SystemDrivePanel : LinkLabelPanel
 	Label driveLabel;
 	LabelControl statusValueLabel;
 	LinkLabel actionLink;
-	ScanRequest ms;
+	ScanRequest driveScan;
 	public event EventHandler LinkClicked { add { Click += value; } remove { Click -= value; } }
-	void OnLinkClicked(object a, System.Windows.Forms.LinkLabelLinkClickedEventArgs A)
+	void OnLinkClicked(object sender, System.Windows.Forms.LinkLabelLinkClickedEventArgs e)
 	{
 		if (Palette.__n5feceb66ffc86f38d952786c)
 		{
@@ -21,20 +21,20 @@ public partial class SystemDrivePanel : LinkLabelPanel
 		}
 		else
 		{
-			if (ms == null)
+			if (driveScan == null)
 			{
 				return;
 			}
-			if ((!ms.b))
+			if ((!driveScan.IsRunning))
 			{
-				ms.Start();
+				driveScan.Start();
 				actionLink.Text = StringLookup.Resolve("", 8);
 			}
 			else
 			{
 				if (System.Windows.Forms.MessageBox.Show(StringLookup.Resolve("", 2), StringLookup.Resolve("", 6), System.Windows.Forms.MessageBoxButtons.OKCancel) == System.Windows.Forms.DialogResult.OK)
 				{
-					ms.e();
+					driveScan.Cancel();
 				}
 			}
 		}
@@ -47,24 +47,24 @@ public partial class SystemDrivePanel : LinkLabelPanel
 		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 5));
 		driveLabel.Text = string.Format(StringLookup.Resolve("", 4), driveLetter);
 	}
-	void OnStatusChanged(object a, StatusChangedArgs A)
+	void OnStatusChanged(object sender, StatusChangedArgs e)
 	{
-		((Control)statusValueLabel).Text = string.Format(StringLookup.Resolve("", 3), A.a);
-		actionLink.Text = string.Format(StringLookup.Resolve("", 4), A.b);
+		((Control)statusValueLabel).Text = string.Format(StringLookup.Resolve("", 3), e.Percent);
+		actionLink.Text = string.Format(StringLookup.Resolve("", 4), e.Files);
 	}
-	void OnStatusCompleted(object a, EventArgs A)
+	void OnStatusCompleted(object sender, EventArgs e)
 	{
 		actionLink.Text = StringLookup.Resolve("", 5);
 	}
-	public void SetStatusSource(ScanRequest a)
+	public void SetStatusSource(ScanRequest scan)
 	{
-		if (a == null)
+		if (scan == null)
 		{
 			return;
 		}
-		ms = a;
-		ms.c += OnStatusChanged;
-		ms.d += OnStatusCompleted;
+		driveScan = scan;
+		driveScan.ProgressChanged += OnStatusChanged;
+		driveScan.Finished += OnStatusCompleted;
 	}
 	protected override void Dispose(bool disposing)
 	{

@@ -276,9 +276,9 @@ public class ToolPagesTests
 		int exitCode = -1;
 		ManualResetEvent ended = new ManualResetEvent(false);
 		ScanEngine engine = new ScanEngine("h7program", "/bin/sh -c \"echo done > " + mark + "\"");
-		engine.a((s, e) => { exitCode = e.a(); ended.Set(); });
+		engine.AddFinishedHandler((s, e) => { exitCode = e.ExitCode(); ended.Set(); });
 
-		engine.e();
+		engine.Start();
 
 		Assert.True(ended.WaitOne(10000));
 		Assert.Equal(0, exitCode);
