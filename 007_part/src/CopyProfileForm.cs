@@ -11,7 +11,7 @@ using System.IO;
 
 public class CopyProfileForm : BaseForm
 {
-    private static string st;
+    private static string valueName;
     public static ProfileHost ActiveHost;
     private static ListViewItem lvcustom;
     private static RegistryKey regkey;
@@ -126,25 +126,25 @@ public class CopyProfileForm : BaseForm
 
     public void LoadListItems(ListView list)
     {
-        string[] b = new string[4];
+        string[] row = new string[4];
         try
         {
             regkey = Registry.LocalMachine.OpenSubKey(StringLookup.Resolve("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\Shell Folders", 6));
 
             // / HKEY_LOCAL_MACHINE
 
-            b[0] = ClassifyName(StringLookup.Resolve("Version", 4));
-            b[1] = Convert.ToString(regkey.GetValue(StringLookup.Resolve("5", 2)));
-            b[2] = StringLookup.Resolve("_301", 7);
-            b[3] = StringLookup.Resolve("1", 1);
+            row[0] = ClassifyName(StringLookup.Resolve("Version", 4));
+            row[1] = Convert.ToString(regkey.GetValue(StringLookup.Resolve("5", 2)));
+            row[2] = StringLookup.Resolve("_301", 7);
+            row[3] = StringLookup.Resolve("1", 1);
 
-            lvcustom = new ListViewItem(b);
+            lvcustom = new ListViewItem(row);
 
-            if (multi(b[2], b[1]))
+            if (IsListedKnownLocation(row[2], row[1]))
             {
                 lvcustom.ForeColor = Color.Maroon;
             }
-            else if (IsKnownLocation(b[2], b[1]) == false)
+            else if (IsKnownLocation(row[2], row[1]) == false)
             {
                 lvcustom.ForeColor = Color.Navy;
             }
@@ -154,28 +154,28 @@ public class CopyProfileForm : BaseForm
 
             list.Items.Add(lvcustom);
         }
-        catch (Exception q)
+        catch (Exception ex)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.Log(ex);
         }
 
         try
         {
             regkey = Registry.CurrentUser.OpenSubKey(StringLookup.Resolve("Version", 4));
 
-            foreach (var r in regkey.GetValueNames())
+            foreach (var name in regkey.GetValueNames())
             {
-                st = r;
-                b[0] = ClassifyName(st);
-                b[1] = Convert.ToString(regkey.GetValue(st));
-                b[2] = st;
-                b[3] = StringLookup.Resolve("0", 0);
-                lvcustom = new ListViewItem(b);
-                if (multi(b[2], b[1]))
+                valueName = name;
+                row[0] = ClassifyName(valueName);
+                row[1] = Convert.ToString(regkey.GetValue(valueName));
+                row[2] = valueName;
+                row[3] = StringLookup.Resolve("0", 0);
+                lvcustom = new ListViewItem(row);
+                if (IsListedKnownLocation(row[2], row[1]))
                 {
                     lvcustom.ForeColor = Color.Maroon;
                 }
-                else if (IsKnownLocation(b[2], b[1]) == false)
+                else if (IsKnownLocation(row[2], row[1]) == false)
                 {
                     lvcustom.ForeColor = Color.Navy;
                 }
@@ -186,9 +186,9 @@ public class CopyProfileForm : BaseForm
                 list.Items.Add(lvcustom);
             }
         }
-        catch (Exception q2)
+        catch (Exception ex)
         {
-            ErrorLogger.Log(q2);
+            ErrorLogger.Log(ex);
         }
     }
 
@@ -208,9 +208,9 @@ public class CopyProfileForm : BaseForm
                 }
             }
         }
-        catch (Exception q)
+        catch (Exception ex)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.Log(ex);
             return;
         }
 
@@ -323,7 +323,7 @@ public class CopyProfileForm : BaseForm
         }
     }
 
-    private bool multi(string name, string path)
+    private bool IsListedKnownLocation(string name, string path)
     {
         name = name.ToLower();
         string[] names = new string[]
@@ -436,9 +436,9 @@ public class CopyProfileForm : BaseForm
 
                 flag = false;
             }
-            catch (Exception q)
+            catch (Exception ex)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.Log(ex);
             }
         }
 
@@ -484,9 +484,9 @@ public class CopyProfileForm : BaseForm
             tnf(overall, newlocation);
             tunf(overall);
         }
-        catch (Exception q)
+        catch (Exception ex)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.Log(ex);
             throw;
         }
     }
@@ -502,9 +502,9 @@ public class CopyProfileForm : BaseForm
                 tnf(subdir, subfolder);
                 tunf(subdir);
             }
-            catch (Exception q)
+            catch (Exception ex)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.Log(ex);
                 throw;
             }
 
@@ -520,9 +520,9 @@ public class CopyProfileForm : BaseForm
             {
                 File.Copy(filename, dest + StringLookup.Resolve(@"\", 3) + Path.GetFileName(filename), true);
             }
-            catch (Exception q)
+            catch (Exception ex)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.Log(ex);
                 throw;
             }
 
@@ -562,9 +562,9 @@ public class CopyProfileForm : BaseForm
             LoadListItems(ActiveHost.listView1);
             ProfileRefresher.Locale();
         }
-        catch (Exception q)
+        catch (Exception ex)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.Log(ex);
         }
 
         Close();

@@ -34,14 +34,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	PictureEdit4.Image = (Image)ImageLoader.b(Conversions.ToString("6268e060-1d53-41f8-a3aa-509cac2c0d52"));
 
     // Shortcuts Menu
-	ContextMenuStrip Cs1;
-	Cs1 = new ContextMenuStrip()
+	ContextMenuStrip shortcutMenu;
+	shortcutMenu = new ContextMenuStrip()
 	{
 		ImageScalingSize = new System.Drawing.Size(24, 24)
 	};
-	Cs1.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351")), new EventHandler(this._UI_Shortcuts));
-	Cs1.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.b(Conversions.ToString("81a2c086-0e49-4e1c-b706-81f7d6268f94")), new EventHandler(this._Shortcut_Click));
-	TreeList1.ContextMenuStrip = Cs1;
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351")), new EventHandler(this._UI_Shortcuts));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.b(Conversions.ToString("81a2c086-0e49-4e1c-b706-81f7d6268f94")), new EventHandler(this._Shortcut_Click));
+	TreeList1.ContextMenuStrip = shortcutMenu;
 
     // Disable customization for this control
 	barManager1.AllowQuickCustomization = false;
