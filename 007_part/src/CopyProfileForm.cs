@@ -89,7 +89,7 @@ public class CopyProfileForm : BaseForm
     private void OnApplyClick(object sender, EventArgs e)
     {
         // / CHANGE AND COPY TO DESIRED LOCATION
-        if (canwe())
+        if (IsTargetValid())
         {
             this.Cursor = Cursors.WaitCursor;
             try
@@ -226,7 +226,7 @@ public class CopyProfileForm : BaseForm
         }
     }
 
-    private bool canwe()
+    private bool IsTargetValid()
     {
         if (buttonEdit1.Text == "")
         {
@@ -481,8 +481,8 @@ public class CopyProfileForm : BaseForm
 
             Application.DoEvents();
 
-            tnf(overall, newlocation);
-            tunf(overall);
+            CopyFiles(overall, newlocation);
+            CopySubfolders(overall);
         }
         catch (Exception ex)
         {
@@ -491,7 +491,7 @@ public class CopyProfileForm : BaseForm
         }
     }
 
-    private void tunf(string folder)
+    private void CopySubfolders(string folder)
     {
         foreach (var subdir in Directory.GetDirectories(folder))
         {
@@ -499,8 +499,8 @@ public class CopyProfileForm : BaseForm
             Directory.CreateDirectory(subfolder);
             try
             {
-                tnf(subdir, subfolder);
-                tunf(subdir);
+                CopyFiles(subdir, subfolder);
+                CopySubfolders(subdir);
             }
             catch (Exception ex)
             {
@@ -512,7 +512,7 @@ public class CopyProfileForm : BaseForm
         }
     }
 
-    private void tnf(string folder, string dest)
+    private void CopyFiles(string folder, string dest)
     {
         foreach (var filename in Directory.GetFiles(folder))
         {

@@ -29,7 +29,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         InitializeComponent();
         base.Commands = CreateTestSteps();
 
-        setupChest();
+        SetUpPrivacyCheckBox();
 
         btnOk.LookAndFeel.SkinName = "";
         btnOk.LookAndFeel.UseDefaultLookAndFeel = false;
@@ -55,7 +55,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         recordSelectionPanel.ShowAlert += (s, A) => OnAlertRaised();
     }
 
-    private void setupChest()
+    private void SetUpPrivacyCheckBox()
     {
         chkBoxAgreePrivacyPolicy.Checked = SettingsStore.LoadParameter("privacyagreecheckbox", true);
         chkBoxAgreePrivacyPolicy.CheckedChanged += ChkBoxAgreePrivacyPolicyOnCheckedChanged;

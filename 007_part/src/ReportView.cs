@@ -53,9 +53,9 @@ public class ReportView : BaseUserControl
       columnCount = 1;
     }
     List<Control>[] columns = new List<Control>[columnCount];
-    for(int ue = 0; ue<columnCount; ue++)
+    for(int i = 0; i<columnCount; i++)
     {
-      columns[ue] = new List<Control>();
+      columns[i] = new List<Control>();
     }
     foreach(GroupControl group in groups)
     {
@@ -75,13 +75,13 @@ public class ReportView : BaseUserControl
     }
     int resultIndex = 0;
     int minHeight = GetColumnHeight(columns[0]);
-    for(int ue = 1; ue<columns.Length; ue++)
+    for(int i = 1; i<columns.Length; i++)
     {
-      int height = GetColumnHeight(columns[ue]);
+      int height = GetColumnHeight(columns[i]);
       if(minHeight>height)
       {
         minHeight = height;
-        resultIndex = ue;
+        resultIndex = i;
       }
     }
     return resultIndex;
