@@ -8,7 +8,7 @@ public class SettingsForm : Form {
  public SettingsForm() {
   this.InitializeComponent();
   pictureBox.Image = (Image)ImageLoader.Load(StringLookup.Resolve("", 6));
- checkEdit.Tweaker = new BooleanTweaker(StringLookup.Resolve("", 6), false);
+ checkEdit.Tweaker = new SettingTweaker(StringLookup.Resolve("", 6), false);
  this.ApplyTexts();
 }
  public void ApplyTexts() {

@@ -14,7 +14,7 @@ public class SkinPreviewPanel : UserControl
             this.Tweaker.Properties.LookAndFeel.SkinName = "Sharp Plus";
             this.SecondButton.LookAndFeel.SkinName = "Sharp Plus";
             this.lblText.Text = string.Format("{0} ({1}) - {2}", details.GetName(), details.GetVersion(), details.GetDescription());
-            this.Tweaker.Tweaker = new BooleanTweaker(string.Format("{0}", details.GetName()));
+            this.Tweaker.Tweaker = new SettingTweaker(string.Format("{0}", details.GetName()));
             this.Tweaker.Text = details.GetName();
         }
 

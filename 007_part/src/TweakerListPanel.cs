@@ -36,7 +36,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          var checkEdit = (TweakCheckEdit)com.GetCheckBox();
          var format = StringLookup.Resolve("", 6);
          var name = GetNodeSettingsName();
-         checkEdit.Tweaker = new BooleanTweaker(string.Format(format, name, i++));
+         checkEdit.Tweaker = new SettingTweaker(string.Format(format, name, i++));
       }
 
       btnRun.Click += btnRun_Click;

@@ -1,2 +1,0 @@
-// BooleanTweaker (007) is SettingTweaker (004).
-global using BooleanTweaker = SettingTweaker;
