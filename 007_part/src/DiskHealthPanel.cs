@@ -34,7 +34,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         btnOk.LookAndFeel.SkinName = "";
         btnOk.LookAndFeel.UseDefaultLookAndFeel = false;
 
-        systemDrivePanel.LinkClicked += (s, A) =>
+        systemDrivePanel.LinkClicked += (s, e) =>
                                         {
                                             if (ViewRequested != null)
                                             {
@@ -42,17 +42,17 @@ public class DiskHealthPanel : BaseUserControl, IStartable
                                             }
                                         };
 
-        recordsPanel.Completed += (s, A) => checkCompleted();
-        diskUsagePanel.Completed += (s, A) => checkCompleted();
-        recordSelectionPanel.SelectionCommitted += (s, A) => checkCompleted();
+        recordsPanel.Completed += (s, e) => checkCompleted();
+        diskUsagePanel.Completed += (s, e) => checkCompleted();
+        recordSelectionPanel.SelectionCommitted += (s, e) => checkCompleted();
 
-        recordsPanel.ShowWarning += (s, A) => OnWarningRaised();
-        diskUsagePanel.ShowWarning += (s, A) => OnWarningRaised();
-        recordSelectionPanel.ShowWarning += (s, A) => OnWarningRaised();
+        recordsPanel.ShowWarning += (s, e) => OnWarningRaised();
+        diskUsagePanel.ShowWarning += (s, e) => OnWarningRaised();
+        recordSelectionPanel.ShowWarning += (s, e) => OnWarningRaised();
 
-        recordsPanel.ShowAlert += (s, A) => OnAlertRaised();
-        diskUsagePanel.ShowAlert += (s, A) => OnAlertRaised();
-        recordSelectionPanel.ShowAlert += (s, A) => OnAlertRaised();
+        recordsPanel.ShowAlert += (s, e) => OnAlertRaised();
+        diskUsagePanel.ShowAlert += (s, e) => OnAlertRaised();
+        recordSelectionPanel.ShowAlert += (s, e) => OnAlertRaised();
     }
 
     private void SetUpPrivacyCheckBox()
@@ -103,9 +103,9 @@ public class DiskHealthPanel : BaseUserControl, IStartable
                             SettingsStore.SaveParameter("", !value);
                         };
 
-        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>((s, A) =>
+        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>((s, e) =>
                                                                              {
-                                                                                 if (A.GetKey() == "")
+                                                                                 if (e.GetKey() == "")
                                                                                  {
                                                                                      first.RaiseChanged();
                                                                                      second.RaiseChanged();

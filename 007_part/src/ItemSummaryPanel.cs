@@ -13,25 +13,25 @@ public class ItemSummaryPanel : LinkLabelPanel
 	LabelControl maxValueLabel;
 	Label countCaptionLabel;
 	LabelControl countLabel;
-	public void SetCatalog(Catalog a)
+	public void SetCatalog(Catalog source)
 	{
-		catalog = a;
+		catalog = source;
 		if (catalog == null)
 		{
-			((Control)countLabel).Text = StringLookup.Resolve("", 3);
-			((Control)maxValueLabel).Text = StringLookup.Resolve("", 4);
+			countLabel.Text = StringLookup.Resolve("", 3);
+			maxValueLabel.Text = StringLookup.Resolve("", 4);
 		}
 		else
 		{
-			catalog = a;
-			((Control)countLabel).Text = a.f().SelectMany(folder => folder.e()).Count().ToString(CultureInfo.InvariantCulture);
-			var items = a.f().SelectMany(folder => folder.e()).Where(item => (int)item.h() == 512).ToArray();
-			((Control)maxValueLabel).Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.e())) : StringLookup.Resolve("", 6));
+			catalog = source;
+			countLabel.Text = source.f().SelectMany(folder => folder.e()).Count().ToString(CultureInfo.InvariantCulture);
+			var items = source.f().SelectMany(folder => folder.e()).Where(item => (int)item.h() == 512).ToArray();
+			maxValueLabel.Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.e())) : StringLookup.Resolve("", 6));
 		}
 	}
-	void OnSettingChanged(object a, CatalogChangedArgs A)
+	void OnSettingChanged(object sender, CatalogChangedArgs e)
 	{
-		if (A.b() == StringLookup.Resolve("", 0))
+		if (e.b() == StringLookup.Resolve("", 0))
 		{
 			SetCatalog(catalog);
 		}

@@ -21,7 +21,7 @@ public class RecordSelectionPanel : LinkLabelPanel
 	public event EventHandler ShowWarning;
 	public event EventHandler ShowAlert;
 	public new bool IsReady { get; set; }
-	void OnScannerChanged(object a, EventArgs A)
+	void OnScannerChanged(object sender, EventArgs e)
 	{
 		RefreshView();
 	}
@@ -33,9 +33,9 @@ public class RecordSelectionPanel : LinkLabelPanel
 			var total = entries.Count;
 			var enabled = entries.Count(entry => entry.IsEnabled);
 			var visible = entries.Count(entry => entry.IsVisible);
-			((Control)totalCountLabel).Text = total.ToString(CultureInfo.InvariantCulture);
-			((Control)disabledCountLabel).Text = (total - enabled).ToString(CultureInfo.InvariantCulture);
-			((Control)visibleCountLabel).Text = visible.ToString(CultureInfo.InvariantCulture);
+			totalCountLabel.Text = total.ToString(CultureInfo.InvariantCulture);
+			disabledCountLabel.Text = (total - enabled).ToString(CultureInfo.InvariantCulture);
+			visibleCountLabel.Text = visible.ToString(CultureInfo.InvariantCulture);
 		}
 	}
 	public void RefreshView()

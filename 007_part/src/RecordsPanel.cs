@@ -17,7 +17,7 @@ public class RecordsPanel : ResultSourceBase<DiskItem>
 			return;
 		}
 		var timer = new Timer { Interval = delay };
-		timer.Tick += (s, A) =>
+		timer.Tick += (s, e) =>
 		{
 			timer.Dispose();
 			BeginLoad();

@@ -8,23 +8,23 @@ public class ResourceLoader {
     [DllImport(@"user32", CharSet = CharSet.Ansi, ExactSpelling = true, SetLastError = true)]
     private static extern int LoadStringA(IntPtr hInstance, uint uID, System.Text.StringBuilder lpBuffer, int nBufferMax);
 
-    public static string GetResourceString(string pAction, int pMsgid) {
+    public static string GetResourceString(string libraryFile, int messageId) {
 
-        IntPtr k32Lib = IntPtr.Zero;
+        IntPtr library = IntPtr.Zero;
         System.Text.StringBuilder sb = new System.Text.StringBuilder(300);
         try {
-            k32Lib = LoadLibraryA(ref pAction);
-            if (k32Lib != System.IntPtr.Zero) {
-                if (LoadStringA(k32Lib, (uint)pMsgid, sb, sb.Capacity) > 0) {
-                    FreeLibrary(k32Lib);
+            library = LoadLibraryA(ref libraryFile);
+            if (library != System.IntPtr.Zero) {
+                if (LoadStringA(library, (uint)messageId, sb, sb.Capacity) > 0) {
+                    FreeLibrary(library);
                     return sb.ToString();
                 }
             }
-        } catch (Exception __exception) {
-            Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(__exception);
+        } catch (Exception ex) {
+            Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
             Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
         }
-        FreeLibrary(k32Lib);
+        FreeLibrary(library);
         return "";
     }
 }

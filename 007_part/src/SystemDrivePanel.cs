@@ -49,7 +49,7 @@ public partial class SystemDrivePanel : LinkLabelPanel
 	}
 	void OnStatusChanged(object sender, StatusChangedArgs e)
 	{
-		((Control)statusValueLabel).Text = string.Format(StringLookup.Resolve("", 3), e.Percent);
+		statusValueLabel.Text = string.Format(StringLookup.Resolve("", 3), e.Percent);
 		actionLink.Text = string.Format(StringLookup.Resolve("", 4), e.Files);
 	}
 	void OnStatusCompleted(object sender, EventArgs e)

@@ -1,5 +1,5 @@
 // Receives the warnings and alerts the dashboard's cards raise; DiskHealthPanel re-checks its OK button
-// after each. Nothing in the tree says what else it did with them, so it does nothing more.
+// after each. It does nothing more with them.
 public static class TestRunner
 {
 	public static void HandleWarning()
