@@ -45,9 +45,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		Graphics graphics = e.Graphics;
 		bool flag = SettingsStore.a<bool>(StringLookup.Resolve("", 1), false);
 		int num = ((int)report.q().Length <= 4 || !limitPages ? (int)report.q().Length : 4);
-		int num1 = num;
-		PageChartControl hj = this;
-		hj.Size = new Size(PageWidth * num1, base.Size.Height);
+		Size = new Size(PageWidth * num, base.Size.Height);
 		Point location = default(Point);
 		for (int i = 0; i < num; i++)
 		{
@@ -93,9 +91,8 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			num4 = meterHeight / 6;
 			for (int k = 0; k <= 6; k++)
 			{
-				int num6 = (int)((float)(k * ScaleMax / 6));
-				int num7 = num6;
-				string item1 = (!flag ? num7.ToString() : ((int)PageChartControl.ToFahrenheit((float)num7)).ToString());
+				int degrees = k * ScaleMax / 6;
+				string item1 = (!flag ? degrees.ToString() : PageChartControl.ToFahrenheit(degrees).ToString());
 				if (k == 0)
 				{
 					item1 = string.Concat(item1, (!flag ? StringLookup.Resolve("a", 0) : StringLookup.Resolve("a_", 0)));
