@@ -123,13 +123,11 @@ public class ScanControl : BaseUserControl, IRunable
 
 	private void OnCustomDrawCell(object sender, RowCellCustomDrawEventArgs e)
 	{
-		bool flag = e.Column.FieldName == StringLookup.Resolve(Constants.str_SizeNumber, 8);
-		if (flag)
+		if (e.Column.FieldName == StringLookup.Resolve(Constants.str_SizeNumber, 8))
 		{
 			string text = e.CellValue.ToString();
-			double min_val = this.samples.Min(item => item.GetSize());
-			bool flag2 = text == min_val.ToString(StringLookup.Resolve(Constants.str_SizeNumber, 8));
-			if (flag2)
+			double minSize = this.samples.Min(item => item.GetSize());
+			if (text == minSize.ToString(StringLookup.Resolve(Constants.str_SizeNumber, 8)))
 			{
 				Rectangle bounds = e.Bounds;
 				SolidBrush brush = new SolidBrush(Color.FromArgb(216, 216, 216));
@@ -142,14 +140,12 @@ public class ScanControl : BaseUserControl, IRunable
 
 	public void StartRun()
 	{
-		bool flag = this.isRunning;
-		if (flag)
+		if (this.isRunning)
 		{
 			return;
 		}
 		this.isRunning = true;
-		bool flag2 = this.RunStarted != null;
-		if (flag2)
+		if (this.RunStarted != null)
 		{
 			this.RunStarted(this, EventArgs.Empty);
 		}

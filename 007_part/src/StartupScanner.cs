@@ -239,7 +239,7 @@ public  class StartupScanner
         try
         {
 
-            var str1 =
+            var known =
                     runningProcessNames.Any(name =>
                     {
                         string baseName = Path.GetFileNameWithoutExtension(fileName);
@@ -249,7 +249,7 @@ public  class StartupScanner
                     })
                     || knownNames.Any(name => Strings.InStr(name.ToUpper(), fileName.ToUpper(), CompareMethod.Binary) != 0);
             
-            if(str1)
+            if(known)
             {
                 return true;
             }
@@ -337,18 +337,18 @@ public  class StartupScanner
             }
             else
             {
-                string text = Conversions.ToString(GetLocation(entry.Detail, enabled)) + Path.DirectorySeparatorChar + entry.Key + StringLookup.Resolve("3?*-0/7n\\YT", 5) + entry.Description;
-                string text2 = Conversions.ToString(GetLocation(entry.Detail, !enabled));
-                if (!Directory.Exists(text2))
+                string source = Conversions.ToString(GetLocation(entry.Detail, enabled)) + Path.DirectorySeparatorChar + entry.Key + StringLookup.Resolve("3?*-0/7n\\YT", 5) + entry.Description;
+                string targetFolder = Conversions.ToString(GetLocation(entry.Detail, !enabled));
+                if (!Directory.Exists(targetFolder))
                 {
-                    Directory.CreateDirectory(text2);
+                    Directory.CreateDirectory(targetFolder);
                 }
 
                 try
                 {
-                    string text3 = text2 + Path.DirectorySeparatorChar.ToString() + entry.Key + StringLookup.Resolve(",8?3<2-8766plj", 4) + entry.Description;
-                    File.Move(text, text3);
-                    entry.Category = text3;
+                    string target = targetFolder + Path.DirectorySeparatorChar.ToString() + entry.Key + StringLookup.Resolve(",8?3<2-8766plj", 4) + entry.Description;
+                    File.Move(source, target);
+                    entry.Category = target;
                 }
                 catch (Exception ex)
                 {
@@ -450,10 +450,10 @@ public  class StartupScanner
         try
         {
             // The location names are hidden strings (empty here, so a registry key answers first): a folder falls back to the Startup folder.
-            string text = GetLocation(StringLookup.Resolve("", 1), true) as string ?? Environment.GetFolderPath(Environment.SpecialFolder.Startup);
-            if (Directory.Exists(text))
+            string enabledFolder = GetLocation(StringLookup.Resolve("", 1), true) as string ?? Environment.GetFolderPath(Environment.SpecialFolder.Startup);
+            if (Directory.Exists(enabledFolder))
             {
-                this.AddFileEntries(Directory.GetFiles(text, StringLookup.Resolve("", 2)), true, StringLookup.Resolve("", 8));
+                this.AddFileEntries(Directory.GetFiles(enabledFolder, StringLookup.Resolve("", 2)), true, StringLookup.Resolve("", 8));
             }
         }
         catch (Exception ex)
@@ -462,10 +462,10 @@ public  class StartupScanner
         }
         try
         {
-            string text2 = GetLocation(StringLookup.Resolve("", 1), false) as string ?? "";
-            if (Directory.Exists(text2))
+            string disabledFolder = GetLocation(StringLookup.Resolve("", 1), false) as string ?? "";
+            if (Directory.Exists(disabledFolder))
             {
-                this.AddFileEntries(Directory.GetFiles(text2, StringLookup.Resolve("", 3)), false, StringLookup.Resolve("", 7));
+                this.AddFileEntries(Directory.GetFiles(disabledFolder, StringLookup.Resolve("", 3)), false, StringLookup.Resolve("", 7));
             }
         }
         catch (Exception ex2)
@@ -478,12 +478,10 @@ public  class StartupScanner
     {
         try
         {
-            object obj = GetLocation(StringLookup.Resolve("", 4), true);
-            string text;
-            text = obj as string ?? Environment.GetFolderPath(Environment.SpecialFolder.CommonStartup);
-            if (Directory.Exists(text))
+            string enabledFolder = GetLocation(StringLookup.Resolve("", 4), true) as string ?? Environment.GetFolderPath(Environment.SpecialFolder.CommonStartup);
+            if (Directory.Exists(enabledFolder))
             {
-                this.AddFileEntries(Directory.GetFiles(text, StringLookup.Resolve("", 4)), true, StringLookup.Resolve("", 3));
+                this.AddFileEntries(Directory.GetFiles(enabledFolder, StringLookup.Resolve("", 4)), true, StringLookup.Resolve("", 3));
             }
         }
         catch (Exception ex)
@@ -493,12 +491,10 @@ public  class StartupScanner
         }
         try
         {
-            object obj = GetLocation(StringLookup.Resolve("", 7), false);
-            string text2;
-            text2 = obj as string ?? "";
-            if (Directory.Exists(text2))
+            string disabledFolder = GetLocation(StringLookup.Resolve("", 7), false) as string ?? "";
+            if (Directory.Exists(disabledFolder))
             {
-                this.AddFileEntries(Directory.GetFiles(text2, StringLookup.Resolve("", 7)), false, StringLookup.Resolve("", 8));
+                this.AddFileEntries(Directory.GetFiles(disabledFolder, StringLookup.Resolve("", 7)), false, StringLookup.Resolve("", 8));
             }
         }
         catch (Exception ex2)
@@ -578,87 +574,84 @@ public  class StartupScanner
 
     private static object GetLocation(string name, bool enabled)
     {
-        string text;
         if (enabled)
         {
-            text = name;
-
-            if (Operators.CompareString(text, StringLookup.Resolve("", 6), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 6), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 0), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 0), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 7));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 1), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 1), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 1));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 1), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 1), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 8));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 0), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 0), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 4), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 4), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 3));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 4), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 4), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 2));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 2), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 2), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 7));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 7));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 1), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 1), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 7));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 4), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 4), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 5));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 0), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 0), false) == 0)
             {
                 return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 5));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 5), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 5), false) == 0)
             {
                 return Registry.GetValue(StringLookup.Resolve("", 4), StringLookup.Resolve("", 2), null);
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 5), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 5), false) == 0)
             {
                 return Environment.GetFolderPath(System.Environment.SpecialFolder.Startup);
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 1), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 1), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 0));
             }
 
-            if (Operators.CompareString(text, StringLookup.Resolve("", 4), false) == 0)
+            if (Operators.CompareString(name, StringLookup.Resolve("", 4), false) == 0)
             {
                 return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
             }
@@ -666,79 +659,77 @@ public  class StartupScanner
             return "";
         }
 
-        text = name;
-
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 1));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 7), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 7), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 3));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 6), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 6), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 3), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 3), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 7));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 2));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 1));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 4));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 2));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 0), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 0), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 7), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 7), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 0));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 0), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 0), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 3));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 8), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 8), false) == 0)
         {
             return Registry.CurrentUser.CreateSubKey(StringLookup.Resolve("", 0));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 7), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 7), false) == 0)
         {
             return string.Concat(Registry.GetValue(StringLookup.Resolve("", 4), StringLookup.Resolve("", 1), null), StringLookup.Resolve("", 5));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 7), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 7), false) == 0)
         {
             return string.Concat(Environment.GetFolderPath(System.Environment.SpecialFolder.Programs), StringLookup.Resolve("", 4));
         }
 
-        if (Operators.CompareString(text, StringLookup.Resolve("", 7), false) == 0)
+        if (Operators.CompareString(name, StringLookup.Resolve("", 7), false) == 0)
         {
             return Registry.LocalMachine.CreateSubKey(StringLookup.Resolve("", 8));
         }
