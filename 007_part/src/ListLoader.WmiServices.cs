@@ -34,16 +34,15 @@ public partial class ListLoader
     public static void ShowItemDetail(ListViewItem item, string path)
     {
         item.ForeColor = Color.Navy;
-        string text1 = "";
-        text1 = (path == "") ? ValueFormatter.FileDescription(item.SubItems[3].Text) : ValueFormatter.FileDescription(path);
-        if (string.IsNullOrEmpty(text1))
+        string description = (path == "") ? ValueFormatter.FileDescription(item.SubItems[3].Text) : ValueFormatter.FileDescription(path);
+        if (string.IsNullOrEmpty(description))
         {
             item.SubItems[7].Text = StringLookup.Resolve("", 6);
             item.ForeColor = Color.Maroon;
         }
         else
         {
-            item.SubItems[7].Text = text1;
+            item.SubItems[7].Text = description;
             item.ForeColor = Color.Navy;
         }
         Application.DoEvents();
@@ -56,10 +55,10 @@ public partial class ListLoader
         IEnumerator enumerator1;
         string[] items = new string[9];
         list.Items.Clear();
-        string text1 = StringLookup.Resolve("", 0);
+        string methodName = StringLookup.Resolve("", 0);
         object[] args = new object[1];
         args[0] = StringLookup.Resolve("", 5) + RegistryWriter.WmiClassName;
-        this.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(this.source, null, text1, args, null, null, null));
+        this.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(this.source, null, methodName, args, null, null, null));
         enumerator1 = ((IEnumerable)this.items).GetEnumerator();
         while (enumerator1.MoveNext())
         {
@@ -92,11 +91,11 @@ public partial class ListLoader
                     ErrorLogger.b(exception1);
                 }
                 items[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
-                ListViewItem item1 = new ListViewItem(items);
-                ListLoader.ShowItemDetail(item1, items[7]);
+                ListViewItem row = new ListViewItem(items);
+                ListLoader.ShowItemDetail(row, items[7]);
                 if (items[4] == StringLookup.Resolve("", 1))
                 {
-                    item1.ForeColor = Color.Maroon;
+                    row.ForeColor = Color.Maroon;
                 }
                 Icon icon1 = IconExtractor.GetShellFileIcon(items[7], IconExtractor.IconSize.Small, "");
                 if (icon1 != null)
@@ -105,9 +104,9 @@ public partial class ListLoader
                     {
                         images.Images.Add(icon1);
                     }
-                    item1.ImageIndex = images.Images.Count - 1;
+                    row.ImageIndex = images.Images.Count - 1;
                 }
-                list.Items.Add(item1);
+                list.Items.Add(row);
                 Application.DoEvents();
             }
             catch (Exception exception2)

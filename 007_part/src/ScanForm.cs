@@ -92,13 +92,13 @@ public class ScanForm : BaseUserControl
 		{
 			MessageBox.Show("Kaldırma işlemi hata ile sonuçlandı.", "Hata");
 		}
-		string[] array = ScanForm.scanEngine.RemainingFolders().ToArray<string>();
-		RegistryKey[] array2 = ScanForm.scanEngine.RemainingKeys().ToArray<RegistryKey>();
-		if ((array.Any<string>() || array2.Any<RegistryKey>()) && this.IsRemoved(ScanForm.scanEngine.GetName()))
+		string[] folders = ScanForm.scanEngine.RemainingFolders().ToArray<string>();
+		RegistryKey[] keys = ScanForm.scanEngine.RemainingKeys().ToArray<RegistryKey>();
+		if ((folders.Any<string>() || keys.Any<RegistryKey>()) && this.IsRemoved(ScanForm.scanEngine.GetName()))
 		{
 			this.selectionDialog = new SelectionDialog();
-			this.selectionDialog.Items.AddRange(array.Select(path => ScanForm.CreateFileItem(path)).ToArray<ListViewItem>());
-			this.selectionDialog.Items.AddRange(array2.Select(key => ScanForm.CreateRegistryItem(key)).ToArray<ListViewItem>());
+			this.selectionDialog.Items.AddRange(folders.Select(path => ScanForm.CreateFileItem(path)).ToArray<ListViewItem>());
+			this.selectionDialog.Items.AddRange(keys.Select(key => ScanForm.CreateRegistryItem(key)).ToArray<ListViewItem>());
 			this.selectionDialog.Cancelled += new EventHandler(this.OnDialogClosed);
 			this.selectionDialog.Accepted += new EventHandler(this.OnDeleteConfirmed);
 			this.selectionDialog.ShowDialog(this);
@@ -113,28 +113,28 @@ public class ScanForm : BaseUserControl
 
 	private void OnDeleteConfirmed(object sender, EventArgs e)
 	{
-		List<string> list = new List<string>();
-		List<RegistryKey> list2 = new List<RegistryKey>();
+		List<string> paths = new List<string>();
+		List<RegistryKey> keys = new List<RegistryKey>();
 		foreach (ListViewItem listViewItem in this.selectionDialog.Items)
 		{
 			if (listViewItem != null && listViewItem.Checked)
 			{
 				if (listViewItem.Tag == "path")
 				{
-					list.Add(listViewItem.Text);
+					paths.Add(listViewItem.Text);
 				}
 				else
 				{
 					if (listViewItem.Tag == "RegistryKey")
 					{
-						list2.Add(RegistryHelper.b(listViewItem.Text));
+						keys.Add(RegistryHelper.b(listViewItem.Text));
 					}
 				}
 			}
 		}
-		bool flag = IconProvider.DeletePaths(list);
-		bool flag2 = RegistryHelper.a(list2);
-		if (ScanForm.scanEngine != null && flag && flag2)
+		bool pathsDeleted = IconProvider.DeletePaths(paths);
+		bool keysDeleted = RegistryHelper.a(keys);
+		if (ScanForm.scanEngine != null && pathsDeleted && keysDeleted)
 		{
 			MessageBox.Show("Seçilen öğeler silindi.", "Bilgi");
 		}
