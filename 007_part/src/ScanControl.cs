@@ -99,8 +99,7 @@ public class ScanControl : BaseUserControl, IRunable
 
 	private void OnCustomUnboundColumnData(object sender, CustomColumnDataEventArgs e)
 	{
-		bool flag = e.Column.FieldName == StringLookup.Resolve(Constants.str_Windows, 5) && e.IsGetData;
-		if (flag)
+		if (e.Column.FieldName == StringLookup.Resolve(Constants.str_Windows, 5) && e.IsGetData)
 		{
 			e.Value = this.imageList.Images[0];
 		}
@@ -108,8 +107,7 @@ public class ScanControl : BaseUserControl, IRunable
 
 	private void OnCellMerge(object sender, CellMergeEventArgs e)
 	{
-		bool flag = e.Column == this.imageColumn;
-		if (flag)
+		if (e.Column == this.imageColumn)
 		{
 			e.Handled = true;
 			e.Merge = true;
@@ -171,8 +169,7 @@ public class ScanControl : BaseUserControl, IRunable
 
 	protected override void Dispose(bool disposing)
 	{
-		bool flag = disposing && this.components != null;
-		if (flag)
+		if (disposing && this.components != null)
 		{
 			this.components.Dispose();
 		}

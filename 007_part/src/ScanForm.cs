@@ -65,16 +65,16 @@ public class ScanForm : BaseUserControl
 	{
 		if (!(e.Column.FieldName == "path") || !e.IsGetData)
 			return;
-		int num = (int)((ColumnView)this.gridView).GetRowCellValue(e.RowHandle, "image");
-		e.Value = (object)new Bitmap(this.imageList.Images[num]);
+		int imageIndex = (int)this.gridView.GetRowCellValue(e.RowHandle, "image");
+		e.Value = new Bitmap(this.imageList.Images[imageIndex]);
 	}
 
 	private void OnUninstallClick(object sender, EventArgs e)
 	{
-		if (((ColumnView)this.gridView).SelectedRowsCount <= 0)
+		if (this.gridView.SelectedRowsCount <= 0)
 			return;
-		int rowHandle = ((ColumnView)this.gridView).GetSelectedRows()[0];
-		string text = ((ColumnView)this.gridView).GetRowCellDisplayText(rowHandle, this.nameColumn);
+		int rowHandle = this.gridView.GetSelectedRows()[0];
+		string text = this.gridView.GetRowCellDisplayText(rowHandle, this.nameColumn);
 
 		InstalledProgram selected = ScanForm.entries.FirstOrDefault<InstalledProgram>(entry => entry.DisplayName == text);
 		if (selected != null && !string.IsNullOrWhiteSpace(selected.UninstallString))

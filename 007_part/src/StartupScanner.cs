@@ -317,20 +317,20 @@ public  class StartupScanner
         {
             if (Operators.CompareString(entry.Description, StringLookup.Resolve(",8?3<2-8766plj", 3), false) == 0)
             {
-                object[] array = new object[]
+                object[] args = new object[]
                 {
                     entry.Key,
                     false
                 };
-                bool[] array2 = new bool[]
+                bool[] copyBack = new bool[]
                 {
                     true,
                     false
                 };
-                NewLateBinding.LateCall( GetLocation(entry.Detail, enabled), null, StringLookup.Resolve("", 1), array, null, null, array2, true);
-                if (array2[0])
+                NewLateBinding.LateCall( GetLocation(entry.Detail, enabled), null, StringLookup.Resolve("", 1), args, null, null, copyBack, true);
+                if (copyBack[0])
                 {
-                    entry.Key = (string)Conversions.ChangeType(array[0], typeof(string));
+                    entry.Key = (string)Conversions.ChangeType(args[0], typeof(string));
                 }
 
                 StoreEntry(GetLocation(entry.Detail, !enabled), entry.Key, entry.Label);
@@ -369,23 +369,19 @@ public  class StartupScanner
 
     private void StoreEntry(object location, string name, string value)
     {
-        object[] array;
-        bool[] array2;
         try
         {
-            object[] array3 = new object[]
+            object[] args = new object[]
             {
                 name,
                 value
             };
-            array = array3;
-            bool[] array4 = new bool[]
+            bool[] copyBack = new bool[]
             {
                 true,
                 true
             };
-            array2 = array4;
-            NewLateBinding.LateCall( location, null, StringLookup.Resolve("", 2), array, null, null, array2, true);
+            NewLateBinding.LateCall( location, null, StringLookup.Resolve("", 2), args, null, null, copyBack, true);
         }
         catch (Exception ex)
         {
@@ -413,20 +409,20 @@ public  class StartupScanner
         {
             if (Operators.CompareString(entry.Description, StringLookup.Resolve("", 6), false) == 0)
             {
-                object[] array = new object[]
+                object[] args = new object[]
                 {
                     entry.Key,
                     false
                 };
-                bool[] array2 = new bool[]
+                bool[] copyBack = new bool[]
                 {
                     true,
                     false
                 };
-                NewLateBinding.LateCall( GetLocation(entry.Detail, entry.IsSelected), null, StringLookup.Resolve("", 4), array, null, null, array2, true);
-                if (array2[0])
+                NewLateBinding.LateCall( GetLocation(entry.Detail, entry.IsSelected), null, StringLookup.Resolve("", 4), args, null, null, copyBack, true);
+                if (copyBack[0])
                 {
-                    entry.Key = (string)Conversions.ChangeType(array[0], typeof(string));
+                    entry.Key = (string)Conversions.ChangeType(args[0], typeof(string));
                     
                 }
             }
