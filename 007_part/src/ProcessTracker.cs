@@ -93,14 +93,14 @@ public static class ProcessTracker
                 processes = processes.Values.Concat(createdProcesses).ToDictionary(p => p.pid);
             }
         }
-        foreach (var findexingProcess in removedProcesses)
+        foreach (var process in removedProcesses)
         {
-            OnProcessExit(findexingProcess);
+            OnProcessExit(process);
         }
         
-        foreach (var findexingProcess in createdProcesses)
+        foreach (var process in createdProcesses)
         {
-            OnProcessStart(findexingProcess);
+            OnProcessStart(process);
         }
     }
     
