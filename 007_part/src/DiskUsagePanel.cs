@@ -40,7 +40,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
     {
         get
         {
-            return base.IsReady || ((ItemBuffer<DiskItem>)this.processor).IsChecking();
+            return base.IsReady || this.processor.IsChecking();
         }
         set { base.IsReady = value; }
     }
@@ -56,7 +56,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             "A>D1",
             4
         ));
-        ((LinkLabelPanel)this).IsReady = StringLookup.Resolve(
+        this.Title = StringLookup.Resolve(
             "_GS<hjkwZG",
             0
         );
@@ -119,12 +119,11 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         items = items.Clear();
         totalSize = 0L;
         totalCount = 0L;
-        DirectoryScanner scanner = this.processor;
-        SourceRegistry.Register((ISourceRegistrable)scanner);
-        base.Cleared((BatchSource<DiskItem>)scanner);
-        ((ItemBuffer<DiskItem>)scanner).AddBatchHandler(
+        SourceRegistry.Register(this.processor);
+        base.Cleared(this.processor);
+        this.processor.AddBatchHandler(
             new EventHandler<BatchEventArgs<DiskItem>>(this.cleaner_FileFound));
-        ((ItemBuffer<DiskItem>)scanner).RefreshEntries(false);
+        this.processor.RefreshEntries(false);
         this.UpdateUI(false);
     }
 

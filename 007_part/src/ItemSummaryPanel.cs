@@ -39,7 +39,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	public ItemSummaryPanel() : base()
 	{
 		InitializeComponent();
-		base.IsReady = StringLookup.Resolve("", 6);
+		base.Title = StringLookup.Resolve("", 6);
 		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 6));
 		SettingsStore.a(OnSettingChanged);
 	}

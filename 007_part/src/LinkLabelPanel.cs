@@ -18,7 +18,7 @@ public partial class LinkLabelPanel : UserControl
     /// <summary>
     /// Gets or sets the text associated with this control.
     /// </summary>
-    public string IsReady
+    public string Title
     {
         get
         {
@@ -29,8 +29,6 @@ public partial class LinkLabelPanel : UserControl
             _title.Text = value;
         }
     }
-
-    public string Title { get { return IsReady; } set { IsReady = value; } }
 
     /// <summary>
     /// Gets or sets a value indicating whether mark current item was visited

@@ -31,7 +31,7 @@ public class PartitionCard : LinkLabelPanel
         }
         this.modelLabel.Visible = true;
         this.pathLabel.Visible = true;
-        base.IsReady =
+        base.Title =
             this.driveInfo.GetTitle();
         this.pathLabel.Text = this.driveInfo.GetPathText();
         this.modelLabel.Text = this.driveInfo.GetModelText();

@@ -60,7 +60,7 @@ public class RecordSelectionPanel : LinkLabelPanel
 	public RecordSelectionPanel() : base()
 	{
 		InitializeComponent();
-		base.IsReady = StringLookup.Resolve("", 2);
+		base.Title = StringLookup.Resolve("", 2);
 		Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 8));
 		scanner = new StartupScanner();
 		StartupScanner.Faulted += OnScannerChanged;

@@ -20,7 +20,7 @@ public class TempFilesPanel : TweakerListPanel<DiskItem>
 	{
 		nodes = new[] { Path.GetTempPath(), Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) }
 			.Where(Directory.Exists).Distinct()
-			.Select(path => new TweakerNode<DiskItem>(path, (ItemBuffer<DiskItem>)new DirectoryScanner(path))).ToList();
+			.Select(path => new TweakerNode<DiskItem>(path, new DirectoryScanner(path))).ToList();
 		list.Columns.Add("", 420);
 		list.Columns.Add("", 100, HorizontalAlignment.Right);
 		var bar = new FlowLayoutPanel { Dock = DockStyle.Top, Height = 30 };

@@ -44,7 +44,7 @@ public class TemperatureCard : LinkLabelPanel
         this.temperature = this.driveInfo.Temperature;
         this.reliability = (int) this.driveInfo.Reliability;
         this.performance = (int) this.driveInfo.Performance;
-        base.IsReady = this.driveInfo.Model;
+        base.Title = this.driveInfo.Model;
         this.tempLabel.Text = DiskHealthPanel.FormatTemperature((float) this.temperature);
         this.relLabel.Text = string.Format(
             StringLookup.Resolve(

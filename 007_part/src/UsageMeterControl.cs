@@ -18,7 +18,7 @@ public partial class UsageMeterControl : LinkLabelPanel
     public UsageMeterControl()
     {
         InitializeComponent();
-        IsReady = "Partitions";
+        Title = "Partitions";
     }
 
     private static bool IsLocalFixedDrive(Folder folder)
