@@ -1,9 +1,8 @@
 Imports Microsoft.Win32
 
-' The uninstaller's calls (ScanForm): b opens a key by its full name, a deletes keys with their subkeys.
 Partial Public NotInheritable Class RegistryHelper
     ''' <summary>Deletes each key with its subkeys; True when all are gone.</summary>
-    Public Shared Function a(ByVal keys As List(Of RegistryKey)) As Boolean
+    Public Shared Function DeleteKeyTrees(ByVal keys As List(Of RegistryKey)) As Boolean
         Dim allDeleted As Boolean = True
         For Each key As RegistryKey In keys
             Try
@@ -17,7 +16,7 @@ Partial Public NotInheritable Class RegistryHelper
     End Function
 
     ''' <summary>The key of a full name ("HKEY_CURRENT_USER\..."), or Nothing.</summary>
-    Public Shared Function b(ByVal name As String) As RegistryKey
+    Public Shared Function OpenKeyByName(ByVal name As String) As RegistryKey
         Dim path = ParsePath(name)
         Return path.Item1.OpenSubKey(path.Item2)
     End Function

@@ -127,13 +127,13 @@ public class ScanForm : BaseUserControl
 				{
 					if (listViewItem.Tag == "RegistryKey")
 					{
-						list2.Add(RegistryHelper.b(listViewItem.Text));
+						list2.Add(RegistryHelper.OpenKeyByName(listViewItem.Text));
 					}
 				}
 			}
 		}
 		bool flag = IconProvider.DeletePaths(list);
-		bool flag2 = RegistryHelper.a(list2);
+		bool flag2 = RegistryHelper.DeleteKeyTrees(list2);
 		if (ScanForm.scanEngine != null && flag && flag2)
 		{
 			MessageBox.Show("Seçilen öğeler silindi.", "Bilgi");
