@@ -129,11 +129,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		get
 		{
-			return SettingsStore.a<bool>("ConfirmAppExit", true);
+			return SettingsStore.GetValue<bool>("ConfirmAppExit", true);
 		}
 		set
 		{
-			SettingsStore.b<bool>("ShowBoostMessage", value);
+			SettingsStore.SetValue<bool>("ShowBoostMessage", value);
 		}
 	}
 
@@ -170,7 +170,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.ApplyCaptions();
 		this.UpdateStatusItems();
 		base.Text = Resources.VersionMessage;
-		SettingsStore.b<bool>("FirstWorkFlag", true);
+		SettingsStore.SetValue<bool>("FirstWorkFlag", true);
 		this.LoadContent();
 		this.navigator.f();
 	}
@@ -401,8 +401,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			int width = SettingsStore.a<int>("MainDockPanelWidth", 930);
-			int height = SettingsStore.a<int>("MainDockPanelHeight", 170);
+			int width = SettingsStore.GetValue<int>("MainDockPanelWidth", 930);
+			int height = SettingsStore.GetValue<int>("MainDockPanelHeight", 170);
 			this.logDockPanel.Size = new Size(width, height);
 		}
 		catch (Exception ex)
@@ -680,18 +680,18 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (base.WindowState == FormWindowState.Normal)
 		{
-			SettingsStore.b<int>("MainWindowLocationX", base.Location.X);
-			SettingsStore.b<int>("MainWindowLocationY", base.Location.Y);
-			SettingsStore.b<int>("MainWindowWidth", base.Width);
-			SettingsStore.b<int>("MainWindowHeight", base.Height);
+			SettingsStore.SetValue<int>("MainWindowLocationX", base.Location.X);
+			SettingsStore.SetValue<int>("MainWindowLocationY", base.Location.Y);
+			SettingsStore.SetValue<int>("MainWindowWidth", base.Width);
+			SettingsStore.SetValue<int>("MainWindowHeight", base.Height);
 		}
 		if (base.WindowState != FormWindowState.Minimized)
 		{
-			SettingsStore.b<FormWindowState>("MainWindowState", base.WindowState);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", base.WindowState);
 		}
-		SettingsStore.b<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
-		SettingsStore.b<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
-		SettingsStore.b<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
+		SettingsStore.SetValue<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
+		SettingsStore.SetValue<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
+		SettingsStore.SetValue<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
 		SettingsStore.a();
 	}
 
@@ -699,12 +699,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			base.WindowState = SettingsStore.a<FormWindowState>("MainWindowState", FormWindowState.Normal);
+			base.WindowState = SettingsStore.GetValue<FormWindowState>("MainWindowState", FormWindowState.Normal);
 			if (base.WindowState == FormWindowState.Normal)
 			{
-				base.Width = SettingsStore.a<int>("MainWindowWidth", 1005);
-				base.Height = SettingsStore.a<int>("MainWindowHeight", 715);
-				base.Location = new Point(SettingsStore.a<int>("MainWindowLocationX", 50), SettingsStore.a<int>("MainWindowLocationY", 50));
+				base.Width = SettingsStore.GetValue<int>("MainWindowWidth", 1005);
+				base.Height = SettingsStore.GetValue<int>("MainWindowHeight", 715);
+				base.Location = new Point(SettingsStore.GetValue<int>("MainWindowLocationX", 50), SettingsStore.GetValue<int>("MainWindowLocationY", 50));
 			}
 		}
 		catch (Exception ex)

@@ -41,14 +41,6 @@ Public NotInheritable Class SettingsStore
         AddHandler Changed, handler
     End Sub
 
-    Public Shared Sub Subscribe(ByVal handler As EventHandler(Of CatalogChangedArgs))
-        AddChangedHandler(handler)
-    End Sub
-
-    Public Shared Sub a(ByVal handler As EventHandler(Of CatalogChangedArgs))
-        AddChangedHandler(handler)
-    End Sub
-
     Public Shared Function a(Of T)(ByVal key As String, ByVal defaultValue As T) As T
         Return GetValue(key, defaultValue)
     End Function
@@ -57,23 +49,11 @@ Public NotInheritable Class SettingsStore
         Return GetValue(key, defaultValue)
     End Function
 
-    Public Shared Function [Get](Of T)(ByVal key As String, ByVal defaultValue As T) As T
-        Return GetValue(key, defaultValue)
-    End Function
-
-    Public Shared Function LoadParameter(Of T)(ByVal key As String, ByVal defaultValue As T) As T
-        Return GetValue(key, defaultValue)
-    End Function
-
     Public Shared Sub b(Of T)(ByVal key As String, ByVal value As T)
         SetValue(key, value)
     End Sub
 
     Public Shared Sub c(Of T)(ByVal key As String, ByVal value As T)
-        SetValue(key, value)
-    End Sub
-
-    Public Shared Sub SaveParameter(Of T)(ByVal key As String, ByVal value As T)
         SetValue(key, value)
     End Sub
 End Class
@@ -89,14 +69,6 @@ Public Class CatalogChangedArgs
     End Sub
 
     Public Function GetKey() As String
-        Return _key
-    End Function
-
-    Public Function GetAction() As String
-        Return _key
-    End Function
-
-    Public Function b() As String
         Return _key
     End Function
 

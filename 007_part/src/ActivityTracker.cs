@@ -1,5 +1,5 @@
 // Counts the runs of a scanner page, kept in the settings next to the last-run time (TweakerListPanel.BeginRun).
 internal static class ActivityTracker
 {
-	public static void a(string key) => SettingsStore.b<int>(key + "#", SettingsStore.a<int>(key + "#", 0) + 1);
+	public static void a(string key) => SettingsStore.SetValue<int>(key + "#", SettingsStore.GetValue<int>(key + "#", 0) + 1);
 }

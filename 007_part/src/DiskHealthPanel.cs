@@ -57,7 +57,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
 
     private void setupChest()
     {
-        chkBoxAgreePrivacyPolicy.Checked = SettingsStore.LoadParameter("privacyagreecheckbox", true);
+        chkBoxAgreePrivacyPolicy.Checked = SettingsStore.GetValue("privacyagreecheckbox", true);
         chkBoxAgreePrivacyPolicy.CheckedChanged += ChkBoxAgreePrivacyPolicyOnCheckedChanged;
 
         if (!chkBoxAgreePrivacyPolicy.Checked)
@@ -90,17 +90,17 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         var first = new CommandItem("SettingsPanelUC_CategoryBusy_SoftwareManagementСategory",
                                     "SeRibboUC_Description_SoftwareManagementСategory",
                                     null,
-                                    () => SettingsStore.LoadParameter("", false));
+                                    () => SettingsStore.GetValue("", false));
 
         var second = new CommandItem("SettingsPanelUC_CategoryBusy_BackupMirgrationCategory",
                                      "SeRibboUC_Description_BackupMirgrationCategory",
                                      null,
-                                     () => !SettingsStore.LoadParameter("", false));
+                                     () => !SettingsStore.GetValue("", false));
 
         Action toggle = () =>
                         {
-                            bool value = SettingsStore.LoadParameter("", false);
-                            SettingsStore.SaveParameter("", !value);
+                            bool value = SettingsStore.GetValue("", false);
+                            SettingsStore.SetValue("", !value);
                         };
 
         SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>((s, A) =>
@@ -123,7 +123,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
 
     public static string FormatTemperature(float temp)
     {
-        if (!SettingsStore.LoadParameter("", false))
+        if (!SettingsStore.GetValue("", false))
         {
             return string.Format("", temp);
         }
@@ -263,7 +263,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
 
     private void UpdateState(object sender, EventArgs e)
     {
-        if (!SettingsStore.LoadParameter("", true) && !IsStarted)
+        if (!SettingsStore.GetValue("", true) && !IsStarted)
         {
             StartFreePeriod();
             return;
@@ -274,7 +274,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
 
     private void ChkBoxAgreePrivacyPolicyOnCheckedChanged(object sender, EventArgs e)
     {
-        SettingsStore.SaveParameter("privacyagreecheckbox", chkBoxAgreePrivacyPolicy.Checked);
+        SettingsStore.SetValue("privacyagreecheckbox", chkBoxAgreePrivacyPolicy.Checked);
 
         if (chkBoxAgreePrivacyPolicy.Checked)
         {

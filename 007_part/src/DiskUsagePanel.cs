@@ -65,7 +65,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             3
         ));
         this.Load += new EventHandler(this.DiskUsagePanel_Load);
-        SettingsStore.Subscribe(new EventHandler<CatalogChangedArgs>(this.DiskUsagePanel_FSChanged));
+        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>(this.DiskUsagePanel_FSChanged));
         this.Cleaned += new EventHandler(this.DiskUsagePanel_Cleaned);
         this.UpdateStateLabel();
     }
@@ -90,7 +90,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             this.Reset();
         };
         this.UpdateStateLabel();
-        if (this.IsReady || !SettingsStore.Get<bool>(StringLookup.Resolve(
+        if (this.IsReady || !SettingsStore.GetValue<bool>(StringLookup.Resolve(
             "ZVUAL/OFVI",
             7
         ), true))
@@ -108,7 +108,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
 
     private void UpdateStateLabel()
     {
-        this.filesSizeLabel.Text = this.Caption(SettingsStore.Get<DateTime>(StringLookup.Resolve(
+        this.filesSizeLabel.Text = this.Caption(SettingsStore.GetValue<DateTime>(StringLookup.Resolve(
             "ZVUAL/]Jp/Z_ba",
             3
         ), DateTime.MinValue));
@@ -394,7 +394,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
 
     private void DiskUsagePanel_FSChanged(object sender, CatalogChangedArgs e)
     {
-        if (e.GetAction() != StringLookup.Resolve(
+        if (e.GetKey() != StringLookup.Resolve(
             "8>4r",
             8
         ))

@@ -31,7 +31,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	}
 	void OnSettingChanged(object a, CatalogChangedArgs A)
 	{
-		if (A.b() == StringLookup.Resolve("", 0))
+		if (A.GetKey() == StringLookup.Resolve("", 0))
 		{
 			SetCatalog(catalog);
 		}
@@ -41,7 +41,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 		InitializeComponent();
 		base.IsReady = StringLookup.Resolve("", 6);
 		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 6));
-		SettingsStore.a(OnSettingChanged);
+		SettingsStore.AddChangedHandler(OnSettingChanged);
 	}
 	protected override void Dispose(bool disposing)
 	{

@@ -43,7 +43,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		}
 		Font font = new Font(FontFamily.GenericSansSerif, 7f);
 		Graphics graphics = e.Graphics;
-		bool flag = SettingsStore.a<bool>(StringLookup.Resolve("", 1), false);
+		bool flag = SettingsStore.GetValue<bool>(StringLookup.Resolve("", 1), false);
 		int num = ((int)report.q().Length <= 4 || !limitPages ? (int)report.q().Length : 4);
 		int num1 = num;
 		PageChartControl hj = this;

@@ -27,7 +27,7 @@ public class RecordSelectionPanel : LinkLabelPanel
 	}
 	public void Refresh(bool force = false)
 	{
-		if ((!(this.IsReady || !SettingsStore.a<bool>(StringLookup.Resolve("", 5), true))) || (force))
+		if ((!(this.IsReady || !SettingsStore.GetValue<bool>(StringLookup.Resolve("", 5), true))) || (force))
 		{
 			entries = scanner.Scan();
 			var total = entries.Count;

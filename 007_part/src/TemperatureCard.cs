@@ -28,7 +28,7 @@ public class TemperatureCard : LinkLabelPanel
     {
         this.toolTip = new ToolTipController();
         this.InitializeComponent();
-        SettingsStore.Subscribe(new EventHandler<CatalogChangedArgs>(this.Handler));
+        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>(this.Handler));
         base.Thumbnail = (Image)ImageLoader.Load(StringLookup.Resolve(
             "",
             4
@@ -374,7 +374,7 @@ public class TemperatureCard : LinkLabelPanel
         {
             return;
         }
-        if (e.GetAction() != StringLookup.Resolve(
+        if (e.GetKey() != StringLookup.Resolve(
             "tcawXtnudpZhm`f",
             7
         ))

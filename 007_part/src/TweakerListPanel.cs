@@ -216,7 +216,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       {
          foreach (var path in k())
          {
-            SettingsStore.b<DateTime>(path, DateTime.Now);
+            SettingsStore.SetValue<DateTime>(path, DateTime.Now);
             ActivityTracker.a(path);
          }
 

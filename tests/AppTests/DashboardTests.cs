@@ -165,7 +165,7 @@ public class DashboardTests
 		object unit = Registry.CurrentUser.OpenSubKey(@"Software\Tweaks")?.GetValue("");
 		try
 		{
-			SettingsStore.SaveParameter("", !SettingsStore.LoadParameter("", false));
+			SettingsStore.SetValue("", !SettingsStore.GetValue("", false));
 			Assert.Equal("2", Get<Control>(card, "countLabel").Text);
 		}
 		finally

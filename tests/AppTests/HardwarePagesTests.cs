@@ -90,17 +90,17 @@ public class HardwarePagesTests
 	public void SkinPreviewPanel_ToggleWritesItsSetting()
 	{
 		SkinPreviewPanel row = All(new ConfigurationPanel()).OfType<SkinPreviewPanel>().First();
-		bool before = SettingsStore.a<bool>(row.Details.a(), true);
+		bool before = SettingsStore.GetValue<bool>(row.Details.a(), true);
 		try
 		{
 			row.Tweaker.Checked = !row.Tweaker.Checked;
 
-			Assert.Equal(row.Tweaker.Checked, SettingsStore.a<bool>(row.Details.a(), true));
+			Assert.Equal(row.Tweaker.Checked, SettingsStore.GetValue<bool>(row.Details.a(), true));
 			Assert.NotEqual(before, row.Tweaker.Checked);
 		}
 		finally
 		{
-			SettingsStore.b<bool>(row.Details.a(), before);
+			SettingsStore.SetValue<bool>(row.Details.a(), before);
 		}
 	}
 

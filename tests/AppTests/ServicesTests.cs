@@ -20,14 +20,14 @@ public class ServicesTests
 		string key = "AppTests." + Guid.NewGuid().ToString("N");
 		string changed = null;
 		EventHandler<CatalogChangedArgs> handler = (s, e) => changed = e.GetKey();
-		SettingsStore.a(handler);
+		SettingsStore.AddChangedHandler(handler);
 		try
 		{
-			SettingsStore.SaveParameter(key, true);
+			SettingsStore.SetValue(key, true);
 			Assert.Equal(key, changed);
-			Assert.True(SettingsStore.LoadParameter(key, false));
+			Assert.True(SettingsStore.GetValue(key, false));
 			changed = null;
-			SettingsStore.b(key, true);
+			SettingsStore.SetValue(key, true);
 			Assert.Null(changed);
 		}
 		finally

@@ -259,17 +259,17 @@ public class StartTests
 	[Fact]
 	public void MainForm_RestoresTheWindowStateFromSettingsStore()
 	{
-		FormWindowState state = SettingsStore.a<FormWindowState>("MainWindowState", FormWindowState.Normal);
-		int height = SettingsStore.a<int>("MainWindowHeight", 715);
+		FormWindowState state = SettingsStore.GetValue<FormWindowState>("MainWindowState", FormWindowState.Normal);
+		int height = SettingsStore.GetValue<int>("MainWindowHeight", 715);
 		try
 		{
-			SettingsStore.b<FormWindowState>("MainWindowState", FormWindowState.Normal);
-			SettingsStore.b<int>("MainWindowHeight", 777);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", FormWindowState.Normal);
+			SettingsStore.SetValue<int>("MainWindowHeight", 777);
 			using (var form = new MainForm(Build()))
 			{
 				Assert.Equal(777, form.Height);
 			}
-			SettingsStore.b<FormWindowState>("MainWindowState", FormWindowState.Maximized);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", FormWindowState.Maximized);
 			using (var form = new MainForm(Build()))
 			{
 				Assert.Equal(FormWindowState.Maximized, form.WindowState);
@@ -277,8 +277,8 @@ public class StartTests
 		}
 		finally
 		{
-			SettingsStore.b<FormWindowState>("MainWindowState", state);
-			SettingsStore.b<int>("MainWindowHeight", height);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", state);
+			SettingsStore.SetValue<int>("MainWindowHeight", height);
 		}
 	}
 

@@ -8,7 +8,7 @@ Public Class UtilityTests
         Dim key As String = "VbTests." & Guid.NewGuid().ToString("N")
         Dim changedKey As String = Nothing
         Dim handler As EventHandler(Of CatalogChangedArgs) = Sub(sender, e) changedKey = e.GetKey()
-        SettingsStore.Subscribe(handler)
+        SettingsStore.AddChangedHandler(handler)
         Try
             SettingsStore.SetValue(key, FormWindowState.Maximized)
             SettingsStore.a()
