@@ -17,7 +17,7 @@ Public Class ProfileStore
             End If
         Catch ex As ArgumentException
         Catch ex As Exception
-            ExceptionLogger.Log(ex)
+            ErrorLogger.WriteToEventLog(ex)
             Throw
         End Try
     End Sub

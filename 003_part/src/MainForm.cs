@@ -259,7 +259,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorHandler.IgnoreException(ex);
 			}
 		};
 		runable.Stopped += delegate
@@ -277,7 +277,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorHandler.IgnoreException(ex);
 			}
 		};
 	}
@@ -312,7 +312,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -351,7 +351,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -407,7 +407,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -498,7 +498,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			navigator.l();
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 		try
 		{
@@ -506,7 +506,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex2)
 		{
-			ErrorHandler.b(ex2);
+			ErrorHandler.ReportException(ex2);
 		}
 	}
 
@@ -522,7 +522,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -575,7 +575,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -608,7 +608,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 			return false;
 		}
 		return true;
@@ -672,7 +672,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -709,7 +709,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -833,7 +833,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -856,7 +856,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -870,7 +870,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 

@@ -65,7 +65,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.a("Exception caught", ex);
+            ErrorHandler.ShowErrorReport("Exception caught", ex);
         }
     }
 
@@ -134,7 +134,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.b(ex);
+            ErrorHandler.ReportException(ex);
         }
     }
 
@@ -153,10 +153,10 @@ internal class ModulePage : RibbonPage
             {
                 Notifier.d(
                     "Due to technical reasons Settings are not available when accessed through different applications. ReBound will be restarted to take effect.");
-                ErrorHandler.a(ex);
+                ErrorHandler.WriteToEventLog(ex);
                 return;
             }
-            ErrorHandler.b(ex);
+            ErrorHandler.ReportException(ex);
         }
     }
 

@@ -125,7 +125,7 @@ internal static class TweakerAdapter
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.b(ex);
+				ErrorHandler.ReportException(ex);
 			}
 		};
 		return button;
@@ -158,7 +158,7 @@ internal static class TweakerAdapter
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 			return default(T);
 		}
 	}

@@ -114,7 +114,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception x)
             {
-                ErrorLogger.Log(x);
+                ErrorLogger.WriteToEventLog(x);
             }
 
             Close();
@@ -156,7 +156,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception q)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.WriteToEventLog(q);
         }
 
         try
@@ -188,7 +188,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception q2)
         {
-            ErrorLogger.Log(q2);
+            ErrorLogger.WriteToEventLog(q2);
         }
     }
 
@@ -210,7 +210,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception q)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.WriteToEventLog(q);
             return;
         }
 
@@ -438,7 +438,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception q)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.WriteToEventLog(q);
             }
         }
 
@@ -486,7 +486,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception q)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.WriteToEventLog(q);
             throw;
         }
     }
@@ -504,7 +504,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception q)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.WriteToEventLog(q);
                 throw;
             }
 
@@ -522,7 +522,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception q)
             {
-                ErrorLogger.Log(q);
+                ErrorLogger.WriteToEventLog(q);
                 throw;
             }
 
@@ -564,7 +564,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception q)
         {
-            ErrorLogger.Log(q);
+            ErrorLogger.WriteToEventLog(q);
         }
 
         Close();

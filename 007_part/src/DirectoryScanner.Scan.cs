@@ -48,7 +48,7 @@ public partial class DirectoryScanner : ItemBuffer<DiskItem>, ISourceRegistrable
 			}
 			catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException)
 			{
-				ErrorLogger.Log(ex);
+				ErrorLogger.WriteToEventLog(ex);
 			}
 			if (batch.Count >= 100)
 			{

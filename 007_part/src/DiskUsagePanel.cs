@@ -178,7 +178,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         }
         catch (Exception value)
         {
-            ErrorLogger.Log(value);
+            ErrorLogger.WriteToEventLog(value);
         }
     }
 

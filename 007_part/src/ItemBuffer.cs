@@ -67,7 +67,7 @@ public abstract class ItemBuffer<T> : BatchSource<T> where T : EventArgs, IResul
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.Log(ex);
+			ErrorLogger.WriteToEventLog(ex);
 			RaiseAlert();
 		}
 		finally
@@ -173,7 +173,7 @@ public class ResultChannel<T> where T : EventArgs, IResultItem
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.Log(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 		Completed?.Invoke(this, EventArgs.Empty);
 	}

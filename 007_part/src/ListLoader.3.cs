@@ -28,7 +28,7 @@ public partial class ListLoader
         }
         catch (Exception exception1)
         {
-            ErrorLogger.b(exception1);
+            ErrorLogger.ReportException(exception1);
         }
     }
 
@@ -92,7 +92,7 @@ public partial class ListLoader
                 }
                 catch (Exception exception1)
                 {
-                    ErrorLogger.b(exception1);
+                    ErrorLogger.ReportException(exception1);
                 }
                 items[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
                 ListViewItem item1 = new ListViewItem(items);

@@ -157,7 +157,7 @@ public partial class ListLoader
 					}
 					catch (Exception ex)
 					{
-						ErrorLogger.c(ex);
+						ErrorLogger.IgnoreException(ex);
 					}
 					this.AddServiceRow((type & 0x30) != 0 ? main : backup, Conversions.ToString(key.GetValue("DisplayName", name)), Conversions.ToString(key.GetValue("Start", "")), status, name);
 				}

@@ -125,7 +125,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -177,7 +177,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -216,7 +216,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     }
                     catch (Exception ex)
                     {
-                        ErrorLogger.b(ex);
+                        ErrorLogger.ReportException(ex);
                     }
                     Image image = null;
                     try
@@ -225,7 +225,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     }
                     catch (Exception ex)
                     {
-                        ErrorLogger.a(ex);
+                        ErrorLogger.WriteToEventLog(ex);
                     }
                     ImageInfoForm s = new ImageInfoForm(list, image, selectedCellValue_1.ToString());
                     s.ShowDialog();
@@ -233,12 +233,12 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             }
             catch (Exception ex)
             {
-                ErrorLogger.b(ex);
+                ErrorLogger.ReportException(ex);
             }
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -258,7 +258,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.b(ex);
+                    ErrorLogger.ReportException(ex);
                 }
                 finally
                 {
@@ -270,7 +270,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -292,7 +292,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
         finally
         {
@@ -318,7 +318,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
         finally
         {

@@ -65,7 +65,7 @@ public static class ProcessTracker
         }
         catch (Exception ex)
         {
-            ErrorLogger.TraceException(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
     
@@ -124,7 +124,7 @@ public static class ProcessTracker
         }
         catch (Exception ex)
         {
-            ErrorLogger.TraceException(ex);
+            ErrorLogger.WriteToEventLog(ex);
             return processUnknown;
         }
     }
@@ -219,7 +219,7 @@ public static class ProcessTracker
             }
             catch(Exception ex)
             {
-                ErrorLogger.TraceException(ex);
+                ErrorLogger.WriteToEventLog(ex);
             }
         });
     }

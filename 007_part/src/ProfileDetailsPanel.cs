@@ -915,7 +915,7 @@ public class ProfileDetailsPanel : BaseUserControl
         }
         catch (Exception Exc)
         {
-            ErrorLogger.c(Exc);
+            ErrorLogger.IgnoreException(Exc);
         }
     }
 }

@@ -126,7 +126,7 @@ public class ReportRow : UserControl
     }
     catch(Exception ex)
     {
-      ErrorLogger.c(ex);
+      ErrorLogger.IgnoreException(ex);
     }
   }
 

@@ -38,7 +38,7 @@ public class SampleSource
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.c(ex);
+			ErrorLogger.IgnoreException(ex);
 			return 0;
 		}
 	}

@@ -390,7 +390,7 @@ public class ScanControl : BaseUserControl, IRunable
 		}
 		catch (Exception ex)
 		{
-			this.Invoke(new MethodInvoker(() => ErrorLogger.b(ex)));
+			this.Invoke(new MethodInvoker(() => ErrorLogger.ReportException(ex)));
 		}
 		finally
 		{

@@ -35,7 +35,7 @@ public class ScanRequest : BaseUserControl
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.Log(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 		int files = 0;
 		for (int i = 0; i < top.Length && !cancel; i++)

@@ -82,7 +82,7 @@ namespace ShellIntegration
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.c(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		}
 
@@ -94,7 +94,7 @@ namespace ShellIntegration
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.c(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		}
 
@@ -155,7 +155,7 @@ namespace ShellIntegration
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.b(ex);
+				ErrorLogger.ReportException(ex);
 				return false;
 			}
 		}
@@ -173,7 +173,7 @@ namespace ShellIntegration
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.b(ex);
+				ErrorLogger.ReportException(ex);
 				return false;
 			}
 		}
@@ -216,7 +216,7 @@ namespace ShellIntegration
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.b(ex);
+				ErrorLogger.ReportException(ex);
 			}
 		}
 

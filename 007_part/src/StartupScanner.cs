@@ -100,7 +100,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -183,7 +183,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -196,7 +196,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
             return;
         }
 
@@ -217,13 +217,13 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
                 }
             }
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -257,7 +257,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -306,7 +306,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
     }
@@ -352,7 +352,7 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
 
                 }
 
@@ -362,7 +362,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
 
         }
     }
@@ -400,7 +400,7 @@ public  class StartupScanner
             shortcut.d(value);
             shortcut.j();
 
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -439,7 +439,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -458,7 +458,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
         try
         {
@@ -470,7 +470,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
         }
     }
 
@@ -488,7 +488,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
         try
@@ -503,7 +503,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
 
         }
     }
@@ -562,7 +562,7 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
 
                 }
 
@@ -571,7 +571,7 @@ public  class StartupScanner
         catch (Exception ex)
         {
             
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
 
     }

@@ -143,7 +143,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    TreeList1.EndUpdate();
 	}
 	catch (System.Exception ex) {
-	    ErrorLogger.b(ex);
+	    ErrorLogger.ReportException(ex);
 	}
     }
 
@@ -186,7 +186,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		TreeList1.Nodes.Remove(TreeList1.FocusedNode);
 	    }
 	    catch (System.Exception ex) {
-		ErrorLogger.b(ex);
+		ErrorLogger.ReportException(ex);
 	    }
 	}
     }
@@ -224,7 +224,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    }
 	}
 	catch (System.Exception ex) {
-	    ErrorLogger.b(ex);
+	    ErrorLogger.ReportException(ex);
 	}
     }
 
@@ -355,7 +355,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 7)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    }
 	    catch (System.Exception ex) {
-		ErrorLogger.b(ex);
+		ErrorLogger.ReportException(ex);
 	    }
 	}
     }

@@ -77,7 +77,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       }
       catch (Exception ex)
       {
-         ErrorLogger.c(ex);
+         ErrorLogger.IgnoreException(ex);
       }
    }
 
@@ -147,7 +147,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
       }
       catch (Exception ex)
       {
-         ErrorLogger.c(ex);
+         ErrorLogger.IgnoreException(ex);
       }
    }
 

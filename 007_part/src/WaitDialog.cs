@@ -58,7 +58,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -72,7 +72,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -86,7 +86,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     private void WaitDialog_Shown(object sender, System.EventArgs e)
@@ -101,7 +101,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -138,13 +138,13 @@ public class WaitDialog : BaseForm
                         }
                     )
                 );
-                ErrorLogger.a(error);
+                ErrorLogger.WriteToEventLog(error);
             }
             else
             {
                 ParentForm.Invoke(
                     new System.Windows.Forms.MethodInvoker(
-                        () => { ErrorLogger.b(error); }
+                        () => { ErrorLogger.ReportException(error); }
                     )
                 );
             }
@@ -158,7 +158,7 @@ public class WaitDialog : BaseForm
             }
             catch (System.Exception ex)
             {
-                ErrorLogger.c(ex);
+                ErrorLogger.IgnoreException(ex);
             }
         }
     }

@@ -41,12 +41,12 @@ public class ServicesTests
 	public void ErrorHandler_WritesTheLogFileItWasConfiguredWith()
 	{
 		string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".log");
-		ErrorLogger.a("AppTests", path, "", 0, "", "", "");
+		ErrorLogger.Configure("AppTests", path, "", 0, "", "", "");
 		try
 		{
-			ErrorLogger.a("first");
-			ErrorLogger.c(new InvalidOperationException());
-			ErrorLogger.TraceException(new InvalidOperationException());
+			ErrorLogger.LogMessage("first");
+			ErrorLogger.IgnoreException(new InvalidOperationException());
+			ErrorLogger.WriteToEventLog(new InvalidOperationException());
 			Assert.Equal(2, File.ReadAllLines(path).Length);
 		}
 		finally

@@ -33,8 +33,8 @@ Public Class UtilityTests
         ErrorLogger.Configure("VbTests", path, "", 0, "", "", "")
         Try
             ErrorLogger.LogMessage("first")
-            ExceptionLogger.Log(New InvalidOperationException())
-            ExceptionLogger.Log(New IOException())
+            ErrorLogger.WriteToEventLog(New InvalidOperationException())
+            ErrorLogger.WriteToEventLog(New IOException())
             Assert.Equal(2, File.ReadAllLines(path).Length)
         Finally
             File.Delete(path)
