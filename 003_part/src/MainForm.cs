@@ -530,7 +530,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (!Diagnostics2.b() && Diagnostics2.a() <= 0)
 		{
-			if (MessageBoxes.b(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
+			if (MessageBoxes.QuestionYesNo(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
 			{
 				return true;
 			}
@@ -642,7 +642,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						text = string.Join(", ", array.Take(array.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + array[array.Length - 1].RunableName;
 						text = text + " " + Resources.AreRunning;
 					}
-					if (MessageBoxes.b(text) != DialogResult.Yes)
+					if (MessageBoxes.QuestionYesNo(text) != DialogResult.Yes)
 					{
 						A.Cancel = true;
 						return;
@@ -650,7 +650,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				if (SmartBackup.c())
 				{
-					DialogResult result = MessageBoxes.a(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
+					DialogResult result = MessageBoxes.ShowQuestion(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
 					switch (result)
 					{
 					case DialogResult.Cancel:
@@ -720,7 +720,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnClearClick(object a, ItemClickEventArgs A)
 	{
-		if (MessageBoxes.b(Resources.CleanQuestion) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.CleanQuestion) == DialogResult.Yes)
 		{
 			BackgroundRunner.a(null, Resources.Clearing, delegate
 			{
@@ -732,7 +732,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnResetObserverClick(object a, ItemClickEventArgs A)
 	{
-		if (MessageBoxes.b(Resources.HDDObserverDefaults) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
 			SmartBackup.b();
 		}

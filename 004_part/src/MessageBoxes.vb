@@ -2,12 +2,12 @@
 ''' The program's message boxes.
 ''' </summary>
 Public Class MessageBoxes
-    Public Shared Function a(ByVal text As String, ByVal buttons As MessageBoxButtons) As DialogResult
+    Public Shared Function ShowQuestion(ByVal text As String, ByVal buttons As MessageBoxButtons) As DialogResult
         Return MessageBox.Show(text, Application.ProductName, buttons, MessageBoxIcon.Question)
     End Function
 
     Public Shared Function QuestionYesNo(ByVal text As String) As DialogResult
-        Return a(text, MessageBoxButtons.YesNo)
+        Return ShowQuestion(text, MessageBoxButtons.YesNo)
     End Function
 
     Public Shared Function b(ByVal text As String) As DialogResult

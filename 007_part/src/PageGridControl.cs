@@ -193,7 +193,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                 List<string> list = new List<string>();
                 if (!File.Exists(selectedCellValue.ToString()))
                 {
-                    MessageService.d(string.Format("00000000000000", selectedCellValue));
+                    MessageBoxes.d(string.Format("00000000000000", selectedCellValue));
                 }
                 else
                 {
@@ -249,7 +249,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             var selectedCellValue0 = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
             var selectedCellValue1 = int.Parse(gridView.GetSelectedRows().GetValue(0).ToString());
             EntryData entry = this.scanner.entries[selectedCellValue1];
-            if (MessageService.b(string.Format("0000000000000000", selectedCellValue0)) == DialogResult.Yes)
+            if (MessageBoxes.QuestionYesNo(string.Format("0000000000000000", selectedCellValue0)) == DialogResult.Yes)
             {
                 try
                 {

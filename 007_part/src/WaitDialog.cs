@@ -122,7 +122,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Threading.ThreadAbortException)
         {
-            MessageService.d(StringLookup.Resolve("", 1));
+            MessageBoxes.d(StringLookup.Resolve("", 1));
         }
         catch (System.Exception ex)
         {
@@ -134,7 +134,7 @@ public class WaitDialog : BaseForm
                     new System.Windows.Forms.MethodInvoker(
                         () =>
                         {
-                            MessageService.d(StringLookup.Resolve("", 3));
+                            MessageBoxes.d(StringLookup.Resolve("", 3));
                         }
                     )
                 );
