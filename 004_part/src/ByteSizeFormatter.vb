@@ -6,15 +6,13 @@ Public Module ByteSizeFormatter
             End If
         End If
         Dim value As Double = size
-        Dim units As String()
         Dim index As Integer
-        Dim names As String() = New String(4) {}
-        names(0) = ResourceStrings.GetString("", 2)
-        names(1) = ResourceStrings.GetString("", 4)
-        names(2) = ResourceStrings.GetString("", 3)
-        names(3) = ResourceStrings.GetString("", 4)
-        names(4) = ResourceStrings.GetString("", 6)
-        units = names
+        Dim units As String() = New String(4) {}
+        units(0) = ResourceStrings.GetString("", 2)
+        units(1) = ResourceStrings.GetString("", 4)
+        units(2) = ResourceStrings.GetString("", 3)
+        units(3) = ResourceStrings.GetString("", 4)
+        units(4) = ResourceStrings.GetString("", 6)
         index = 0
         Do While value >= 1024.0 AndAlso index + 1 < units.Length
             index += 1
