@@ -44,7 +44,7 @@ Public Module EntityMapper
 
     <Extension()>
     Public Function ToRecords(keys As IEnumerable(Of RawRecord)) As IEnumerable(Of InstalledProgram)
-        Return From k In keys Select uninfo = k.ToRecord Where uninfo IsNot Nothing
+        Return From k In keys Select program = k.ToRecord Where program IsNot Nothing
     End Function
 
 #End Region

@@ -1,10 +1,10 @@
 Public Module FlagHelper
-    Public Function HasFlag(Of T As IConvertible)(ByVal v1 As T,
-                                                     ByVal v2 As T) As Boolean
+    Public Function HasFlag(Of T As IConvertible)(ByVal value As T,
+                                                     ByVal flag As T) As Boolean
 
-        Dim l1 As ULong = Convert.ToUInt64(v1)
-        Dim l2 As ULong = Convert.ToUInt64(v2)
+        Dim valueBits As ULong = Convert.ToUInt64(value)
+        Dim flagBits As ULong = Convert.ToUInt64(flag)
 
-        Return (l1 And l2) = l2
+        Return (valueBits And flagBits) = flagBits
     End Function
 End Module

@@ -37,14 +37,14 @@ Public Module IconProvider
 #Region "Comma"
 
                 Dim iconIndex As Integer
-                Dim Match_Renamed As Match = patIconLocation.Match(filePath)
+                Dim locationMatch As Match = patIconLocation.Match(filePath)
 
-                If Match_Renamed.Success AndAlso
-                    Not String.IsNullOrEmpty(Match_Renamed.Groups(1).Value) AndAlso
-                    Not String.IsNullOrEmpty(Match_Renamed.Groups(2).Value) AndAlso
-                    Integer.TryParse(Match_Renamed.Groups(2).Value, iconIndex) Then
+                If locationMatch.Success AndAlso
+                    Not String.IsNullOrEmpty(locationMatch.Groups(1).Value) AndAlso
+                    Not String.IsNullOrEmpty(locationMatch.Groups(2).Value) AndAlso
+                    Integer.TryParse(locationMatch.Groups(2).Value, iconIndex) Then
 
-                    filePath = Match_Renamed.Groups(1).Value
+                    filePath = locationMatch.Groups(1).Value
 
                     Dim hLargeIcon = New IntPtr() {IntPtr.Zero}
                     Dim hSmallIcon = New IntPtr() {IntPtr.Zero}
@@ -58,11 +58,11 @@ Public Module IconProvider
 
 #End Region
 
-                If result Is Nothing AndAlso Match_Renamed.Success AndAlso
-                    Not String.IsNullOrEmpty(Match_Renamed.Groups(1).Value) AndAlso
-                    String.IsNullOrEmpty(Match_Renamed.Groups(2).Value) Then
+                If result Is Nothing AndAlso locationMatch.Success AndAlso
+                    Not String.IsNullOrEmpty(locationMatch.Groups(1).Value) AndAlso
+                    String.IsNullOrEmpty(locationMatch.Groups(2).Value) Then
 
-                    filePath = Match_Renamed.Groups(1).Value
+                    filePath = locationMatch.Groups(1).Value
                     result = GetShellIcon(filePath, size)
                 End If
 

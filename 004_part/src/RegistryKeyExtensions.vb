@@ -2,23 +2,23 @@ Imports Microsoft.Win32
 
 Public Module RegistryKeyExtensions
     <System.Runtime.CompilerServices.Extension> _
-    Public Iterator Function EnumerateSubKeys(ByVal key As RegistryKey, Optional ByVal look As RegistryViewKind = RegistryViewKind.Default, Optional ByVal n As Integer = 1, Optional ByVal lookup As Func(Of String, Boolean) = Nothing) As IEnumerable(Of RegistryKey)
+    Public Iterator Function EnumerateSubKeys(ByVal key As RegistryKey, Optional ByVal view As RegistryViewKind = RegistryViewKind.Default, Optional ByVal depth As Integer = 1, Optional ByVal filter As Func(Of String, Boolean) = Nothing) As IEnumerable(Of RegistryKey)
         If key Is Nothing Then
             Return
         End If
 
-        For Each sub_name In key.GetSubKeyNames()
-            Dim child = RegistryHelper.OpenKeyRaw(key, sub_name, False, look)
+        For Each subKeyName In key.GetSubKeyNames()
+            Dim child = RegistryHelper.OpenKeyRaw(key, subKeyName, False, view)
 
-            If n > 1 Then
-                For Each nested In EnumerateSubKeys(child, look, n - 1, lookup)
+            If depth > 1 Then
+                For Each nested In EnumerateSubKeys(child, view, depth - 1, filter)
                     Yield nested
                 Next
             End If
 
-            If lookup IsNot Nothing AndAlso lookup(sub_name) Then
+            If filter IsNot Nothing AndAlso filter(subKeyName) Then
                 Yield child
-            ElseIf lookup Is Nothing Then
+            ElseIf filter Is Nothing Then
                 Yield child
             Else
                 child?.Dispose()

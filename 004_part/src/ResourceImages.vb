@@ -18,8 +18,8 @@ Public Module ResourceImages
                 Return result
             End If
             Throw New Exception(My.Resources.ImagesDllFindIconResource & resourceName & " )")
-        Catch imagesIcons As Exception
-            Throw New Exception(My.Resources.ImagesDllGetIconResError & resourceName & ")", imagesIcons)
+        Catch ex As Exception
+            Throw New Exception(My.Resources.ImagesDllGetIconResError & resourceName & ")", ex)
         End Try
     End Function
 
@@ -45,8 +45,8 @@ Public Module ResourceImages
             End If
             Throw New Exception(String.Format(My.Resources.ImagesDllFindImageResource, My.Resources.ImagesDllImageResFileName, resourceName, My.Resources.ImagesDllReadImageRes))
 
-        Catch imagesImg As Exception
-            Throw New Exception(My.Resources.ImagesDllReadImageRes & resourceName & My.Resources.ImagesDllReadImagesError, imagesImg)
+        Catch ex As Exception
+            Throw New Exception(My.Resources.ImagesDllReadImageRes & resourceName & My.Resources.ImagesDllReadImagesError, ex)
         End Try
     End Function
 
@@ -68,8 +68,8 @@ Public Module ResourceImages
                 Return image
             End If
             Throw New Exception(String.Format(My.Resources.ResourceNotFound, resourceName, _mainAsm))
-        Catch availImg As Exception
-            Throw New Exception(String.Format(My.Resources.CantReadAvailableImageFile, resourceName, _mainAsm), availImg)
+        Catch ex As Exception
+            Throw New Exception(String.Format(My.Resources.CantReadAvailableImageFile, resourceName, _mainAsm), ex)
         End Try
     End Function
 

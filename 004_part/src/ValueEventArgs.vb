@@ -1,15 +1,15 @@
-Public Class ValueEventArgs(Of T0)
+Public Class ValueEventArgs(Of T)
     Inherits EventArgs
-    Public Sub New(ByVal value As T0)
+    Public Sub New(ByVal value As T)
         MyBase.New()
-        Me.m_t0 = value
+        Me.m_value = value
     End Sub
 
-    Public ReadOnly Property Value As T0
+    Public ReadOnly Property Value As T
         Get
-            Return m_t0
+            Return m_value
         End Get
     End Property
 
-    Private ReadOnly m_t0 As T0
+    Private ReadOnly m_value As T
 End Class
