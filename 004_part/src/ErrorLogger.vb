@@ -63,7 +63,7 @@ Public Module ErrorLogger
             LogMessage(ex.ToString())
             Dim text As String = String.Format(ResourceStrings.GetString("", 6), If(message, ex.Message), Environment.NewLine)
             If MessageBox.Show(text, s_appName, MessageBoxButtons.YesNo, MessageBoxIcon.Hand) = DialogResult.Yes Then
-                DirectCast(reportForm, Form).ShowDialog()
+                reportForm.ShowDialog()
             End If
         Catch
         End Try
