@@ -7,18 +7,18 @@ Public Module EntityMapper
     <Extension()>
     Public Function ToRecord(key As RawRecord) As InstalledProgram
         With key
-            Dim KeyTokens = .Entries.ToDictionary(Function(value) value.Key, Function(value) value.Value)
-            Dim KeyLVTokens = .NumericEntries.ToDictionary(Function(value) value.Name, Function(value) value.Value)
-            Dim DisplayName As String = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
+            Dim StringValues = .Entries.ToDictionary(Function(value) value.Key, Function(value) value.Value)
+            Dim NumericValues = .NumericEntries.ToDictionary(Function(value) value.Name, Function(value) value.Value)
+            Dim DisplayName As String = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 6), "")
 
-            If DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 3), 0L) = 1L OrElse
-                String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 3) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 7), "") = ResourceStrings.GetString("", 3) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 4) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "") = ResourceStrings.GetString("", 2) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "") = ResourceStrings.GetString("", 3) OrElse
-                Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "")) OrElse
+            If DictionaryExtensions.GetValueOrDefault(NumericValues, ResourceStrings.GetString("", 3), 0L) = 1L OrElse
+                String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 5), "")) OrElse
+                DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 7), "") = ResourceStrings.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 4) OrElse
+                DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 1), "") = ResourceStrings.GetString("", 2) OrElse
+                DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 0), "") = ResourceStrings.GetString("", 3) OrElse
+                Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 1), "")) OrElse
                 String.IsNullOrWhiteSpace(DisplayName) Then Return Nothing
 
             Dim InstallLocation As String = RetrieveInstallLocation(key)
@@ -27,15 +27,15 @@ Public Module EntityMapper
             With Program
                 .Icon = If(Not String.IsNullOrWhiteSpace(InstallLocation), IconCache.GetIconBitmap(InstallLocation, IconSize.Large), Nothing)
                 .DisplayName = DisplayName
-                .Publisher = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
-                .SizeBytes = DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 7), 0L)
-                .InstallLocation = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")
-                .InstallDate = RetrieveInstallDate(KeyTokens)
-                .Version = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
-                .UninstallString = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
-                .Comments = RetrieveDisplayVersion(KeyTokens)
-                .HelpLink = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 2), "")
-                .IconPath = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "")
+                .Publisher = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 4), "")
+                .SizeBytes = DictionaryExtensions.GetValueOrDefault(NumericValues, ResourceStrings.GetString("", 7), 0L)
+                .InstallLocation = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 5), "")
+                .InstallDate = RetrieveInstallDate(StringValues)
+                .Version = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 6), "")
+                .UninstallString = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 4), "")
+                .Comments = RetrieveDisplayVersion(StringValues)
+                .HelpLink = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 2), "")
+                .IconPath = DictionaryExtensions.GetValueOrDefault(StringValues, ResourceStrings.GetString("", 0), "")
             End With
 
             Return Program
@@ -49,11 +49,11 @@ Public Module EntityMapper
 
 #End Region
 
-    Private Function RetrieveInstallDate(keyTokens As IDictionary(Of String, String)) As DateTime
+    Private Function RetrieveInstallDate(values As IDictionary(Of String, String)) As DateTime
         Dim installDateRegistryValue As String = Nothing
         Dim installDate As New DateTime
 
-        If keyTokens.TryGetValue(ResourceStrings.GetString("", 7), installDateRegistryValue) AndAlso
+        If values.TryGetValue(ResourceStrings.GetString("", 7), installDateRegistryValue) AndAlso
             Not DateTime.TryParse(installDateRegistryValue, installDate) Then
             Try
                 Dim year, month, day As Integer
