@@ -28,8 +28,8 @@ namespace Interfaces
 		public static Boolean IsDisabled(Object obj, Boolean onXP)
 		{
 			Type type = obj.GetType ();
-			var disabledOnVista = Attribute.GetCustomAttribute (type, typeof (VistaOnlyAttribute)) != null;
-			return onXP ? disabledOnVista : disabledOnVista && !IsOnVista;
+			var markedVistaOnly = Attribute.GetCustomAttribute (type, typeof (VistaOnlyAttribute)) != null;
+			return onXP ? markedVistaOnly : markedVistaOnly && !IsOnVista;
 		}
 
 		public static Boolean IsVistaOnly(Object obj)
@@ -38,8 +38,7 @@ namespace Interfaces
 				return false;
 			}
 			Type type = obj.GetType ();
-			var disabledOnVista = Attribute.GetCustomAttribute (type, typeof (VistaOnlyAttribute)) != null;
-			return disabledOnVista;
+			return Attribute.GetCustomAttribute (type, typeof (VistaOnlyAttribute)) != null;
 		}
 	}
 }
