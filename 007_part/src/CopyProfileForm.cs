@@ -114,7 +114,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception x)
             {
-                ErrorLogger.Log(x);
+                ErrorLogger.WriteToEventLog(x);
             }
 
             Close();
@@ -156,7 +156,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception ex)
         {
-            ErrorLogger.Log(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
 
         try
@@ -188,7 +188,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception ex)
         {
-            ErrorLogger.Log(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -210,7 +210,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception ex)
         {
-            ErrorLogger.Log(ex);
+            ErrorLogger.WriteToEventLog(ex);
             return;
         }
 
@@ -438,7 +438,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception ex)
             {
-                ErrorLogger.Log(ex);
+                ErrorLogger.WriteToEventLog(ex);
             }
         }
 
@@ -486,7 +486,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception ex)
         {
-            ErrorLogger.Log(ex);
+            ErrorLogger.WriteToEventLog(ex);
             throw;
         }
     }
@@ -504,7 +504,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception ex)
             {
-                ErrorLogger.Log(ex);
+                ErrorLogger.WriteToEventLog(ex);
                 throw;
             }
 
@@ -522,7 +522,7 @@ public class CopyProfileForm : BaseForm
             }
             catch (Exception ex)
             {
-                ErrorLogger.Log(ex);
+                ErrorLogger.WriteToEventLog(ex);
                 throw;
             }
 
@@ -564,7 +564,7 @@ public class CopyProfileForm : BaseForm
         }
         catch (Exception ex)
         {
-            ErrorLogger.Log(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
 
         Close();

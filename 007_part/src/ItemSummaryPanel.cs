@@ -31,7 +31,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	}
 	void OnSettingChanged(object sender, CatalogChangedArgs e)
 	{
-		if (e.b() == StringLookup.Resolve("", 0))
+		if (e.GetKey() == StringLookup.Resolve("", 0))
 		{
 			SetCatalog(catalog);
 		}
@@ -41,7 +41,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 		InitializeComponent();
 		base.Title = StringLookup.Resolve("", 6);
 		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 6));
-		SettingsStore.a(OnSettingChanged);
+		SettingsStore.AddChangedHandler(OnSettingChanged);
 	}
 	protected override void Dispose(bool disposing)
 	{

@@ -27,7 +27,7 @@ public partial class ListLoader
         }
         catch (Exception exception1)
         {
-            ErrorLogger.b(exception1);
+            ErrorLogger.ReportException(exception1);
         }
     }
 
@@ -88,7 +88,7 @@ public partial class ListLoader
                 }
                 catch (Exception exception1)
                 {
-                    ErrorLogger.b(exception1);
+                    ErrorLogger.ReportException(exception1);
                 }
                 items[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
                 ListViewItem row = new ListViewItem(items);

@@ -380,7 +380,7 @@ public class ScanControl : BaseUserControl, IRunable
 		}
 		catch (Exception ex)
 		{
-			this.Invoke(new MethodInvoker(() => ErrorLogger.b(ex)));
+			this.Invoke(new MethodInvoker(() => ErrorLogger.ReportException(ex)));
 		}
 		finally
 		{

@@ -127,13 +127,13 @@ public class ScanForm : BaseUserControl
 				{
 					if (listViewItem.Tag == "RegistryKey")
 					{
-						keys.Add(RegistryHelper.b(listViewItem.Text));
+						keys.Add(RegistryHelper.OpenKeyByName(listViewItem.Text));
 					}
 				}
 			}
 		}
 		bool pathsDeleted = IconProvider.DeletePaths(paths);
-		bool keysDeleted = RegistryHelper.a(keys);
+		bool keysDeleted = RegistryHelper.DeleteKeyTrees(keys);
 		if (ScanForm.scanEngine != null && pathsDeleted && keysDeleted)
 		{
 			MessageBox.Show("Seçilen öğeler silindi.", "Bilgi");

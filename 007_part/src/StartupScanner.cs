@@ -100,7 +100,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -183,7 +183,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -196,7 +196,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
             return;
         }
 
@@ -217,13 +217,13 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
                 }
             }
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 
@@ -257,7 +257,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -306,7 +306,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
     }
@@ -352,7 +352,7 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
 
                 }
 
@@ -362,7 +362,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
 
         }
     }
@@ -396,7 +396,7 @@ public  class StartupScanner
             shortcut.SetTarget(value);
             shortcut.Save();
 
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -435,7 +435,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
 
@@ -454,7 +454,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
         try
         {
@@ -466,7 +466,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
         }
     }
 
@@ -482,7 +482,7 @@ public  class StartupScanner
         }
         catch (Exception ex)
         {
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
 
         }
         try
@@ -495,7 +495,7 @@ public  class StartupScanner
         }
         catch (Exception ex2)
         {
-            ErrorLogger.a(ex2);
+            ErrorLogger.WriteToEventLog(ex2);
 
         }
     }
@@ -554,7 +554,7 @@ public  class StartupScanner
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.a(ex);
+                    ErrorLogger.WriteToEventLog(ex);
 
                 }
 
@@ -563,7 +563,7 @@ public  class StartupScanner
         catch (Exception ex)
         {
             
-            ErrorLogger.a(ex);
+            ErrorLogger.WriteToEventLog(ex);
         }
 
     }
