@@ -23,7 +23,7 @@ internal sealed partial class MainForm
 	private void d()
 	{
 		this.dataSource = Hardware;
-		ModuleContent[] contents = this.pages.SelectMany(page => page.a).SelectMany(entry => entry.f.c()).ToArray();
+		BaseUserControl[] contents = this.pages.SelectMany(page => page.a).SelectMany(entry => entry.f.c()).ToArray();
 		this.panelObservers = contents.OfType<ReportView>().Select(view => new PanelObserver(view.RefreshRows))
 			.Concat(contents.OfType<ProfileDetailsPanel>().Select(panel => new PanelObserver(panel.BindData))).ToArray();
 		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
@@ -116,7 +116,7 @@ internal class StateChangedArgs : EventArgs
 }
 
 // The page of one drive: its SMART readings, read again on each show, and its state changes told to the main window.
-internal class DiskContent : ModuleContent
+internal class DiskContent : BaseUserControl
 {
 	private readonly SmartReader reader;
 	private readonly int index;

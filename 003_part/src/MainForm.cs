@@ -224,7 +224,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		{
 			foreach (ModuleEntry item in array[i].a)
 			{
-				foreach (ModuleContent item2 in item.f.c())
+				foreach (BaseUserControl item2 in item.f.c())
 				{
 					if (item2 is IRunable runable)
 					{
@@ -303,7 +303,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				{
 					this.navigator.a(hddInfo);
 				}
-				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
+				ModuleEntry entry = new ModuleEntry(new ContentGroup(new BaseUserControl[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
 				int added = page.bk.Count;
 				page.AddTool(entry);

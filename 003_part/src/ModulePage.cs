@@ -73,7 +73,7 @@ internal class ModulePage : RibbonPage
     {
         if (tool.Owner.c() != null && tool.Owner.c().Length == 1)
         {
-            ModuleContent content = tool.Owner.c()[0];
+            BaseUserControl content = tool.Owner.c()[0];
             if (content.Commands != null)
             {
                 foreach (CommandItem item in content.Commands)

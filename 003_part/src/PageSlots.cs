@@ -41,14 +41,14 @@ internal class NavigatorContent : DiskHealthPanel
 // The content of a ribbon entry: its pages, one under the other, under a header with the entry's caption.
 internal class ContentGroup : Panel
 {
-	private readonly ModuleContent[] contents;
+	private readonly BaseUserControl[] contents;
 	private readonly Label header = new Label { Dock = DockStyle.Top, Height = 24, Font = new System.Drawing.Font(Control.DefaultFont.FontFamily, 11f) };
 
-	public ContentGroup(ModuleContent[] contents)
+	public ContentGroup(BaseUserControl[] contents)
 	{
 		this.contents = contents;
 		AutoScroll = true;
-		foreach (ModuleContent content in Enumerable.Reverse(contents))
+		foreach (BaseUserControl content in Enumerable.Reverse(contents))
 		{
 			content.Dock = contents.Length == 1 ? DockStyle.Fill : DockStyle.Top;
 			Controls.Add(content);
@@ -56,7 +56,7 @@ internal class ContentGroup : Panel
 		Controls.Add(header);
 	}
 
-	public ModuleContent[] c() => contents;
+	public BaseUserControl[] c() => contents;
 
 	// Whether opening it is a long job to run behind the wait dialog.
 	public bool a() => contents.Any(content => content.OpensSlowly);

@@ -1,7 +1,6 @@
-global using ModuleContent = BaseUserControl;
 using System.Windows.Forms;
 
-// The base of every page (003 calls it ModuleContent): a title strip on top, the page's caption on it,
+// The base of every page: a title strip on top, the page's caption on it,
 // and the commands the ribbon shows for the page.
 public class BaseUserControl : UserControl
 {

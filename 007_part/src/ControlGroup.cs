@@ -1,2 +1,0 @@
-// ControlGroup (003) is ColumnLayoutPanel.
-global using ControlGroup = ColumnLayoutPanel;
