@@ -1,5 +1,5 @@
-// The hidden texts of ScanControl, as StringLookup.Resolve takes them; their encoded values are not in the
-// tree, so each is empty (what an empty hidden string gives at run time).
+// The hidden texts of ScanControl, as StringLookup.Resolve takes them; each is empty (what an empty hidden
+// string gives at run time).
 internal static class Constants
 {
 	internal const string str_MetroBlue = "", str_All = "", str_Size = "", str_Windows = "", str_Office = "", str_Chrome = "",
