@@ -185,25 +185,25 @@ public class PageGridControl : BaseUserControl, IRefreshable2
     {
         try
         {
-            var selectedCellValue = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["0"]);
-            var selectedCellValue_1 = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
+            var path = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["0"]);
+            var name = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
             
             try
             {
                 List<string> list = new List<string>();
-                if (!File.Exists(selectedCellValue.ToString()))
+                if (!File.Exists(path.ToString()))
                 {
-                    MessageBoxes.d(string.Format("00000000000000", selectedCellValue));
+                    MessageBoxes.d(string.Format("00000000000000", path));
                 }
                 else
                 {
-                    FileVersionInfo versionInfo = FileVersionInfo.GetVersionInfo(selectedCellValue.ToString());
+                    FileVersionInfo versionInfo = FileVersionInfo.GetVersionInfo(path.ToString());
                     try
                     {
-                        list.Add(selectedCellValue_1.ToString());
+                        list.Add(name.ToString());
                         list.Add(versionInfo.OriginalFilename);
                         list.Add(versionInfo.InternalName);
-                        list.Add(selectedCellValue.ToString());
+                        list.Add(path.ToString());
                         list.Add(versionInfo.ProductName);
                         list.Add(versionInfo.ProductVersion);
                         list.Add(versionInfo.CompanyName);
@@ -221,14 +221,13 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     Image image = null;
                     try
                     {
-                        image = IconExtractor.GetShellFileIcon(selectedCellValue.ToString(), IconExtractor.IconSize.Large, "").ToBitmap();
+                        image = IconExtractor.GetShellFileIcon(path.ToString(), IconExtractor.IconSize.Large, "").ToBitmap();
                     }
                     catch (Exception ex)
                     {
                         ErrorLogger.WriteToEventLog(ex);
                     }
-                    ImageInfoForm s = new ImageInfoForm(list, image, selectedCellValue_1.ToString());
-                    s.ShowDialog();
+                    new ImageInfoForm(list, image, name.ToString()).ShowDialog();
                 }
             }
             catch (Exception ex)
@@ -246,10 +245,10 @@ public class PageGridControl : BaseUserControl, IRefreshable2
     {
         try
         {
-            var selectedCellValue0 = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
-            var selectedCellValue1 = int.Parse(gridView.GetSelectedRows().GetValue(0).ToString());
-            EntryData entry = this.scanner.entries[selectedCellValue1];
-            if (MessageBoxes.QuestionYesNo(string.Format("0000000000000000", selectedCellValue0)) == DialogResult.Yes)
+            var name = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
+            var rowHandle = int.Parse(gridView.GetSelectedRows().GetValue(0).ToString());
+            EntryData entry = this.scanner.entries[rowHandle];
+            if (MessageBoxes.QuestionYesNo(string.Format("0000000000000000", name)) == DialogResult.Yes)
             {
                 try
                 {
@@ -282,9 +281,9 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             this.Cursor = Cursors.WaitCursor;
             this.scanner.Scan();
             this.rowCounter = 0;
-            foreach (EntryData r in this.scanner.entries)
+            foreach (EntryData entry in this.scanner.entries)
             {
-                this.table.Rows.Add(this.rowCounter, r.Key, r.IsEnabled, r.Detail, r.IsVisible, r.IsSelected, r.Category);
+                this.table.Rows.Add(this.rowCounter, entry.Key, entry.IsEnabled, entry.Detail, entry.IsVisible, entry.IsSelected, entry.Category);
                 this.rowCounter++;
             }
 
@@ -310,11 +309,10 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         try
         {
             this.Cursor = Cursors.WaitCursor;
-            var selectedCellValue = int.Parse(this.gridView.GetSelectedRows().GetValue(0).ToString());
-            EntryData entry = this.scanner.entries[selectedCellValue];
-            string @string = this.gridView.GetRowCellDisplayText(selectedCellValue, this.gridView.Columns["#"]);
-            bool flag = @string == "0";
-            this.scanner.SetEntryEnabled(entry, flag);
+            var rowHandle = int.Parse(this.gridView.GetSelectedRows().GetValue(0).ToString());
+            EntryData entry = this.scanner.entries[rowHandle];
+            string state = this.gridView.GetRowCellDisplayText(rowHandle, this.gridView.Columns["#"]);
+            this.scanner.SetEntryEnabled(entry, state == "0");
         }
         catch (Exception ex)
         {
