@@ -128,7 +128,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		//
 		//bar1
 		//
-		this.bar1.BarName = Conversions.ToString("Tools");
+		this.bar1.BarName = "Tools";
 		this.bar1.DockCol = 0;
 		this.bar1.DockRow = 1;
 		this.bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top;
@@ -136,25 +136,25 @@ public sealed partial class SystemToolsControl : BaseUserControl
 			new DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, this.BarButtonItem1, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph),
 			new DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, this.BarButtonItem2, string.Empty, true, true, true, 0, null, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)
 		});
-		this.bar1.Text = Conversions.ToString("Tools");
+		this.bar1.Text = "Tools";
 		//
 		//BarButtonItem1
 		//
-		this.BarButtonItem1.Caption = Conversions.ToString("Quick Browser");
+		this.BarButtonItem1.Caption = "Quick Browser";
 		this.BarButtonItem1.Id = 0;
-		this.BarButtonItem1.Name = Conversions.ToString("BarButtonItem1");
+		this.BarButtonItem1.Name = "BarButtonItem1";
 		this.BarButtonItem1.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Bar_Btn_Click);
 		//
 		//BarButtonItem2
 		//
-		this.BarButtonItem2.Caption = Conversions.ToString("Delete Shortcut");
+		this.BarButtonItem2.Caption = "Delete Shortcut";
 		this.BarButtonItem2.Id = 1;
-		this.BarButtonItem2.Name = Conversions.ToString("BarButtonItem2");
+		this.BarButtonItem2.Name = "BarButtonItem2";
 		this.BarButtonItem2.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Tweak_Delete_All_Click);
 		//
 		//bar2
 		//
-		this.bar2.BarName = Conversions.ToString("Main menu");
+		this.bar2.BarName = "Main menu";
 		this.bar2.DockCol = 0;
 		this.bar2.DockRow = 0;
 		this.bar2.DockStyle = DevExpress.XtraBars.BarDockStyle.Top;
@@ -163,20 +163,20 @@ public sealed partial class SystemToolsControl : BaseUserControl
 			new DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, this.BarButtonItem4, string.Empty, true, true, true, 0, null, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)
 		});
 		this.bar2.OptionsBar.UseWholeRow = true;
-		this.bar2.Text = Conversions.ToString("Main menu");
+		this.bar2.Text = "Main menu";
 		//
 		//BarButtonItem3
 		//
-		this.BarButtonItem3.Caption = Conversions.ToString("Show Shortcuts");
+		this.BarButtonItem3.Caption = "Show Shortcuts";
 		this.BarButtonItem3.Id = 2;
-		this.BarButtonItem3.Name = Conversions.ToString("BarButtonItem3");
+		this.BarButtonItem3.Name = "BarButtonItem3";
 		this.BarButtonItem3.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Main_Panel_Program);
 		//
 		//BarButtonItem4
 		//
-		this.BarButtonItem4.Caption = Conversions.ToString("Add Shortcut");
+		this.BarButtonItem4.Caption = "Add Shortcut";
 		this.BarButtonItem4.Id = 3;
-		this.BarButtonItem4.Name = Conversions.ToString("BarButtonItem4");
+		this.BarButtonItem4.Name = "BarButtonItem4";
 		this.BarButtonItem4.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Panel_Main);
 		//
 		//barDockControl1
@@ -300,34 +300,34 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		//
 		//TreeListColumn1
 		//
-		this.TreeListColumn1.Caption = Conversions.ToString("Name");
-		this.TreeListColumn1.FieldName = Conversions.ToString("Type");
+		this.TreeListColumn1.Caption = "Name";
+		this.TreeListColumn1.FieldName = "Type";
 		this.TreeListColumn1.MinWidth = 207;
-		this.TreeListColumn1.Name = Conversions.ToString("TreeListColumn1");
+		this.TreeListColumn1.Name = "TreeListColumn1";
 		this.TreeListColumn1.Visible = true;
 		this.TreeListColumn1.VisibleIndex = 0;
 		this.TreeListColumn1.Width = 339;
 		//
 		//TreeListColumn2
 		//
-		this.TreeListColumn2.Caption = Conversions.ToString("Value");
-		this.TreeListColumn2.FieldName = Conversions.ToString("Data");
-		this.TreeListColumn2.Name = Conversions.ToString("TreeListColumn2");
+		this.TreeListColumn2.Caption = "Value";
+		this.TreeListColumn2.FieldName = "Data";
+		this.TreeListColumn2.Name = "TreeListColumn2";
 		this.TreeListColumn2.Visible = true;
 		this.TreeListColumn2.VisibleIndex = 1;
 		this.TreeListColumn2.Width = 540;
 		//
 		//TreeListColumn3
 		//
-		this.TreeListColumn3.Caption = Conversions.ToString("Extra");
-		this.TreeListColumn3.FieldName = Conversions.ToString("Data");
-		this.TreeListColumn3.Name = Conversions.ToString("TreeListColumn3");
+		this.TreeListColumn3.Caption = "Extra";
+		this.TreeListColumn3.FieldName = "Data";
+		this.TreeListColumn3.Name = "TreeListColumn3";
 		//
 		//TreeListColumn4
 		//
-		this.TreeListColumn4.Caption = Conversions.ToString("Data");
-		this.TreeListColumn4.FieldName = Conversions.ToString("Extra");
-		this.TreeListColumn4.Name = Conversions.ToString("TreeListColumn4");
+		this.TreeListColumn4.Caption = "Data";
+		this.TreeListColumn4.FieldName = "Extra";
+		this.TreeListColumn4.Name = "TreeListColumn4";
 		//
 		//ImageList3
 		//
@@ -361,13 +361,13 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		//
 		//Bar3
 		//
-		this.Bar3.BarName = Conversions.ToString("Tools");
+		this.Bar3.BarName = "Tools";
 		this.Bar3.DockCol = 0;
 		this.Bar3.DockRow = 0;
 		this.Bar3.DockStyle = DevExpress.XtraBars.BarDockStyle.Top;
 		this.Bar3.OptionsBar.MultiLine = true;
 		this.Bar3.OptionsBar.UseWholeRow = true;
-		this.Bar3.Text = Conversions.ToString("Tools");
+		this.Bar3.Text = "Tools";
 		//
 		//barDockControl5
 		//

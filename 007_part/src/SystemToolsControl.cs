@@ -28,10 +28,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	Load += _Main_Panel_Program_Activate;
 	_Kernel = new ShellIntegration.ShellRegistry();
 	InitializeComponent();
-	GroupControl1.LookAndFeel.SkinName = Conversions.ToString("Money Twins");
-	GroupControl2.LookAndFeel.SkinName = Conversions.ToString("Onion Sky");
-	PictureEdit2.Image = (Image)ImageLoader.b(Conversions.ToString("a8ebdd05-0e75-44a1-9505-21f2a2be2bd6"));
-	PictureEdit4.Image = (Image)ImageLoader.b(Conversions.ToString("6268e060-1d53-41f8-a3aa-509cac2c0d52"));
+	GroupControl1.LookAndFeel.SkinName = "Money Twins";
+	GroupControl2.LookAndFeel.SkinName = "Onion Sky";
+	PictureEdit2.Image = (Image)ImageLoader.b("a8ebdd05-0e75-44a1-9505-21f2a2be2bd6");
+	PictureEdit4.Image = (Image)ImageLoader.b("6268e060-1d53-41f8-a3aa-509cac2c0d52");
 
     // Shortcuts Menu
 	ContextMenuStrip shortcutMenu;
@@ -39,8 +39,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	{
 		ImageScalingSize = new System.Drawing.Size(24, 24)
 	};
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351")), new EventHandler(this._UI_Shortcuts));
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.b(Conversions.ToString("81a2c086-0e49-4e1c-b706-81f7d6268f94")), new EventHandler(this._Shortcut_Click));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.b("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"), new EventHandler(this._UI_Shortcuts));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.b("81a2c086-0e49-4e1c-b706-81f7d6268f94"), new EventHandler(this._Shortcut_Click));
 	TreeList1.ContextMenuStrip = shortcutMenu;
 
     // Disable customization for this control
@@ -51,47 +51,47 @@ public sealed partial class SystemToolsControl : BaseUserControl
     // Set captions
 	ApplyCaptions();
 
-	BarButtonItem1.Glyph = (Image)ImageLoader.b(Conversions.ToString("6610dceb-5487-44f7-8b21-e6fb8939c71a"));
-	BarButtonItem2.Glyph = (Image)ImageLoader.b(Conversions.ToString("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"));
+	BarButtonItem1.Glyph = (Image)ImageLoader.b("6610dceb-5487-44f7-8b21-e6fb8939c71a");
+	BarButtonItem2.Glyph = (Image)ImageLoader.b("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351");
 
 	PanelControl2.AutoScroll = true;
     }
 
     private void ApplyCaptions()
     {
-	bar1.BarName = Conversions.ToString(StringLookup.Resolve("", 4));
-	bar1.Text = Conversions.ToString(StringLookup.Resolve("", 6));
-	BarButtonItem1.Caption = Conversions.ToString(StringLookup.Resolve("", 1));
-	BarButtonItem2.Caption = Conversions.ToString(StringLookup.Resolve("", 6));
-	bar2.BarName = Conversions.ToString("Main menu");
-	bar2.Text = Conversions.ToString("Main menu");
-	BarButtonItem3.Caption = Conversions.ToString(StringLookup.Resolve("", 3));
-	this.BarButtonItem4.Caption = Conversions.ToString(StringLookup.Resolve("", 8));
-	TreeListColumn1.Caption = Conversions.ToString(StringLookup.Resolve("", 6));
-	TreeListColumn2.Caption = Conversions.ToString(StringLookup.Resolve("", 3));
-	Bar3.BarName = Conversions.ToString(StringLookup.Resolve("", 4));
-	Bar3.Text = Conversions.ToString("Remove Tweaks");
-	GroupControl2.Text = Conversions.ToString(StringLookup.Resolve("", 4));
-	this.Button3.Text = Conversions.ToString(StringLookup.Resolve("", 4));
-	this.Button7.Text = Conversions.ToString(StringLookup.Resolve("", 2));
-	this.Button8.Text = Conversions.ToString(StringLookup.Resolve("", 8));
-	this.Button9.Text = Conversions.ToString(StringLookup.Resolve("", 7));
-	Button2.Text = Conversions.ToString(StringLookup.Resolve("", 5));
-	GroupControl1.Text = Conversions.ToString(StringLookup.Resolve("", 3));
-	this.Button12.Text = Conversions.ToString(StringLookup.Resolve("", 6));
-	Button6.Text = Conversions.ToString(StringLookup.Resolve("", 5));
-	this.GroupBox5.Text = Conversions.ToString(StringLookup.Resolve("", 0));
-	Button13.Text = Conversions.ToString(StringLookup.Resolve("", 1));
-	this.GroupBox1.Text = Conversions.ToString(StringLookup.Resolve("", 2));
-	Button4.Text = Conversions.ToString(StringLookup.Resolve("", 0));
-	Button14.Text = Conversions.ToString(StringLookup.Resolve("", 6));
-	GroupBox4.Text = Conversions.ToString(StringLookup.Resolve("", 5));
-	Button10.Text = Conversions.ToString(StringLookup.Resolve("", 5));
-	this.Button11.Text = Conversions.ToString(StringLookup.Resolve("", 0));
-	GroupBox7.Text = Conversions.ToString(StringLookup.Resolve("", 2));
-	this.Button1.Text = Conversions.ToString(StringLookup.Resolve("", 4));
-	Button5.Text = Conversions.ToString(StringLookup.Resolve("", 7));
-	this.GroupBox3.Text = Conversions.ToString(StringLookup.Resolve("", 5));
+	bar1.BarName = StringLookup.Resolve("", 4);
+	bar1.Text = StringLookup.Resolve("", 6);
+	BarButtonItem1.Caption = StringLookup.Resolve("", 1);
+	BarButtonItem2.Caption = StringLookup.Resolve("", 6);
+	bar2.BarName = "Main menu";
+	bar2.Text = "Main menu";
+	BarButtonItem3.Caption = StringLookup.Resolve("", 3);
+	this.BarButtonItem4.Caption = StringLookup.Resolve("", 8);
+	TreeListColumn1.Caption = StringLookup.Resolve("", 6);
+	TreeListColumn2.Caption = StringLookup.Resolve("", 3);
+	Bar3.BarName = StringLookup.Resolve("", 4);
+	Bar3.Text = "Remove Tweaks";
+	GroupControl2.Text = StringLookup.Resolve("", 4);
+	this.Button3.Text = StringLookup.Resolve("", 4);
+	this.Button7.Text = StringLookup.Resolve("", 2);
+	this.Button8.Text = StringLookup.Resolve("", 8);
+	this.Button9.Text = StringLookup.Resolve("", 7);
+	Button2.Text = StringLookup.Resolve("", 5);
+	GroupControl1.Text = StringLookup.Resolve("", 3);
+	this.Button12.Text = StringLookup.Resolve("", 6);
+	Button6.Text = StringLookup.Resolve("", 5);
+	this.GroupBox5.Text = StringLookup.Resolve("", 0);
+	Button13.Text = StringLookup.Resolve("", 1);
+	this.GroupBox1.Text = StringLookup.Resolve("", 2);
+	Button4.Text = StringLookup.Resolve("", 0);
+	Button14.Text = StringLookup.Resolve("", 6);
+	GroupBox4.Text = StringLookup.Resolve("", 5);
+	Button10.Text = StringLookup.Resolve("", 5);
+	this.Button11.Text = StringLookup.Resolve("", 0);
+	GroupBox7.Text = StringLookup.Resolve("", 2);
+	this.Button1.Text = StringLookup.Resolve("", 4);
+	Button5.Text = StringLookup.Resolve("", 7);
+	this.GroupBox3.Text = StringLookup.Resolve("", 5);
     }
 
     private void _Shortcut_Click(object sender, EventArgs e)
@@ -118,7 +118,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    TreeList1.Enabled = true;
 	    TreeList1.BeginUpdate();
 	    TreeList1.Nodes.Clear();
-	    var _Sys32 = Environment.GetFolderPath(Environment.SpecialFolder.Windows);
+	    var windowsFolder = Environment.GetFolderPath(Environment.SpecialFolder.Windows);
 	    var setting = new[] {
 		    StringLookup.Resolve("", 0),
 		    StringLookup.Resolve("", 3),
@@ -128,7 +128,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		    StringLookup.Resolve("", 4),
 		    StringLookup.Resolve("", 5),
 		    StringLookup.Resolve("", 2),
-		    _Sys32 + StringLookup.Resolve("", 8),
+		    windowsFolder + StringLookup.Resolve("", 8),
 		    StringLookup.Resolve("", 0)
 	    };
 	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), setting, 0);
@@ -150,7 +150,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
     private void _TreeList_Prop(object sender, FocusedNodeChangedEventArgs e)
     {
 	if (e.Node != null) {
-	    if (Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString(StringLookup.Resolve("", 6))), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString(StringLookup.Resolve("", 6))), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(Conversions.ToString("Extra")), "", false)) {
+	    if (Operators.ConditionalCompareObjectEqual(e.Node.GetValue(StringLookup.Resolve("", 6)), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(StringLookup.Resolve("", 6)), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue("Extra"), "", false)) {
 		BarButtonItem2.Enabled = false;
 	    }
 	    else {
@@ -169,19 +169,19 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	if (TreeList1.FocusedNode == null) {
 	    return;
 	}
-	if (MessageBox.Show(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Conversions.ToString(StringLookup.Resolve("", 6)), TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 3)))), Conversions.ToString(StringLookup.Resolve("", 0)))), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) == DialogResult.Yes) {
+	if (MessageBox.Show(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(StringLookup.Resolve("", 6), TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 3))), StringLookup.Resolve("", 0))), StringLookup.Resolve("", 1), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) == DialogResult.Yes) {
 	    try {
-		if (Operators.ConditionalCompareObjectNotEqual(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 1))), "", false)) {
-		    var Regs = TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 0))).ToString();
-		    if (Regs == Conversions.ToString(StringLookup.Resolve("", 0))) {
-			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 6)))));
+		if (Operators.ConditionalCompareObjectNotEqual(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 1)), "", false)) {
+		    var Regs = TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 0)).ToString();
+		    if (Regs == StringLookup.Resolve("", 0)) {
+			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 6))));
 		    }
-		    else if (Regs == Conversions.ToString("Current user")) {
-			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString("Current user"))));
+		    else if (Regs == "Current user") {
+			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue("Current user")));
 		    }
 		}
 		else {
-		    _Kernel.DeleteFileQuietly(Conversions.ToString(TreeList1.FocusedNode.GetValue(Conversions.ToString(StringLookup.Resolve("", 4)))));
+		    _Kernel.DeleteFileQuietly(Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 4))));
 		}
 		TreeList1.Nodes.Remove(TreeList1.FocusedNode);
 	    }
@@ -203,24 +203,24 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    PanelControl2.Enabled = true;
 	    TreeList1.Visible = false;
 	    TreeList1.Enabled = false;
-	    Button5.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 7)));
+	    Button5.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 7));
 	    Button1.Enabled = !_Kernel.KeyExists();
-	    Button11.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 5)));
-	    Button10.Enabled = !_Find_Program_Name(Conversions.ToString(StringLookup.Resolve("", 2)));
-	    Button14.Enabled = !_Kernel.HasRegisteredValue(Conversions.ToString(StringLookup.Resolve("", 7)));
-	    Button4.Enabled = !_Kernel.HasRegisteredValue(Conversions.ToString(StringLookup.Resolve("", 1)));
+	    Button11.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 5));
+	    Button10.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 2));
+	    Button14.Enabled = !_Kernel.HasRegisteredValue(StringLookup.Resolve("", 7));
+	    Button4.Enabled = !_Kernel.HasRegisteredValue(StringLookup.Resolve("", 1));
 	    if (_Kernel.ContextMenuEnabled) {
-		Button6.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+		Button6.Text = StringLookup.Resolve("", 1);
 	    }
 	    else {
-		Button6.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+		Button6.Text = StringLookup.Resolve("", 1);
 	    }
 
 	    if (_Kernel.ExtendedMenuEnabled) {
-		Button12.Text = Conversions.ToString(StringLookup.Resolve("", 1));
+		Button12.Text = StringLookup.Resolve("", 1);
 	    }
 	    else {
-		Button12.Text = Conversions.ToString("Enable");
+		Button12.Text = "Enable";
 	    }
 	}
 	catch (System.Exception ex) {
@@ -228,14 +228,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	}
     }
 
-    private bool _Find_Program_Name(string a)
+    private bool _Find_Program_Name(string path)
     {
 	var loopTo = (short)(TreeList1.Nodes.Count - 1);
 	for (var index = 0; index <= loopTo; index++) {
 	    var loopTo1 = TreeList1.Nodes[index].Nodes.Count - 1;
 	    for (var index2 = 0; index2 <= loopTo1; index2++) {
-		var Data1 = Environment.ExpandEnvironmentVariables(Conversions.ToString(TreeList1.Nodes[index].Nodes[index2].GetValue(Conversions.ToString(StringLookup.Resolve("", 3)))));
-		if (Data1.ToLower() == a.ToLower()) {
+		var value = Environment.ExpandEnvironmentVariables(Conversions.ToString(TreeList1.Nodes[index].Nodes[index2].GetValue(StringLookup.Resolve("", 3))));
+		if (value.ToLower() == path.ToLower()) {
 		    return true;
 		}
 	    }
@@ -246,40 +246,40 @@ public sealed partial class SystemToolsControl : BaseUserControl
     private void _Extra_MS_DPS_Click(object sender, EventArgs e)
     {
 	_Kernel.ResetShellKeys();
-	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 6)), Conversions.ToString(StringLookup.Resolve("", 0)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	MessageBox.Show(StringLookup.Resolve("", 6), StringLookup.Resolve("", 0), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_WU_Click(object sender, EventArgs e)
     {
 	_Kernel.InstallRegistryEntries();
 	_Kernel.InstallContextMenuKeys();
-	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 4)), Conversions.ToString(StringLookup.Resolve("", 6)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	MessageBox.Show(StringLookup.Resolve("", 4), StringLookup.Resolve("", 6), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_AV_Click(object sender, EventArgs e)
     {
 	_Kernel.InstallFileTypeKeys();
-	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	MessageBox.Show(StringLookup.Resolve("", 7), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_SC_Click(object sender, EventArgs e)
     {
 	_Kernel.LaunchSetupProcess();
-	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 0)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	MessageBox.Show(StringLookup.Resolve("", 0), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_SH_Click(object sender, EventArgs e)
     {
 	_Kernel.ApplyShellSettings();
-	MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 1)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	MessageBox.Show(StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_AU_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 2)), Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 6)), Conversions.ToString(StringLookup.Resolve("", 5)))) {
+	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 2), StringLookup.Resolve("", 7), StringLookup.Resolve("", 6), StringLookup.Resolve("", 5))) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 7)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 7)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 7), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 7), new object[] {
 		false
 	    }, null, null);
 	}
@@ -289,8 +289,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
     {
 	if (_Kernel.CreateRootKey()) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 2)), Conversions.ToString(StringLookup.Resolve("", 6)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 8)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 2), StringLookup.Resolve("", 6), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 8), new object[] {
 		false
 	    }, null, null);
 	}
@@ -298,10 +298,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_UAC_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 1)), Conversions.ToString(StringLookup.Resolve("", 3)))) {
+	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 3), StringLookup.Resolve("", 3), StringLookup.Resolve("", 1), StringLookup.Resolve("", 3))) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 3)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 8)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 8), new object[] {
 		false
 	    }, null, null);
 	}
@@ -309,10 +309,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_SR_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 1)))) {
+	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 5), StringLookup.Resolve("", 8), StringLookup.Resolve("", 8), StringLookup.Resolve("", 1))) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 4)), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 5)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 4), StringLookup.Resolve("", 1), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 5), new object[] {
 		false
 	    }, null, null);
 	}
@@ -320,10 +320,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_LM_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterExtension(Conversions.ToString(StringLookup.Resolve("", 8)))) {
+	if (_Kernel.RegisterExtension(StringLookup.Resolve("", 8))) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 4)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 4)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 4), new object[] {
 		false
 	    }, null, null);
 	}
@@ -331,10 +331,10 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_MS_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterExtension(Conversions.ToString(StringLookup.Resolve("", 3)))) {
+	if (_Kernel.RegisterExtension(StringLookup.Resolve("", 3))) {
 	    LoadEntries();
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 0)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-	    NewLateBinding.LateSet(sender, null, Conversions.ToString(StringLookup.Resolve("", 2)), new object[] {
+	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 2), new object[] {
 		false
 	    }, null, null);
 	}
@@ -342,17 +342,16 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_UAC_POL_Click(object sender, EventArgs e)
     {
-	FolderBrowserDialog1.Description = Conversions.ToString("Browse Folder To Remove");
+	FolderBrowserDialog1.Description = "Browse Folder To Remove";
 	if (this.FolderBrowserDialog1.ShowDialog() == DialogResult.OK) {
 	    try {
-		var SFolder = FolderBrowserDialog1.SelectedPath;
-		var PFolder = Path.GetFileName(SFolder);
-		var SendTo = Environment.GetFolderPath(System.Environment.SpecialFolder.SendTo);
-		Interfaces.IWshShortcut shortcut = (Interfaces.IWshShortcut)CreateShortcut(SendTo + "\\Folder - " + PFolder + ".lnk");
-		var _With2 = shortcut;
-		_With2.TargetPath = SFolder;
-		_With2.Save();
-		MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 7)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+		var selectedFolder = FolderBrowserDialog1.SelectedPath;
+		var folderName = Path.GetFileName(selectedFolder);
+		var sendToFolder = Environment.GetFolderPath(System.Environment.SpecialFolder.SendTo);
+		Interfaces.IWshShortcut shortcut = (Interfaces.IWshShortcut)CreateShortcut(sendToFolder + "\\Folder - " + folderName + ".lnk");
+		shortcut.TargetPath = selectedFolder;
+		shortcut.Save();
+		MessageBox.Show(StringLookup.Resolve("", 8), StringLookup.Resolve("", 7), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    }
 	    catch (System.Exception ex) {
 		ErrorLogger.ReportException(ex);
@@ -362,29 +361,29 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_PR_ON_Click(object sender, EventArgs e)
     {
-	if (Button6.Text == Conversions.ToString(StringLookup.Resolve("", 5))) {
+	if (Button6.Text == StringLookup.Resolve("", 5)) {
 	    _Kernel.ContextMenuEnabled = true;
-	    Button6.Text = Conversions.ToString(StringLookup.Resolve("", 0));
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 5)), Conversions.ToString(StringLookup.Resolve("", 2)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    Button6.Text = StringLookup.Resolve("", 0);
+	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 2), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
 	else {
 	    _Kernel.ContextMenuEnabled = false;
-	    Button6.Text = Conversions.ToString(StringLookup.Resolve("", 7));
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    Button6.Text = StringLookup.Resolve("", 7);
+	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
     }
 
     private void _Extra_System_EXUPD_Click(object sender, EventArgs e)
     {
-	if (Button12.Text == Conversions.ToString(StringLookup.Resolve("", 8))) {
+	if (Button12.Text == StringLookup.Resolve("", 8)) {
 	    _Kernel.ExtendedMenuEnabled = true;
-	    Button12.Text = Conversions.ToString(StringLookup.Resolve("", 3));
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 8)), Conversions.ToString(StringLookup.Resolve("", 1)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    Button12.Text = StringLookup.Resolve("", 3);
+	    MessageBox.Show(StringLookup.Resolve("", 8), StringLookup.Resolve("", 1), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
 	else {
 	    _Kernel.ExtendedMenuEnabled = false;
-	    Button12.Text = Conversions.ToString(StringLookup.Resolve("", 1));
-	    MessageBox.Show(Conversions.ToString(StringLookup.Resolve("", 3)), Conversions.ToString(StringLookup.Resolve("", 5)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+	    Button12.Text = StringLookup.Resolve("", 1);
+	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
     }
 }
