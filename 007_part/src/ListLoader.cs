@@ -73,22 +73,22 @@ public partial class ListLoader
                 {
                     ListViewItem item = list.Items.Add(serviceController.DisplayName, 0);
                     item.SubItems.Add(ListLoader.StatusToText(serviceController.Status));
-                    string text = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5)));
-                    if (Math.Abs(Conversions.ToDouble(text) - 2.0) < 0.01)
+                    string startMode = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5)));
+                    if (Math.Abs(Conversions.ToDouble(startMode) - 2.0) < 0.01)
                     {
                         item.SubItems.Add(StringLookup.Resolve("", 1));
                     }
-                    else if (Math.Abs(Conversions.ToDouble(text) - 4.0) < 0.01)
+                    else if (Math.Abs(Conversions.ToDouble(startMode) - 4.0) < 0.01)
                     {
                         item.SubItems.Add(StringLookup.Resolve("", 1));
                     }
-                    else if (Math.Abs(Conversions.ToDouble(text) - 3.0) < 0.01)
+                    else if (Math.Abs(Conversions.ToDouble(startMode) - 3.0) < 0.01)
                     {
                         item.SubItems.Add(StringLookup.Resolve("", 0));
                     }
-                    string text2 = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 0), StringLookup.Resolve("", 8)));
-                    item.SubItems.Add(text2);
-                    item.SubItems.Add(ListLoader.FileCompany(PathResolver.ResolveExecutablePath(text2)));
+                    string imagePath = Conversions.ToString(Registry.GetValue(StringLookup.Resolve("", 1) + serviceController.ServiceName, StringLookup.Resolve("", 0), StringLookup.Resolve("", 8)));
+                    item.SubItems.Add(imagePath);
+                    item.SubItems.Add(ListLoader.FileCompany(PathResolver.ResolveExecutablePath(imagePath)));
                     this.FillServiceColumns(item, serviceController);
                     item.SubItems.Add("");
                     item.ImageIndex = images.Images.Count - 1;

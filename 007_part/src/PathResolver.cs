@@ -206,10 +206,7 @@ using Microsoft.VisualBasic.CompilerServices;
                 {
                     if (path.EndsWith(":") || !Path.HasExtension(path))
                     {
-                        string value = path;
-                        char[] array = new char[1];
-                        array[0] = ';';
-                        path = value.Split(array)[0];
+                        path = path.Split(';')[0];
                         return path;
                     }
                 }

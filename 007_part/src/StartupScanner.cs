@@ -59,10 +59,11 @@ public  class StartupScanner
         icons = new List<Icon>();
         entries = new List<EntryData>();
         runningProcessNames = new string[0];
-        string[] array = new string[2];
-        array[0] = StringLookup.Resolve("KBHBCOXLAI\\MOAFP_AJCPRKQJ", 0);
-        array[1] = StringLookup.Resolve("KBHBCOXLAI\\MOAFP_AJCPRKQJ", 4);
-        knownNames = array;
+        knownNames = new string[]
+        {
+            StringLookup.Resolve("KBHBCOXLAI\\MOAFP_AJCPRKQJ", 0),
+            StringLookup.Resolve("KBHBCOXLAI\\MOAFP_AJCPRKQJ", 4)
+        };
     }
 
     public List<EntryData> Scan()
