@@ -101,15 +101,9 @@ public class SyncForm : BaseUserControl, IRefreshable2
 
     private void startToolStripMenuItem_Click(object sender, DevExpress.XtraBars.ItemClickEventArgs e)
     {
-        System.Windows.Forms.MethodInvoker RecoveryAction = null;
         if (System.Windows.Forms.MessageBox.Show(StringLookup.Resolve("yyyy0", 1), StringLookup.Resolve("yyyy5", 4), System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) == System.Windows.Forms.DialogResult.Yes)
         {
-            string AlternativeText = StringLookup.Resolve("yyyy2", 3);
-            if (RecoveryAction == null)
-            {
-                RecoveryAction = new System.Windows.Forms.MethodInvoker(this.startAlways);
-            }
-            WaitDialog.Execute(AlternativeText, RecoveryAction);
+            WaitDialog.Execute(StringLookup.Resolve("yyyy2", 3), new System.Windows.Forms.MethodInvoker(this.startAlways));
         }
     }
 
@@ -133,15 +127,15 @@ public class SyncForm : BaseUserControl, IRefreshable2
                 }
                 System.Windows.Forms.Application.DoEvents();
             }
-            foreach (System.Windows.Forms.ListViewItem listViewItem2 in this.MainList.Items)
+            foreach (System.Windows.Forms.ListViewItem listViewItem in this.MainList.Items)
             {
-                if (listViewItem2.Checked.ToString().ToLower() != listViewItem2.SubItems[4].Text.ToLower())
+                if (listViewItem.Checked.ToString().ToLower() != listViewItem.SubItems[4].Text.ToLower())
                 {
-                    if (listViewItem2.Text == StringLookup.Resolve("yyyy4", 4))
+                    if (listViewItem.Text == StringLookup.Resolve("yyyy4", 4))
                     {
                         this.statusItem.Caption = StringLookup.Resolve("yyyyf", 0);
                         System.Windows.Forms.Application.DoEvents();
-                        if (listViewItem2.Checked)
+                        if (listViewItem.Checked)
                         {
                             this.serviceLoader.SaveEntry(StringLookup.Resolve("yyyyc2", 3), StringLookup.Resolve("yyyyd", 1));
                             this.serviceLoader.SaveEntry(StringLookup.Resolve("yyyyc2", 3), StringLookup.Resolve("yyyyc7", 3));
@@ -158,9 +152,9 @@ public class SyncForm : BaseUserControl, IRefreshable2
                     }
                     else
                     {
-                        this.statusItem.Caption = listViewItem2.SubItems[3].Text;
+                        this.statusItem.Caption = listViewItem.SubItems[3].Text;
                         System.Windows.Forms.Application.DoEvents();
-                        this.serviceLoader.SaveEntry(listViewItem2.SubItems[3].Text, listViewItem2.SubItems[1].Text);
+                        this.serviceLoader.SaveEntry(listViewItem.SubItems[3].Text, listViewItem.SubItems[1].Text);
                     }
                     System.Threading.Thread.Sleep(100);
                 }
@@ -169,17 +163,17 @@ public class SyncForm : BaseUserControl, IRefreshable2
         }
         else
         {
-            foreach (System.Windows.Forms.ListViewItem listViewItem3 in this.BackupList.Items)
+            foreach (System.Windows.Forms.ListViewItem listViewItem in this.BackupList.Items)
             {
-                this.statusItem.Caption = listViewItem3.SubItems[3].Text;
+                this.statusItem.Caption = listViewItem.SubItems[3].Text;
                 System.Windows.Forms.Application.DoEvents();
-                this.serviceLoader.SaveEntry(listViewItem3.SubItems[3].Text, StringLookup.Resolve("yyyyc8", 5));
-                listViewItem3.Checked = false;
+                this.serviceLoader.SaveEntry(listViewItem.SubItems[3].Text, StringLookup.Resolve("yyyyc8", 5));
+                listViewItem.Checked = false;
                 System.Windows.Forms.Application.DoEvents();
             }
-            foreach (System.Windows.Forms.ListViewItem listViewItem4 in this.MainList.Items)
+            foreach (System.Windows.Forms.ListViewItem listViewItem in this.MainList.Items)
             {
-                if (listViewItem4.Text == StringLookup.Resolve("yyyy4", 1))
+                if (listViewItem.Text == StringLookup.Resolve("yyyy4", 1))
                 {
                     this.statusItem.Caption = StringLookup.Resolve("yyyyh", 4);
                     System.Windows.Forms.Application.DoEvents();
@@ -190,11 +184,11 @@ public class SyncForm : BaseUserControl, IRefreshable2
                 }
                 else
                 {
-                    this.statusItem.Caption = listViewItem4.SubItems[3].Text;
+                    this.statusItem.Caption = listViewItem.SubItems[3].Text;
                     System.Windows.Forms.Application.DoEvents();
-                    this.serviceLoader.SaveEntry(listViewItem4.SubItems[3].Text, StringLookup.Resolve("yyyy9", 2));
+                    this.serviceLoader.SaveEntry(listViewItem.SubItems[3].Text, StringLookup.Resolve("yyyy9", 2));
                 }
-                listViewItem4.Checked = false;
+                listViewItem.Checked = false;
                 System.Windows.Forms.Application.DoEvents();
             }
         }
