@@ -112,9 +112,9 @@ public class CopyProfileForm : BaseForm
                 LoadListItems(ActiveHost.listView1);
                 ProfileRefresher.Locale();
             }
-            catch (Exception x)
+            catch (Exception ex)
             {
-                ErrorLogger.WriteToEventLog(x);
+                ErrorLogger.WriteToEventLog(ex);
             }
 
             Close();

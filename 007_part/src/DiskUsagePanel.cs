@@ -175,9 +175,9 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             base.Invoke(updateAction);
             this.last = DateTime.Now;
         }
-        catch (Exception value)
+        catch (Exception ex)
         {
-            ErrorLogger.WriteToEventLog(value);
+            ErrorLogger.WriteToEventLog(ex);
         }
     }
 

@@ -25,9 +25,9 @@ public partial class ListLoader
                 RegistryWriter.SetServiceValue(StringLookup.Resolve("", 2), service, RegistryWriter.RegistryHive.b, RegistryWriter.ValueKind.a);
             }
         }
-        catch (Exception exception1)
+        catch (Exception ex)
         {
-            ErrorLogger.ReportException(exception1);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -86,9 +86,9 @@ public partial class ListLoader
                 {
                     items[5] = ListLoader.FileCompany(items[7]);
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    ErrorLogger.ReportException(exception1);
+                    ErrorLogger.ReportException(ex);
                 }
                 items[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
                 ListViewItem row = new ListViewItem(items);
@@ -109,9 +109,9 @@ public partial class ListLoader
                 list.Items.Add(row);
                 Application.DoEvents();
             }
-            catch (Exception exception2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception2);
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
         }

@@ -913,9 +913,9 @@ public class ProfileDetailsPanel : BaseUserControl
                 adapterActiveTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 1), catalog.c().i());
             }
         }
-        catch (Exception Exc)
+        catch (Exception ex)
         {
-            ErrorLogger.IgnoreException(Exc);
+            ErrorLogger.IgnoreException(ex);
         }
     }
 }
