@@ -28,7 +28,7 @@ public class TemperatureCard : LinkLabelPanel
     {
         this.toolTip = new ToolTipController();
         this.InitializeComponent();
-        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>(this.Handler));
+        SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>(this.OnSettingChanged));
         base.Thumbnail = (Image)ImageLoader.Load(StringLookup.Resolve(
             "",
             4
@@ -45,7 +45,7 @@ public class TemperatureCard : LinkLabelPanel
         this.reliability = (int) this.driveInfo.Reliability;
         this.performance = (int) this.driveInfo.Performance;
         base.Title = this.driveInfo.Model;
-        this.tempLabel.Text = DiskHealthPanel.FormatTemperature((float) this.temperature);
+        this.tempLabel.Text = DiskHealthPanel.FormatTemperature(this.temperature);
         this.relLabel.Text = string.Format(
             StringLookup.Resolve(
                 "d;Ev(3",
@@ -121,7 +121,7 @@ public class TemperatureCard : LinkLabelPanel
         }
         if (disposing)
         {
-            SettingsStore.Changed -= this.Handler;
+            SettingsStore.Changed -= this.OnSettingChanged;
         }
         base.Dispose(disposing);
     }
@@ -368,7 +368,7 @@ public class TemperatureCard : LinkLabelPanel
         this.ResumeLayout(false);
         this.PerformLayout();
     }
-    private void Handler(object sender, CatalogChangedArgs e)
+    private void OnSettingChanged(object sender, CatalogChangedArgs e)
     {
         if (this.driveInfo == null)
         {
