@@ -110,7 +110,7 @@ public class CopyProfileForm : BaseForm
                 Application.DoEvents();
                 ActiveHost.listView1.Items.Clear();
                 LoadListItems(ActiveHost.listView1);
-                ProfileRefresher.Locale();
+                ProfileRefresher.Refresh();
             }
             catch (Exception ex)
             {
@@ -560,7 +560,7 @@ public class CopyProfileForm : BaseForm
 
             ActiveHost.listView1.Items.Clear();
             LoadListItems(ActiveHost.listView1);
-            ProfileRefresher.Locale();
+            ProfileRefresher.Refresh();
         }
         catch (Exception ex)
         {

@@ -108,7 +108,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
 
     private void UpdateStateLabel()
     {
-        this.filesSizeLabel.Text = this.Caption(SettingsStore.GetValue<DateTime>(StringLookup.Resolve(
+        this.filesSizeLabel.Text = this.DateCaption(SettingsStore.GetValue<DateTime>(StringLookup.Resolve(
             "ZVUAL/]Jp/Z_ba",
             3
         ), DateTime.MinValue));
@@ -137,7 +137,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             .IsAdded())
         {
             this.totalSize += batch.Sum<DiskItem>(new Func<DiskItem, long>(
-                DiskUsagePanel.Body
+                DiskUsagePanel.ItemSize
             ));
             this.totalCount += batch.Length;
             if (this.lastSize < 100000000 && this.totalSize >= 100000000)
@@ -149,7 +149,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         else
         {
             this.totalSize -= batch.Sum<DiskItem>(new Func<DiskItem, long>(
-                DiskUsagePanel.Body
+                DiskUsagePanel.ItemSize
             ));
             this.totalCount -= batch.Length;
         }
@@ -414,9 +414,9 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         this.ApplyChanges(e.GetBatch());
     }
 
-    private static long Body(DiskItem x)
+    private static long ItemSize(DiskItem item)
     {
-        return x.Size;
+        return item.Size;
     }
 
     private void UpdateLabels()

@@ -121,7 +121,7 @@ public class GradientBorderPanel : UserControl
     public GradientBorderPanel()
     {
         InitializeControl();
-        DrawingSurface();
+        SetUpSurface();
     }
 
     #endregion
@@ -181,7 +181,7 @@ public class GradientBorderPanel : UserControl
         SetStyle(ControlStyles.SupportsTransparentBackColor, true);
     }
 
-    private void DrawingSurface()
+    private void SetUpSurface()
     {
         SuspendLayout();
         BackColor = Color.Transparent;

@@ -163,7 +163,7 @@ public partial class LinkLabelPanel : UserControl
         }
     }
 
-    protected string Caption(DateTime date)
+    protected string DateCaption(DateTime date)
     {
         if (date == DateTime.MinValue)
             return "Unknown";

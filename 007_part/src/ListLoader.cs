@@ -137,7 +137,7 @@ public partial class ListLoader
 	/// keys (drivers) in backup. ServiceController gives the state; it lists nothing on Linux, where the
 	/// registry's service keys are all there is.
 	/// </summary>
-	public void ProcessServices(ListView backup, ListView main)
+	public void FillServiceLists(ListView backup, ListView main)
 	{
 		using (RegistryKey services = Registry.LocalMachine.OpenSubKey(ServicesPath))
 		{

@@ -3,7 +3,7 @@
 /// </summary>
 public static class ProfileRefresher
 {
-	public static void Locale()
+	public static void Refresh()
 	{
 		if (CopyProfileForm.ActiveHost != null)
 		{

@@ -194,7 +194,7 @@ public class SyncForm : BaseUserControl, IRefreshable2
         }
         this.BackupList.Items.Clear();
         this.MainList.Items.Clear();
-        this.serviceLoader.ProcessServices(this.BackupList, this.MainList);
+        this.serviceLoader.FillServiceLists(this.BackupList, this.MainList);
         this.statusItem.Caption = "";
     }
 
@@ -419,7 +419,7 @@ public class SyncForm : BaseUserControl, IRefreshable2
 
     private void ProcessListViews()
     {
-        this.serviceLoader.ProcessServices(this.BackupList, this.MainList);
+        this.serviceLoader.FillServiceLists(this.BackupList, this.MainList);
     }
 
     private void startAlways()
