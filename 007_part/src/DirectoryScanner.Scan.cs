@@ -5,7 +5,7 @@ using System.IO;
 // The folder-usage scan (DiskUsagePanel): every file under the folder, reported in batches with its size.
 public partial class DirectoryScanner : ItemBuffer<DiskItem>, ISourceRegistrable
 {
-	private const long WarningSize = 100000000;
+	internal const long WarningSize = 100000000;
 	private readonly string folder;
 
 	public DirectoryScanner(string folder)

@@ -140,7 +140,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
                 DiskUsagePanel.ItemSize
             ));
             this.totalCount += batch.Length;
-            if (this.lastSize < 100000000 && this.totalSize >= 100000000)
+            if (this.lastSize < DirectoryScanner.WarningSize && this.totalSize >= DirectoryScanner.WarningSize)
             {
                 this.Invalidate();
             }
@@ -167,7 +167,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             {
                 return;
             }
-            ((LinkLabelPanel)this).ShowWarning = this.totalSize >= 100000000;
+            ((LinkLabelPanel)this).ShowWarning = this.totalSize >= DirectoryScanner.WarningSize;
             if (updateAction == null)
             {
                 updateAction = new MethodInvoker(this.UpdateLabels);
