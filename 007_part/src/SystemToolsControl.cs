@@ -17,7 +17,7 @@ using Microsoft.Win32;
 
 public sealed partial class SystemToolsControl : BaseUserControl
 {
-    private readonly ShellIntegration.ShellRegistry _Kernel;
+    private readonly ShellIntegration.ShellRegistry shellRegistry;
 
     [DispId(1002)]
     [return: MarshalAs(UnmanagedType.IDispatch)]
@@ -26,7 +26,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
     public SystemToolsControl()
     {
 	Load += _Main_Panel_Program_Activate;
-	_Kernel = new ShellIntegration.ShellRegistry();
+	shellRegistry = new ShellIntegration.ShellRegistry();
 	InitializeComponent();
 	GroupControl1.LookAndFeel.SkinName = "Money Twins";
 	GroupControl2.LookAndFeel.SkinName = "Onion Sky";
@@ -131,14 +131,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		    windowsFolder + StringLookup.Resolve("", 8),
 		    StringLookup.Resolve("", 0)
 	    };
-	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), setting, 0);
-	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), setting, 10);
-	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 7), StringLookup.Resolve("", 0), setting, 2);
-	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 1), StringLookup.Resolve("", 8), setting, 2);
-	    _Kernel.PopulateShellTree(TreeList1, StringLookup.Resolve("", 8), StringLookup.Resolve("", 3), StringLookup.Resolve("", 8), setting, 1);
-	    _Kernel.PopulateUserKeys(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 4), 4);
-	    _Kernel.PopulateSendToFiles(TreeList1, StringLookup.Resolve("", 0), 5, this.ImageList3);
-	    _Kernel.PopulateRegisteredExtensions(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 2), 6, this.ImageList3);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), setting, 0);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), setting, 10);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 7), StringLookup.Resolve("", 0), setting, 2);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 1), StringLookup.Resolve("", 8), setting, 2);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 8), StringLookup.Resolve("", 3), StringLookup.Resolve("", 8), setting, 1);
+	    shellRegistry.PopulateUserKeys(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 4), 4);
+	    shellRegistry.PopulateSendToFiles(TreeList1, StringLookup.Resolve("", 0), 5, this.ImageList3);
+	    shellRegistry.PopulateRegisteredExtensions(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 2), 6, this.ImageList3);
 	    TreeList1.ExpandAll();
 	    TreeList1.EndUpdate();
 	}
@@ -174,14 +174,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		if (Operators.ConditionalCompareObjectNotEqual(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 1)), "", false)) {
 		    var Regs = TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 0)).ToString();
 		    if (Regs == StringLookup.Resolve("", 0)) {
-			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 6))));
+			shellRegistry.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 6))));
 		    }
 		    else if (Regs == "Current user") {
-			_Kernel.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue("Current user")));
+			shellRegistry.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue("Current user")));
 		    }
 		}
 		else {
-		    _Kernel.DeleteFileQuietly(Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 4))));
+		    shellRegistry.DeleteFileQuietly(Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 4))));
 		}
 		TreeList1.Nodes.Remove(TreeList1.FocusedNode);
 	    }
@@ -204,19 +204,19 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    TreeList1.Visible = false;
 	    TreeList1.Enabled = false;
 	    Button5.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 7));
-	    Button1.Enabled = !_Kernel.KeyExists();
+	    Button1.Enabled = !shellRegistry.KeyExists();
 	    Button11.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 5));
 	    Button10.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 2));
-	    Button14.Enabled = !_Kernel.HasRegisteredValue(StringLookup.Resolve("", 7));
-	    Button4.Enabled = !_Kernel.HasRegisteredValue(StringLookup.Resolve("", 1));
-	    if (_Kernel.ContextMenuEnabled) {
+	    Button14.Enabled = !shellRegistry.HasRegisteredValue(StringLookup.Resolve("", 7));
+	    Button4.Enabled = !shellRegistry.HasRegisteredValue(StringLookup.Resolve("", 1));
+	    if (shellRegistry.ContextMenuEnabled) {
 		Button6.Text = StringLookup.Resolve("", 1);
 	    }
 	    else {
 		Button6.Text = StringLookup.Resolve("", 1);
 	    }
 
-	    if (_Kernel.ExtendedMenuEnabled) {
+	    if (shellRegistry.ExtendedMenuEnabled) {
 		Button12.Text = StringLookup.Resolve("", 1);
 	    }
 	    else {
@@ -245,38 +245,38 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_DPS_Click(object sender, EventArgs e)
     {
-	_Kernel.ResetShellKeys();
+	shellRegistry.ResetShellKeys();
 	MessageBox.Show(StringLookup.Resolve("", 6), StringLookup.Resolve("", 0), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_WU_Click(object sender, EventArgs e)
     {
-	_Kernel.InstallRegistryEntries();
-	_Kernel.InstallContextMenuKeys();
+	shellRegistry.InstallRegistryEntries();
+	shellRegistry.InstallContextMenuKeys();
 	MessageBox.Show(StringLookup.Resolve("", 4), StringLookup.Resolve("", 6), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_AV_Click(object sender, EventArgs e)
     {
-	_Kernel.InstallFileTypeKeys();
+	shellRegistry.InstallFileTypeKeys();
 	MessageBox.Show(StringLookup.Resolve("", 7), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_SC_Click(object sender, EventArgs e)
     {
-	_Kernel.LaunchSetupProcess();
+	shellRegistry.LaunchSetupProcess();
 	MessageBox.Show(StringLookup.Resolve("", 0), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_SH_Click(object sender, EventArgs e)
     {
-	_Kernel.ApplyShellSettings();
+	shellRegistry.ApplyShellSettings();
 	MessageBox.Show(StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
     }
 
     private void _Extra_MS_AU_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 2), StringLookup.Resolve("", 7), StringLookup.Resolve("", 6), StringLookup.Resolve("", 5))) {
+	if (shellRegistry.RegisterVerb(StringLookup.Resolve("", 2), StringLookup.Resolve("", 7), StringLookup.Resolve("", 6), StringLookup.Resolve("", 5))) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 7), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 7), new object[] {
@@ -287,7 +287,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_FW_Click(object sender, EventArgs e)
     {
-	if (_Kernel.CreateRootKey()) {
+	if (shellRegistry.CreateRootKey()) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 2), StringLookup.Resolve("", 6), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 8), new object[] {
@@ -298,7 +298,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_UAC_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 3), StringLookup.Resolve("", 3), StringLookup.Resolve("", 1), StringLookup.Resolve("", 3))) {
+	if (shellRegistry.RegisterVerb(StringLookup.Resolve("", 3), StringLookup.Resolve("", 3), StringLookup.Resolve("", 1), StringLookup.Resolve("", 3))) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 8), new object[] {
@@ -309,7 +309,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_SR_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterVerb(StringLookup.Resolve("", 5), StringLookup.Resolve("", 8), StringLookup.Resolve("", 8), StringLookup.Resolve("", 1))) {
+	if (shellRegistry.RegisterVerb(StringLookup.Resolve("", 5), StringLookup.Resolve("", 8), StringLookup.Resolve("", 8), StringLookup.Resolve("", 1))) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 4), StringLookup.Resolve("", 1), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 5), new object[] {
@@ -320,7 +320,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_LM_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterExtension(StringLookup.Resolve("", 8))) {
+	if (shellRegistry.RegisterExtension(StringLookup.Resolve("", 8))) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 4), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 4), new object[] {
@@ -331,7 +331,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     private void _Extra_MS_MS_Click(object sender, EventArgs e)
     {
-	if (_Kernel.RegisterExtension(StringLookup.Resolve("", 3))) {
+	if (shellRegistry.RegisterExtension(StringLookup.Resolve("", 3))) {
 	    LoadEntries();
 	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	    NewLateBinding.LateSet(sender, null, StringLookup.Resolve("", 2), new object[] {
@@ -362,12 +362,12 @@ public sealed partial class SystemToolsControl : BaseUserControl
     private void _Extra_MS_PR_ON_Click(object sender, EventArgs e)
     {
 	if (Button6.Text == StringLookup.Resolve("", 5)) {
-	    _Kernel.ContextMenuEnabled = true;
+	    shellRegistry.ContextMenuEnabled = true;
 	    Button6.Text = StringLookup.Resolve("", 0);
 	    MessageBox.Show(StringLookup.Resolve("", 5), StringLookup.Resolve("", 2), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
 	else {
-	    _Kernel.ContextMenuEnabled = false;
+	    shellRegistry.ContextMenuEnabled = false;
 	    Button6.Text = StringLookup.Resolve("", 7);
 	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
@@ -376,12 +376,12 @@ public sealed partial class SystemToolsControl : BaseUserControl
     private void _Extra_System_EXUPD_Click(object sender, EventArgs e)
     {
 	if (Button12.Text == StringLookup.Resolve("", 8)) {
-	    _Kernel.ExtendedMenuEnabled = true;
+	    shellRegistry.ExtendedMenuEnabled = true;
 	    Button12.Text = StringLookup.Resolve("", 3);
 	    MessageBox.Show(StringLookup.Resolve("", 8), StringLookup.Resolve("", 1), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
 	else {
-	    _Kernel.ExtendedMenuEnabled = false;
+	    shellRegistry.ExtendedMenuEnabled = false;
 	    Button12.Text = StringLookup.Resolve("", 1);
 	    MessageBox.Show(StringLookup.Resolve("", 3), StringLookup.Resolve("", 5), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 	}
