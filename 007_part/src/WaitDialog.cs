@@ -50,11 +50,11 @@ public class WaitDialog : BaseForm
             {
                 throw new System.ArgumentException(StringLookup.Resolve("", 3));
             }
-            var custDefPopupScanToWait = new WaitDialog();
-            custDefPopupScanToWait.callback = callback;
-            custDefPopupScanToWait.owner = owner;
-            custDefPopupScanToWait.messageLabel.Text = message;
-            custDefPopupScanToWait.ShowDialog();
+            var dialog = new WaitDialog();
+            dialog.callback = callback;
+            dialog.owner = owner;
+            dialog.messageLabel.Text = message;
+            dialog.ShowDialog();
         }
         catch (System.Exception ex)
         {
@@ -68,7 +68,7 @@ public class WaitDialog : BaseForm
     {
         try
         {
-            WaitDialog.Execute((Form)null, StringLookup.Resolve("", 5), callback);
+            WaitDialog.Execute(null, StringLookup.Resolve("", 5), callback);
         }
         catch (System.Exception ex)
         {
