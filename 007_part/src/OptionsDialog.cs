@@ -74,7 +74,7 @@ public class OptionsDialog : BaseForm
 		checkBox12.Checked = FlagHelper.HasFlag<DisplayFlags>(settings, (DisplayFlags)4096);
 		checkBox12.Tag = (DisplayFlags)4096;
 		checkBox12.CheckedChanged += checkBox0_CheckedChanged;
-		this.spinEdit0.Value = (decimal)DirectoryScanner.GetPassCount();
+		this.spinEdit0.Value = DirectoryScanner.GetPassCount();
 		this.groupControl0.LookAndFeel.UseDefaultLookAndFeel = false;
 		this.groupControl0.LookAndFeel.SkinName = "McSkin";
 	}
