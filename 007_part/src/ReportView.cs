@@ -59,7 +59,7 @@ public class ReportView : BaseUserControl
     }
     foreach(GroupControl group in groups)
     {
-      int column = GetMaxIndexOfColumn(columns);
+      int column = GetShortestColumnIndex(columns);
       int top = GetColumnHeight(columns[column]);
       group.Location = new Point(column*(ColumnWidth+10),top);
       columns[column].Add(group);
@@ -67,7 +67,7 @@ public class ReportView : BaseUserControl
     panel.AutoScrollPosition = new Point(0,0);
   }
 
-  private static int GetMaxIndexOfColumn(List<Control>[] columns)
+  private static int GetShortestColumnIndex(List<Control>[] columns)
   {
     if(columns.Length==0)
     {
@@ -97,26 +97,25 @@ public class ReportView : BaseUserControl
     return height;
   }
 
-  private void AddCategory(Folder folder,int ai,Catalog catalog)
+  private void AddCategory(Folder folder,int folderIndex,Catalog catalog)
   {
     GroupControl group = new GroupControl();
     group.Text = folder.a();
     group.Size = new Size(ColumnWidth+5,10);
-    var categoryGroup = group;
     for(int itemIndex = 0; itemIndex<folder.e().Length; itemIndex++)
     {
-      ReportRow row = new ReportRow(catalog,ai,itemIndex);
+      ReportRow row = new ReportRow(catalog,folderIndex,itemIndex);
       rows.Add(row);
-      AddCategoryParameter(categoryGroup,itemIndex,row);
+      AddCategoryParameter(group,itemIndex,row);
     }
-    groups.Add(categoryGroup);
+    groups.Add(group);
     groups.Sort(Compare);
-    panel.Controls.Add(categoryGroup);
+    panel.Controls.Add(group);
   }
 
-  private static void AddCategoryParameter(GroupControl categoryGroup,int notAll,ReportRow categoryParameter)
+  private static void AddCategoryParameter(GroupControl categoryGroup,int rowIndex,ReportRow categoryParameter)
   {
-    int top = 25+notAll*(categoryParameter.Height+5);
+    int top = 25+rowIndex*(categoryParameter.Height+5);
     categoryParameter.Location = new Point(10,top);
     categoryGroup.Controls.Add(categoryParameter);
     categoryGroup.Height = top+27;
