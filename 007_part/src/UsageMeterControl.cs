@@ -31,17 +31,17 @@ public partial class UsageMeterControl : LinkLabelPanel
         return folder.GetItems().Where(HasWarning).MaxBy(GetPartitionData).First();
     }
 
-    private static bool HasHddUsage(GroupItem data)
+    private static bool IsFreeReading(GroupItem data)
     {
         return data.GetName() == StringLookup.Resolve("", 4);
     }
 
-    private static bool HasSsdUsage(GroupItem data)
+    private static bool IsUsedReading(GroupItem data)
     {
         return data.GetName() == StringLookup.Resolve("", 8);
     }
 
-    private static bool HasRecUsage(GroupItem data)
+    private static bool IsTotalReading(GroupItem data)
     {
         return data.GetName() == StringLookup.Resolve("", 1);
     }
@@ -68,13 +68,13 @@ public partial class UsageMeterControl : LinkLabelPanel
         var worstHdd = hddData.MaxBy(GetMaxSizePartition).First();
         GroupItem[] partitions = worstHdd.GetItems();
 
-        var hddUsage = partitions.FirstOrDefault(HasHddUsage);
-        var recUsage = partitions.FirstOrDefault(HasSsdUsage);
-        var ssdUsage = partitions.FirstOrDefault(HasRecUsage);
+        var freeReading = partitions.FirstOrDefault(IsFreeReading);
+        var usedReading = partitions.FirstOrDefault(IsUsedReading);
+        var totalReading = partitions.FirstOrDefault(IsTotalReading);
 
-        _freePercent = hddUsage != null ? hddUsage.GetValue() : 100f;
-        _usedPercent = recUsage != null ? recUsage.GetValue() : 0f;
-        float total = ssdUsage != null ? ssdUsage.GetValue() : 0f;
+        _freePercent = freeReading != null ? freeReading.GetValue() : 100f;
+        _usedPercent = usedReading != null ? usedReading.GetValue() : 0f;
+        float total = totalReading != null ? totalReading.GetValue() : 0f;
 
         _PrcFreeHdd.Text = string.Format(StringLookup.Resolve("", 1), _freePercent);
         _PrcUsedHdd.Text = string.Format(StringLookup.Resolve("", 0), _usedPercent);
