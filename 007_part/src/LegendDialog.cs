@@ -58,14 +58,9 @@ public class LegendDialog : BaseForm
 	{
 		Pen pen = new Pen(Color.Black);
 		Brush brush = new Pen(ColorMap.LevelColor(mode)).Brush;
-		float x = (float)(label.Location.X - 30);
 		Point location = label.Location;
-		float y = (float)(location.Y + 3);
-		location = label.Location;
-		float frameX = (float)(location.X - 30);
-		location = label.Location;
-		graphics.FillRectangle(brush, x, y, 20f, 10f);
-		graphics.DrawRectangle(pen, frameX, (float)(location.Y + 3), 20f, 10f);
+		graphics.FillRectangle(brush, location.X - 30, location.Y + 3, 20f, 10f);
+		graphics.DrawRectangle(pen, location.X - 30, location.Y + 3, 20f, 10f);
 	}
 
 	protected override void Dispose(bool disposing)

@@ -16,7 +16,7 @@ public class SettingsForm : Form {
   checkEdit.Properties.Caption = StringLookup.Resolve("", 8);
   Text = StringLookup.Resolve("", 7);
 }
- private void closeButton_Click(object A, EventArgs _) {
+ private void closeButton_Click(object sender, EventArgs e) {
   Close();
 }
  protected override void Dispose(bool disposing) {
