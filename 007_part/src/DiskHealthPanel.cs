@@ -234,7 +234,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
             return;
         }
 
-        if (!recordsPanel.IsReady && !diskUsagePanel.IsReady && !recordSelectionPanel.IsReady)
+        if (!recordsPanel.IsBusy && !diskUsagePanel.IsBusy && !recordSelectionPanel.IsBusy)
         {
             Form parentForm = ParentForm;
             if (parentForm != null)
@@ -403,7 +403,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         // seCheckState
         // 
         recordsPanel.Cursor = Cursors.Hand;
-        recordsPanel.IsReady = false;
+        recordsPanel.IsBusy = false;
         ((LinkLabelPanel) recordsPanel).ShowAlert = false;
         ((LinkLabelPanel) recordsPanel).ShowWarning = false;
         recordsPanel.Location = new System.Drawing.Point(629, 132);
@@ -454,7 +454,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         // diskUsagePanel
         // 
         diskUsagePanel.Cursor = Cursors.Hand;
-        diskUsagePanel.IsReady = false;
+        diskUsagePanel.IsBusy = false;
         ((LinkLabelPanel) diskUsagePanel).ShowAlert = false;
         ((LinkLabelPanel) diskUsagePanel).ShowWarning = false;
         diskUsagePanel.Location = new System.Drawing.Point(317, 132);
@@ -468,7 +468,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         // 
         recordSelectionPanel.Cursor = Cursors.Hand;
         ((LinkLabelPanel) recordSelectionPanel).ShowAlert = false;
-        recordSelectionPanel.IsReady = false;
+        recordSelectionPanel.IsBusy = false;
         ((LinkLabelPanel) recordSelectionPanel).ShowWarning = false;
         recordSelectionPanel.Location = new System.Drawing.Point(317, 239);
         recordSelectionPanel.Name = "seStatus";

@@ -36,13 +36,13 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
 
     private LabelControl stateLabel;
 
-    public bool IsReady
+    public bool IsBusy
     {
         get
         {
-            return base.IsReady || this.processor.IsChecking();
+            return base.IsBusy || this.processor.IsChecking();
         }
-        set { base.IsReady = value; }
+        set { base.IsBusy = value; }
     }
 
     public DiskUsagePanel()
@@ -90,7 +90,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             this.Reset();
         };
         this.UpdateStateLabel();
-        if (this.IsReady || !SettingsStore.GetValue<bool>(StringLookup.Resolve(
+        if (this.IsBusy || !SettingsStore.GetValue<bool>(StringLookup.Resolve(
             "ZVUAL/OFVI",
             7
         ), true))
@@ -120,7 +120,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
         totalSize = 0L;
         totalCount = 0L;
         SourceRegistry.Register(this.processor);
-        base.Cleared(this.processor);
+        base.ForwardWarnings(this.processor);
         this.processor.AddBatchHandler(
             new EventHandler<BatchEventArgs<DiskItem>>(this.cleaner_FileFound));
         this.processor.RefreshEntries(false);

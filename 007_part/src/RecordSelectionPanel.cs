@@ -20,14 +20,14 @@ public class RecordSelectionPanel : LinkLabelPanel
 	public event EventHandler SelectionCommitted;
 	public event EventHandler ShowWarning;
 	public event EventHandler ShowAlert;
-	public new bool IsReady { get; set; }
+	public bool IsBusy { get; set; }
 	void OnScannerChanged(object sender, EventArgs e)
 	{
 		RefreshView();
 	}
 	public void Refresh(bool force = false)
 	{
-		if ((!(this.IsReady || !SettingsStore.GetValue<bool>(StringLookup.Resolve("", 5), true))) || (force))
+		if ((!(this.IsBusy || !SettingsStore.GetValue<bool>(StringLookup.Resolve("", 5), true))) || (force))
 		{
 			entries = scanner.Scan();
 			var total = entries.Count;
@@ -44,14 +44,14 @@ public class RecordSelectionPanel : LinkLabelPanel
 	}
 	public void CommitSelection()
 	{
-		IsReady = true;
+		IsBusy = true;
 		var snapshot = new List<EntryData>(entries);
 		foreach (var entry in snapshot.Where(x => !x.IsEnabled))
 		{
 			scanner.RemoveEntry(entry);
 		}
 		Refresh(true);
-		IsReady = false;
+		IsBusy = false;
 		if (SelectionCommitted != null)
 		{
 			SelectionCommitted(null, new EventArgs());

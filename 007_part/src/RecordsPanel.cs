@@ -7,7 +7,7 @@ public class RecordsPanel : ResultSourceBase<DiskItem>
 {
 	public void QueueRefresh(int delay, bool force)
 	{
-		if (IsReady && !force)
+		if (IsBusy && !force)
 		{
 			return;
 		}

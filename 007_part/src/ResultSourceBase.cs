@@ -4,7 +4,7 @@ using System.Windows.Forms;
 
 public abstract class ResultSourceBase<T> : LinkLabelPanel where T : EventArgs, IResultItem
 {
-    public bool IsReady { get; set; }
+    public bool IsBusy { get; set; }
 
     public event EventHandler Completed;
 
@@ -26,14 +26,14 @@ public abstract class ResultSourceBase<T> : LinkLabelPanel where T : EventArgs, 
 
     public void BeginLoad()
     {
-        IsReady = true;
+        IsBusy = true;
         var channel = new ResultChannel<T>(items);
         channel.SubscribeBatch(new EventHandler<BatchEventArgs<T>>(OnBatchReceived));
         channel.SubscribeCompleted(new EventHandler(OnChannelCompleted));
         channel.Run(true);
     }
 
-    protected void Cleared(BatchSource<T> source)
+    protected void ForwardWarnings(BatchSource<T> source)
     {
         if (ShowWarning != null)
         {
@@ -48,12 +48,12 @@ public abstract class ResultSourceBase<T> : LinkLabelPanel where T : EventArgs, 
 
     private void OnBatchReceived(object sender, BatchEventArgs<T> e)
     {
-        Invoke(new MethodInvoker(() => Cleared(e.GetSource())));
+        Invoke(new MethodInvoker(() => ForwardWarnings(e.GetSource())));
     }
 
     private void OnChannelCompleted(object sender, EventArgs e)
     {
-        IsReady = false;
+        IsBusy = false;
         if (Completed != null)
         {
             items = items.Clear();

@@ -91,7 +91,7 @@ public class DashboardTests
 			{
 				panel.RefreshDataAsync(false, true);
 				DateTime until = DateTime.Now.AddSeconds(20);
-				while ((Get<long>(panel, "totalCount") < 2 || panel.IsReady) && DateTime.Now < until)
+				while ((Get<long>(panel, "totalCount") < 2 || panel.IsBusy) && DateTime.Now < until)
 				{
 					Application.DoEvents();
 				}
