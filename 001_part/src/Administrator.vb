@@ -18,10 +18,10 @@ Public Class RegistryBoolTweakOne
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 3), StringTable.a("LimitBlankPasswordUse", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 3), StringTable.a("LimitBlankPasswordUse", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 7), StringTable.a("LimitBlankPasswordUse", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 7), StringTable.a("LimitBlankPasswordUse", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -44,10 +44,10 @@ Public Class RegistryBoolTweakTwo
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.a("Disabled", 6), RegistryView.Registry32)
+            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.a("Disabled", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.a("Disabled", 1), Not Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.a("Disabled", 1), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -70,10 +70,10 @@ Public Class RegistryBoolTweakThree
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Windows Search Enabled", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Windows Search Enabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 4), StringTable.a("Windows Search Enabled", 5), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 4), StringTable.a("Windows Search Enabled", 5), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -96,10 +96,10 @@ Public Class RegistryBoolTweakFour
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Sidebar", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Sidebar", 4), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 5), StringTable.a("Sidebar", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 5), StringTable.a("Sidebar", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -122,10 +122,10 @@ Public Class RegistryBoolTweakFive
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 4), StringTable.a("AutoStartEnabled", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 4), StringTable.a("AutoStartEnabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 6), StringTable.a("AutoStartEnabled", 7), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 6), StringTable.a("AutoStartEnabled", 7), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -148,10 +148,10 @@ Public Class RegistryBoolTweakSix
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 8), StringTable.a("Win32PrioritySeparation", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 8), StringTable.a("Win32PrioritySeparation", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 0), StringTable.a("Win32PrioritySeparation", 0), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 0), StringTable.a("Win32PrioritySeparation", 0), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -174,10 +174,10 @@ Public Class RegistryBoolTweakSeven
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", 7), StringTable.a("EnableLUA", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", 7), StringTable.a("EnableLUA", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\Windows\CurrentVersion\Policies\system", 1), StringTable.a("EnableLUA", 0), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\Windows\CurrentVersion\Policies\system", 1), StringTable.a("EnableLUA", 0), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -200,10 +200,10 @@ Public Class RegistryBoolTweakEight
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 1), StringTable.a("ClearPageFileAtShutdown", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 1), StringTable.a("ClearPageFileAtShutdown", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 8), StringTable.a("ClearPageFileAtShutdown", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 8), StringTable.a("ClearPageFileAtShutdown", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -226,10 +226,10 @@ Public Class RegistryBoolTweakNine
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 0), StringTable.a("fAllowToGetHelp", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 0), StringTable.a("fAllowToGetHelp", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 4), StringTable.a("fAllowToGetHelp", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 4), StringTable.a("fAllowToGetHelp", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -252,10 +252,10 @@ Public Class RegistryBoolTweakTen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.a("fDenyTSConnections", 2), RegistryView.Registry32)
+            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.a("fDenyTSConnections", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.a("fDenyTSConnections", 7), Not Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.a("fDenyTSConnections", 7), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -278,10 +278,10 @@ Public Class RegistryBoolTweakEleven
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 4), StringTable.a("PerformSignatureValidationKeyValue", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 4), StringTable.a("PerformSignatureValidationKeyValue", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 7), StringTable.a("PerformSignatureValidationKeyValue", 2), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 7), StringTable.a("PerformSignatureValidationKeyValue", 2), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -304,10 +304,10 @@ Public Class RegistryBoolTweakTwelve
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 1), StringTable.a("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 1), StringTable.a("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 0), StringTable.a("NoDriveTypeAutoRun", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 0), StringTable.a("NoDriveTypeAutoRun", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -330,10 +330,10 @@ Public Class RegistryBoolTweakThirteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 2), StringTable.a("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 2), StringTable.a("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 8), StringTable.a("DetectionFrequencyEnabled", 3), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 8), StringTable.a("DetectionFrequencyEnabled", 3), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -356,10 +356,10 @@ Public Class RegistryBoolTweakFourteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 7), StringTable.a("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 7), StringTable.a("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 3), StringTable.a("TimeToWaitBeforeAcceptance", 6), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 3), StringTable.a("TimeToWaitBeforeAcceptance", 6), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -382,10 +382,10 @@ Public Class RegistryBoolTweakFifteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 7), StringTable.a("Shadow", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 7), StringTable.a("Shadow", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 6), StringTable.a("Shadow", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 6), StringTable.a("Shadow", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -25,11 +25,11 @@ Public Class RegistryFlagTweakOne
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0),
                        RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value,
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value,
                        RegistryView.Registry32)
         End Set
     End Property
@@ -60,11 +60,11 @@ Public Class RegistryFlagTweakTwo
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -95,11 +95,11 @@ Public Class RegistryFlagTweakThree
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -130,11 +130,11 @@ Public Class RegistryFlagTweakFour
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -165,11 +165,11 @@ Public Class RegistryFlagTweakFive
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -200,11 +200,11 @@ Public Class RegistryFlagTweakSix
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -235,11 +235,11 @@ Public Class RegistryFlagTweakSeven
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -270,11 +270,11 @@ Public Class RegistryFlagTweakEight
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -305,11 +305,11 @@ Public Class RegistryFlagTweakNine
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -475,11 +475,11 @@ Public Class RegistryFlagTweakTen
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -510,11 +510,11 @@ Public Class RegistryFlagTweakEleven
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -545,11 +545,11 @@ Public Class RegistryFlagTweakTwelve
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -580,11 +580,11 @@ Public Class RegistryFlagTweakThirteen
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 8),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 8),
                            Value, RegistryView.Registry32)
         End Set
     End Property

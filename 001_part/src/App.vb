@@ -22,10 +22,10 @@ Public Class RegistryToggleTweakOne2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -52,10 +52,10 @@ Public Class RegistryToggleTweakTwo2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -82,10 +82,10 @@ Public Class RegistryToggleTweakThree2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -112,10 +112,10 @@ Public Class RegistryToggleTweakFour2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -142,10 +142,10 @@ Public Class RegistryToggleTweakFive2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 7), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 7), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -173,18 +173,18 @@ Public Class RegistryFlagSetTweak
     Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry64) Then
-                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), RegistryView.Registry64)
-                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
-                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry64)
-                    If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry64) Then
-                        d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
-                        If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry64) Then
-                            d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), RegistryView.Registry64)
-                            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
-                                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), RegistryView.Registry64)
-                                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), RegistryView.Registry64) Then
-                                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Registry64)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry64) Then
+                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), RegistryView.Registry64)
+                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
+                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry64)
+                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry64) Then
+                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry64) Then
+                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), RegistryView.Registry64)
+                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
+                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), RegistryView.Registry64)
+                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), RegistryView.Registry64) Then
+                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Registry64)
                                 End If
                             End If
                         End If
@@ -198,12 +198,12 @@ Public Class RegistryFlagSetTweak
             If value Then
                 d = 1
             End If
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), d, RegistryView.Registry64)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), d, RegistryView.Registry64)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), d, RegistryView.Registry64)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry64)
         End Set
     End Property
 End Class

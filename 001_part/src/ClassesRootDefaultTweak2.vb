@@ -20,14 +20,14 @@ Public Class ClassesRootDefaultTweak2
 
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
-			Return Convert.ToString(RegistryHelper2.ReadValue(Registry.ClassesRoot, "Directory\shell\runas\command", "", Nothing)) = "cmd.exe /s /k pushd ""%V"""
+			Return Convert.ToString(RegistryHelper2.GetValue(Registry.ClassesRoot, "Directory\shell\runas\command", "", Nothing)) = "cmd.exe /s /k pushd ""%V"""
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.WriteValue(Registry.ClassesRoot, "Directory\shell\runas", "", "Open command window here", RegistryValueKind.String)
-				RegistryHelper2.WriteValue(Registry.ClassesRoot, "Directory\Background\shell\runas", "HasLUAShield", "", RegistryValueKind.String)
-				RegistryHelper2.WriteValue(Registry.ClassesRoot, "Directory\shell\runas\command", "", "cmd.exe /s /k pushd ""%V""", RegistryValueKind.String)
-				RegistryHelper2.WriteValue(Registry.ClassesRoot, "Directory\Background\shell\runas\command", StringTable.GetString("", 4), "cmd.exe /s /k pushd ""%V""", RegistryValueKind.String)
+				RegistryHelper2.SetValue(Registry.ClassesRoot, "Directory\shell\runas", "", "Open command window here", RegistryValueKind.String)
+				RegistryHelper2.SetValue(Registry.ClassesRoot, "Directory\Background\shell\runas", "HasLUAShield", "", RegistryValueKind.String)
+				RegistryHelper2.SetValue(Registry.ClassesRoot, "Directory\shell\runas\command", "", "cmd.exe /s /k pushd ""%V""", RegistryValueKind.String)
+				RegistryHelper2.SetValue(Registry.ClassesRoot, "Directory\Background\shell\runas\command", StringTable.GetString("", 4), "cmd.exe /s /k pushd ""%V""", RegistryValueKind.String)
 			Else
 				RegistryHelper2.DeleteKey(Registry.ClassesRoot, "Directory\shell\runas")
 				RegistryHelper2.DeleteKey(Registry.ClassesRoot, "Directory\Background\shell\runas")

@@ -23,11 +23,11 @@ Public Class ClassesRootTweak
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.c(Registry.ClassesRoot, StringTable.a("", 7), StringTable.a("", 1))
-                RegistryHelper2.c(Registry.ClassesRoot, StringTable.a("", 1), StringTable.a("", 0))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 7), StringTable.a("", 1))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 1), StringTable.a("", 0))
             Else
-                RegistryHelper2.c(Registry.ClassesRoot, StringTable.a("", 3), StringTable.a("", 5))
-                RegistryHelper2.c(Registry.ClassesRoot, StringTable.a("", 6), StringTable.a("", 3))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 3), StringTable.a("", 5))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 6), StringTable.a("", 3))
             End If
         End Set
     End Property

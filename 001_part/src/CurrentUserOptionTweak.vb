@@ -18,14 +18,14 @@ Public Class CurrentUserOptionTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 0), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 0), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 0), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 1), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

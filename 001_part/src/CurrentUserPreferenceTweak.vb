@@ -18,14 +18,14 @@ Public Class CurrentUserPreferenceTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 5), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 5), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 8), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 8), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -18,14 +18,14 @@ Public Class CurrentUserToggleTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 4), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 4), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 5), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

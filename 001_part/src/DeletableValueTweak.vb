@@ -22,13 +22,13 @@ Public Class DeletableValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry32)
+            Return Not RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
             If value
-                RegistryHelper.c(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+                RegistryHelper.DeleteValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
             Else
-                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 2), StringTable.a("", 8), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 2), StringTable.a("", 8), RegistryView.Registry32)
             End If
         End Set
     End Property

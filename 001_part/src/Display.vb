@@ -52,15 +52,15 @@ Public Class UserRegistryToggle
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 4), StringTable.a("Value", 8), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 4), StringTable.a("Value", 8), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 8), StringTable.a("Value", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 1), StringTable.a("Value", 6), 2, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 8), StringTable.a("Value", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 1), StringTable.a("Value", 6), 2, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.b(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 7), StringTable.a("Value", 3))
-                RegistryHelper2.b(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 2), StringTable.a("Value", 5))
+                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 7), StringTable.a("Value", 3))
+                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 2), StringTable.a("Value", 5))
             End If
         End Set
     End Property
@@ -126,13 +126,13 @@ Public Class UserFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -155,8 +155,8 @@ Public Class MachineAndUserFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim userValue As Boolean = RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 0), StringTable.a("Stereo3DControllerLaunchBehavior", 7), 0, True)
-            Dim machineValue As Boolean = RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 6), StringTable.a("Stereo3DControllerLaunchBehavior", 5), 0, True)
+            Dim userValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 0), StringTable.a("Stereo3DControllerLaunchBehavior", 7), 0, True)
+            Dim machineValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 6), StringTable.a("Stereo3DControllerLaunchBehavior", 5), 0, True)
 
             If userValue Then
                 If machineValue Then
@@ -168,11 +168,11 @@ Public Class MachineAndUserFlagTweak
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 7), StringTable.a("Stereo3DControllerLaunchBehavior", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 7), StringTable.a("Stereo3DControllerLaunchBehavior", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 2), StringTable.a("Stereo3DControllerLaunchBehavior", 3), 0, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 2), StringTable.a("Stereo3DControllerLaunchBehavior", 3), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -263,13 +263,13 @@ Public Class MachineValueMatchTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return Convert.ToString(RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 6), StringTable.a("Base", 7), Nothing)) = StringTable.a("", 6)
+            Return Convert.ToString(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 6), StringTable.a("Base", 7), Nothing)) = StringTable.a("", 6)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 3), StringTable.a("Base", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 3), StringTable.a("Base", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 4), StringTable.a("Base", 8), 3, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 4), StringTable.a("Base", 8), 3, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -292,15 +292,15 @@ Public Class DualHiveFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, True) AndAlso RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, True) AndAlso RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -323,13 +323,13 @@ Public Class MachineFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property

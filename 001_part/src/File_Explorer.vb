@@ -23,10 +23,10 @@ Public Class RegistryToggleTweak012
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), value, RegistryView.Default)
         End Set
     End Property
 
@@ -53,10 +53,10 @@ Public Class RegistryToggleTweak022
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), value, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), value, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Default)
         End Set
     End Property
 
@@ -83,10 +83,10 @@ Public Class RegistryToggleTweak032
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -113,10 +113,10 @@ Public Class RegistryToggleTweak042
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -143,10 +143,10 @@ Public Class RegistryToggleTweak052
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -173,10 +173,10 @@ Public Class RegistryToggleTweak062
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default)
         End Set
     End Property
 
@@ -203,10 +203,10 @@ Public Class RegistryToggleTweak072
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -233,10 +233,10 @@ Public Class RegistryToggleTweak082
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -263,15 +263,15 @@ Public Class RegistryToggleTweak092
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), RegistryView.Default)
+            Return Not RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default) Then
-                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), If(value = True, 2, 1), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), If(value = True, 2, 1), RegistryView.Default)
 
         End Set
     End Property
@@ -299,15 +299,15 @@ Public Class RegistryToggleTweak102
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Default) Then
-                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), If(value = True, 0, 2), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), If(value = True, 0, 2), RegistryView.Default)
 
         End Set
     End Property
@@ -335,10 +335,10 @@ Public Class RegistryToggleTweak112
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Default)
         End Set
     End Property
 
@@ -365,10 +365,10 @@ Public Class RegistryToggleTweak122
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 4), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 4), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, RegistryView.Default)
         End Set
     End Property
 
@@ -395,10 +395,10 @@ Public Class RegistryToggleTweak132
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -425,10 +425,10 @@ Public Class RegistryToggleTweak142
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), value, RegistryView.Default)
         End Set
     End Property
 

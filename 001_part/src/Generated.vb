@@ -24,10 +24,10 @@ Public Class RegistryFlagTweakOne3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -58,10 +58,10 @@ Public Class RegistryFlagTweakTwo3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -92,10 +92,10 @@ Public Class RegistryFlagTweakThree3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -126,10 +126,10 @@ Public Class RegistryFlagTweakFour3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 8), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 8), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -160,10 +160,10 @@ Public Class RegistryFlagTweakFive3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -194,10 +194,10 @@ Public Class RegistryFlagTweakSix3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -228,10 +228,10 @@ Public Class RegistryFlagTweakSeven2
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -262,10 +262,10 @@ Public Class RegistryFlagTweakEight2
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.ReadBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.WriteBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), value, RegistryView.Registry32)
         End Set
     End Property
 

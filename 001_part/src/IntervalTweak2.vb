@@ -16,10 +16,10 @@ Public Class IntervalTweak2
 
 	Public Property Interval() As Integer Implements IIntervalSelecter.Interval
 		Get
-			Return Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", 20000))
+			Return Convert.ToInt32(RegistryHelper2.GetValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", 20000))
 		End Get
 		Set(value As Integer)
-			RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", value, Microsoft.Win32.RegistryValueKind.String)
+			RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", value, Microsoft.Win32.RegistryValueKind.String)
 		End Set
 	End Property
 

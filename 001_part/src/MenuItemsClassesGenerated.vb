@@ -16,13 +16,13 @@ Public Class MachineFlagTweak2
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -43,10 +43,10 @@ Public Class UserIntervalTweak
     End Property
     Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 3), 400))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 3), 400))
         End Get
         Set(value As Integer)
-            RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -81,10 +81,10 @@ Public Class UserTimeoutTweak
     End Property
     Public Property Timeout As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), 5000))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), 5000))
         End Get
         Set(value As Integer)
-            RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -123,9 +123,9 @@ Public Class ServiceToggleTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(StringTable.a("", 3))
+                RegistryHelper2.RunCommand(StringTable.a("", 3))
             Else
-                RegistryHelper2.a(StringTable.a("", 2))
+                RegistryHelper2.RunCommand(StringTable.a("", 2))
             End If
         End Set
     End Property
@@ -146,7 +146,7 @@ Public Class MachineModeTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 3), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 3), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -155,9 +155,9 @@ Public Class MachineModeTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -179,7 +179,7 @@ Public Class VistaModeTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 4), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 4), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -188,9 +188,9 @@ Public Class VistaModeTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 6), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 6), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -211,13 +211,13 @@ Public Class MachineSwitchTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 5), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 5), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 0), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -238,10 +238,10 @@ Public Class MachineIntervalTweak
     End Property
     Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 20000))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 20000))
         End Get
         Set(value As Integer)
-            RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -277,7 +277,7 @@ Public Class VistaLevelTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), 0))
 
             If X = 4 Then
                 Return True
@@ -288,9 +288,9 @@ Public Class VistaLevelTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -329,7 +329,7 @@ Public Class LevelTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -338,9 +338,9 @@ Public Class LevelTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -361,7 +361,7 @@ Public Class LevelTweakB
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim i = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), 0))
+            Dim i = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), 0))
             If i = 4 Then
                 Return True
             ElseIf i = 2 Then
@@ -370,9 +370,9 @@ Public Class LevelTweakB
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -393,7 +393,7 @@ Public Class LevelTweakC
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -402,9 +402,9 @@ Public Class LevelTweakC
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property

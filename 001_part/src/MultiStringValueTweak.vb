@@ -22,15 +22,15 @@ Public Class MultiStringValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
             If value
-                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Registry32)
-                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), StringTable.a("", 4), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), StringTable.a("", 4), RegistryView.Registry32)
             Else
-                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
-                RegistryHelper.a(Of String)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), StringTable.a("", 7), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), StringTable.a("", 7), RegistryView.Registry32)
             End If
         End Set
     End Property

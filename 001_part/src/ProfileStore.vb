@@ -33,6 +33,6 @@ Public Class ProfileStore
     End Sub
 
     Public Sub ClearProfile()
-        RegistryHelper2.Execute("")
+        RegistryHelper2.RunCommand("")
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Reads and writes registry values in a given view. One API called under several names.
+''' Reads and writes registry values in a given view.
 ''' </summary>
 Partial Public NotInheritable Class RegistryHelper
     Private Sub New()
@@ -41,105 +41,57 @@ Partial Public NotInheritable Class RegistryHelper
     End Sub
 
     ''' <summary>A DWORD flag: True when not 0.</summary>
-    Public Shared Function a(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
+    Public Shared Function GetBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
         Return Convert.ToInt32(Read(root, path, name, view)) <> 0
     End Function
 
-    Public Shared Sub a(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
+    Public Shared Sub SetBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
         Write(root, path, name, If(value, 1, 0), view)
     End Sub
 
     ''' <summary>True when the value holds the given data.</summary>
-    Public Shared Function a(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal data As String, ByVal view As RegistryView) As Boolean
+    Public Shared Function GetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal data As String, ByVal view As RegistryView) As Boolean
         Return Convert.ToString(Read(root, path, name, view)) = data
     End Function
 
     ''' <summary>On writes the data, off deletes the value.</summary>
-    Public Shared Sub a(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal data As String, ByVal view As RegistryView)
-        If value Then Write(root, path, name, data, view) Else c(root, path, name, view)
+    Public Shared Sub SetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal data As String, ByVal view As RegistryView)
+        If value Then Write(root, path, name, data, view) Else DeleteValue(root, path, name, view)
     End Sub
 
-    Public Shared Sub a(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal onData As String, ByVal offData As String, ByVal view As RegistryView)
+    Public Shared Sub SetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal onData As String, ByVal offData As String, ByVal view As RegistryView)
         Write(root, path, name, If(value, onData, offData), view)
     End Sub
 
-    Public Shared Sub a(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As T, ByVal view As RegistryView)
+    Public Shared Sub SetValue(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As T, ByVal view As RegistryView)
         Dim data As Object = value
         If TypeOf data Is UInteger Then data = BitConverter.ToInt32(BitConverter.GetBytes(CUInt(data)), 0)
         Write(root, path, name, data, view)
     End Sub
 
     ''' <summary>Whether the key exists.</summary>
-    Public Shared Function b(ByVal root As RegistryKey, ByVal path As String, ByVal view As RegistryView) As Boolean
+    Public Shared Function KeyExists(ByVal root As RegistryKey, ByVal path As String, ByVal view As RegistryView) As Boolean
         Using key = Open(root, path, view)
             Return key IsNot Nothing
         End Using
     End Function
 
     ''' <summary>Whether the value exists.</summary>
-    Public Shared Function b(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
+    Public Shared Function ValueExists(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
         Return Read(root, path, name, view) IsNot Nothing
     End Function
 
-    Public Shared Function b(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As T
+    Public Shared Function GetValue(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As T
         Dim value = Read(root, path, name, view)
         Return If(value Is Nothing, Nothing, DirectCast(Convert.ChangeType(value, GetType(T)), T))
     End Function
 
     ''' <summary>Deletes the value.</summary>
-    Public Shared Sub c(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView)
-        If Not b(root, path, view) Then Return
+    Public Shared Sub DeleteValue(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView)
+        If Not KeyExists(root, path, view) Then Return
         Using key = Open(root, path, view, True)
             key.DeleteValue(name, False)
         End Using
-    End Sub
-
-    Public Shared Function ReadBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
-        Return a(root, path, name, view)
-    End Function
-
-    Public Shared Function GetBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
-        Return a(root, path, name, view)
-    End Function
-
-    Public Shared Function GetBooleanValue(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
-        Return a(root, path, name, view)
-    End Function
-
-    Public Shared Function GetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As Boolean
-        Return a(root, path, name, view)
-    End Function
-
-    Public Shared Function GetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal data As String, ByVal view As RegistryView) As Boolean
-        Return a(root, path, name, data, view)
-    End Function
-
-    Public Shared Sub WriteBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
-        a(root, path, name, value, view)
-    End Sub
-
-    Public Shared Sub SetBoolean(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
-        a(root, path, name, value, view)
-    End Sub
-
-    Public Shared Sub SetBooleanValue(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
-        a(root, path, name, value, view)
-    End Sub
-
-    Public Shared Sub SetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal view As RegistryView)
-        a(root, path, name, value, view)
-    End Sub
-
-    Public Shared Sub SetFlag(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As Boolean, ByVal onData As String, ByVal offData As String, ByVal view As RegistryView)
-        a(root, path, name, value, onData, offData, view)
-    End Sub
-
-    Public Shared Function GetValue(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal view As RegistryView) As T
-        Return b(Of T)(root, path, name, view)
-    End Function
-
-    Public Shared Sub SetValue(Of T)(ByVal root As RegistryKey, ByVal path As String, ByVal name As String, ByVal value As T, ByVal view As RegistryView)
-        a(Of T)(root, path, name, value, view)
     End Sub
 End Class
 

@@ -21,10 +21,10 @@ Public Class RegistryTweak02
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), value, RegistryView.Registry64)
         End Set
     End Property
 End Class

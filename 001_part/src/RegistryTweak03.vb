@@ -21,10 +21,10 @@ Public Class RegistryTweak03
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), value, RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -21,10 +21,10 @@ Public Class RegistryTweak04
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), value, StringTable.a("", 1), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), value, StringTable.a("", 1), RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -21,10 +21,10 @@ Public Class RegistryTweak18
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 1), value, StringTable.a("", 4), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 1), value, StringTable.a("", 4), RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -406,10 +406,10 @@ Public Class RegistryToggleAlpha
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -428,10 +428,10 @@ Public Class RegistryToggleBeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -450,10 +450,10 @@ Public Class RegistryToggleGamma
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -472,10 +472,10 @@ Public Class RegistryToggleDelta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -494,10 +494,10 @@ Public Class RegistryToggleEpsilon
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -516,10 +516,10 @@ Public Class RegistryToggleZeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -538,10 +538,10 @@ Public Class RegistryToggleEta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -560,10 +560,10 @@ Public Class RegistryToggleTheta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -582,10 +582,10 @@ Public Class RegistryToggleIota
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -604,10 +604,10 @@ Public Class RegistryToggleKappa
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

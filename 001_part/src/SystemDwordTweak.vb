@@ -17,14 +17,14 @@ Public Class SystemDwordTweak
 
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
-			Dim x = Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
+			Dim x = Convert.ToInt32(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
 			Return If(x = 1, True, (If(x = 0, False, False)))
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property

@@ -21,9 +21,9 @@ Public Class TemplateFileTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.Execute("")
+                RegistryHelper2.RunCommand("")
             Else
-                RegistryHelper2.Execute("")
+                RegistryHelper2.RunCommand("")
             End If
         End Set
     End Property

@@ -23,18 +23,18 @@ Public Class CompositeRegistryTweak
     Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), RegistryView.Registry32)
-                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
-                    If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry32) Then
-                        d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                        If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                            d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
-                            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), RegistryView.Registry32)
+                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
+                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
+                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry32) Then
+                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
+                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
+                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
+                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
                                 End If
                             End If
                         End If
@@ -48,12 +48,12 @@ Public Class CompositeRegistryTweak
             If value Then
                 d = 1
             End If
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), d, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -86,33 +86,33 @@ Public Class FolderPathTweak
 
     Public Property FolderPath As String Implements IFolderTweaker.FolderPath
         Get
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 2), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 2), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry32)
             End If
             Return ""
         End Get
         Set(value As String)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -145,10 +145,10 @@ Public Class FeatureOneTweak
 
     Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -179,10 +179,10 @@ Public Class FeatureTwoTweak
 
     Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 5), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -213,10 +213,10 @@ Public Class FeatureThreeTweak
 
     Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -247,10 +247,10 @@ Public Class FeatureFourTweak
 
     Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -281,10 +281,10 @@ Public Class FeatureFiveTweak
 
     Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -315,10 +315,10 @@ Public Class FeatureSixTweak
 
     Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 

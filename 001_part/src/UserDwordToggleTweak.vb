@@ -16,13 +16,13 @@ Public Class UserDwordToggleTweak
 
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
-			Return RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", 0, True)
+			Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", 0, True)
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property

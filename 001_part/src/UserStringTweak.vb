@@ -16,12 +16,12 @@ Public Class UserStringTweak
 
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
-			Dim groupBy As String = TryCast(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", Nothing), String)
+			Dim groupBy As String = TryCast(RegistryHelper2.GetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", Nothing), String)
 			Return groupBy = "2"
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", "2", Microsoft.Win32.RegistryValueKind.String)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy", "2", Microsoft.Win32.RegistryValueKind.String)
 			Else
 				RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Taskband", "GroupBy")
 			End If

@@ -14,10 +14,10 @@ Public Class RegistryTweakOne
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -35,10 +35,10 @@ Public Class RegistryTweakTwo
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -56,10 +56,10 @@ Public Class RegistryTweakThree
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -77,10 +77,10 @@ Public Class RegistryTweakFour
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -98,10 +98,10 @@ Public Class RegistryTweakFive
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -119,10 +119,10 @@ Public Class RegistryTweakSix
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 1), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 1), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -140,10 +140,10 @@ Public Class RegistryTweakSeven
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -161,10 +161,10 @@ Public Class RegistryTweakEight
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -182,10 +182,10 @@ Public Class RegistryTweakNine
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -203,10 +203,10 @@ Public Class RegistryTweakTen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -224,10 +224,10 @@ Public Class RegistryTweakEleven
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -245,10 +245,10 @@ Public Class RegistryTweakTwelve
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -266,10 +266,10 @@ Public Class RegistryTweakThirteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -287,10 +287,10 @@ Public Class RegistryTweakFourteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -308,10 +308,10 @@ Public Class RegistryTweakFifteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -329,10 +329,10 @@ Public Class RegistryTweakSixteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -350,10 +350,10 @@ Public Class RegistryTweakSeventeen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -371,10 +371,10 @@ Public Class RegistryTweakEighteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
