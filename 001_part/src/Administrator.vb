@@ -4,7 +4,7 @@ Public Class RegistryBoolTweakOne
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Administrator", 1)
+            Return StringTable.GetString("Administrator", 1)
         End Get
     End Property
     Private _Description As String
@@ -18,10 +18,10 @@ Public Class RegistryBoolTweakOne
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 3), StringTable.a("LimitBlankPasswordUse", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Services\Lsa", 3), StringTable.GetString("LimitBlankPasswordUse", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Services\Lsa", 7), StringTable.a("LimitBlankPasswordUse", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Services\Lsa", 7), StringTable.GetString("LimitBlankPasswordUse", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -30,7 +30,7 @@ Public Class RegistryBoolTweakTwo
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Windows Error Reporting", 6)
+            Return StringTable.GetString("Windows Error Reporting", 6)
         End Get
     End Property
     Private _Description As String
@@ -44,10 +44,10 @@ Public Class RegistryBoolTweakTwo
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.a("Disabled", 6), RegistryView.Registry32)
+            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 4), StringTable.GetString("Disabled", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.a("Disabled", 1), Not Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Windows\Windows Error Reporting", 0), StringTable.GetString("Disabled", 1), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -56,7 +56,7 @@ Public Class RegistryBoolTweakThree
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Windows Explorer Sidebar", 0)
+            Return StringTable.GetString("Windows Explorer Sidebar", 0)
         End Get
     End Property
     Private _Description As String
@@ -70,10 +70,10 @@ Public Class RegistryBoolTweakThree
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Windows Search Enabled", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.GetString("Windows Search Enabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 4), StringTable.a("Windows Search Enabled", 5), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Internet Explorer\Main", 4), StringTable.GetString("Windows Search Enabled", 5), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -82,7 +82,7 @@ Public Class RegistryBoolTweakFour
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Sidebar", 3)
+            Return StringTable.GetString("Sidebar", 3)
         End Get
     End Property
     Private _Description As String
@@ -96,10 +96,10 @@ Public Class RegistryBoolTweakFour
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.a("Sidebar", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Internet Explorer\Main", 2), StringTable.GetString("Sidebar", 4), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Internet Explorer\Main", 5), StringTable.a("Sidebar", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Internet Explorer\Main", 5), StringTable.GetString("Sidebar", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -108,7 +108,7 @@ Public Class RegistryBoolTweakFive
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Windows Media Player - Enable Autoplay", 7)
+            Return StringTable.GetString("Windows Media Player - Enable Autoplay", 7)
         End Get
     End Property
     Private _Description As String
@@ -122,10 +122,10 @@ Public Class RegistryBoolTweakFive
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 4), StringTable.a("AutoStartEnabled", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Microsoft\MediaPlayer\Preferences", 4), StringTable.GetString("AutoStartEnabled", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\MediaPlayer\Preferences", 6), StringTable.a("AutoStartEnabled", 7), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Microsoft\MediaPlayer\Preferences", 6), StringTable.GetString("AutoStartEnabled", 7), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -134,7 +134,7 @@ Public Class RegistryBoolTweakSix
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Control Process Prioritization", 7)
+            Return StringTable.GetString("Control Process Prioritization", 7)
         End Get
     End Property
     Private _Description As String
@@ -148,10 +148,10 @@ Public Class RegistryBoolTweakSix
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 8), StringTable.a("Win32PrioritySeparation", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\PriorityControl", 8), StringTable.GetString("Win32PrioritySeparation", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\PriorityControl", 0), StringTable.a("Win32PrioritySeparation", 0), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\PriorityControl", 0), StringTable.GetString("Win32PrioritySeparation", 0), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -160,7 +160,7 @@ Public Class RegistryBoolTweakSeven
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Windows User Account Control", 6)
+            Return StringTable.GetString("Windows User Account Control", 6)
         End Get
     End Property
     Private _Description As String
@@ -174,10 +174,10 @@ Public Class RegistryBoolTweakSeven
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", 7), StringTable.a("EnableLUA", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", 7), StringTable.GetString("EnableLUA", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Microsoft\Windows\CurrentVersion\Policies\system", 1), StringTable.a("EnableLUA", 0), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Microsoft\Windows\CurrentVersion\Policies\system", 1), StringTable.GetString("EnableLUA", 0), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -186,7 +186,7 @@ Public Class RegistryBoolTweakEight
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Virtual Memory", 7)
+            Return StringTable.GetString("Virtual Memory", 7)
         End Get
     End Property
     Private _Description As String
@@ -200,10 +200,10 @@ Public Class RegistryBoolTweakEight
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 1), StringTable.a("ClearPageFileAtShutdown", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 1), StringTable.GetString("ClearPageFileAtShutdown", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 8), StringTable.a("ClearPageFileAtShutdown", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", 8), StringTable.GetString("ClearPageFileAtShutdown", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -212,7 +212,7 @@ Public Class RegistryBoolTweakNine
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Remote Assistance", 1)
+            Return StringTable.GetString("Remote Assistance", 1)
         End Get
     End Property
     Private _Description As String
@@ -226,10 +226,10 @@ Public Class RegistryBoolTweakNine
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 0), StringTable.a("fAllowToGetHelp", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Remote Assistance", 0), StringTable.GetString("fAllowToGetHelp", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Remote Assistance", 4), StringTable.a("fAllowToGetHelp", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Remote Assistance", 4), StringTable.GetString("fAllowToGetHelp", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -238,7 +238,7 @@ Public Class RegistryBoolTweakTen
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Remote Desktop", 0)
+            Return StringTable.GetString("Remote Desktop", 0)
         End Get
     End Property
     Private _Description As String
@@ -252,10 +252,10 @@ Public Class RegistryBoolTweakTen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.a("fDenyTSConnections", 2), RegistryView.Registry32)
+            Return Not RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Terminal Server", 3), StringTable.GetString("fDenyTSConnections", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.a("fDenyTSConnections", 7), Not Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SYSTEM\CurrentControlSet\Control\Terminal Server", 8), StringTable.GetString("fDenyTSConnections", 7), Not Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -264,7 +264,7 @@ Public Class RegistryBoolTweakEleven
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Windows Live Messenger file transfers", 6)
+            Return StringTable.GetString("Windows Live Messenger file transfers", 6)
         End Get
     End Property
     Private _Description As String
@@ -278,10 +278,10 @@ Public Class RegistryBoolTweakEleven
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 4), StringTable.a("PerformSignatureValidationKeyValue", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\MessengerService", 4), StringTable.GetString("PerformSignatureValidationKeyValue", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\MessengerService", 7), StringTable.a("PerformSignatureValidationKeyValue", 2), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\MessengerService", 7), StringTable.GetString("PerformSignatureValidationKeyValue", 2), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -290,7 +290,7 @@ Public Class RegistryBoolTweakTwelve
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Disk Cleanup Wizard", 6)
+            Return StringTable.GetString("Disk Cleanup Wizard", 6)
         End Get
     End Property
     Private _Description As String
@@ -304,10 +304,10 @@ Public Class RegistryBoolTweakTwelve
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 1), StringTable.a("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 1), StringTable.GetString("NoDriveTypeAutoRun", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 0), StringTable.a("NoDriveTypeAutoRun", 1), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\Explorer", 0), StringTable.GetString("NoDriveTypeAutoRun", 1), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -316,7 +316,7 @@ Public Class RegistryBoolTweakThirteen
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Automatic Updates", 7)
+            Return StringTable.GetString("Automatic Updates", 7)
         End Get
     End Property
     Private _Description As String
@@ -330,10 +330,10 @@ Public Class RegistryBoolTweakThirteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 2), StringTable.a("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 2), StringTable.GetString("DetectionFrequencyEnabled", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 8), StringTable.a("DetectionFrequencyEnabled", 3), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Policies\Microsoft\Windows\WindowsUpdate\AU", 8), StringTable.GetString("DetectionFrequencyEnabled", 3), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -342,7 +342,7 @@ Public Class RegistryBoolTweakFourteen
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Keyboard indicators for toggle keys", 2)
+            Return StringTable.GetString("Keyboard indicators for toggle keys", 2)
         End Get
     End Property
     Private _Description As String
@@ -356,10 +356,10 @@ Public Class RegistryBoolTweakFourteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 7), StringTable.a("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Control Panel\Accessibility\Keyboard Response", 7), StringTable.GetString("TimeToWaitBeforeAcceptance", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Accessibility\Keyboard Response", 3), StringTable.a("TimeToWaitBeforeAcceptance", 6), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Control Panel\Accessibility\Keyboard Response", 3), StringTable.GetString("TimeToWaitBeforeAcceptance", 6), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -368,7 +368,7 @@ Public Class RegistryBoolTweakFifteen
     Implements IBooleanTweaker
     Public ReadOnly Property DisplayName As String Implements ITweaker.Name
         Get
-            Return StringTable.a("Mouse pointer shadow", 1)
+            Return StringTable.GetString("Mouse pointer shadow", 1)
         End Get
     End Property
     Private _Description As String
@@ -382,10 +382,10 @@ Public Class RegistryBoolTweakFifteen
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 7), StringTable.a("Shadow", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Control Panel\Cursors", 7), StringTable.GetString("Shadow", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Control Panel\Cursors", 6), StringTable.a("Shadow", 8), Value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Control Panel\Cursors", 6), StringTable.GetString("Shadow", 8), Value, RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Public Class RegistryToggleTweakOne2
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweakOne2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 1), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -37,7 +37,7 @@ Public Class RegistryToggleTweakTwo2
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
@@ -52,10 +52,10 @@ Public Class RegistryToggleTweakTwo2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -67,7 +67,7 @@ Public Class RegistryToggleTweakThree2
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -82,10 +82,10 @@ Public Class RegistryToggleTweakThree2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 8), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -97,7 +97,7 @@ Public Class RegistryToggleTweakFour2
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -112,10 +112,10 @@ Public Class RegistryToggleTweakFour2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -127,7 +127,7 @@ Public Class RegistryToggleTweakFive2
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -142,10 +142,10 @@ Public Class RegistryToggleTweakFive2
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 6), RegistryView.Registry64)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 7), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7), value, RegistryView.Registry64)
         End Set
     End Property
 End Class
@@ -157,7 +157,7 @@ Public Class RegistryFlagSetTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -173,18 +173,18 @@ Public Class RegistryFlagSetTweak
     Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry64) Then
-                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), RegistryView.Registry64)
-                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
-                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry64)
-                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry64) Then
-                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry64)
-                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry64) Then
-                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), RegistryView.Registry64)
-                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry64) Then
-                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), RegistryView.Registry64)
-                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), RegistryView.Registry64) Then
-                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Registry64)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry64) Then
+                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), RegistryView.Registry64)
+                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry64) Then
+                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry64)
+                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), RegistryView.Registry64) Then
+                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry64)
+                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry64) Then
+                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), RegistryView.Registry64)
+                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry64) Then
+                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), RegistryView.Registry64)
+                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), RegistryView.Registry64) Then
+                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Registry64)
                                 End If
                             End If
                         End If
@@ -198,12 +198,12 @@ Public Class RegistryFlagSetTweak
             If value Then
                 d = 1
             End If
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), d, RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -6,13 +6,13 @@ Public Class ClassesRootTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -23,11 +23,11 @@ Public Class ClassesRootTweak
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 7), StringTable.a("", 1))
-                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 1), StringTable.a("", 0))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.GetString("", 7), StringTable.GetString("", 1))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.GetString("", 1), StringTable.GetString("", 0))
             Else
-                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 3), StringTable.a("", 5))
-                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.a("", 6), StringTable.a("", 3))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.GetString("", 3), StringTable.GetString("", 5))
+                RegistryHelper2.DeleteValue(Registry.ClassesRoot, StringTable.GetString("", 6), StringTable.GetString("", 3))
             End If
         End Set
     End Property

@@ -7,7 +7,7 @@ Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -37,7 +37,7 @@ Public Class LocalMachineValueTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -52,10 +52,10 @@ Public Class LocalMachineValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -67,7 +67,7 @@ Public Class LocalMachineStateTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -82,10 +82,10 @@ Public Class LocalMachineStateTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -97,7 +97,7 @@ Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
@@ -112,10 +112,10 @@ Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -127,7 +127,7 @@ Public Class ValueCheckTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -142,10 +142,10 @@ Public Class ValueCheckTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -157,7 +157,7 @@ Public Class ByteFlagTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
@@ -172,13 +172,13 @@ Public Class ByteFlagTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim data() As Byte = RegistryHelper.GetValue(Of Byte())(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), RegistryView.Registry32)
+            Dim data() As Byte = RegistryHelper.GetValue(Of Byte())(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), RegistryView.Registry32)
             Return data(0) = 23
         End Get
         Set(value As Boolean)
             Dim bytes() As Byte
             bytes = {CType(If(value = True, 23, 0), Byte), 0, 0, 0}
-            RegistryHelper.SetValue(Of Byte())(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), bytes, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Byte())(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), bytes, RegistryView.Registry32)
         End Set
     End Property
 

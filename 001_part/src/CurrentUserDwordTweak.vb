@@ -6,7 +6,7 @@ Public Class CurrentUserDwordTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -18,7 +18,7 @@ Public Class CurrentUserDwordTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim current As Integer = Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0))
+            Dim current As Integer = Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 1), 0))
             If current = 4 Then
                 Return True
             ElseIf current = 0 Then
@@ -29,9 +29,9 @@ Public Class CurrentUserDwordTweak
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 5), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 1), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

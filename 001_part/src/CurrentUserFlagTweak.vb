@@ -6,7 +6,7 @@ Public Class CurrentUserFlagTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -18,14 +18,14 @@ Public Class CurrentUserFlagTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 1), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 1), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 5), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 5), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 0), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -6,7 +6,7 @@ Public Class CurrentUserSettingTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -18,14 +18,14 @@ Public Class CurrentUserSettingTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 5), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 5), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 7), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 7), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 1), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

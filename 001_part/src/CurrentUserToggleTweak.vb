@@ -6,7 +6,7 @@ Public Class CurrentUserToggleTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -18,14 +18,14 @@ Public Class CurrentUserToggleTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 4), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 4), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 2), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 5), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -6,7 +6,7 @@ Public Class CurrentUserVisibilityTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -18,14 +18,14 @@ Public Class CurrentUserVisibilityTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 0), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 0), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 5), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

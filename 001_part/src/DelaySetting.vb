@@ -4,7 +4,7 @@ Public Class DelaySetting
 
     Public ReadOnly Property Caption() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Note() As String Implements Interfaces.ITweaker.Description
@@ -15,7 +15,7 @@ Public Class DelaySetting
     Public Property DelayMilliseconds() As Integer Implements Interfaces.IIntervalSelecter.Interval
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Dim Setting As String = RegistryStringHelper.Text(StringTable.Lookup("", 8), StringTable.Lookup("", 4))
+            Dim Setting As String = RegistryStringHelper.Text(StringTable.GetString("", 8), StringTable.GetString("", 4))
             If Setting = "" Then
                 Return 5000
             End If
@@ -23,7 +23,7 @@ Public Class DelaySetting
         End Get
         Set(ByVal Value As Integer)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryStringHelper.Text(StringTable.Lookup("", 4), StringTable.Lookup("", 4), Value.ToString())
+            RegistryStringHelper.Text(StringTable.GetString("", 4), StringTable.GetString("", 4), Value.ToString())
         End Set
     End Property
     Public ReadOnly Property MaximumDelay() As Integer Implements Interfaces.IIntervalSelecter.Maximum

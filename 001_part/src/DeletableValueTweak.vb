@@ -7,7 +7,7 @@ Public Class DeletableValueTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -22,13 +22,13 @@ Public Class DeletableValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry32)
+            Return Not RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
             If value
-                RegistryHelper.DeleteValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+                RegistryHelper.DeleteValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Registry32)
             Else
-                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 2), StringTable.a("", 8), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 2), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
         End Set
     End Property

@@ -3,7 +3,7 @@ Public Class RefreshIntervalSelector
 
     Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Name
         Get
-            Return StringTable.a("Verticle Video Size", 5)
+            Return StringTable.GetString("Verticle Video Size", 5)
         End Get
     End Property
 
@@ -40,27 +40,27 @@ Public Class UserRegistryToggle
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("Make Video Intercept Debug Visible by Default", 8)
+            Return StringTable.GetString("Make Video Intercept Debug Visible by Default", 8)
         End Get
     End Property
 
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return StringTable.a("Video Classification", 1)
+            Return StringTable.GetString("Video Classification", 1)
         End Get
     End Property
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 4), StringTable.a("Value", 8), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\VideoIntercept.Debug", 4), StringTable.GetString("Value", 8), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 8), StringTable.a("Value", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 1), StringTable.a("Value", 6), 2, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\VideoIntercept.Debug", 8), StringTable.GetString("Value", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\VideoIntercept", 1), StringTable.GetString("Value", 6), 2, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept.Debug", 7), StringTable.a("Value", 3))
-                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\VideoIntercept", 2), StringTable.a("Value", 5))
+                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\VideoIntercept.Debug", 7), StringTable.GetString("Value", 3))
+                RegistryHelper2.DeleteValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\VideoIntercept", 2), StringTable.GetString("Value", 5))
             End If
         End Set
     End Property
@@ -71,7 +71,7 @@ Public Class ScaleUpDownComponent
 
     Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
         Get
-            Return StringTable.a("Luxup", 4)
+            Return StringTable.GetString("Luxup", 4)
         End Get
     End Property
 
@@ -114,25 +114,25 @@ Public Class UserFlagTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 2), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -143,7 +143,7 @@ Public Class MachineAndUserFlagTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("Disable 3D Display Controller", 6)
+            Return StringTable.GetString("Disable 3D Display Controller", 6)
         End Get
     End Property
 
@@ -155,8 +155,8 @@ Public Class MachineAndUserFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim userValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 0), StringTable.a("Stereo3DControllerLaunchBehavior", 7), 0, True)
-            Dim machineValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 6), StringTable.a("Stereo3DControllerLaunchBehavior", 5), 0, True)
+            Dim userValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\Nvidia Corporation\Global\NVTweak", 0), StringTable.GetString("Stereo3DControllerLaunchBehavior", 7), 0, True)
+            Dim machineValue As Boolean = RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 6), StringTable.GetString("Stereo3DControllerLaunchBehavior", 5), 0, True)
 
             If userValue Then
                 If machineValue Then
@@ -168,11 +168,11 @@ Public Class MachineAndUserFlagTweak
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 7), StringTable.a("Stereo3DControllerLaunchBehavior", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\Nvidia Corporation\Global\NVTweak", 8), StringTable.GetString("Stereo3DControllerLaunchBehavior", 4), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 7), StringTable.GetString("Stereo3DControllerLaunchBehavior", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("Software\Nvidia Corporation\Global\NVTweak", 2), StringTable.a("Stereo3DControllerLaunchBehavior", 3), 0, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 8), StringTable.a("Stereo3DControllerLaunchBehavior", 4), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("Software\Nvidia Corporation\Global\NVTweak", 2), StringTable.GetString("Stereo3DControllerLaunchBehavior", 3), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\Classes\DJLaunchPadMedia.Stereo3DControllerVideo", 8), StringTable.GetString("Stereo3DControllerLaunchBehavior", 4), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -183,7 +183,7 @@ Public Class CounterUpDownComponent
 
     Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
         Get
-            Return StringTable.a("Difficulty Narrator", 6)
+            Return StringTable.GetString("Difficulty Narrator", 6)
         End Get
     End Property
 
@@ -226,7 +226,7 @@ Public Class HelperFlagTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("Remove Narrator", 6)
+            Return StringTable.GetString("Remove Narrator", 6)
         End Get
     End Property
 
@@ -251,25 +251,25 @@ Public Class MachineValueMatchTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("When Turntabling Speed to Half", 5)
+            Return StringTable.GetString("When Turntabling Speed to Half", 5)
         End Get
     End Property
 
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return Convert.ToString(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 6), StringTable.a("Base", 7), Nothing)) = StringTable.a("", 6)
+            Return Convert.ToString(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\DJControl\EmbeddedUISettings\TextColors", 6), StringTable.GetString("Base", 7), Nothing)) = StringTable.GetString("", 6)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 3), StringTable.a("Base", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\DJControl\EmbeddedUISettings\TextColors", 3), StringTable.GetString("Base", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("Software\DJControl\EmbeddedUISettings\TextColors", 4), StringTable.a("Base", 8), 3, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("Software\DJControl\EmbeddedUISettings\TextColors", 4), StringTable.GetString("Base", 8), 3, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -280,7 +280,7 @@ Public Class DualHiveFlagTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -292,15 +292,15 @@ Public Class DualHiveFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, True) AndAlso RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 0), 0, True) AndAlso RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 6), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 2), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -311,7 +311,7 @@ Public Class MachineFlagTweak
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -323,13 +323,13 @@ Public Class MachineFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), 0, True)
+            Return RegistryHelper2.CheckValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -342,32 +342,32 @@ Public Class IntervalOptionsComponent
 
     Public Sub New()
         Dim options As IntervalOption() = {
-            New IntervalOption(0, StringTable.a("Never", 7), ""),
-            New IntervalOption(60000, StringTable.a("1 min", 6), ""),
-            New IntervalOption(300000, StringTable.a("5 min", 8), ""),
-            New IntervalOption(600000, StringTable.a("10 min", 3), ""),
-            New IntervalOption(900000, StringTable.a("15 min", 7), ""),
-            New IntervalOption(1800000, StringTable.a("30 min", 2), ""),
-            New IntervalOption(3600000, StringTable.a("1 hour", 7), ""),
-            New IntervalOption(7200000, StringTable.a("2 hour", 1), ""),
-            New IntervalOption(10800000, StringTable.a("3 hour", 5), ""),
-            New IntervalOption(21600000, StringTable.a("6 hour", 8), ""),
-            New IntervalOption(28800000, StringTable.a("8 hour", 8), ""),
-            New IntervalOption(43200000, StringTable.a("12 hour", 0), ""),
-            New IntervalOption(57600000, StringTable.a("16 hour", 4), ""),
-            New IntervalOption(64800000, StringTable.a("18 hour", 8), ""),
-            New IntervalOption(86400000, StringTable.a("1 day", 4), ""),
-            New IntervalOption(172800000, StringTable.a("2 days", 7), ""),
-            New IntervalOption(259200000, StringTable.a("3 days", 7), ""),
-            New IntervalOption(345600000, StringTable.a("4 days", 6), ""),
-            New IntervalOption(432000000, StringTable.a("5 days", 5), "")}
+            New IntervalOption(0, StringTable.GetString("Never", 7), ""),
+            New IntervalOption(60000, StringTable.GetString("1 min", 6), ""),
+            New IntervalOption(300000, StringTable.GetString("5 min", 8), ""),
+            New IntervalOption(600000, StringTable.GetString("10 min", 3), ""),
+            New IntervalOption(900000, StringTable.GetString("15 min", 7), ""),
+            New IntervalOption(1800000, StringTable.GetString("30 min", 2), ""),
+            New IntervalOption(3600000, StringTable.GetString("1 hour", 7), ""),
+            New IntervalOption(7200000, StringTable.GetString("2 hour", 1), ""),
+            New IntervalOption(10800000, StringTable.GetString("3 hour", 5), ""),
+            New IntervalOption(21600000, StringTable.GetString("6 hour", 8), ""),
+            New IntervalOption(28800000, StringTable.GetString("8 hour", 8), ""),
+            New IntervalOption(43200000, StringTable.GetString("12 hour", 0), ""),
+            New IntervalOption(57600000, StringTable.GetString("16 hour", 4), ""),
+            New IntervalOption(64800000, StringTable.GetString("18 hour", 8), ""),
+            New IntervalOption(86400000, StringTable.GetString("1 day", 4), ""),
+            New IntervalOption(172800000, StringTable.GetString("2 days", 7), ""),
+            New IntervalOption(259200000, StringTable.GetString("3 days", 7), ""),
+            New IntervalOption(345600000, StringTable.GetString("4 days", 6), ""),
+            New IntervalOption(432000000, StringTable.GetString("5 days", 5), "")}
 
         m_data = options
     End Sub
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("Golden Arrows Selector", 1)
+            Return StringTable.GetString("Golden Arrows Selector", 1)
         End Get
     End Property
 

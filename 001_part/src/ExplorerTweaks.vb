@@ -1,22 +1,22 @@
 Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITweaker
     Private mSubTweaks As Interfaces.IBooleanTweaker() = _
-        {New ExplorerOption(128, StringTable.Lookup("", 2), Nothing), _
-         New ExplorerOption(256, StringTable.Lookup("", 4), Nothing), _
-         New ExplorerOption(512, StringTable.Lookup("", 1), Nothing), _
-         New ExplorerOption(1024, StringTable.Lookup("", 0), Nothing), _
-         New ExplorerOption(2048, StringTable.Lookup("", 7), Nothing), _
-         New ExplorerOption(3072, StringTable.Lookup("", 1), Nothing), _
-         New ExplorerOption(4096, StringTable.Lookup("", 1), Nothing), _
-         New ExplorerOption(8192, StringTable.Lookup("", 5), Nothing)}
+        {New ExplorerOption(128, StringTable.GetString("", 2), Nothing), _
+         New ExplorerOption(256, StringTable.GetString("", 4), Nothing), _
+         New ExplorerOption(512, StringTable.GetString("", 1), Nothing), _
+         New ExplorerOption(1024, StringTable.GetString("", 0), Nothing), _
+         New ExplorerOption(2048, StringTable.GetString("", 7), Nothing), _
+         New ExplorerOption(3072, StringTable.GetString("", 1), Nothing), _
+         New ExplorerOption(4096, StringTable.GetString("", 1), Nothing), _
+         New ExplorerOption(8192, StringTable.GetString("", 5), Nothing)}
 
     Public ReadOnly Property Category As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return StringTable.Lookup("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Options() As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectTweaker.SubTweaks
@@ -41,12 +41,12 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
         Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-                Return Convert.ToInt32(RegistryDwordHelper.Dword(StringTable.Lookup("", 1), StringTable.Lookup("", 1))) = mAPI
+                Return Convert.ToInt32(RegistryDwordHelper.Dword(StringTable.GetString("", 1), StringTable.GetString("", 1))) = mAPI
             End Get
             Set(ByVal Value As Boolean)
                 If Value Then
                     CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-                    RegistryDwordHelper.Dword(StringTable.Lookup("", 5), StringTable.Lookup("", 8), mAPI)
+                    RegistryDwordHelper.Dword(StringTable.GetString("", 5), StringTable.GetString("", 8), mAPI)
                 End If
             End Set
         End Property

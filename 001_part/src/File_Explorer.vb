@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak012
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -23,10 +23,10 @@ Public Class RegistryToggleTweak012
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), value, RegistryView.Default)
         End Set
     End Property
 
@@ -37,7 +37,7 @@ Public Class RegistryToggleTweak022
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -53,10 +53,10 @@ Public Class RegistryToggleTweak022
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), value, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), value, StringTable.GetString("", 2), StringTable.GetString("", 0), RegistryView.Default)
         End Set
     End Property
 
@@ -67,7 +67,7 @@ Public Class RegistryToggleTweak032
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
@@ -83,10 +83,10 @@ Public Class RegistryToggleTweak032
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -97,7 +97,7 @@ Public Class RegistryToggleTweak042
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
@@ -113,10 +113,10 @@ Public Class RegistryToggleTweak042
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -127,7 +127,7 @@ Public Class RegistryToggleTweak052
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -143,10 +143,10 @@ Public Class RegistryToggleTweak052
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -157,7 +157,7 @@ Public Class RegistryToggleTweak062
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -173,10 +173,10 @@ Public Class RegistryToggleTweak062
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 6), StringTable.GetString("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), value, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Default)
         End Set
     End Property
 
@@ -187,7 +187,7 @@ Public Class RegistryToggleTweak072
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -203,10 +203,10 @@ Public Class RegistryToggleTweak072
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -217,7 +217,7 @@ Public Class RegistryToggleTweak082
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -233,10 +233,10 @@ Public Class RegistryToggleTweak082
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -247,7 +247,7 @@ Public Class RegistryToggleTweak092
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -263,15 +263,15 @@ Public Class RegistryToggleTweak092
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), RegistryView.Default)
+            Return Not RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default) Then
-                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), If(value = True, 2, 1), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), If(value = True, 2, 1), RegistryView.Default)
 
         End Set
     End Property
@@ -283,7 +283,7 @@ Public Class RegistryToggleTweak102
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -299,15 +299,15 @@ Public Class RegistryToggleTweak102
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Default) Then
-                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), If(value = True, 0, 2), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), If(value = True, 0, 2), RegistryView.Default)
 
         End Set
     End Property
@@ -319,7 +319,7 @@ Public Class RegistryToggleTweak112
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -335,10 +335,10 @@ Public Class RegistryToggleTweak112
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), value, RegistryView.Default)
         End Set
     End Property
 
@@ -349,7 +349,7 @@ Public Class RegistryToggleTweak122
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -365,10 +365,10 @@ Public Class RegistryToggleTweak122
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 4), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 4), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), value, RegistryView.Default)
         End Set
     End Property
 
@@ -379,7 +379,7 @@ Public Class RegistryToggleTweak132
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
@@ -395,10 +395,10 @@ Public Class RegistryToggleTweak132
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -409,7 +409,7 @@ Public Class RegistryToggleTweak142
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -425,10 +425,10 @@ Public Class RegistryToggleTweak142
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 

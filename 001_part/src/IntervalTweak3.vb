@@ -4,7 +4,7 @@ Public Class IntervalTweak3
 
     Public ReadOnly Property Label() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Hint() As String Implements Interfaces.ITweaker.Description
@@ -15,7 +15,7 @@ Public Class IntervalTweak3
     Public Property IntervalMilliseconds() As Integer Implements Interfaces.IIntervalSelecter.Interval
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Dim Setting As String = RegistryStringHelper.Text(StringTable.Lookup("", 8), StringTable.Lookup("", 5))
+            Dim Setting As String = RegistryStringHelper.Text(StringTable.GetString("", 8), StringTable.GetString("", 5))
             If Setting = "" Then
                 Return 20000
             End If
@@ -23,7 +23,7 @@ Public Class IntervalTweak3
         End Get
         Set(ByVal Value As Integer)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryStringHelper.Text(StringTable.Lookup("", 8), StringTable.Lookup("", 5), Value.ToString())
+            RegistryStringHelper.Text(StringTable.GetString("", 8), StringTable.GetString("", 5), Value.ToString())
         End Set
     End Property
     Public ReadOnly Property MaximumInterval() As Integer Implements Interfaces.IIntervalSelecter.Maximum

@@ -4,7 +4,7 @@ Public Class LimitSetting
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Summary() As String Implements Interfaces.ITweaker.Description
@@ -15,11 +15,11 @@ Public Class LimitSetting
     Public Property LimitMilliseconds() As Integer Implements Interfaces.IIntervalSelecter.Interval
         Get
             CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-            Return Convert.ToInt32(RegistryStringHelper.Text(StringTable.Lookup("", 7), StringTable.Lookup("", 5)))
+            Return Convert.ToInt32(RegistryStringHelper.Text(StringTable.GetString("", 7), StringTable.GetString("", 5)))
         End Get
         Set(ByVal Value As Integer)
             CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-            RegistryStringHelper.Text(StringTable.Lookup("", 1), StringTable.Lookup("", 7), Value.ToString())
+            RegistryStringHelper.Text(StringTable.GetString("", 1), StringTable.GetString("", 7), Value.ToString())
         End Set
     End Property
     Public ReadOnly Property MaximumLimit() As Integer Implements Interfaces.IIntervalSelecter.Maximum

@@ -6,23 +6,23 @@ Public Class MachineFlagTweak2
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -33,7 +33,7 @@ Public Class UserIntervalTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
@@ -43,10 +43,10 @@ Public Class UserIntervalTweak
     End Property
     Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 3), 400))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 3), 400))
         End Get
         Set(value As Integer)
-            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -71,20 +71,20 @@ Public Class UserTimeoutTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public Property Timeout As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), 5000))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 2), 5000))
         End Get
         Set(value As Integer)
-            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 7), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -109,12 +109,12 @@ Public Class ServiceToggleTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
@@ -123,9 +123,9 @@ Public Class ServiceToggleTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.RunCommand(StringTable.a("", 3))
+                RegistryHelper2.RunCommand(StringTable.GetString("", 3))
             Else
-                RegistryHelper2.RunCommand(StringTable.a("", 2))
+                RegistryHelper2.RunCommand(StringTable.GetString("", 2))
             End If
         End Set
     End Property
@@ -136,17 +136,17 @@ Public Class MachineModeTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 3), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 3), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -155,9 +155,9 @@ Public Class MachineModeTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 0), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -169,17 +169,17 @@ Public Class VistaModeTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 4), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 4), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -188,9 +188,9 @@ Public Class VistaModeTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 6), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 6), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -201,23 +201,23 @@ Public Class MachineSwitchTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 5), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 5), 0, True)
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -228,20 +228,20 @@ Public Class MachineIntervalTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public Property Interval As Integer Implements IIntervalSelecter.Interval
         Get
-            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 20000))
+            Return Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), 20000))
         End Get
         Set(value As Integer)
-            RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryValueKind.String)
+            RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 8), value, RegistryValueKind.String)
         End Set
     End Property
     Public ReadOnly Property Maximum As Integer Implements IIntervalSelecter.Maximum
@@ -267,17 +267,17 @@ Public Class VistaLevelTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), 0))
 
             If X = 4 Then
                 Return True
@@ -288,9 +288,9 @@ Public Class VistaLevelTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 8), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -301,16 +301,16 @@ Public Class ProgramLaunchTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public Sub Launch() Implements IProgramsLauncher.Launch
-        Process.Start(StringTable.a("", 2))
+        Process.Start(StringTable.GetString("", 2))
     End Sub
 
 End Class
@@ -319,17 +319,17 @@ Public Class LevelTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -338,9 +338,9 @@ Public Class LevelTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -351,17 +351,17 @@ Public Class LevelTweakB
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim i = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), 0))
+            Dim i = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), 0))
             If i = 4 Then
                 Return True
             ElseIf i = 2 Then
@@ -370,9 +370,9 @@ Public Class LevelTweakB
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -383,17 +383,17 @@ Public Class LevelTweakC
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements ITweaker.Description
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), 0))
+            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), 0))
             If X = 4 Then
                 Return True
             ElseIf X = 2 Then
@@ -402,9 +402,9 @@ Public Class LevelTweakC
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 4, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), 2, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 6), 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property

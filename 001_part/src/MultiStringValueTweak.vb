@@ -7,7 +7,7 @@ Public Class MultiStringValueTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
@@ -22,15 +22,15 @@ Public Class MultiStringValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
             If value
-                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Registry32)
-                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), StringTable.a("", 4), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), StringTable.GetString("", 2), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), StringTable.GetString("", 4), RegistryView.Registry32)
             Else
-                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
-                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), StringTable.a("", 7), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), StringTable.GetString("", 4), RegistryView.Registry32)
+                RegistryHelper.SetValue(Of String)(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 5), StringTable.GetString("", 7), RegistryView.Registry32)
             End If
         End Set
     End Property

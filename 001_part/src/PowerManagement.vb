@@ -7,7 +7,7 @@ Public Class LocalMachineSwitchTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class LocalMachineSwitchTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -37,7 +37,7 @@ Public Class UnsignedValueTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -52,13 +52,13 @@ Public Class UnsignedValueTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return (RegistryHelper.GetValue(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), RegistryView.Registry32) And &HFFFFFFFFL) = 4030726516L
+            Return (RegistryHelper.GetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), RegistryView.Registry32) And &HFFFFFFFFL) = 4030726516L
         End Get
         Set(value As Boolean)
             If value
-                RegistryHelper.SetValue(Of UInteger)(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), 4030726516UI, RegistryView.Registry32)
+                RegistryHelper.SetValue(Of UInteger)(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), 4030726516UI, RegistryView.Registry32)
             Else
-                RegistryHelper.SetValue(Of UInteger)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), 4031775092UI, RegistryView.Registry32)
+                RegistryHelper.SetValue(Of UInteger)(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 3), 4031775092UI, RegistryView.Registry32)
             End If
         End Set
     End Property
@@ -71,7 +71,7 @@ Public Class CompositeFlagTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -86,9 +86,9 @@ Public Class CompositeFlagTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim unpark As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), RegistryView.Registry32)
-            Dim cpmem As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
-            Dim cp1mem As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+            Dim unpark As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), RegistryView.Registry32)
+            Dim cpmem As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
+            Dim cp1mem As Boolean = RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Registry32)
 
             If unpark Then
                 If cpmem Then
@@ -98,9 +98,9 @@ Public Class CompositeFlagTweak : Implements IBooleanTweaker
             Return False
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 7), value, RegistryView.Registry32)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Registry32)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -112,7 +112,7 @@ Public Class LocalMachineOptionTweak : Implements IBooleanTweaker
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -127,10 +127,10 @@ Public Class LocalMachineOptionTweak : Implements IBooleanTweaker
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 

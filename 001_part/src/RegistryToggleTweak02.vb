@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak02
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweak02
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), value, StringTable.a("", 7), RegistryView.Registry32)
+            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), value, StringTable.GetString("", 7), RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak04
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweak04
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 7), StringTable.a("", 8), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7), StringTable.GetString("", 8), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), value, StringTable.a("", 6), RegistryView.Registry32)
+            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), value, StringTable.GetString("", 6), RegistryView.Registry32)
         End Set
     End Property
 End Class

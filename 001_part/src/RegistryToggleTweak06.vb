@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak06
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweak06
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, StringTable.a("", 8), RegistryView.Registry32)
+            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), value, StringTable.GetString("", 8), RegistryView.Registry32)
         End Set
     End Property
 End Class

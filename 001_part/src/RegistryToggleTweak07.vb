@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak07
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweak07
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), value, StringTable.a("", 2), RegistryView.Registry32)
+            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), value, StringTable.GetString("", 2), RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Public Class RegistryToggleTweak11
 
     Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -22,10 +22,10 @@ Public Class RegistryToggleTweak11
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

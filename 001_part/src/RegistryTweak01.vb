@@ -6,7 +6,7 @@ Public Class RegistryTweak01
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak01
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 3), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 0), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 0), value, RegistryView.Registry64)
         End Set
     End Property
 End Class

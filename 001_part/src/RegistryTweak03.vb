@@ -6,7 +6,7 @@ Public Class RegistryTweak03
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak03
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry64)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), value, RegistryView.Registry64)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), value, RegistryView.Registry64)
         End Set
     End Property
 End Class

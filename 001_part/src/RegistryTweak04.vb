@@ -6,7 +6,7 @@ Public Class RegistryTweak04
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak04
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), StringTable.GetString("", 0), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), value, StringTable.a("", 1), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), value, StringTable.GetString("", 1), RegistryView.Registry64)
         End Set
     End Property
 End Class

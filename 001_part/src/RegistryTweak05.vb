@@ -6,7 +6,7 @@ Public Class RegistryTweak05
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak05
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), StringTable.GetString("", 0), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, StringTable.a("", 4), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 8), value, StringTable.GetString("", 4), RegistryView.Registry64)
         End Set
     End Property
 End Class

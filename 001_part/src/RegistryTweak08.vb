@@ -6,7 +6,7 @@ Public Class RegistryTweak08
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak08
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), StringTable.GetString("", 8), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), value, StringTable.a("", 6), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), value, StringTable.GetString("", 6), RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -6,7 +6,7 @@ Public Class RegistryTweak10
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak10
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), StringTable.a("", 4), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), StringTable.GetString("", 4), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), value, StringTable.a("", 7), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 3), value, StringTable.GetString("", 7), RegistryView.Registry64)
         End Set
     End Property
 End Class

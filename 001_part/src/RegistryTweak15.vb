@@ -6,7 +6,7 @@ Public Class RegistryTweak15
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak15
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), value, StringTable.a("", 3), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), value, StringTable.GetString("", 3), RegistryView.Registry64)
         End Set
     End Property
 End Class

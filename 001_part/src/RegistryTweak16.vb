@@ -6,7 +6,7 @@ Public Class RegistryTweak16
     Private _summary As String
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -21,10 +21,10 @@ Public Class RegistryTweak16
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), StringTable.a("", 8), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), StringTable.GetString("", 8), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), value, StringTable.a("", 1), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), value, StringTable.GetString("", 1), RegistryView.Registry64)
         End Set
     End Property
 End Class

@@ -5,7 +5,7 @@ Public Class UserTweakOne
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -17,13 +17,13 @@ Public Class UserTweakOne
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -34,7 +34,7 @@ Public Class UserTweakTwo
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -46,13 +46,13 @@ Public Class UserTweakTwo
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 2), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 6), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 6), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -63,7 +63,7 @@ Public Class MachineTweakOne
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -75,13 +75,13 @@ Public Class MachineTweakOne
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), 1, False)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), 1, False)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), 0, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -92,7 +92,7 @@ Public Class UserTweakThree
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -104,13 +104,13 @@ Public Class UserTweakThree
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 6), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 6), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -121,7 +121,7 @@ Public Class UserTweakFour
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -133,13 +133,13 @@ Public Class UserTweakFour
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 8), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 8), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -150,7 +150,7 @@ Public Class UserTweakFive
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -162,13 +162,13 @@ Public Class UserTweakFive
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 4), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 4), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -179,7 +179,7 @@ Public Class UserTweakSix
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -191,13 +191,13 @@ Public Class UserTweakSix
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -208,7 +208,7 @@ Public Class MachineTweakTwo
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -220,13 +220,13 @@ Public Class MachineTweakTwo
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 0, False)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), 0, False)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -5,7 +5,7 @@ Public Class UserTweakSeven
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
@@ -17,13 +17,13 @@ Public Class UserTweakSeven
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 8), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 8), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 5), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 0), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -34,7 +34,7 @@ Public Class UserTweakEight
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
@@ -46,13 +46,13 @@ Public Class UserTweakEight
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 7), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 7), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -64,7 +64,7 @@ Public Class VistaMachineTweak
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -76,13 +76,13 @@ Public Class VistaMachineTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -93,7 +93,7 @@ Public Class UserTweakNine
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -105,13 +105,13 @@ Public Class UserTweakNine
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 7), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 7), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 2), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 2), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -122,7 +122,7 @@ Public Class UserTweakTen
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -134,13 +134,13 @@ Public Class UserTweakTen
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 3), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 1), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -151,7 +151,7 @@ Public Class UserTweakEleven
 
     Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -163,13 +163,13 @@ Public Class UserTweakEleven
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -6,7 +6,7 @@ Public Class ShellIconPolicyTweak
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -18,16 +18,16 @@ Public Class ShellIconPolicyTweak
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 5), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 5), 0, True)
         End Get
 
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 7), 1, RegistryValueKind.DWord)
-                RegistryHelper2.DeleteValue(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1))
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 7), 1, RegistryValueKind.DWord)
+                RegistryHelper2.DeleteValue(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1))
             Else
-                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 2), 0, RegistryValueKind.DWord)
-                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), StringTable.a("", 8), RegistryValueKind.ExpandString)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 2), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), StringTable.GetString("", 8), RegistryValueKind.ExpandString)
             End If
         End Set
     End Property

@@ -1,17 +1,17 @@
 Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITweaker
     Private mSubTweaks As Interfaces.IBooleanTweaker() = _
-                {New ShellOption(32, StringTable.Lookup("", 8), StringTable.Lookup("", 7)), _
-                 New ShellOption(64, StringTable.Lookup("", 7), StringTable.Lookup("", 6)), _
-                 New ShellOption(128, StringTable.Lookup("", 1), StringTable.Lookup("", 7))}
+                {New ShellOption(32, StringTable.GetString("", 8), StringTable.GetString("", 7)), _
+                 New ShellOption(64, StringTable.GetString("", 7), StringTable.GetString("", 6)), _
+                 New ShellOption(128, StringTable.GetString("", 1), StringTable.GetString("", 7))}
 
     Public ReadOnly Property Group As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Summary As String Implements Interfaces.ITweaker.Description
         Get
-            Return StringTable.Lookup("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -36,8 +36,8 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
 
             Get
                 Dim APIValue As UInteger = 0UI
-                Try : _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.Lookup("", 8), True)
-                    Dim NewAPIValue As Object = _32Bit.GetValue(StringTable.Lookup("", 8))
+                Try : _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.GetString("", 8), True)
+                    Dim NewAPIValue As Object = _32Bit.GetValue(StringTable.GetString("", 8))
                     If NewAPIValue IsNot Nothing Then : APIValue = CType(NewAPIValue, UInteger) : End If
                 Catch : End Try
 
@@ -45,8 +45,8 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
             End Get
             Set(ByVal Value As Boolean)
                 If Value Then
-                    _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.Lookup("", 0), True)
-                    _32Bit.SetValue(StringTable.Lookup("", 5), mAPI)
+                    _32Bit = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.GetString("", 0), True)
+                    _32Bit.SetValue(StringTable.GetString("", 5), mAPI)
                 End If
             End Set
         End Property

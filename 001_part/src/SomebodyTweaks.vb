@@ -4,7 +4,7 @@ Public Class ShellStartMenuLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -19,8 +19,8 @@ Public Class ShellStartMenuLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 2),
-                .Parameters = StringTable.a("", 7),
+                .File = StringTable.GetString("", 2),
+                .Parameters = StringTable.GetString("", 7),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -32,7 +32,7 @@ End Class
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -47,8 +47,8 @@ End Class
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
-                .Parameters = StringTable.a("", 4),
+                .File = StringTable.GetString("", 1),
+                .Parameters = StringTable.GetString("", 4),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -60,7 +60,7 @@ Public Class ShellDesktopLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -75,7 +75,7 @@ Public Class ShellDesktopLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 4),
+                .File = StringTable.GetString("", 4),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -88,7 +88,7 @@ Public Class ShellRecycleLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -103,7 +103,7 @@ Public Class ShellRecycleLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -116,7 +116,7 @@ Public Class ShellTempLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -131,8 +131,8 @@ Public Class ShellTempLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 8),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 8),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -144,7 +144,7 @@ Public Class ShellDocumentsLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -159,8 +159,8 @@ Public Class ShellDocumentsLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 0),
-                .Parameters = StringTable.a("", 2),
+                .File = StringTable.GetString("", 0),
+                .Parameters = StringTable.GetString("", 2),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -172,7 +172,7 @@ Public Class ShellSystemLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -187,8 +187,8 @@ Public Class ShellSystemLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 8),
-                .Parameters = StringTable.a("", 5),
+                .File = StringTable.GetString("", 8),
+                .Parameters = StringTable.GetString("", 5),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -200,7 +200,7 @@ Public Class ShellFontsLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -215,8 +215,8 @@ Public Class ShellFontsLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 4),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 4),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -228,7 +228,7 @@ Public Class ShellNetworkLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -243,8 +243,8 @@ Public Class ShellNetworkLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
-                .Parameters = StringTable.a("", 2),
+                .File = StringTable.GetString("", 1),
+                .Parameters = StringTable.GetString("", 2),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -256,7 +256,7 @@ End Class
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -271,7 +271,7 @@ End Class
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -284,7 +284,7 @@ Public Class ShellPrinterLauncher
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -299,7 +299,7 @@ Public Class ShellPrinterLauncher
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
+                .File = StringTable.GetString("", 1),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -312,7 +312,7 @@ End Class
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -327,8 +327,8 @@ End Class
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 0),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 0),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -340,7 +340,7 @@ End Class
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -355,7 +355,7 @@ End Class
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -368,7 +368,7 @@ End Class
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -383,7 +383,7 @@ End Class
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 4),
+                .File = StringTable.GetString("", 4),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -396,7 +396,7 @@ Public Class RegistryToggleAlpha
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -406,10 +406,10 @@ Public Class RegistryToggleAlpha
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -418,7 +418,7 @@ Public Class RegistryToggleBeta
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -428,10 +428,10 @@ Public Class RegistryToggleBeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -440,7 +440,7 @@ Public Class RegistryToggleGamma
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -450,10 +450,10 @@ Public Class RegistryToggleGamma
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -462,7 +462,7 @@ Public Class RegistryToggleDelta
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -472,10 +472,10 @@ Public Class RegistryToggleDelta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -484,7 +484,7 @@ Public Class RegistryToggleEpsilon
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -494,10 +494,10 @@ Public Class RegistryToggleEpsilon
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -506,7 +506,7 @@ Public Class RegistryToggleZeta
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -516,10 +516,10 @@ Public Class RegistryToggleZeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -528,7 +528,7 @@ Public Class RegistryToggleEta
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -538,10 +538,10 @@ Public Class RegistryToggleEta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -550,7 +550,7 @@ Public Class RegistryToggleTheta
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -560,10 +560,10 @@ Public Class RegistryToggleTheta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -572,7 +572,7 @@ Public Class RegistryToggleIota
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -582,10 +582,10 @@ Public Class RegistryToggleIota
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -594,7 +594,7 @@ Public Class RegistryToggleKappa
     Implements Interfaces.ITweaker
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -604,10 +604,10 @@ Public Class RegistryToggleKappa
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Public Class CompositeRegistryTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -23,18 +23,18 @@ Public Class CompositeRegistryTweak
     Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.Value
         Get
             Dim d As Integer = 0
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), RegistryView.Registry32)
-                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
-                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry32) Then
-                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
-                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), RegistryView.Registry32)
+                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry32) Then
+                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 3), RegistryView.Registry32)
+                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry32) Then
+                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
+                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), RegistryView.Registry32) Then
+                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), RegistryView.Registry32)
+                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
+                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry32) Then
+                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), RegistryView.Registry32)
                                 End If
                             End If
                         End If
@@ -48,12 +48,12 @@ Public Class CompositeRegistryTweak
             If value Then
                 d = 1
             End If
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), d, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), d, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), d, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), d, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 8), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), d, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -71,7 +71,7 @@ Public Class FolderPathTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -86,33 +86,33 @@ Public Class FolderPathTweak
 
     Public Property FolderPath As String Implements IFolderTweaker.FolderPath
         Get
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 2), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 2), RegistryView.Registry32)
             End If
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 1), RegistryView.Registry32)
             End If
-            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), RegistryView.Registry32)
             End If
             Return ""
         End Get
         Set(value As String)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), value, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), value, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -130,7 +130,7 @@ Public Class FeatureOneTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -145,10 +145,10 @@ Public Class FeatureOneTweak
 
     Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -164,7 +164,7 @@ Public Class FeatureTwoTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -179,10 +179,10 @@ Public Class FeatureTwoTweak
 
     Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -198,7 +198,7 @@ Public Class FeatureThreeTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -213,10 +213,10 @@ Public Class FeatureThreeTweak
 
     Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -232,7 +232,7 @@ Public Class FeatureFourTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -247,10 +247,10 @@ Public Class FeatureFourTweak
 
     Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -266,7 +266,7 @@ Public Class FeatureFiveTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
@@ -281,10 +281,10 @@ Public Class FeatureFiveTweak
 
     Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -300,7 +300,7 @@ Public Class FeatureSixTweak
 
     Public ReadOnly Property Title As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -315,10 +315,10 @@ Public Class FeatureSixTweak
 
     Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 

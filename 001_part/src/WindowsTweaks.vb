@@ -11,107 +11,107 @@ Public Class WindowsTweaks
 
     Public Shared Property StoredBlob() As Byte()
         Get
-            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.Lookup("", 0))
-            Return MyReg.GetValue(StringTable.Lookup("", 0))
+            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString("", 0))
+            Return MyReg.GetValue(StringTable.GetString("", 0))
         End Get
         Set(ByVal value As Byte())
-            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.Lookup("", 6), True)
-            MyReg.SetValue(StringTable.Lookup("", 1), value, Microsoft.Win32.RegistryValueKind.Binary)
+            Dim MyReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringTable.GetString("", 6), True)
+            MyReg.SetValue(StringTable.GetString("", 1), value, Microsoft.Win32.RegistryValueKind.Binary)
             MyReg.Close()
         End Set
     End Property
     Public Shared Property ClassicMenuEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 3), StringTable.Lookup("", 1))
+            Return RegistryBoolHelper.Flag(StringTable.GetString("", 3), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryBoolHelper.Flag(StringTable.Lookup("", 3), StringTable.Lookup("", 1), value)
+            RegistryBoolHelper.Flag(StringTable.GetString("", 3), StringTable.GetString("", 1), value)
         End Set
     End Property
     Public Shared Property VisualEffectsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 1), StringTable.Lookup("", 8), StringTable.Lookup("", 3))
+            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 1), StringTable.GetString("", 8), StringTable.GetString("", 3))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 8), StringTable.Lookup("", 3), StringTable.Lookup("", 4), value)
+            RegistryKeyValueHelper.Flag(StringTable.GetString("", 8), StringTable.GetString("", 3), StringTable.GetString("", 4), value)
         End Set
     End Property
     Public Shared Property BackgroundAppsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 2), StringTable.Lookup("", 7), StringTable.Lookup("", 1))
+            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 2), StringTable.GetString("", 7), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 7), StringTable.Lookup("", 7), StringTable.Lookup("", 3), value)
+            RegistryKeyValueHelper.Flag(StringTable.GetString("", 7), StringTable.GetString("", 7), StringTable.GetString("", 3), value)
         End Set
     End Property
     Public Shared Property TelemetryEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 2), StringTable.Lookup("", 7))
+            Return RegistryBoolHelper.Flag(StringTable.GetString("", 2), StringTable.GetString("", 7))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryBoolHelper.Flag(StringTable.Lookup("", 4), StringTable.Lookup("", 7), value)
+            RegistryBoolHelper.Flag(StringTable.GetString("", 4), StringTable.GetString("", 7), value)
         End Set
     End Property
     Public Shared Property SearchHighlightsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 7), StringTable.Lookup("", 1))
+            Return RegistryBoolHelper.Flag(StringTable.GetString("", 7), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryBoolHelper.Flag(StringTable.Lookup("", 0), StringTable.Lookup("", 6), value)
+            RegistryBoolHelper.Flag(StringTable.GetString("", 0), StringTable.GetString("", 6), value)
         End Set
     End Property
     Public Shared Property TaskbarAnimationsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.Lookup("", 1), StringTable.Lookup("", 1), StringTable.Lookup("", 1))
+            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 1), StringTable.GetString("", 1), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.Lookup("", 5), StringTable.Lookup("", 2), StringTable.Lookup("", 1), value)
+            RegistryKeyValueHelper.Flag(StringTable.GetString("", 5), StringTable.GetString("", 2), StringTable.GetString("", 1), value)
         End Set
     End Property
     Public Shared Property StartupDelayEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryBoolHelper.Flag(StringTable.Lookup("", 6), StringTable.Lookup("", 0))
+            Return RegistryBoolHelper.Flag(StringTable.GetString("", 6), StringTable.GetString("", 0))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryBoolHelper.Flag(StringTable.Lookup("", 4), StringTable.Lookup("", 2), value)
+            RegistryBoolHelper.Flag(StringTable.GetString("", 4), StringTable.GetString("", 2), value)
         End Set
     End Property
     Public Shared Property LogFileEnabled() As Boolean
         Get
-            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.Lookup("", 8))
-            If ValueBox.Value = StringTable.Lookup("", 6) Then
+            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.GetString("", 8))
+            If ValueBox.Value = StringTable.GetString("", 6) Then
                 Return False
             Else
                 Return True
             End If
         End Get
         Set(ByVal value As Boolean)
-            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.Lookup("", 7))
+            Dim ValueBox As RegistryValueBox = New RegistryValueBox(StringTable.GetString("", 7))
             If value Then
-                ValueBox.Value = StringTable.Lookup("", 7)
+                ValueBox.Value = StringTable.GetString("", 7)
             Else
-                ValueBox.Value = StringTable.Lookup("", 1)
+                ValueBox.Value = StringTable.GetString("", 1)
             End If
         End Set
     End Property
 
     Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.Lookup("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -217,7 +217,7 @@ Public Class WindowsTweaks
         End Property
         Public Overrides ReadOnly Property DisplayName() As String
             Get
-                Return StringTable.Lookup("", 4)
+                Return StringTable.GetString("", 4)
             End Get
         End Property
         Public Overrides ReadOnly Property Description() As String
@@ -277,7 +277,7 @@ Public Class WindowsTweaks
         End Property
         Public Overrides ReadOnly Property DisplayName() As String
             Get
-                Return StringTable.Lookup("", 5)
+                Return StringTable.GetString("", 5)
             End Get
         End Property
         Public Overrides ReadOnly Property Description() As String
@@ -337,7 +337,7 @@ Public Class WindowsTweaks
         End Property
         Public Overrides ReadOnly Property DisplayName() As String
             Get
-                Return StringTable.Lookup("", 8)
+                Return StringTable.GetString("", 8)
             End Get
         End Property
         Public Overrides ReadOnly Property Description() As String
@@ -397,7 +397,7 @@ Public Class WindowsTweaks
         End Property
         Public Overrides ReadOnly Property DisplayName() As String
             Get
-                Return StringTable.Lookup("", 8)
+                Return StringTable.GetString("", 8)
             End Get
         End Property
         Public Overrides ReadOnly Property Description() As String
@@ -457,7 +457,7 @@ Public Class WindowsTweaks
         End Property
         Public Overrides ReadOnly Property DisplayName() As String
             Get
-                Return StringTable.Lookup("", 1)
+                Return StringTable.GetString("", 1)
             End Get
         End Property
         Public Overrides ReadOnly Property Description() As String

@@ -4,7 +4,7 @@ Public Class RegistryTweakOne
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -14,10 +14,10 @@ Public Class RegistryTweakOne
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 6), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -25,7 +25,7 @@ Public Class RegistryTweakTwo
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -35,10 +35,10 @@ Public Class RegistryTweakTwo
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -46,7 +46,7 @@ Public Class RegistryTweakThree
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -56,10 +56,10 @@ Public Class RegistryTweakThree
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -67,7 +67,7 @@ Public Class RegistryTweakFour
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -77,10 +77,10 @@ Public Class RegistryTweakFour
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -88,7 +88,7 @@ Public Class RegistryTweakFive
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -98,10 +98,10 @@ Public Class RegistryTweakFive
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -109,7 +109,7 @@ Public Class RegistryTweakSix
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -119,10 +119,10 @@ Public Class RegistryTweakSix
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 1), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -130,7 +130,7 @@ Public Class RegistryTweakSeven
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -140,10 +140,10 @@ Public Class RegistryTweakSeven
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -151,7 +151,7 @@ Public Class RegistryTweakEight
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -161,10 +161,10 @@ Public Class RegistryTweakEight
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -172,7 +172,7 @@ Public Class RegistryTweakNine
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -182,10 +182,10 @@ Public Class RegistryTweakNine
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 2), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -193,7 +193,7 @@ Public Class RegistryTweakTen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -203,10 +203,10 @@ Public Class RegistryTweakTen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -214,7 +214,7 @@ Public Class RegistryTweakEleven
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -224,10 +224,10 @@ Public Class RegistryTweakEleven
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -235,7 +235,7 @@ Public Class RegistryTweakTwelve
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -245,10 +245,10 @@ Public Class RegistryTweakTwelve
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 5), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -256,7 +256,7 @@ Public Class RegistryTweakThirteen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -266,10 +266,10 @@ Public Class RegistryTweakThirteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -277,7 +277,7 @@ Public Class RegistryTweakFourteen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -287,10 +287,10 @@ Public Class RegistryTweakFourteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -298,7 +298,7 @@ Public Class RegistryTweakFifteen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -308,10 +308,10 @@ Public Class RegistryTweakFifteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -319,7 +319,7 @@ Public Class RegistryTweakSixteen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -329,10 +329,10 @@ Public Class RegistryTweakSixteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -340,7 +340,7 @@ Public Class RegistryTweakSeventeen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -350,10 +350,10 @@ Public Class RegistryTweakSeventeen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -361,7 +361,7 @@ Public Class RegistryTweakEighteen
     Implements IBooleanTweaker
     Public ReadOnly Property Title() As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description() As String Implements ITweaker.Description
@@ -371,10 +371,10 @@ Public Class RegistryTweakEighteen
     End Property
     Property Enabled() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 2), Val, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), Val, RegistryView.Registry32)
         End Set
     End Property
 End Class

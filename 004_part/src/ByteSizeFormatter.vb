@@ -9,11 +9,11 @@ Public Module ByteSizeFormatter
         Dim units As String()
         Dim index As Integer
         Dim names As String() = New String(4) {}
-        names(0) = ResourceStrings.GetString("", 2)
-        names(1) = ResourceStrings.GetString("", 4)
-        names(2) = ResourceStrings.GetString("", 3)
-        names(3) = ResourceStrings.GetString("", 4)
-        names(4) = ResourceStrings.GetString("", 6)
+        names(0) = StringTable.GetString("", 2)
+        names(1) = StringTable.GetString("", 4)
+        names(2) = StringTable.GetString("", 3)
+        names(3) = StringTable.GetString("", 4)
+        names(4) = StringTable.GetString("", 6)
         units = names
         index = 0
         Do While value >= 1024.0 AndAlso index + 1 < units.Length
@@ -21,9 +21,9 @@ Public Module ByteSizeFormatter
             value /= 1024.0
         Loop
         If size <= 1024L Then
-            Return String.Format(ResourceStrings.GetString("", 6), value, units(index))
+            Return String.Format(StringTable.GetString("", 6), value, units(index))
         End If
-        Return String.Format(ResourceStrings.GetString("", 8), value, units(index))
+        Return String.Format(StringTable.GetString("", 8), value, units(index))
     End Function
 
     Public Function FormatByteSize(ByVal size As ULong, Optional ByVal emptyForZero As Boolean = False) As String

@@ -19,12 +19,12 @@ Public Module CommandLineParser
             Next
             splitIndex = closingIndex
         Else
-            splitIndex = commandLine.IndexOf(ResourceStrings.GetString("", 7), StringComparison.Ordinal)
+            splitIndex = commandLine.IndexOf(StringTable.GetString("", 7), StringComparison.Ordinal)
         End If
         If splitIndex = -1 Then
-            Return commandLine.Replace(ResourceStrings.GetString("", 8), "")
+            Return commandLine.Replace(StringTable.GetString("", 8), "")
         End If
         arguments = commandLine.Substring(splitIndex)
-        Return commandLine.Substring(0, splitIndex).Replace(ResourceStrings.GetString("", 3), "")
+        Return commandLine.Substring(0, splitIndex).Replace(StringTable.GetString("", 3), "")
     End Function
 End Module

@@ -9,16 +9,16 @@ Public Module EntityMapper
         With key
             Dim KeyTokens = .Entries.ToDictionary(Function(value) value.Key, Function(value) value.Value)
             Dim KeyLVTokens = .NumericEntries.ToDictionary(Function(value) value.Name, Function(value) value.Value)
-            Dim DisplayName As String = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
+            Dim DisplayName As String = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 6), "")
 
-            If DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 3), 0L) = 1L OrElse
-                String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 3) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 7), "") = ResourceStrings.GetString("", 3) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "") = ResourceStrings.GetString("", 4) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "") = ResourceStrings.GetString("", 2) OrElse
-                DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "") = ResourceStrings.GetString("", 3) OrElse
-                Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 1), "")) OrElse
+            If DictionaryExtensions.GetValueOrDefault(KeyLVTokens, StringTable.GetString("", 3), 0L) = 1L OrElse
+                String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 5), "")) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 4), "") = StringTable.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 7), "") = StringTable.GetString("", 3) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 4), "") = StringTable.GetString("", 4) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 1), "") = StringTable.GetString("", 2) OrElse
+                DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 0), "") = StringTable.GetString("", 3) OrElse
+                Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 1), "")) OrElse
                 String.IsNullOrWhiteSpace(DisplayName) Then Return Nothing
 
             Dim InstallLocation As String = RetrieveInstallLocation(key)
@@ -27,15 +27,15 @@ Public Module EntityMapper
             With Program
                 .Icon = If(Not String.IsNullOrWhiteSpace(InstallLocation), IconCache.GetIconBitmap(InstallLocation, IconSize.Large), Nothing)
                 .DisplayName = DisplayName
-                .Publisher = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
-                .SizeBytes = DictionaryExtensions.GetValueOrDefault(KeyLVTokens, ResourceStrings.GetString("", 7), 0L)
-                .InstallLocation = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 5), "")
+                .Publisher = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 4), "")
+                .SizeBytes = DictionaryExtensions.GetValueOrDefault(KeyLVTokens, StringTable.GetString("", 7), 0L)
+                .InstallLocation = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 5), "")
                 .InstallDate = RetrieveInstallDate(KeyTokens)
-                .Version = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 6), "")
-                .UninstallString = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 4), "")
+                .Version = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 6), "")
+                .UninstallString = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 4), "")
                 .Comments = RetrieveDisplayVersion(KeyTokens)
-                .HelpLink = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 2), "")
-                .IconPath = DictionaryExtensions.GetValueOrDefault(KeyTokens, ResourceStrings.GetString("", 0), "")
+                .HelpLink = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 2), "")
+                .IconPath = DictionaryExtensions.GetValueOrDefault(KeyTokens, StringTable.GetString("", 0), "")
             End With
 
             Return Program
@@ -53,7 +53,7 @@ Public Module EntityMapper
         Dim installDateRegistryValue As String = Nothing
         Dim installDate As New DateTime
 
-        If keyTokens.TryGetValue(ResourceStrings.GetString("", 7), installDateRegistryValue) AndAlso
+        If keyTokens.TryGetValue(StringTable.GetString("", 7), installDateRegistryValue) AndAlso
             Not DateTime.TryParse(installDateRegistryValue, installDate) Then
             Try
                 Dim year, month, day As Integer
@@ -71,43 +71,43 @@ Public Module EntityMapper
     End Function
 
     Private Function RetrieveDisplayVersion(values As IDictionary(Of String, String)) As String
-        Dim HasVersion As Boolean = Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""))
+        Dim HasVersion As Boolean = Not String.IsNullOrWhiteSpace(DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 8), ""))
 
-        Return If(HasVersion AndAlso DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 6)),
-            Text.RegularExpressions.Regex.Replace(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""), ResourceStrings.GetString("", 7), ResourceStrings.GetString("", 1), Text.RegularExpressions.RegexOptions.IgnoreCase),
+        Return If(HasVersion AndAlso DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 0), "").ToLower.Contains(StringTable.GetString("", 6)),
+            Text.RegularExpressions.Regex.Replace(DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 8), ""), StringTable.GetString("", 7), StringTable.GetString("", 1), Text.RegularExpressions.RegexOptions.IgnoreCase),
            If(HasVersion,
-            DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 8), ""),
-           If(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 1)),
-               DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 3), "") & ResourceStrings.GetString("", 5),
-           If(DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 0), "").ToLower.Contains(ResourceStrings.GetString("", 7)),
-             DictionaryExtensions.GetValueOrDefault(values, ResourceStrings.GetString("", 7), "") & ResourceStrings.GetString("", 3), ""))))
+            DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 8), ""),
+           If(DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 0), "").ToLower.Contains(StringTable.GetString("", 1)),
+               DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 3), "") & StringTable.GetString("", 5),
+           If(DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 0), "").ToLower.Contains(StringTable.GetString("", 7)),
+             DictionaryExtensions.GetValueOrDefault(values, StringTable.GetString("", 7), "") & StringTable.GetString("", 3), ""))))
     End Function
 
     Private Function RetrieveInstallLocation(key As RawRecord) As String
-        Dim FoundValue As StringEntry = key.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 4))
+        Dim FoundValue As StringEntry = key.Entries.FirstOrDefault(Function(entry) entry.Key = StringTable.GetString("", 4))
         Dim InstallLocation As String = ""
 
         If FoundValue IsNot Nothing Then
-            If System.IO.File.Exists(FoundValue.Value) OrElse FoundValue.Value.ToLower.Contains(ResourceStrings.GetString("", 5)) Then
+            If System.IO.File.Exists(FoundValue.Value) OrElse FoundValue.Value.ToLower.Contains(StringTable.GetString("", 5)) Then
                 Return FoundValue.Value
             End If
         End If
 
-        FoundValue = key.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 4))
+        FoundValue = key.Entries.FirstOrDefault(Function(entry) entry.Key = StringTable.GetString("", 4))
 
         If FoundValue IsNot Nothing Then
 
             InstallLocation = FoundValue.Value
-            Dim IndexOfExe As Integer = InstallLocation.IndexOf(ResourceStrings.GetString("", 5), StringComparison.Ordinal)
+            Dim IndexOfExe As Integer = InstallLocation.IndexOf(StringTable.GetString("", 5), StringComparison.Ordinal)
 
-            If IndexOfExe < 0 Then IndexOfExe = InstallLocation.IndexOf(ResourceStrings.GetString("", 8), StringComparison.Ordinal)
+            If IndexOfExe < 0 Then IndexOfExe = InstallLocation.IndexOf(StringTable.GetString("", 8), StringComparison.Ordinal)
 
-            Dim FoundStringEntry As StringEntry = key.DefaultIconKey.Entries.FirstOrDefault(Function(entry) entry.Key = ResourceStrings.GetString("", 2))
+            Dim FoundStringEntry As StringEntry = key.DefaultIconKey.Entries.FirstOrDefault(Function(entry) entry.Key = StringTable.GetString("", 2))
 
             If FoundStringEntry IsNot Nothing Then
                 InstallLocation = FoundStringEntry.Value
             ElseIf IndexOfExe >= 0 Then
-                InstallLocation = InstallLocation.Substring(0, IndexOfExe + 4).Replace(ResourceStrings.GetString("", 3), "")
+                InstallLocation = InstallLocation.Substring(0, IndexOfExe + 4).Replace(StringTable.GetString("", 3), "")
             End If
         End If
 

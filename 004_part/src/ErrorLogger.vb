@@ -39,7 +39,7 @@ Public Module ErrorLogger
         SyncLock s_lock
             Try
                 Using writer As New StreamWriter(s_logFilePath, True)
-                    writer.WriteLine(ResourceStrings.GetString("", 7), DateTime.Now, text, Environment.NewLine)
+                    writer.WriteLine(StringTable.GetString("", 7), DateTime.Now, text, Environment.NewLine)
                 End Using
             Catch
             End Try
@@ -52,16 +52,16 @@ Public Module ErrorLogger
 
     Public Sub ShowErrorReport(ByVal message As String, ByVal ex As Exception)
         Try
-            If TypeOf ex Is NullReferenceException AndAlso ex.ToString().Contains(ResourceStrings.GetString("", 0)) Then
+            If TypeOf ex Is NullReferenceException AndAlso ex.ToString().Contains(StringTable.GetString("", 0)) Then
                 Return
             End If
             If TypeOf ex Is ApplicationException Then
-                MessageBox.Show(ex.Message, ResourceStrings.GetString("", 1), MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                MessageBox.Show(ex.Message, StringTable.GetString("", 1), MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return
             End If
             Dim reportForm As New ErrorReportForm(s_appName, ex, message, AddressOf GetConfiguredRecipients, AddressOf MailRecipients.GetRecipients, AddressOf GetEmptyText, s_reportNumber, s_reportText, s_reportDetail, Nothing)
             LogMessage(ex.ToString())
-            Dim text As String = String.Format(ResourceStrings.GetString("", 6), If(message, ex.Message), Environment.NewLine)
+            Dim text As String = String.Format(StringTable.GetString("", 6), If(message, ex.Message), Environment.NewLine)
             If MessageBox.Show(text, s_appName, MessageBoxButtons.YesNo, MessageBoxIcon.Hand) = DialogResult.Yes Then
                 DirectCast(reportForm, Form).ShowDialog()
             End If

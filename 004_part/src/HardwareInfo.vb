@@ -13,12 +13,12 @@ Public Module HardwareInfo
     End Property
 
     Private Function ReadIdentifier() As String
-        Dim result As String = ResourceStrings.GetString("", 6)
+        Dim result As String = StringTable.GetString("", 6)
         Try
-            Dim managementClass As New ManagementClass(ResourceStrings.GetString("", 5))
+            Dim managementClass As New ManagementClass(StringTable.GetString("", 5))
             Dim instances As ManagementObjectCollection = managementClass.GetInstances()
             For Each instance As ManagementBaseObject In instances
-                result = instance.Properties(ResourceStrings.GetString("", 1)).Value.ToString()
+                result = instance.Properties(StringTable.GetString("", 1)).Value.ToString()
                 Exit For
             Next
         Catch ex As Exception

@@ -10,7 +10,7 @@ Public Module IconProvider
     ''' <devnote>
     ''' Group 1 holds the file, group 2 holds the icon index.
     ''' </devnote>
-    Private ReadOnly patIconLocation As New Regex(ResourceStrings.a("", 3), RegexOptions.IgnoreCase)
+    Private ReadOnly patIconLocation As New Regex(StringTable.GetString("", 3), RegexOptions.IgnoreCase)
 
     Private ReadOnly defaultIcon As Icon = Icon.FromHandle(New Bitmap(16, 16).GetHicon())
 
@@ -30,7 +30,7 @@ Public Module IconProvider
 
 #Region "Args"
 
-                filePath = filePath.Replace(ResourceStrings.a("", 6), ResourceStrings.a("", 4)).Replace(ResourceStrings.a("", 6), ResourceStrings.a("", 4))
+                filePath = filePath.Replace(StringTable.GetString("", 6), StringTable.GetString("", 4)).Replace(StringTable.GetString("", 6), StringTable.GetString("", 4))
 
 #End Region
 

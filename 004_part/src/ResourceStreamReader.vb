@@ -6,7 +6,7 @@ Public Class ResourceStreamReader
         Try
             Return asm.GetManifestResourceStream(resourceName)
         Catch ex As Exception
-            Throw New Exception(String.Format(ResourceStrings.GetString("", 2), resourceName), ex)
+            Throw New Exception(String.Format(StringTable.GetString("", 2), resourceName), ex)
         End Try
     End Function
 End Class
