@@ -27,10 +27,10 @@ Public Class RefreshIntervalSelector
 
     Public Property CurrentInterval As Integer Implements Interfaces.IUpDownSelector.SelectedValue
         Get
-            Return SystemSettings.a()
+            Return SystemSettings.GetRangeValue()
         End Get
         Set(value As Integer)
-            SystemSettings.a(value)
+            SystemSettings.SetRangeValue(value)
         End Set
     End Property
 End Class
@@ -95,10 +95,10 @@ Public Class ScaleUpDownComponent
 
     Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.SelectedValue
         Get
-            Return SystemSettings.h()
+            Return SystemSettings.GetScaleValue()
         End Get
         Set(value As Integer)
-            SystemSettings.d(value)
+            SystemSettings.SetScaleValue(value)
         End Set
     End Property
 
@@ -207,10 +207,10 @@ Public Class CounterUpDownComponent
 
     Public Property Value As Integer Implements Interfaces.IUpDownBooleanComponent.SelectedValue
         Get
-            Return SystemSettings.i()
+            Return SystemSettings.GetNumericValue()
         End Get
         Set(value As Integer)
-            SystemSettings.e(value)
+            SystemSettings.SetNumericValue(value)
         End Set
     End Property
 
@@ -238,10 +238,10 @@ Public Class HelperFlagTweak
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return SystemSettings.q()
+            Return SystemSettings.GetInternalFlag()
         End Get
         Set(value As Boolean)
-            SystemSettings.l(value)
+            SystemSettings.SetInternalFlag(value)
         End Set
     End Property
 End Class
@@ -379,10 +379,10 @@ Public Class IntervalOptionsComponent
 
     Public Property Enabled As Boolean Implements Interfaces.ISelectBooleanComponent.Value
         Get
-            Return SystemSettings.w()
+            Return SystemSettings.GetTimeoutEnabled()
         End Get
         Set(ByVal value As Boolean)
-            SystemSettings.o(value)
+            SystemSettings.SetTimeoutEnabled(value)
         End Set
     End Property
 
@@ -419,11 +419,11 @@ Public Class IntervalOptionsComponent
 
         Public Property Selected As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
-                Return SystemSettings.v() = m_value
+                Return SystemSettings.GetTimeout() = m_value
             End Get
             Set(value As Boolean)
                 If value Then
-                    SystemSettings.h(m_value)
+                    SystemSettings.SetTimeout(m_value)
                 End If
             End Set
         End Property

@@ -90,11 +90,6 @@ Public Module IconExtractor
 			Me.DisplayName = Nothing
 			Me.TypeName = Nothing
 		End Sub
-		Public ReadOnly Property a As IntPtr
-			Get
-				Return HIcon
-			End Get
-		End Property
 	End Structure
 
 

@@ -2,7 +2,6 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' System settings the tweaks read and set, kept in the registry (HKCU\Software\Tweaks\SystemSettings).
-''' The short names of Display.vb and the long names elsewhere are the same settings.
 ''' </summary>
 Public NotInheritable Class SystemSettings
     Private Const KeyPath As String = "Software\Tweaks\SystemSettings"
@@ -59,51 +58,11 @@ Public NotInheritable Class SystemSettings
         Write("Timeout", value)
     End Sub
 
-    Public Shared Function a() As Integer
-        Return GetRangeValue()
-    End Function
-
-    Public Shared Sub a(ByVal value As Integer)
-        SetRangeValue(value)
-    End Sub
-
-    Public Shared Function h() As Integer
+    Public Shared Function GetScaleValue() As Integer
         Return Read("ScaleValue")
     End Function
 
-    Public Shared Sub d(ByVal value As Integer)
+    Public Shared Sub SetScaleValue(ByVal value As Integer)
         Write("ScaleValue", value)
-    End Sub
-
-    Public Shared Function i() As Integer
-        Return GetNumericValue()
-    End Function
-
-    Public Shared Sub e(ByVal value As Integer)
-        SetNumericValue(value)
-    End Sub
-
-    Public Shared Function q() As Boolean
-        Return GetInternalFlag()
-    End Function
-
-    Public Shared Sub l(ByVal value As Boolean)
-        SetInternalFlag(value)
-    End Sub
-
-    Public Shared Function w() As Boolean
-        Return GetTimeoutEnabled()
-    End Function
-
-    Public Shared Sub o(ByVal value As Boolean)
-        SetTimeoutEnabled(value)
-    End Sub
-
-    Public Shared Function v() As Integer
-        Return GetTimeout()
-    End Function
-
-    Public Shared Sub h(ByVal value As Integer)
-        SetTimeout(value)
     End Sub
 End Class

@@ -118,8 +118,8 @@ Public Module IconProvider
 
         NativeMethods.SHGetFileInfo(filePath, 256, shellInfo, cbFileInfo, uFlags)
 
-        If shellInfo.a.ToInt32() <> 0 Then
-            result = Icon.FromHandle(shellInfo.a)
+        If shellInfo.HIcon.ToInt32() <> 0 Then
+            result = Icon.FromHandle(shellInfo.HIcon)
         Else
             Dim sz = If(size = IconSize.Small, 16, 32)
             result = Icon.FromHandle(New Bitmap(sz, sz).GetHicon())
