@@ -22,9 +22,9 @@ Public Class SystemDwordTweak
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 1, Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0, Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property

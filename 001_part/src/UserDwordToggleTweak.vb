@@ -20,9 +20,9 @@ Public Class UserDwordToggleTweak
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(1), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", 1, Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", CInt(0), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnailOnNetworkFolders", 0, Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property

@@ -20,9 +20,9 @@ Public Class UserFlagTweak2
 		End Get
 		Set(value As Boolean)
 			If value Then
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", CInt(&H1), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", &H1, Microsoft.Win32.RegistryValueKind.DWord)
 			Else
-				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", CInt(&H0), Microsoft.Win32.RegistryValueKind.DWord)
+				RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "DesktopProcess", &H0, Microsoft.Win32.RegistryValueKind.DWord)
 			End If
 		End Set
 	End Property
