@@ -41,12 +41,12 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
         Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-                Return Convert.ToInt32(RegistryDwordHelper.Dword(StringTable.GetString("", 1), StringTable.GetString("", 1))) = mAPI
+                Return Convert.ToInt32(RegistryDwordHelper.DwordValue(StringTable.GetString("", 1), StringTable.GetString("", 1))) = mAPI
             End Get
             Set(ByVal Value As Boolean)
                 If Value Then
                     CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-                    RegistryDwordHelper.Dword(StringTable.GetString("", 5), StringTable.GetString("", 8), mAPI)
+                    RegistryDwordHelper.DwordValue(StringTable.GetString("", 5), StringTable.GetString("", 8), mAPI)
                 End If
             End Set
         End Property

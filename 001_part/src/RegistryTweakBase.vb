@@ -1,31 +1,13 @@
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Base of the tweaks that set the registry root they work on (CurrentRegKey, also called CurrentKey and CurrentRoot)
+''' Base of the tweaks that set the registry root they work on (CurrentRegKey)
 ''' and read or write values under it through the nested helpers.
 ''' </summary>
 Public MustInherit Class RegistryTweakBase
     Protected Shared CurrentRegKey As RegistryKey = Registry.CurrentUser
     Protected SubKey As RegistryKey
     Protected _32Bit As RegistryKey
-
-    Protected Shared Property CurrentKey As RegistryKey
-        Get
-            Return CurrentRegKey
-        End Get
-        Set(value As RegistryKey)
-            CurrentRegKey = value
-        End Set
-    End Property
-
-    Protected Shared Property CurrentRoot As RegistryKey
-        Get
-            Return CurrentRegKey
-        End Get
-        Set(value As RegistryKey)
-            CurrentRegKey = value
-        End Set
-    End Property
 
     Private Shared Function Read(ByVal path As String, ByVal name As String) As Object
         Using key = CurrentRegKey.OpenSubKey(path)
@@ -42,37 +24,29 @@ Public MustInherit Class RegistryTweakBase
     ''' <summary>Boolean settings kept as DWORD 1/0.</summary>
     Protected Class RegistryBoolHelper
         ''' <summary>True when the DWORD is 0 (the setting names the opposite).</summary>
-        Public Shared Function KeyExistsValue(ByVal path As String, ByVal name As String) As Boolean
-            Return KeyExistsValue(False, path, name)
+        Public Shared Function InvertedFlag(ByVal path As String, ByVal name As String) As Boolean
+            Return Flag(False, path, name)
         End Function
 
         ''' <summary>With direct set, True when the DWORD is not 0; else True when it is 0.</summary>
-        Public Shared Function KeyExistsValue(ByVal direct As Boolean, ByVal path As String, ByVal name As String) As Boolean
+        Public Shared Function Flag(ByVal direct As Boolean, ByVal path As String, ByVal name As String) As Boolean
             Return (RegistryDwordHelper.DwordValue(path, name) <> 0) = direct
         End Function
 
-        Public Shared Sub KeyExistsValue(ByVal path As String, ByVal name As String, ByVal value As Boolean)
-            KeyExistsValue(False, path, name, value)
+        Public Shared Sub InvertedFlag(ByVal path As String, ByVal name As String, ByVal value As Boolean)
+            Flag(False, path, name, value)
         End Sub
 
-        Public Shared Sub KeyExistsValue(ByVal direct As Boolean, ByVal path As String, ByVal name As String, ByVal value As Boolean)
+        Public Shared Sub Flag(ByVal direct As Boolean, ByVal path As String, ByVal name As String, ByVal value As Boolean)
             RegistryDwordHelper.DwordValue(path, name, If(value = direct, 1, 0))
         End Sub
 
         Public Shared Function Flag(ByVal path As String, ByVal name As String) As Boolean
-            Return KeyExistsValue(True, path, name)
+            Return Flag(True, path, name)
         End Function
 
         Public Shared Sub Flag(ByVal path As String, ByVal name As String, ByVal value As Boolean)
-            KeyExistsValue(True, path, name, value)
-        End Sub
-
-        Public Shared Function GetValueFromRegistry(ByVal path As String, ByVal name As String) As Boolean
-            Return KeyExistsValue(True, path, name)
-        End Function
-
-        Public Shared Sub SetValueInRegistry(ByVal path As String, ByVal name As String, ByVal value As Boolean)
-            KeyExistsValue(True, path, name, value)
+            Flag(True, path, name, value)
         End Sub
     End Class
 
@@ -83,14 +57,6 @@ Public MustInherit Class RegistryTweakBase
 
         Public Shared Sub DwordValue(ByVal path As String, ByVal name As String, ByVal value As Integer)
             Write(path, name, value)
-        End Sub
-
-        Public Shared Function Dword(ByVal path As String, ByVal name As String) As Integer
-            Return DwordValue(path, name)
-        End Function
-
-        Public Shared Sub Dword(ByVal path As String, ByVal name As String, ByVal value As Integer)
-            DwordValue(path, name, value)
         End Sub
     End Class
 
@@ -110,14 +76,6 @@ Public MustInherit Class RegistryTweakBase
                     If key IsNot Nothing Then key.DeleteValue(name, False)
                 End Using
             End If
-        End Sub
-
-        Public Shared Function Flag(ByVal path As String, ByVal name As String, ByVal data As String) As Boolean
-            Return KeyValue(path, name, data)
-        End Function
-
-        Public Shared Sub Flag(ByVal path As String, ByVal name As String, ByVal data As String, ByVal value As Boolean)
-            KeyValue(path, name, data, value)
         End Sub
     End Class
 

@@ -16,12 +16,12 @@ Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
 		End Set
 	End Property
 End Class
@@ -42,12 +42,12 @@ Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Imple
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers", value)
 		End Set
 	End Property
 End Class
@@ -67,12 +67,12 @@ Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implem
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
 		End Set
 	End Property
 End Class
@@ -92,12 +92,12 @@ Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Impl
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
 		End Set
 	End Property
 End Class

@@ -28,7 +28,7 @@ Public Class InvertedDwordTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Dim value As Integer = RegistryDwordHelper.DwordValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled")
 
@@ -39,7 +39,7 @@ Public Class InvertedDwordTweak
 
             Dim enValue As Integer = Convert.ToInt32(enable)
 
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryDwordHelper.DwordValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled", enValue)
         End Set
@@ -78,15 +78,15 @@ Public Class PairedBoolTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth")
+            Return RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth", value)
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "DisableNotificationCenter", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "DisableNotificationCenter", value)
         End Set
     End Property
 
@@ -230,12 +230,12 @@ Public Class LocalMachineValueTweak2
 #Region "IBooleanTweak Members"
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Return RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "", value)
         End Set
@@ -274,14 +274,14 @@ Public Class LocalMachineFlagTweak3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden")
+            Return RegistryBoolHelper.Flag(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden", value)
         End Set
     End Property
 
@@ -318,7 +318,7 @@ Public Class DwordToggleTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Dim value As Integer = RegistryDwordHelper.DwordValue("Software\Microsoft\Windows\CurrentVersion\Explorer", "FullPath")
 
@@ -327,7 +327,7 @@ Public Class DwordToggleTweak
         Set(ByVal value As Boolean)
             Dim enValue As Integer = If(value, 3, 0)
 
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryDwordHelper.DwordValue("Software\Microsoft\Windows\CurrentVersion\Explorer", "FullPath", enValue)
         End Set
@@ -366,12 +366,12 @@ Public Class CurrentUserValueTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
             Return RegistryKeyValueHelper.KeyValue("", "", "")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
             RegistryKeyValueHelper.KeyValue("", "", "", value)
         End Set
@@ -409,14 +409,14 @@ Public Class LocalMachineBoolTweak
 #Region "IBooleanTweak Members"
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion")
+            Return RegistryBoolHelper.Flag(True, "Control Panel\Desktop", "PaintDesktopVersion")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion", value)
+            RegistryBoolHelper.Flag(True, "Control Panel\Desktop", "PaintDesktopVersion", value)
         End Set
     End Property
 
@@ -453,14 +453,14 @@ Public Class CurrentUserBoolTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt")
+            Return RegistryBoolHelper.InvertedFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt", value)
+            RegistryBoolHelper.InvertedFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt", value)
         End Set
     End Property
 
@@ -497,14 +497,14 @@ Public Class CurrentUserFlagTweak2
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d")
+            Return RegistryBoolHelper.Flag(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", value)
+            RegistryBoolHelper.Flag(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", value)
         End Set
     End Property
 

@@ -33,21 +33,21 @@ Public Class WindowsTweaks
     Public Shared Property VisualEffectsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 1), StringTable.GetString("", 8), StringTable.GetString("", 3))
+            Return RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 1), StringTable.GetString("", 8), StringTable.GetString("", 3))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.GetString("", 8), StringTable.GetString("", 3), StringTable.GetString("", 4), value)
+            RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 8), StringTable.GetString("", 3), StringTable.GetString("", 4), value)
         End Set
     End Property
     Public Shared Property BackgroundAppsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 2), StringTable.GetString("", 7), StringTable.GetString("", 1))
+            Return RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 2), StringTable.GetString("", 7), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.GetString("", 7), StringTable.GetString("", 7), StringTable.GetString("", 3), value)
+            RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 7), StringTable.GetString("", 7), StringTable.GetString("", 3), value)
         End Set
     End Property
     Public Shared Property TelemetryEnabled() As Boolean
@@ -73,11 +73,11 @@ Public Class WindowsTweaks
     Public Shared Property TaskbarAnimationsEnabled() As Boolean
         Get
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryKeyValueHelper.Flag(StringTable.GetString("", 1), StringTable.GetString("", 1), StringTable.GetString("", 1))
+            Return RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 1), StringTable.GetString("", 1), StringTable.GetString("", 1))
         End Get
         Set(ByVal value As Boolean)
             CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryKeyValueHelper.Flag(StringTable.GetString("", 5), StringTable.GetString("", 2), StringTable.GetString("", 1), value)
+            RegistryKeyValueHelper.KeyValue(StringTable.GetString("", 5), StringTable.GetString("", 2), StringTable.GetString("", 1), value)
         End Set
     End Property
     Public Shared Property StartupDelayEnabled() As Boolean
