@@ -2,13 +2,13 @@ Imports Interfaces
 
 Public Class RegistryBoolTweakOne
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Administrator", 1)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -28,13 +28,13 @@ End Class
 
 Public Class RegistryBoolTweakTwo
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Windows Error Reporting", 6)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -54,13 +54,13 @@ End Class
 
 Public Class RegistryBoolTweakThree
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Windows Explorer Sidebar", 0)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -80,13 +80,13 @@ End Class
 
 Public Class RegistryBoolTweakFour
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Sidebar", 3)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -106,13 +106,13 @@ End Class
 
 Public Class RegistryBoolTweakFive
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Windows Media Player - Enable Autoplay", 7)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -132,13 +132,13 @@ End Class
 
 Public Class RegistryBoolTweakSix
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Control Process Prioritization", 7)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -158,13 +158,13 @@ End Class
 
 Public Class RegistryBoolTweakSeven
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Windows User Account Control", 6)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -184,13 +184,13 @@ End Class
 
 Public Class RegistryBoolTweakEight
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Virtual Memory", 7)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -210,13 +210,13 @@ End Class
 
 Public Class RegistryBoolTweakNine
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Remote Assistance", 1)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -236,13 +236,13 @@ End Class
 
 Public Class RegistryBoolTweakTen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Remote Desktop", 0)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -262,13 +262,13 @@ End Class
 
 Public Class RegistryBoolTweakEleven
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Windows Live Messenger file transfers", 6)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -288,13 +288,13 @@ End Class
 
 Public Class RegistryBoolTweakTwelve
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Disk Cleanup Wizard", 6)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -314,13 +314,13 @@ End Class
 
 Public Class RegistryBoolTweakThirteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Automatic Updates", 7)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -340,13 +340,13 @@ End Class
 
 Public Class RegistryBoolTweakFourteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Keyboard indicators for toggle keys", 2)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get
@@ -366,13 +366,13 @@ End Class
 
 Public Class RegistryBoolTweakFifteen
     Implements IBooleanTweaker
-    Public ReadOnly Property DisplayName As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("Mouse pointer shadow", 1)
         End Get
     End Property
     Private _Description As String
-    Public Property Tag As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
             Return Me._Description
         End Get

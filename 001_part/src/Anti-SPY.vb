@@ -4,21 +4,21 @@ Public Class RegistryFlagTweakOne
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -39,21 +39,21 @@ Public Class RegistryFlagTweakTwo
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -74,21 +74,21 @@ Public Class RegistryFlagTweakThree
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -109,21 +109,21 @@ Public Class RegistryFlagTweakFour
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -144,21 +144,21 @@ Public Class RegistryFlagTweakFive
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -179,21 +179,21 @@ Public Class RegistryFlagTweakSix
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 7)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -214,21 +214,21 @@ Public Class RegistryFlagTweakSeven
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -249,21 +249,21 @@ Public Class RegistryFlagTweakEight
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -284,21 +284,21 @@ Public Class RegistryFlagTweakNine
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -319,21 +319,21 @@ Public Class LaunchProgramEight
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -346,21 +346,21 @@ Public Class LaunchProgramThree
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -373,21 +373,21 @@ Public Class LaunchProgramTwo
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 1)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -400,21 +400,21 @@ Public Class LaunchProgramOne
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -427,21 +427,21 @@ Public Class LaunchProgramSeven
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -454,21 +454,21 @@ Public Class RegistryFlagTweakTen
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -489,21 +489,21 @@ Public Class RegistryFlagTweakEleven
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -524,21 +524,21 @@ Public Class RegistryFlagTweakTwelve
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -559,21 +559,21 @@ Public Class RegistryFlagTweakThirteen
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 

@@ -5,7 +5,7 @@ Public Class RegistryToggleTweakOne2
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -35,7 +35,7 @@ Public Class RegistryToggleTweakTwo2
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -65,7 +65,7 @@ Public Class RegistryToggleTweakThree2
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -95,7 +95,7 @@ Public Class RegistryToggleTweakFour2
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -125,7 +125,7 @@ Public Class RegistryToggleTweakFive2
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -155,7 +155,7 @@ Public Class RegistryFlagSetTweak
 
     Private descriptionValue As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get

@@ -1,7 +1,7 @@
 Public Class ByteRangeSelector
     Implements Interfaces.IUpDownSelector
 
-    Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Name
+    Public ReadOnly Property Name As String Implements Interfaces.IUpDownSelector.Name
         Get
             Return ""
         End Get

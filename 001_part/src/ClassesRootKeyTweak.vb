@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Public Class ClassesRootKeyTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get

@@ -14,7 +14,7 @@ Public Class ConfirmedFileLauncher : Implements IProgramsLauncher
 		_fileDialogFilter = filter
 	End Sub
 
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Launch"
 		End Get
@@ -38,7 +38,7 @@ Public Class ConfirmedFileLauncher : Implements IProgramsLauncher
 		End Try
 	End Sub
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return "Searching for file..."
 		End Get

@@ -3,20 +3,20 @@ Imports Interfaces
 
 Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -33,20 +33,20 @@ End Class
 
 Public Class LocalMachineValueTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -63,20 +63,20 @@ End Class
 
 Public Class LocalMachineStateTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -93,20 +93,20 @@ End Class
 
 Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -123,20 +123,20 @@ End Class
 
 Public Class ValueCheckTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -153,20 +153,20 @@ End Class
 
 Public Class ByteFlagTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 

@@ -2,12 +2,12 @@ Public Class DelaySetting
     Inherits RegistryTweakBase
     Implements Interfaces.IIntervalSelecter, Interfaces.ITweaker
 
-    Public ReadOnly Property Caption() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
     End Property
-    Public ReadOnly Property Note() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

@@ -1,7 +1,7 @@
 Public Class RefreshIntervalSelector
     Implements Interfaces.IUpDownSelector
 
-    Public ReadOnly Property Title As String Implements Interfaces.IUpDownSelector.Name
+    Public ReadOnly Property Name As String Implements Interfaces.IUpDownSelector.Name
         Get
             Return StringTable.GetString("Verticle Video Size", 5)
         End Get
@@ -38,7 +38,7 @@ End Class
 Public Class UserRegistryToggle
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("Make Video Intercept Debug Visible by Default", 8)
         End Get
@@ -69,7 +69,7 @@ End Class
 Public Class ScaleUpDownComponent
     Implements Interfaces.IUpDownBooleanComponent
 
-    Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
+    Public ReadOnly Property Name As String Implements Interfaces.IUpDownBooleanComponent.Name
         Get
             Return StringTable.GetString("Luxup", 4)
         End Get
@@ -112,7 +112,7 @@ End Class
 Public Class UserFlagTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -141,7 +141,7 @@ End Class
 Public Class MachineAndUserFlagTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("Disable 3D Display Controller", 6)
         End Get
@@ -181,7 +181,7 @@ End Class
 Public Class CounterUpDownComponent
     Implements Interfaces.IUpDownBooleanComponent
 
-    Public ReadOnly Property Title As String Implements Interfaces.IUpDownBooleanComponent.Name
+    Public ReadOnly Property Name As String Implements Interfaces.IUpDownBooleanComponent.Name
         Get
             Return StringTable.GetString("Difficulty Narrator", 6)
         End Get
@@ -224,7 +224,7 @@ End Class
 Public Class HelperFlagTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("Remove Narrator", 6)
         End Get
@@ -249,7 +249,7 @@ End Class
 Public Class MachineValueMatchTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("When Turntabling Speed to Half", 5)
         End Get
@@ -278,7 +278,7 @@ End Class
 Public Class DualHiveFlagTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -309,7 +309,7 @@ End Class
 Public Class MachineFlagTweak
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -365,7 +365,7 @@ Public Class IntervalOptionsComponent
         m_data = options
     End Sub
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("Golden Arrows Selector", 1)
         End Get
@@ -405,7 +405,7 @@ Public Class IntervalOptionsComponent
             m_value = value
         End Sub
 
-        Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+        Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
             Get
                 Return m_text
             End Get

@@ -9,7 +9,7 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
          New ExplorerOption(4096, StringTable.GetString("", 1), Nothing), _
          New ExplorerOption(8192, StringTable.GetString("", 5), Nothing)}
 
-    Public ReadOnly Property Category As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -50,12 +50,12 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
                 End If
             End Set
         End Property
-        Public ReadOnly Property Label() As String Implements Interfaces.ITweaker.Name
+        Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
             Get
                 Return mName
             End Get
         End Property
-        Public ReadOnly Property Tip() As String Implements Interfaces.ITweaker.Description
+        Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
             Get
                 Return mDescription
             End Get

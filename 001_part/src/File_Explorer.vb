@@ -5,19 +5,19 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweak012
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -35,19 +35,19 @@ End Class
 Public Class RegistryToggleTweak022
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -65,19 +65,19 @@ End Class
 Public Class RegistryToggleTweak032
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -95,19 +95,19 @@ End Class
 Public Class RegistryToggleTweak042
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -125,19 +125,19 @@ End Class
 Public Class RegistryToggleTweak052
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -155,19 +155,19 @@ End Class
 Public Class RegistryToggleTweak062
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -185,19 +185,19 @@ End Class
 Public Class RegistryToggleTweak072
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -215,19 +215,19 @@ End Class
 Public Class RegistryToggleTweak082
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -245,19 +245,19 @@ End Class
 Public Class RegistryToggleTweak092
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -281,19 +281,19 @@ End Class
 Public Class RegistryToggleTweak102
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -317,19 +317,19 @@ End Class
 Public Class RegistryToggleTweak112
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -347,19 +347,19 @@ End Class
 Public Class RegistryToggleTweak122
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -377,19 +377,19 @@ End Class
 Public Class RegistryToggleTweak132
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
@@ -407,19 +407,19 @@ End Class
 Public Class RegistryToggleTweak142
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 

@@ -1,7 +1,7 @@
 Public Class InternalFlagTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get

@@ -2,12 +2,12 @@ Public Class IntervalTweak3
     Inherits RegistryTweakBase
     Implements Interfaces.IIntervalSelecter, Interfaces.ITweaker
 
-    Public ReadOnly Property Label() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
     End Property
-    Public ReadOnly Property Hint() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

@@ -2,12 +2,12 @@ Public Class LimitSetting
     Inherits RegistryTweakBase
     Implements Interfaces.IIntervalSelecter, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
-    Public ReadOnly Property Summary() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

@@ -3,20 +3,20 @@ Imports Interfaces
 
 Public Class MultiStringValueTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 

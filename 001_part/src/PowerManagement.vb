@@ -3,20 +3,20 @@ Imports Interfaces
 
 Public Class LocalMachineSwitchTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -33,20 +33,20 @@ End Class
 
 Public Class UnsignedValueTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -67,20 +67,20 @@ End Class
 
 Public Class CompositeFlagTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
@@ -108,20 +108,20 @@ End Class
 
 Public Class LocalMachineOptionTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 

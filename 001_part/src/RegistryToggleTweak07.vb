@@ -3,20 +3,20 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweak07
     Implements Interfaces.IBooleanTweaker
 
-    Private _status As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property Status As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _status
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _status = value
+            _description = value
         End Set
     End Property
 

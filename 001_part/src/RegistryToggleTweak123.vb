@@ -1,19 +1,19 @@
 Imports Microsoft.Win32
 Public Class RegistryToggleTweak123 : Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-	Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+	Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
 		Get
 			Return StringTable.GetString("", 8)
 		End Get
 	End Property
 
-	Private mStatus As String
-	Public Property Status As String Implements Interfaces.ITweaker.Description
+	Private _description As String
+	Public Property Description As String Implements Interfaces.ITweaker.Description
 		Get
-			Return mStatus
+			Return _description
 		End Get
 		Private Set(value As String)
-			mStatus = value
+			_description = value
 		End Set
 	End Property
 

@@ -3,20 +3,20 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Private _CurrentValue As String
+    Private _description As String
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property CurrentValue As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _CurrentValue
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _CurrentValue = value
+            _description = value
         End Set
     End Property
 

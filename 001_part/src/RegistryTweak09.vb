@@ -3,19 +3,19 @@ Imports Interfaces
 
 Public Class RegistryTweak09
     Implements IBooleanTweaker, ITweaker
-    Private _summary As String
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Private _description As String
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Summary As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _summary
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _summary = value
+            _description = value
         End Set
     End Property
 

@@ -2,13 +2,13 @@ Imports Interfaces
 Imports Microsoft.Win32
 
 Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Save Path"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -28,13 +28,13 @@ End Class
 
 
 Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Save Files' State"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -53,13 +53,13 @@ Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Imple
 End Class
 
 Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Aero Peek"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -78,13 +78,13 @@ Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implem
 End Class
 
 Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Aero Fade"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get

@@ -12,7 +12,7 @@ Public Class RestorePointCreator : Implements IProgramsLauncher
 		_mDescription = description
 	End Sub
 
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Launch"
 		End Get
@@ -31,7 +31,7 @@ Public Class RestorePointCreator : Implements IProgramsLauncher
 		SettingsStore.SetValue(LastRestorePointValue, Date.Now)
 	End Sub
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return "---"
 		End Get

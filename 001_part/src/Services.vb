@@ -3,13 +3,13 @@ Imports Microsoft.Win32
 Public Class UserTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -32,13 +32,13 @@ End Class
 Public Class UserTweakTwo
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -61,13 +61,13 @@ End Class
 Public Class MachineTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -90,13 +90,13 @@ End Class
 Public Class UserTweakThree
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -119,13 +119,13 @@ End Class
 Public Class UserTweakFour
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -148,13 +148,13 @@ End Class
 Public Class UserTweakFive
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -177,13 +177,13 @@ End Class
 Public Class UserTweakSix
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -206,13 +206,13 @@ End Class
 Public Class MachineTweakTwo
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get

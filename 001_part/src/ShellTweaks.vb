@@ -4,12 +4,12 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
                  New ShellOption(64, StringTable.GetString("", 7), StringTable.GetString("", 6)), _
                  New ShellOption(128, StringTable.GetString("", 1), StringTable.GetString("", 7))}
 
-    Public ReadOnly Property Group As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
     End Property
-    Public ReadOnly Property Summary As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -51,12 +51,12 @@ Public Class ShellTweaks : Implements Interfaces.ISelectTweaker, Interfaces.ITwe
             End Set
         End Property
 
-        Public ReadOnly Property Caption() As String Implements Interfaces.ITweaker.Name
+        Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
             Get
                 Return Me.mName
             End Get
         End Property
-        Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+        Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
             Get
                 Return mDescription
             End Get

@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 Public Class ShellStartMenuLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -30,7 +30,7 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaStartMenuLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
@@ -58,7 +58,7 @@ End Class
 Public Class ShellDesktopLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
@@ -86,7 +86,7 @@ End Class
 Public Class ShellRecycleLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -114,7 +114,7 @@ End Class
 Public Class ShellTempLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -142,7 +142,7 @@ End Class
 Public Class ShellDocumentsLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -170,7 +170,7 @@ End Class
 Public Class ShellSystemLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -198,7 +198,7 @@ End Class
 Public Class ShellFontsLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -226,7 +226,7 @@ End Class
 Public Class ShellNetworkLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -254,7 +254,7 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaNetworkLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -282,7 +282,7 @@ End Class
 Public Class ShellPrinterLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -310,7 +310,7 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaPrinterLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -338,7 +338,7 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaFavoritesLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -366,7 +366,7 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaHistoryLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -394,7 +394,7 @@ End Class
 Public Class RegistryToggleAlpha
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -416,7 +416,7 @@ End Class
 Public Class RegistryToggleBeta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -438,7 +438,7 @@ End Class
 Public Class RegistryToggleGamma
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -460,7 +460,7 @@ End Class
 Public Class RegistryToggleDelta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -482,7 +482,7 @@ End Class
 Public Class RegistryToggleEpsilon
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -504,7 +504,7 @@ End Class
 Public Class RegistryToggleZeta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -526,7 +526,7 @@ End Class
 Public Class RegistryToggleEta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -548,7 +548,7 @@ End Class
 Public Class RegistryToggleTheta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -570,7 +570,7 @@ End Class
 Public Class RegistryToggleIota
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -592,7 +592,7 @@ End Class
 Public Class RegistryToggleKappa
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get

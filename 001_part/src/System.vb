@@ -11,7 +11,7 @@ Public Class InvertedDwordTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Windows Error Reporting"
         End Get
@@ -61,7 +61,7 @@ Public Class PairedBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Action Center"
         End Get
@@ -109,7 +109,7 @@ Public Class CombinedStateTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable GameExplorer"
         End Get
@@ -214,7 +214,7 @@ Public Class LocalMachineValueTweak2
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "DisableWERPolicy"
         End Get
@@ -257,7 +257,7 @@ Public Class LocalMachineFlagTweak3
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show Hidden Files"
         End Get
@@ -301,7 +301,7 @@ Public Class DwordToggleTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show full path"
         End Get
@@ -349,7 +349,7 @@ Public Class CurrentUserValueTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -393,7 +393,7 @@ Public Class LocalMachineBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Display Windows Signature"
         End Get
@@ -436,7 +436,7 @@ Public Class CurrentUserBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show file extension"
         End Get
@@ -480,7 +480,7 @@ Public Class CurrentUserFlagTweak2
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Aero Flip 3D"
         End Get

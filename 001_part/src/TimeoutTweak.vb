@@ -27,7 +27,7 @@ Public Class TimeoutTweak
         _options = options
     End Sub
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get

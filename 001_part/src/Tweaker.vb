@@ -5,7 +5,7 @@ Public Class CompositeRegistryTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -69,7 +69,7 @@ Public Class FolderPathTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -128,7 +128,7 @@ Public Class FeatureOneTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -162,7 +162,7 @@ Public Class FeatureTwoTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
@@ -196,7 +196,7 @@ Public Class FeatureThreeTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -230,7 +230,7 @@ Public Class FeatureFourTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -264,7 +264,7 @@ Public Class FeatureFiveTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -298,7 +298,7 @@ Public Class FeatureSixTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get

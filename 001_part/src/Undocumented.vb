@@ -5,13 +5,13 @@ Imports Interfaces
 ''' </summary>
 Public Class LocalMachineRegistryToggle : Implements IBooleanTweaker
 	Private mDescription As String
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Don't Show Last User's Login"
 		End Get
 	End Property
 
-	Public Property Note As String Implements ITweaker.Description
+	Public Property Description As String Implements ITweaker.Description
 		Get
 			Return mDescription
 		End Get
@@ -35,13 +35,13 @@ End Class
 ''' </summary>
 Public Class LocalMachineRegistryValueToggle : Implements IBooleanTweaker
 	Private mDescription As String
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Disable Thumbnails"
 		End Get
 	End Property
 
-	Public Property Note As String Implements ITweaker.Description
+	Public Property Description As String Implements ITweaker.Description
 		Get
 			Return mDescription
 		End Get
@@ -65,13 +65,13 @@ End Class
 ''' </summary>
 Public Class LocalMachineRegistryFlagToggle : Implements IBooleanTweaker
 	Private mDescription As String
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "System Rescue Buttons"
 		End Get
 	End Property
 
-	Public Property Note As String Implements ITweaker.Description
+	Public Property Description As String Implements ITweaker.Description
 		Get
 			Return mDescription
 		End Get
@@ -92,13 +92,13 @@ End Class
 
 Public Class LocalMachineRegistryOptionToggle : Implements IBooleanTweaker
 	Private mDescription As String
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Screen Locker"
 		End Get
 	End Property
 
-	Public Property Note As String Implements ITweaker.Description
+	Public Property Description As String Implements ITweaker.Description
 		Get
 			Return mDescription
 		End Get
@@ -122,13 +122,13 @@ End Class
 ''' </summary>
 Public Class LocalMachineRegistryStateToggle : Implements IBooleanTweaker
 	Private mDescription As String
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Disable Thumbs.db"
 		End Get
 	End Property
 
-	Public Property Note As String Implements ITweaker.Description
+	Public Property Description As String Implements ITweaker.Description
 		Get
 			Return mDescription
 		End Get

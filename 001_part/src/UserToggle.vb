@@ -2,12 +2,12 @@ Public Class UserToggle
     Inherits RegistryTweakBase
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Heading() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
     End Property
-    Public ReadOnly Property Details() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return StringTable.GetString("", 6)
         End Get

@@ -109,7 +109,7 @@ Public Class WindowsTweaks
         End Set
     End Property
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
@@ -137,7 +137,7 @@ Public Class WindowsTweaks
         Protected MustOverride ReadOnly Property TaskbarAnimationsEnabled() As Boolean
         Protected MustOverride ReadOnly Property StartupDelayEnabled() As Boolean
         Protected MustOverride ReadOnly Property LogFileEnabled() As Boolean
-        Public MustOverride ReadOnly Property DisplayName() As String Implements Interfaces.ITweaker.Name
+        Public MustOverride ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Public MustOverride ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
 
         Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
@@ -215,7 +215,7 @@ Public Class WindowsTweaks
                 Return False
             End Get
         End Property
-        Public Overrides ReadOnly Property DisplayName() As String
+        Public Overrides ReadOnly Property Name() As String
             Get
                 Return StringTable.GetString("", 4)
             End Get
@@ -275,7 +275,7 @@ Public Class WindowsTweaks
                 Return False
             End Get
         End Property
-        Public Overrides ReadOnly Property DisplayName() As String
+        Public Overrides ReadOnly Property Name() As String
             Get
                 Return StringTable.GetString("", 5)
             End Get
@@ -335,7 +335,7 @@ Public Class WindowsTweaks
                 Return True
             End Get
         End Property
-        Public Overrides ReadOnly Property DisplayName() As String
+        Public Overrides ReadOnly Property Name() As String
             Get
                 Return StringTable.GetString("", 8)
             End Get
@@ -395,7 +395,7 @@ Public Class WindowsTweaks
                 Return True
             End Get
         End Property
-        Public Overrides ReadOnly Property DisplayName() As String
+        Public Overrides ReadOnly Property Name() As String
             Get
                 Return StringTable.GetString("", 8)
             End Get
@@ -455,7 +455,7 @@ Public Class WindowsTweaks
                 Return True
             End Get
         End Property
-        Public Overrides ReadOnly Property DisplayName() As String
+        Public Overrides ReadOnly Property Name() As String
             Get
                 Return StringTable.GetString("", 1)
             End Get

@@ -3,9 +3,9 @@ Imports Microsoft.Win32
 Public Class RegistryToggleOne2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -13,12 +13,12 @@ Public Class RegistryToggleOne2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -36,9 +36,9 @@ End Class
 Public Class RegistryToggleTwo2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -46,12 +46,12 @@ Public Class RegistryToggleTwo2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -69,9 +69,9 @@ End Class
 Public Class RegistryToggleThree2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -79,12 +79,12 @@ Public Class RegistryToggleThree2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -102,9 +102,9 @@ End Class
 Public Class RegistryToggleFour2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -112,12 +112,12 @@ Public Class RegistryToggleFour2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -135,9 +135,9 @@ End Class
 Public Class RegistryToggleFive2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -145,12 +145,12 @@ Public Class RegistryToggleFive2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -168,9 +168,9 @@ End Class
 Public Class RegistryToggleSix2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -178,12 +178,12 @@ Public Class RegistryToggleSix2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -201,9 +201,9 @@ End Class
 Public Class RegistryToggleSeven2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -211,12 +211,12 @@ Public Class RegistryToggleSeven2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -234,9 +234,9 @@ End Class
 Public Class RegistryToggleEight2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 8)
         End Get
@@ -244,12 +244,12 @@ Public Class RegistryToggleEight2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -267,9 +267,9 @@ End Class
 Public Class RegistryToggleNine2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -277,12 +277,12 @@ Public Class RegistryToggleNine2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -300,9 +300,9 @@ End Class
 Public Class RegistryToggleTen2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -310,12 +310,12 @@ Public Class RegistryToggleTen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -333,9 +333,9 @@ End Class
 Public Class RegistryToggleEleven2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -343,12 +343,12 @@ Public Class RegistryToggleEleven2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -366,9 +366,9 @@ End Class
 Public Class RegistryToggleTwelve2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -376,12 +376,12 @@ Public Class RegistryToggleTwelve2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -399,9 +399,9 @@ End Class
 Public Class RegistryToggleThirteen2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -409,12 +409,12 @@ Public Class RegistryToggleThirteen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -432,9 +432,9 @@ End Class
 Public Class RegistryToggleFourteen2
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -442,12 +442,12 @@ Public Class RegistryToggleFourteen2
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 
@@ -465,9 +465,9 @@ End Class
 Public Class RegistryToggleFifteen
     Implements Interfaces.IBooleanTweaker
 
-    Private _label As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -475,12 +475,12 @@ Public Class RegistryToggleFifteen
     End Property
 
 
-    Public Property Label As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _label
+            Return _description
         End Get
         Private Set(value As String)
-            _label = value
+            _description = value
         End Set
     End Property
 

@@ -2,7 +2,7 @@ Imports Interfaces
 
 Public Class RegistryTweakOne
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
@@ -23,7 +23,7 @@ Public Class RegistryTweakOne
 End Class
 Public Class RegistryTweakTwo
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -44,7 +44,7 @@ Public Class RegistryTweakTwo
 End Class
 Public Class RegistryTweakThree
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 5)
         End Get
@@ -65,7 +65,7 @@ Public Class RegistryTweakThree
 End Class
 Public Class RegistryTweakFour
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
@@ -86,7 +86,7 @@ Public Class RegistryTweakFour
 End Class
 Public Class RegistryTweakFive
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -107,7 +107,7 @@ Public Class RegistryTweakFive
 End Class
 Public Class RegistryTweakSix
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -128,7 +128,7 @@ Public Class RegistryTweakSix
 End Class
 Public Class RegistryTweakSeven
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -149,7 +149,7 @@ Public Class RegistryTweakSeven
 End Class
 Public Class RegistryTweakEight
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -170,7 +170,7 @@ Public Class RegistryTweakEight
 End Class
 Public Class RegistryTweakNine
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 3)
         End Get
@@ -191,7 +191,7 @@ Public Class RegistryTweakNine
 End Class
 Public Class RegistryTweakTen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -212,7 +212,7 @@ Public Class RegistryTweakTen
 End Class
 Public Class RegistryTweakEleven
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 6)
         End Get
@@ -233,7 +233,7 @@ Public Class RegistryTweakEleven
 End Class
 Public Class RegistryTweakTwelve
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -254,7 +254,7 @@ Public Class RegistryTweakTwelve
 End Class
 Public Class RegistryTweakThirteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 4)
         End Get
@@ -275,7 +275,7 @@ Public Class RegistryTweakThirteen
 End Class
 Public Class RegistryTweakFourteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 2)
         End Get
@@ -296,7 +296,7 @@ Public Class RegistryTweakFourteen
 End Class
 Public Class RegistryTweakFifteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -317,7 +317,7 @@ Public Class RegistryTweakFifteen
 End Class
 Public Class RegistryTweakSixteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
@@ -338,7 +338,7 @@ Public Class RegistryTweakSixteen
 End Class
 Public Class RegistryTweakSeventeen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 7)
         End Get
@@ -359,7 +359,7 @@ Public Class RegistryTweakSeventeen
 End Class
 Public Class RegistryTweakEighteen
     Implements IBooleanTweaker
-    Public ReadOnly Property Title() As String Implements ITweaker.Name
+    Public ReadOnly Property Name() As String Implements ITweaker.Name
         Get
             Return StringTable.GetString("", 0)
         End Get
