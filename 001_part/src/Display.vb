@@ -13,7 +13,7 @@ Public Class RefreshIntervalSelector
         End Get
     End Property
 
-    Public ReadOnly Property DefaultInterval As Integer Implements Interfaces.IUpDownSelector.MaxValue
+    Public ReadOnly Property MaxValue As Integer Implements Interfaces.IUpDownSelector.MaxValue
         Get
             Return 1500
         End Get

@@ -23,7 +23,7 @@ Public Class IntervalTweak2
 		End Set
 	End Property
 
-	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Maximum
+	Public ReadOnly Property Maximum() As Integer Implements IIntervalSelecter.Maximum
 		Get
 			Return 20000
 		End Get
@@ -35,7 +35,7 @@ Public Class IntervalTweak2
 		End Get
 	End Property
 
-	Public ReadOnly Property FallbackInterval() As Integer Implements IIntervalSelecter.Increment
+	Public ReadOnly Property Increment() As Integer Implements IIntervalSelecter.Increment
 		Get
 			Return 2000
 		End Get

@@ -59,7 +59,7 @@ Public Class UserIntervalTweak
             Return 0
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
+    Public ReadOnly Property Increment As Integer Implements IIntervalSelecter.Increment
         Get
             Return 100
         End Get
@@ -97,7 +97,7 @@ Public Class UserTimeoutTweak
             Return 2000
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
+    Public ReadOnly Property Increment As Integer Implements IIntervalSelecter.Increment
         Get
             Return 2000
         End Get
@@ -254,7 +254,7 @@ Public Class MachineIntervalTweak
             Return 2000
         End Get
     End Property
-    Public ReadOnly Property DefaultValue As Integer Implements IIntervalSelecter.Increment
+    Public ReadOnly Property Increment As Integer Implements IIntervalSelecter.Increment
         Get
             Return 2000
         End Get

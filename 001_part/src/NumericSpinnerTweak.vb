@@ -19,7 +19,7 @@ Public Class NumericSpinnerTweak
         End Get
     End Property
 
-    Public ReadOnly Property DefaultValue As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
+    Public ReadOnly Property MaxValue As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
         Get
             Return 0
         End Get
