@@ -6,7 +6,7 @@ using Interfaces;
 internal static class n1
 {
 	/// <summary>
-	/// The launchers: shell-folder launchers (Generated.vb, SomebodyTweaks.vb) and program launchers (Anti-SPY.vb).
+	/// The launchers: shell-folder launchers (RegistryFlagTweaksAndFolderLaunchers.vb, SomebodyTweaks.vb) and program launchers (Anti-SPY.vb).
 	/// </summary>
 	public static ITweaker[] a()
 	{
@@ -21,7 +21,7 @@ internal static class n1
 	}
 
 	/// <summary>
-	/// Boolean batches: dz.vb, Anti-SPY.vb, Generated.vb.
+	/// Boolean batches: RegistryToggleOneToFifteen.vb, Anti-SPY.vb, RegistryFlagTweaksAndFolderLaunchers.vb.
 	/// </summary>
 	public static ITweaker[] b()
 	{
@@ -34,7 +34,7 @@ internal static class n1
 	}
 
 	/// <summary>
-	/// Boolean batches: RegistryTweak01-18, h.vb, Administrator.vb.
+	/// Boolean batches: RegistryTweak01-18, RegistryTweakOneToEighteen.vb, Administrator.vb.
 	/// </summary>
 	public static ITweaker[] c()
 	{
