@@ -146,10 +146,10 @@ Public Class MachineModeTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 3), 0))
-            If X = 4 Then
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 3), 0))
+            If data = 4 Then
                 Return True
-            ElseIf X = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
         End Get
@@ -179,10 +179,10 @@ Public Class VistaModeTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 4), 0))
-            If X = 4 Then
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 4), 0))
+            If data = 4 Then
                 Return True
-            ElseIf X = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
         End Get
@@ -277,11 +277,11 @@ Public Class VistaLevelTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), 0))
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), 0))
 
-            If X = 4 Then
+            If data = 4 Then
                 Return True
-            ElseIf X = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
 
@@ -329,10 +329,10 @@ Public Class LevelTweak
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), 0))
-            If X = 4 Then
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 7), 0))
+            If data = 4 Then
                 Return True
-            ElseIf X = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
         End Get
@@ -361,10 +361,10 @@ Public Class LevelTweakB
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim i = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), 0))
-            If i = 4 Then
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), 0))
+            If data = 4 Then
                 Return True
-            ElseIf i = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
         End Get
@@ -393,10 +393,10 @@ Public Class LevelTweakC
     End Property
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim X = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), 0))
-            If X = 4 Then
+            Dim data = Convert.ToInt32(RegistryHelper2.GetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), 0))
+            If data = 4 Then
                 Return True
-            ElseIf X = 2 Then
+            ElseIf data = 2 Then
                 Return False
             End If
         End Get

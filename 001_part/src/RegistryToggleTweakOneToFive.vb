@@ -172,38 +172,38 @@ Public Class RegistryFlagSetTweak
 
     Public Property AllEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim d As Integer = 0
+            Dim total As Integer = 0
             If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry64) Then
-                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), RegistryView.Registry64)
+                total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), RegistryView.Registry64)
                 If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry64) Then
-                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry64)
+                    total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry64)
                     If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), RegistryView.Registry64) Then
-                        d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry64)
+                        total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry64)
                         If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry64) Then
-                            d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), RegistryView.Registry64)
+                            total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), RegistryView.Registry64)
                             If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry64) Then
-                                d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), RegistryView.Registry64)
+                                total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), RegistryView.Registry64)
                                 If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), RegistryView.Registry64) Then
-                                    d += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Registry64)
+                                    total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Registry64)
                                 End If
                             End If
                         End If
                     End If
                 End If
             End If
-            Return d = 4
+            Return total = 4
         End Get
         Set(value As Boolean)
-            Dim d As Integer = 0
+            Dim data As Integer = 0
             If value Then
-                d = 1
+                data = 1
             End If
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), d, RegistryView.Registry64)
-            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), d, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), data, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), data, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), data, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), data, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), data, RegistryView.Registry64)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), data, RegistryView.Registry64)
         End Set
     End Property
 End Class

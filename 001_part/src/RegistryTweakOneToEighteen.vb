@@ -16,8 +16,8 @@ Public Class RegistryTweakOne
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -37,8 +37,8 @@ Public Class RegistryTweakTwo
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -58,8 +58,8 @@ Public Class RegistryTweakThree
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -79,8 +79,8 @@ Public Class RegistryTweakFour
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -100,8 +100,8 @@ Public Class RegistryTweakFive
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -121,8 +121,8 @@ Public Class RegistryTweakSix
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -142,8 +142,8 @@ Public Class RegistryTweakSeven
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -163,8 +163,8 @@ Public Class RegistryTweakEight
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -184,8 +184,8 @@ Public Class RegistryTweakNine
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -205,8 +205,8 @@ Public Class RegistryTweakTen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -226,8 +226,8 @@ Public Class RegistryTweakEleven
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -247,8 +247,8 @@ Public Class RegistryTweakTwelve
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 5), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 5), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -268,8 +268,8 @@ Public Class RegistryTweakThirteen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -289,8 +289,8 @@ Public Class RegistryTweakFourteen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -310,8 +310,8 @@ Public Class RegistryTweakFifteen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 3), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -331,8 +331,8 @@ Public Class RegistryTweakSixteen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -352,8 +352,8 @@ Public Class RegistryTweakSeventeen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
@@ -373,8 +373,8 @@ Public Class RegistryTweakEighteen
         Get
             Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
-        Set(ByVal Val As Boolean)
-            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), Val, RegistryView.Registry32)
+        Set(ByVal value As Boolean)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
