@@ -102,7 +102,7 @@ Public Class ScaleUpDownComponent
         End Set
     End Property
 
-    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+    Public ReadOnly Property BooleanValue As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
         Get
             Return 0
         End Get
@@ -214,7 +214,7 @@ Public Class CounterUpDownComponent
         End Set
     End Property
 
-    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+    Public ReadOnly Property BooleanValue As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
         Get
             Return 0
         End Get

@@ -41,7 +41,7 @@ Public Class ExplorerTweaks : Implements Interfaces.ISelectTweaker, Interfaces.I
         Public Property IsApplied() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
-                Return Convert.ToInt32(RegistryDwordHelper.DwordValue(StringTable.GetString("", 1), StringTable.GetString("", 1))) = mAPI
+                Return RegistryDwordHelper.DwordValue(StringTable.GetString("", 1), StringTable.GetString("", 1)) = mAPI
             End Get
             Set(ByVal Value As Boolean)
                 If Value Then

@@ -34,7 +34,7 @@ Public Class NumericSpinnerTweak
         End Set
     End Property
 
-    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+    Public ReadOnly Property BooleanValue As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
         Get
             Return 0
         End Get
