@@ -20,14 +20,14 @@ public class ServicesTests
 		string key = "AppTests." + Guid.NewGuid().ToString("N");
 		string changed = null;
 		EventHandler<CatalogChangedArgs> handler = (s, e) => changed = e.GetKey();
-		SettingsStore.a(handler);
+		SettingsStore.AddChangedHandler(handler);
 		try
 		{
-			SettingsStore.SaveParameter(key, true);
+			SettingsStore.SetValue(key, true);
 			Assert.Equal(key, changed);
-			Assert.True(SettingsStore.LoadParameter(key, false));
+			Assert.True(SettingsStore.GetValue(key, false));
 			changed = null;
-			SettingsStore.b(key, true);
+			SettingsStore.SetValue(key, true);
 			Assert.Null(changed);
 		}
 		finally
@@ -41,12 +41,12 @@ public class ServicesTests
 	public void ErrorHandler_WritesTheLogFileItWasConfiguredWith()
 	{
 		string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".log");
-		ErrorLogger.a("AppTests", path, "", 0, "", "", "");
+		ErrorLogger.Configure("AppTests", path, "", 0, "", "", "");
 		try
 		{
-			ErrorLogger.a("first");
-			ErrorLogger.c(new InvalidOperationException());
-			ErrorLogger.TraceException(new InvalidOperationException());
+			ErrorLogger.LogMessage("first");
+			ErrorLogger.IgnoreException(new InvalidOperationException());
+			ErrorLogger.WriteToEventLog(new InvalidOperationException());
 			Assert.Equal(2, File.ReadAllLines(path).Length);
 		}
 		finally
