@@ -297,8 +297,8 @@ Public Class ShellFolderLauncherOne
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -337,8 +337,8 @@ Public Class ShellFolderLauncherTwo
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -377,8 +377,8 @@ Public Class ShellFolderLauncherThree
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -417,8 +417,8 @@ Public Class ShellFolderLauncherFour
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -457,8 +457,8 @@ Public Class ShellFolderLauncherFive
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -497,8 +497,8 @@ Public Class ShellFolderLauncherSix
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -537,8 +537,8 @@ Public Class ShellFolderLauncherSeven
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 36, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -577,8 +577,8 @@ Public Class ShellFolderLauncherEight
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -617,8 +617,8 @@ Public Class ShellFolderLauncherNine
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -657,8 +657,8 @@ Public Class ShellFolderLauncherTen
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -707,8 +707,8 @@ Public Class ShellFolderLauncherEleven
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -748,8 +748,8 @@ Public Class ShellFolderLauncherTwelve
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -789,8 +789,8 @@ Public Class ShellFolderLauncherThirteen
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -830,8 +830,8 @@ Public Class ShellFolderLauncherFourteen
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -870,8 +870,8 @@ Public Class ShellFolderLauncherFifteen
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _
@@ -910,8 +910,8 @@ Public Class ShellFolderLauncherSixteen
 
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim path As New StringBuilder(260)
-        Dim resul As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, 37, IntPtr.Zero, 0UI, path)
-        If resul = 0 Then
+        Dim result As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, path)
+        If result = 0 Then
             Call New ShellExecuteInfo With { _
                 .WindowHandle = IntPtr.Zero, _
                 .Verb = Nothing, _

@@ -14,7 +14,7 @@ Public Class ShellStartMenuLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -42,7 +42,7 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -70,7 +70,7 @@ Public Class ShellDesktopLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -98,7 +98,7 @@ Public Class ShellRecycleLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -126,7 +126,7 @@ Public Class ShellTempLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -154,7 +154,7 @@ Public Class ShellDocumentsLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -182,7 +182,7 @@ Public Class ShellSystemLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -210,7 +210,7 @@ Public Class ShellFontsLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -238,7 +238,7 @@ Public Class ShellNetworkLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -266,7 +266,7 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -294,7 +294,7 @@ Public Class ShellPrinterLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -322,7 +322,7 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -350,7 +350,7 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
@@ -378,7 +378,7 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
