@@ -395,25 +395,25 @@ Public Class IntervalOptionsComponent
     Private Class IntervalOption
         Implements Interfaces.IBooleanTweaker
 
-        Private m_text As String
-        Private m_uid As String
+        Private m_name As String
+        Private m_description As String
         Private m_value As Integer
 
-        Public Sub New(value As Integer, text As String, uid As String)
-            m_text = text
-            m_uid = uid
+        Public Sub New(value As Integer, name As String, description As String)
+            m_name = name
+            m_description = description
             m_value = value
         End Sub
 
         Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
             Get
-                Return m_text
+                Return m_name
             End Get
         End Property
 
         Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
             Get
-                Return m_uid
+                Return m_description
             End Get
         End Property
 
