@@ -35,9 +35,7 @@ Public Class InvertedDwordTweak
             Return Convert.ToBoolean(value)
         End Get
         Set(ByVal value As Boolean)
-            Dim enable As Boolean = value
-
-            Dim enValue As Integer = Convert.ToInt32(enable)
+            Dim enValue As Integer = Convert.ToInt32(value)
 
             CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
