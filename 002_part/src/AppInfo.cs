@@ -2,14 +2,11 @@ using System;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
-using System.Windows.Forms;
 using System.Runtime.InteropServices;
 using Microsoft.Win32;
 using System.Security.Principal;
 using System.Security.Permissions;
-using System;
 using System.Runtime.CompilerServices;
-using System.Runtime.InteropServices;
 using System.Resources;
 using System.Runtime.Versioning;
 

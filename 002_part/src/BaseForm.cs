@@ -1,7 +1,6 @@
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
-using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Security.Principal;
 using System.Security.Permissions;

@@ -2,14 +2,12 @@ using System.CodeDom.Compiler;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Diagnostics;
-using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Security.Principal;
 using System.Security.Permissions;
 using System.Reflection;
 using System.Runtime.CompilerServices;
 using System.Resources;
-using System.Diagnostics;
 using System.Runtime.Versioning;
 
 [DebuggerNonUserCode, GeneratedCode("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0")]
