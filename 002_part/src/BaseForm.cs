@@ -66,6 +66,5 @@ public class BaseForm : Form
 
 	private System.ComponentModel.IContainer components;
     protected Panel ContentPanel;
-    protected Panel contentPanel => this.ContentPanel;
     protected Panel b => this.ContentPanel;
 }

@@ -28,9 +28,9 @@ internal sealed class SplashForm : BaseForm
         Stream manifestResourceStream = typeof(SplashForm).Assembly.GetManifestResourceStream(Resources.UpdateForm_UpdateForm_VCU_New_version_since_jpg);
         if (manifestResourceStream != null)
         {
-            base.b.BackgroundImage = new Bitmap(manifestResourceStream);
+            base.ContentPanel.BackgroundImage = new Bitmap(manifestResourceStream);
         }
-        base.b.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None;
+        base.ContentPanel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None;
         this.progressBar.Properties.Maximum = 15;
         this.progressBar.Position = Diagnostics2.a();
         this.progressBar.Text = Diagnostics2.a().ToString(CultureInfo.InvariantCulture);
@@ -78,16 +78,16 @@ internal sealed class SplashForm : BaseForm
         this.closeButton = new SimpleButton();
         this.messageLabel = new Label();
         this.progressBar = new ProgressBarControl();
-        base.b.SuspendLayout();
+        base.ContentPanel.SuspendLayout();
         ((ISupportInitialize)this.pictureBox).BeginInit();
         ((ISupportInitialize)this.progressBar.Properties).BeginInit();
         base.SuspendLayout();
-        base.b.BackColor = Color.White;
-        base.b.Controls.Add(this.progressBar);
-        base.b.Controls.Add(this.messageLabel);
-        base.b.Controls.Add(this.closeButton);
-        base.b.Controls.Add(this.browseButton);
-        base.b.Size = new Size(418, 189);
+        base.ContentPanel.BackColor = Color.White;
+        base.ContentPanel.Controls.Add(this.progressBar);
+        base.ContentPanel.Controls.Add(this.messageLabel);
+        base.ContentPanel.Controls.Add(this.closeButton);
+        base.ContentPanel.Controls.Add(this.browseButton);
+        base.ContentPanel.Size = new Size(418, 189);
         this.pictureBox.Dock = DockStyle.Fill;
         this.pictureBox.Location = new Point(0, 0);
         this.pictureBox.Name = Resources.UpdateForm_InitializeComponent_ProgressForm;
@@ -160,8 +160,8 @@ internal sealed class SplashForm : BaseForm
         this.Text = Resources.UpdateForm_UpdateForm_Later;
         base.Controls.SetChildIndex(this.pictureBox, 0);
         base.Controls.SetChildIndex(this.captionLabel, 0);
-        base.Controls.SetChildIndex(base.b, 0);
-        base.b.ResumeLayout(false);
+        base.Controls.SetChildIndex(base.ContentPanel, 0);
+        base.ContentPanel.ResumeLayout(false);
         ((ISupportInitialize)this.pictureBox).EndInit();
         ((ISupportInitialize)this.progressBar.Properties).EndInit();
         base.ResumeLayout(false);

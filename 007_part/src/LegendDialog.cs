@@ -87,20 +87,20 @@ public class LegendDialog : BaseForm
 		this.mode6Label = new Label();
 		this.mode5Label = new Label();
 		this.closeButton = new SimpleButton();
-		this.b.SuspendLayout();
+		this.ContentPanel.SuspendLayout();
 		base.SuspendLayout();
-		this.b.BackColor = SystemColors.Control;
-		this.b.Controls.Add(this.closeButton);
-		this.b.Controls.Add(this.mode5Label);
-		this.b.Controls.Add(this.mode6Label);
-		this.b.Controls.Add(this.mode4Label);
-		this.b.Controls.Add(this.mode3Label);
-		this.b.Controls.Add(this.mode2Label);
-		this.b.Controls.Add(this.mode1Label);
-		this.b.Controls.Add(this.mode0Label);
-		this.b.ForeColor = Color.Black;
-		this.b.Size = new Size(466, 174);
-		this.b.Paint += this.OnPanelPaint;
+		this.ContentPanel.BackColor = SystemColors.Control;
+		this.ContentPanel.Controls.Add(this.closeButton);
+		this.ContentPanel.Controls.Add(this.mode5Label);
+		this.ContentPanel.Controls.Add(this.mode6Label);
+		this.ContentPanel.Controls.Add(this.mode4Label);
+		this.ContentPanel.Controls.Add(this.mode3Label);
+		this.ContentPanel.Controls.Add(this.mode2Label);
+		this.ContentPanel.Controls.Add(this.mode1Label);
+		this.ContentPanel.Controls.Add(this.mode0Label);
+		this.ContentPanel.ForeColor = Color.Black;
+		this.ContentPanel.Size = new Size(466, 174);
+		this.ContentPanel.Paint += this.OnPanelPaint;
 		this.mode0Label.AutoSize = true;
 		this.mode0Label.Font = new Font(StringLookup.Resolve("广州字库 - 准圆简体", 0), 9f);
 		this.mode0Label.ForeColor = SystemColors.ControlText;
@@ -175,8 +175,8 @@ public class LegendDialog : BaseForm
 		base.ShowInTaskbar = false;
 		base.StartPosition = FormStartPosition.CenterParent;
 		this.Text = StringLookup.Resolve("碁亲旮岾弧低况昡誙訙万", 7);
-		this.b.ResumeLayout(false);
-		this.b.PerformLayout();
+		this.ContentPanel.ResumeLayout(false);
+		this.ContentPanel.PerformLayout();
 		base.ResumeLayout(false);
 	}
 }

@@ -137,7 +137,7 @@ public class OptionsDialog : BaseForm
 		this.checkBox1 = new CheckEdit();
 		this.checkBox13 = new CheckEdit();
 		this.labelControl1 = new LabelControl();
-		this.contentPanel.SuspendLayout();
+		this.ContentPanel.SuspendLayout();
 		((ISupportInitialize)this.groupControl0).BeginInit();
 		this.groupControl0.SuspendLayout();
 		((ISupportInitialize)this.checkBox12.Properties).BeginInit();
@@ -156,9 +156,9 @@ public class OptionsDialog : BaseForm
 		((ISupportInitialize)this.checkBox1.Properties).BeginInit();
 		((ISupportInitialize)this.checkBox13.Properties).BeginInit();
 		this.SuspendLayout();
-		this.contentPanel.Controls.Add(this.groupControl0);
-		this.contentPanel.Controls.Add(this.simpleButton0);
-		this.contentPanel.Size = new System.Drawing.Size(442, 305);
+		this.ContentPanel.Controls.Add(this.groupControl0);
+		this.ContentPanel.Controls.Add(this.simpleButton0);
+		this.ContentPanel.Size = new System.Drawing.Size(442, 305);
 		this.simpleButton0.Anchor = AnchorStyles.Bottom | AnchorStyles.Right;
 		this.simpleButton0.Location = new System.Drawing.Point(277, 266);
 		this.simpleButton0.LookAndFeel.UseDefaultLookAndFeel = false;
@@ -360,7 +360,7 @@ public class OptionsDialog : BaseForm
 		this.Name = "frmSettings";
 		this.StartPosition = FormStartPosition.CenterParent;
 		this.Text = "Settings";
-		this.contentPanel.ResumeLayout(false);
+		this.ContentPanel.ResumeLayout(false);
 		((ISupportInitialize)this.groupControl0).EndInit();
 		this.groupControl0.ResumeLayout(false);
 		this.groupControl0.PerformLayout();

@@ -177,12 +177,12 @@ public class WaitDialog : BaseForm
         this.defaultLookAndFeel = new DevExpress.LookAndFeel.DefaultLookAndFeel(this.components);
         this.groupControl = new DevExpress.XtraEditors.GroupControl();
         this.progressPanel = new ProgressPanel();
-        this.b.SuspendLayout();
+        this.ContentPanel.SuspendLayout();
         ((System.ComponentModel.ISupportInitialize)(this.groupControl)).BeginInit();
         this.groupControl.SuspendLayout();
         this.SuspendLayout();
-        this.b.Controls.Add(this.groupControl);
-        this.b.Size = new System.Drawing.Size(395, 81);
+        this.ContentPanel.Controls.Add(this.groupControl);
+        this.ContentPanel.Size = new System.Drawing.Size(395, 81);
         this.messageLabel.AutoEllipsis = true;
         this.messageLabel.BackColor = System.Drawing.Color.Transparent;
         this.messageLabel.Location = new System.Drawing.Point(5, 60);
@@ -216,7 +216,7 @@ public class WaitDialog : BaseForm
         this.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
         this.Text = StringLookup.Resolve("", 5);
         this.Shown += new System.EventHandler(this.WaitDialog_Shown);
-        this.b.ResumeLayout(false);
+        this.ContentPanel.ResumeLayout(false);
         ((System.ComponentModel.ISupportInitialize)(this.groupControl)).EndInit();
         this.groupControl.ResumeLayout(false);
         this.ResumeLayout(false);

@@ -159,7 +159,7 @@ public class BaseFormTests
 
 	private class Dialog : BaseForm
 	{
-		public System.Windows.Forms.Panel Panel => this.contentPanel;
+		public System.Windows.Forms.Panel Panel => this.ContentPanel;
 		public System.Windows.Forms.Panel PanelB => this.b;
 	}
 }
