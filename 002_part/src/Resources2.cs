@@ -24,8 +24,7 @@ internal class Resources2
         {
             if(object.ReferenceEquals(Resources2.resourceMan, null))
             {
-                var tv = new ResourceManager(@"BrateNix.Enhanso.Properties.Resources", typeof(Resources2).Assembly);
-                Resources2.resourceMan = tv;
+                Resources2.resourceMan = new ResourceManager(@"BrateNix.Enhanso.Properties.Resources", typeof(Resources2).Assembly);
             }
             return Resources2.resourceMan;
         }
