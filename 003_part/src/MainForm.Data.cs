@@ -18,7 +18,7 @@ internal sealed partial class MainForm
 	// The hardware monitor (made on first use) and its current snapshot, which the hardware pages are built from.
 	internal static DataSource Hardware => hardware ?? (hardware = new DataSource());
 
-	internal static DataSnapshot Data => Hardware.a();
+	internal static DataSnapshot Data => Hardware.TakeSnapshot();
 
 	private void d()
 	{
@@ -29,7 +29,7 @@ internal sealed partial class MainForm
 		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
 		this.diskMonitor = new DiskMonitor(devices => Array.ForEach(details, page => page.ShowPageDetails(devices)));
 		this.dataEnabled = true;
-		this.navigator.a(this.dataSource.a());
+		this.navigator.a(this.dataSource.TakeSnapshot());
 	}
 }
 

@@ -324,7 +324,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			{
 				if (dataSource != null)
 				{
-					DataSnapshot snapshot = dataSource.a();
+					DataSnapshot snapshot = dataSource.TakeSnapshot();
 					if (snapshot != null)
 					{
 						navigator?.a(snapshot);

@@ -2,44 +2,32 @@
 
 public class Snapshot
 {
-	public ItemInfo[] a;
-	public BiosInfo b;
-	public CpuInfo c;
-	public Model[] d;
-	public VideoAdapter[] e;
-	public Device[] f;
-	public int g;
-
-	public Device[] Devices => this.f;
-	public ItemInfo[] ItemInfos => this.a;
+	public ItemInfo[] ItemInfos;
+	public BiosInfo BiosInfo;
+	public CpuInfo CpuInfo;
+	public Model[] Models;
+	public VideoAdapter[] VideoAdapters;
+	public Device[] Devices;
+	public int DeviceCount;
 }
 
 /// <summary>A sensor device and its sensors.</summary>
 public class Device
 {
-	public string a;
-	public DeviceType b;
-	public int c;
+	public string Name;
+	public DeviceType Kind;
+	public int Index;
 	public int d;
-	public Row[] e;
-
-	public string Name => this.a;
-	public int Id => this.c;
-	public Row[] Rows => this.e;
+	public Row[] Rows;
 }
 
 /// <summary>A sensor: name, index, device index, value and current/min/max readings.</summary>
 public class Row
 {
-	public string a;
-	public int b, c, d;
-	public float e, f, g;
-	public SensorType h;
-
-	public int Version => this.b;
-	public int IsDefault => this.c;
-	public float Size => this.e;
-	public string Location => this.a;
+	public string Name;
+	public int Index, DeviceIndex, Value;
+	public float Current, Min, Max;
+	public SensorType Kind;
 }
 
 /// <summary>A processor socket.</summary>
@@ -57,17 +45,15 @@ public class ItemInfo
 /// <summary>A logical processor of a socket: clock, core and its sensor.</summary>
 public class Item
 {
-	public float b;
-	public int c;
-	public Row d;
-
-	public float Path => this.b;
+	public float Clock;
+	public int Core;
+	public Row Sensor;
 }
 
 public class Frame
 {
-	public int a, b, c, d, e;
-	public EventKind f;
+	public int a, b, Core, d, e;
+	public EventKind Kind;
 }
 
 /// <summary>System (software) information.</summary>

@@ -83,13 +83,13 @@ public class HardwareMonitor : IDisposable
 
         // システム情報を作成する
         Snapshot foSystemInfo = new Snapshot();
-        foSystemInfo.f = foSocketInfo;
-        foSystemInfo.a = foCoreList;
-        foSystemInfo.b = foSoftwareInfo;
-        foSystemInfo.c = foHardwareInfo;
-        foSystemInfo.d = foMemoryList;
-        foSystemInfo.e = foStorageList;
-        foSystemInfo.g = this.DeviceCount;
+        foSystemInfo.Devices = foSocketInfo;
+        foSystemInfo.ItemInfos = foCoreList;
+        foSystemInfo.BiosInfo = foSoftwareInfo;
+        foSystemInfo.CpuInfo = foHardwareInfo;
+        foSystemInfo.Models = foMemoryList;
+        foSystemInfo.VideoAdapters = foStorageList;
+        foSystemInfo.DeviceCount = this.DeviceCount;
 
         return foSystemInfo;
     }
@@ -98,7 +98,7 @@ public class HardwareMonitor : IDisposable
         int cacheMaxCount = 0;
         foreach (Device foSocketInfo in devices)
         {
-            if (foSocketInfo.b == deviceType)
+            if (foSocketInfo.Kind == deviceType)
             {
                 if (cacheMaxCount == deviceIndex)
                 {
@@ -163,14 +163,14 @@ public class HardwareMonitor : IDisposable
             for (int fnCacheIndex = 0; fnCacheIndex < fnCacheCount; fnCacheIndex++)
             {
                 Item foCacheInfo = new Item();
-                foCacheInfo.b = (float)((int)(this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
-                foCacheInfo.c = this.monitor.d(fnSocketIndex, fnCacheIndex);
+                foCacheInfo.Clock = (float)((int)(this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
+                foCacheInfo.Core = this.monitor.d(fnSocketIndex, fnCacheIndex);
                 foProcessorInfo.Parts[fnCacheIndex] = foCacheInfo;
 
                 Row foSocketInfo = this.FindSensor(devices, DeviceType.Memory, fnSocketIndex, SensorType.Current, fnCacheIndex);
                 if (foSocketInfo != null)
                 {
-                    foProcessorInfo.Parts[fnCacheIndex].d = foSocketInfo;
+                    foProcessorInfo.Parts[fnCacheIndex].Sensor = foSocketInfo;
                 }
             }
             foProcessorInfo.Width = (int)(this.monitor.g() * 10.0 + 0.5) / 10f;
@@ -203,9 +203,9 @@ public class HardwareMonitor : IDisposable
         if (socket == null) { return null; }
 
         int fnCacheCount = 0;
-        foreach (Row foCacheInfo in socket.e)
+        foreach (Row foCacheInfo in socket.Rows)
         {
-            if (foCacheInfo.h == sensorType)
+            if (foCacheInfo.Kind == sensorType)
             {
                 if (fnCacheCount == sensorIndex)
                 {
@@ -242,10 +242,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Low
+                    Kind = EventKind.Low
                 });
             }
 
@@ -258,10 +258,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.High
+                    Kind = EventKind.High
                 });
             }
 
@@ -274,10 +274,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Critical
+                    Kind = EventKind.Critical
                 });
             }
 
@@ -290,10 +290,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Shutdown
+                    Kind = EventKind.Shutdown
                 });
             }
         }
@@ -823,20 +823,20 @@ public class HardwareMonitor : IDisposable
     {
         foreach (Device foSocketInfo in devices)
         {
-            foreach (Row foCacheInfo in foSocketInfo.e)
+            foreach (Row foCacheInfo in foSocketInfo.Rows)
             {
                 string fcName = "";
                 int fnValue = 0;
                 float fnValue1 = 0f;
                 float fnValue2 = 0f;
                 float fnValue3 = 0f;
-                bool flag = this.monitor.a(foSocketInfo.c, foCacheInfo.b, (int)foCacheInfo.h, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
+                bool flag = this.monitor.a(foSocketInfo.Index, foCacheInfo.Index, (int)foCacheInfo.Kind, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
                 if (flag)
                 {
-                    foCacheInfo.d = fnValue;
-                    foCacheInfo.e = fnValue1;
-                    foCacheInfo.f = fnValue2;
-                    foCacheInfo.g = fnValue3;
+                    foCacheInfo.Value = fnValue;
+                    foCacheInfo.Current = fnValue1;
+                    foCacheInfo.Min = fnValue2;
+                    foCacheInfo.Max = fnValue3;
                 }
             }
         }
@@ -862,14 +862,14 @@ public class HardwareMonitor : IDisposable
                 {
                     Row foCacheInfo = new Row
                     {
-                        a = fcName,
-                        b = fnCacheIndex,
-                        c = index,
-                        d = fnValue,
-                        e = fnValue1,
-                        f = fnValue2,
-                        g = fnValue3,
-                        h = type
+                        Name = fcName,
+                        Index = fnCacheIndex,
+                        DeviceIndex = index,
+                        Value = fnValue,
+                        Current = fnValue1,
+                        Min = fnValue2,
+                        Max = fnValue3,
+                        Kind = type
                     };
                     lstCache.Add(foCacheInfo);
                 }
@@ -895,11 +895,11 @@ public class HardwareMonitor : IDisposable
                 // 各ソケットで使われているキャッシュ情報を作成する
                 lstSocket.Add(new Device()
                 {
-                    a = fcName,
-                    b = (DeviceType)fnType,
-                    c = fnSocketIndex,
+                    Name = fcName,
+                    Kind = (DeviceType)fnType,
+                    Index = fnSocketIndex,
                     d = fnCount,
-                    e = foCacheList
+                    Rows = foCacheList
                 });
             }
         }

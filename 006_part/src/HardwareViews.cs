@@ -20,39 +20,18 @@ public enum ItemKind
 
 public static class HardwareViews
 {
-	// DataSource (HardwareMonitor)
-	public static DataSnapshot a(this HardwareMonitor monitor) => monitor.TakeSnapshot();
-
 	// Catalog, DataSnapshot (Snapshot)
-	public static BiosInfo b(this Snapshot snapshot) => snapshot.b;
-	public static CpuInfo c(this Snapshot snapshot) => snapshot.c;
-	public static VideoAdapter[] e(this Snapshot snapshot) => snapshot.e;
-	public static Device[] f(this Snapshot snapshot) => snapshot.f;
-	public static Device[] GetFolders(this Snapshot snapshot) => snapshot.f;
-	public static ItemInfo[] GetDevices(this Snapshot snapshot) => snapshot.a;
-	public static VideoAdapter.SubPageInfo GetPartitionInfo(this Snapshot snapshot) => snapshot.e.Length > 0 && snapshot.e[0].g.Length > 0 ? snapshot.e[0].g[0] : null;
-	public static VideoAdapter GetVolumeInfo(this Snapshot snapshot) => snapshot.e.Length > 0 ? snapshot.e[0] : null;
-
-	// Folder (Device)
-	public static string a(this Device device) => device.a;
-	public static Row[] e(this Device device) => device.e;
-	public static DeviceType GetKind(this Device device) => device.b;
-	public static Row[] GetItems(this Device device) => device.e;
+	public static BiosInfo b(this Snapshot snapshot) => snapshot.BiosInfo;
+	public static CpuInfo c(this Snapshot snapshot) => snapshot.CpuInfo;
+	public static VideoAdapter[] e(this Snapshot snapshot) => snapshot.VideoAdapters;
+	public static VideoAdapter.SubPageInfo GetPartitionInfo(this Snapshot snapshot) => snapshot.VideoAdapters.Length > 0 && snapshot.VideoAdapters[0].g.Length > 0 ? snapshot.VideoAdapters[0].g[0] : null;
+	public static VideoAdapter GetVolumeInfo(this Snapshot snapshot) => snapshot.VideoAdapters.Length > 0 ? snapshot.VideoAdapters[0] : null;
 
 	// GroupItem (Row)
-	public static string a(this Row row) => row.a;
-	public static float e(this Row row) => row.e;
-	public static float f(this Row row) => row.f;
-	public static float g(this Row row) => row.g;
-	public static ItemKind h(this Row row) => (ItemKind)row.h;
-	public static string GetName(this Row row) => row.a;
-	public static float GetValue(this Row row) => row.e;
+	public static ItemKind GetItemKind(this Row row) => (ItemKind)row.Kind;
 
-	// DeviceReport (ItemInfo) and its Items
-	public static Item[] q(this ItemInfo info) => info.Parts;
+	// DeviceReport (ItemInfo)
 	public static int __n5feceb66ffc86f38d952786c(this ItemInfo info) => (int)info.Weight;
-	public static float b(this Item item) => item.b;
-	public static Row d(this Item item) => item.d;
 
 	// PageInfo, DetailEventArgs (VideoAdapter)
 	public static string a(this VideoAdapter page) => page.a;

@@ -12,16 +12,16 @@ internal class ReportWriter
       foreach (Device device in snapshot.Devices)
       {
         Console.WriteLine();
-        Console.WriteLine("Distribution: {0:s} ({1:s})", (object) device.Name, (object) device.Id);
+        Console.WriteLine("Distribution: {0:s} ({1:s})", (object) device.Name, (object) device.Index);
         foreach (Row row in device.Rows)
-          Console.WriteLine("  WSL version: {0:g} Default: {1:g} VHD Size: {2:g}GB VHD Location: {3:s}", (object) row.Version, (object) row.IsDefault, (object) row.Size, (object) row.Location);
+          Console.WriteLine("  WSL version: {0:g} Default: {1:g} VHD Size: {2:g}GB VHD Location: {3:s}", (object) row.Index, (object) row.DeviceIndex, (object) row.Current, (object) row.Name);
       }
       Console.WriteLine("===============================================");
       foreach (ItemInfo info in snapshot.ItemInfos)
       {
         List<string> itemPaths = new List<string>();
         foreach (Item item in info.Parts)
-          itemPaths.Add(item.Path.ToString());
+          itemPaths.Add(item.Clock.ToString());
         Console.WriteLine("Kernel modules: {0:s}", (object) info.Width);
         Console.WriteLine("       -> Kernel Modules paths {0:s}", (object) string.Join(",", itemPaths.ToArray()));
         Console.WriteLine("       -> Image size {0:g}", (object) info.Frames.Length);

@@ -143,7 +143,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         if (data != null)
         {
             usageMeterControl.UpdateFromSource(data);
-            deviceStatusPanel.BindData(data.GetDevices()[0]);
+            deviceStatusPanel.BindData(data.ItemInfos[0]);
             partitionCard.ShowDetails(data.GetPartitionInfo(), data.GetVolumeInfo());
             itemSummaryPanel.SetCatalog(data);
         }

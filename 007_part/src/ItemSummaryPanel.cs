@@ -24,9 +24,9 @@ public class ItemSummaryPanel : LinkLabelPanel
 		else
 		{
 			catalog = a;
-			((Control)countLabel).Text = a.f().SelectMany(folder => folder.e()).Count().ToString(CultureInfo.InvariantCulture);
-			var items = a.f().SelectMany(folder => folder.e()).Where(item => (int)item.h() == 512).ToArray();
-			((Control)maxValueLabel).Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.e())) : StringLookup.Resolve("", 6));
+			((Control)countLabel).Text = a.Devices.SelectMany(folder => folder.Rows).Count().ToString(CultureInfo.InvariantCulture);
+			var items = a.Devices.SelectMany(folder => folder.Rows).Where(item => (int)item.GetItemKind() == 512).ToArray();
+			((Control)maxValueLabel).Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.Current)) : StringLookup.Resolve("", 6));
 		}
 	}
 	void OnSettingChanged(object a, CatalogChangedArgs A)

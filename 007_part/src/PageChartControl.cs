@@ -44,7 +44,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		Font font = new Font(FontFamily.GenericSansSerif, 7f);
 		Graphics graphics = e.Graphics;
 		bool flag = SettingsStore.a<bool>(StringLookup.Resolve("", 1), false);
-		int num = ((int)report.q().Length <= 4 || !limitPages ? (int)report.q().Length : 4);
+		int num = ((int)report.Parts.Length <= 4 || !limitPages ? (int)report.Parts.Length : 4);
 		int num1 = num;
 		PageChartControl hj = this;
 		hj.Size = new Size(PageWidth * num1, base.Size.Height);
@@ -53,7 +53,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		{
 			location = new Point(30 + PageWidth * i, 40);
 			int num2 = report.__n5feceb66ffc86f38d952786c();
-			float value = report.q()[i].b();
+			float value = report.Parts[i].Clock;
 			if (valueScale < value)
 			{
 				valueScale = value - value % 500f + 500f;
@@ -66,9 +66,9 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			graphics.DrawString(string.Concat(StringLookup.Resolve("*a}p", 8), i + 1), font1, black, (float)location.X, (float)(location.Y - 35));
 			font1.Dispose();
 			string item = string.Concat(value, StringLookup.Resolve("Pw", 6));
-			if (report.q()[i].d() != null)
+			if (report.Parts[i].Sensor != null)
 			{
-				string str = (!flag ? string.Concat((int)report.q()[i].d().e(), StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.q()[i].d().e()), StringLookup.Resolve("Pw", 7)));
+				string str = (!flag ? string.Concat((int)report.Parts[i].Sensor.Current, StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Current), StringLookup.Resolve("Pw", 7)));
 				item = string.Concat(item, StringLookup.Resolve("Pw", 7), str);
 			}
 			int num3 = TextMeasure.a(font, item);
@@ -108,15 +108,15 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			{
 				graphics.DrawLine(pen, (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
 			}
-			if (report.q()[i].d() != null)
+			if (report.Parts[i].Sensor != null)
 			{
-				float single1 = report.q()[i].d().e();
-				y1 = location.Y + meterHeight - report.q()[i].d().g() * meterHeight / 120f;
+				float single1 = report.Parts[i].Sensor.Current;
+				y1 = location.Y + meterHeight - report.Parts[i].Sensor.Max * meterHeight / 120f;
 				graphics.DrawLine(Pens.Red, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.q()[i].d().g() : PageChartControl.ToFahrenheit(report.q()[i].d().g())).ToString(), font, Brushes.Red, (float)(location.X + meterWidth - 4), y1 - 12f);
-				y1 = location.Y + meterHeight - report.q()[i].d().f() * meterHeight / 120f;
+				graphics.DrawString((!flag ? report.Parts[i].Sensor.Max : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Max)).ToString(), font, Brushes.Red, (float)(location.X + meterWidth - 4), y1 - 12f);
+				y1 = location.Y + meterHeight - report.Parts[i].Sensor.Min * meterHeight / 120f;
 				graphics.DrawLine(Pens.Green, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.q()[i].d().f() : PageChartControl.ToFahrenheit(report.q()[i].d().f())).ToString(), font, Brushes.Green, (float)(location.X + meterWidth - 4), y1);
+				graphics.DrawString((!flag ? report.Parts[i].Sensor.Min : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Min)).ToString(), font, Brushes.Green, (float)(location.X + meterWidth - 4), y1);
 				float item2 = (single1 <= 120f ? single1 : 120f);
 				y1 = (int)(location.Y + meterHeight - item2 * meterHeight / 120f);
 				num8 = location.X + meterWidth / 2 + 4;

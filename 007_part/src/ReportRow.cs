@@ -44,14 +44,14 @@ public class ReportRow : UserControl
   {
     try
     {
-      GroupItem item = catalog.f()[folderIndex].e()[itemIndex];
+      GroupItem item = catalog.Devices[folderIndex].Rows[itemIndex];
       string caption = GetFormatType(item);
       string name;
       if(caption.Length>0)
       {
         if(Palette.__n6b86b273ff34fce19d6b804e)
         {
-          name = item.a();
+          name = item.Name;
           name = name.Replace(StringLookup.Resolve("",8),StringLookup.Resolve("",8));
           name = name.Replace(StringLookup.Resolve("",5),StringLookup.Resolve("",0));
           name = name.Replace(StringLookup.Resolve("",8),StringLookup.Resolve("",2));
@@ -61,12 +61,12 @@ public class ReportRow : UserControl
         }
         else
         {
-          caption = string.Format(StringLookup.Resolve("",7),item.a(),caption);
+          caption = string.Format(StringLookup.Resolve("",7),item.Name,caption);
         }
       }
       else
       {
-        caption = item.a();
+        caption = item.Name;
       }
       lblName.Text = caption;
       if(Palette.__n6b86b273ff34fce19d6b804e)
@@ -108,17 +108,17 @@ public class ReportRow : UserControl
       string secondText;
       string thirdText;
       string measure = GetMeasureString(item);
-      if(item.h()==ItemKind.Temperature)
+      if(item.GetItemKind()==ItemKind.Temperature)
       {
-        firstText = string.Format(StringLookup.Resolve("",2),item.e(),item.e()*1.8+32.0);
-        secondText = string.Format(StringLookup.Resolve("",3),item.f(),item.f()*1.8+32.0);
-        thirdText = string.Format(StringLookup.Resolve("",5),item.g(),item.g()*1.8+32.0);
+        firstText = string.Format(StringLookup.Resolve("",2),item.Current,item.Current*1.8+32.0);
+        secondText = string.Format(StringLookup.Resolve("",3),item.Min,item.Min*1.8+32.0);
+        thirdText = string.Format(StringLookup.Resolve("",5),item.Max,item.Max*1.8+32.0);
       }
       else
       {
-        firstText = string.Format(StringLookup.Resolve("",0),item.e(),measure);
-        secondText = string.Format(StringLookup.Resolve("",3),item.f(),measure);
-        thirdText = string.Format(StringLookup.Resolve("",5),item.g(),measure);
+        firstText = string.Format(StringLookup.Resolve("",0),item.Current,measure);
+        secondText = string.Format(StringLookup.Resolve("",3),item.Min,measure);
+        thirdText = string.Format(StringLookup.Resolve("",5),item.Max,measure);
       }
       txtFirstValue.Text = firstText;
       txtSecondValue.Text = secondText;
@@ -132,7 +132,7 @@ public class ReportRow : UserControl
 
   private static string GetFormatType(GroupItem item)
   {
-    switch(item.h())
+    switch(item.GetItemKind())
     {
       case ItemKind.Voltage:
         return "";
@@ -165,7 +165,7 @@ public class ReportRow : UserControl
 
   private static string GetMeasureString(GroupItem item)
   {
-    switch(item.h())
+    switch(item.GetItemKind())
     {
       case ItemKind.Voltage:
         return StringLookup.Resolve("",7);

@@ -25,11 +25,11 @@ public class ReportView : BaseUserControl
     groups = new List<GroupControl>();
     panel.Layout += OnPanelLayout;
 
-    for(int index = 0; index<catalog.f().Length; index++)
+    for(int index = 0; index<catalog.Devices.Length; index++)
     {
-      var folder = catalog.f()[index];
+      var folder = catalog.Devices[index];
       AddCategory(folder, index, catalog);
-      Height = 27+catalog.f()[index].e().Length*23;
+      Height = 27+catalog.Devices[index].Rows.Length*23;
     }
   }
 
@@ -100,10 +100,10 @@ public class ReportView : BaseUserControl
   private void AddCategory(Folder folder,int ai,Catalog catalog)
   {
     GroupControl group = new GroupControl();
-    group.Text = folder.a();
+    group.Text = folder.Name;
     group.Size = new Size(ColumnWidth+5,10);
     var categoryGroup = group;
-    for(int itemIndex = 0; itemIndex<folder.e().Length; itemIndex++)
+    for(int itemIndex = 0; itemIndex<folder.Rows.Length; itemIndex++)
     {
       ReportRow row = new ReportRow(catalog,ai,itemIndex);
       rows.Add(row);

@@ -23,42 +23,42 @@ public partial class UsageMeterControl : LinkLabelPanel
 
     private static bool IsLocalFixedDrive(Folder folder)
     {
-        return (int)folder.GetKind() == LocalFixedKind;
+        return (int)folder.Kind == LocalFixedKind;
     }
 
     private static GroupItem GetMaxSizePartition(Folder folder)
     {
-        return folder.GetItems().Where(HasWarning).MaxBy(GetPartitionData).First();
+        return folder.Rows.Where(HasWarning).MaxBy(GetPartitionData).First();
     }
 
     private static bool HasHddUsage(GroupItem data)
     {
-        return data.GetName() == StringLookup.Resolve("", 4);
+        return data.Name == StringLookup.Resolve("", 4);
     }
 
     private static bool HasSsdUsage(GroupItem data)
     {
-        return data.GetName() == StringLookup.Resolve("", 8);
+        return data.Name == StringLookup.Resolve("", 8);
     }
 
     private static bool HasRecUsage(GroupItem data)
     {
-        return data.GetName() == StringLookup.Resolve("", 1);
+        return data.Name == StringLookup.Resolve("", 1);
     }
 
     private static bool HasWarning(GroupItem data)
     {
-        return data.GetName() == StringLookup.Resolve("", 5);
+        return data.Name == StringLookup.Resolve("", 5);
     }
 
     private static float GetPartitionData(GroupItem data)
     {
-        return data.GetValue();
+        return data.Current;
     }
 
     public void UpdateFromSource(Catalog source)
     {
-        var hddData = source.GetFolders().Where(IsLocalFixedDrive).ToArray();
+        var hddData = source.Devices.Where(IsLocalFixedDrive).ToArray();
         Visible = (hddData.Length != 0);
         if (hddData.Length == 0)
         {
@@ -66,15 +66,15 @@ public partial class UsageMeterControl : LinkLabelPanel
         }
 
         var worstHdd = hddData.MaxBy(GetMaxSizePartition).First();
-        GroupItem[] partitions = worstHdd.GetItems();
+        GroupItem[] partitions = worstHdd.Rows;
 
         var hddUsage = partitions.FirstOrDefault(HasHddUsage);
         var recUsage = partitions.FirstOrDefault(HasSsdUsage);
         var ssdUsage = partitions.FirstOrDefault(HasRecUsage);
 
-        _freePercent = hddUsage != null ? hddUsage.GetValue() : 100f;
-        _usedPercent = recUsage != null ? recUsage.GetValue() : 0f;
-        float total = ssdUsage != null ? ssdUsage.GetValue() : 0f;
+        _freePercent = hddUsage != null ? hddUsage.Current : 100f;
+        _usedPercent = recUsage != null ? recUsage.Current : 0f;
+        float total = ssdUsage != null ? ssdUsage.Current : 0f;
 
         _PrcFreeHdd.Text = string.Format(StringLookup.Resolve("", 1), _freePercent);
         _PrcUsedHdd.Text = string.Format(StringLookup.Resolve("", 0), _usedPercent);

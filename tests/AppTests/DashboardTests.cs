@@ -34,9 +34,9 @@ public class DashboardTests
 	{
 		return new Snapshot
 		{
-			a = new[] { new ItemInfo { Label = "cpu", Parts = new Item[2] } },
-			e = new VideoAdapter[0],
-			f = new[] { new Device { a = "disk", b = DeviceType.Other, e = new[] { new Row { a = "", e = used } } } }
+			ItemInfos = new[] { new ItemInfo { Label = "cpu", Parts = new Item[2] } },
+			VideoAdapters = new VideoAdapter[0],
+			Devices = new[] { new Device { Name = "disk", Kind = DeviceType.Other, Rows = new[] { new Row { Name = "", Current = used } } } }
 		};
 	}
 
@@ -161,7 +161,7 @@ public class DashboardTests
 		var card = new ItemSummaryPanel();
 		Snapshot snapshot = DiskSnapshot(50);
 		card.SetCatalog(snapshot);
-		snapshot.f[0].e = new[] { new Row(), new Row() };
+		snapshot.Devices[0].Rows = new[] { new Row(), new Row() };
 		object unit = Registry.CurrentUser.OpenSubKey(@"Software\Tweaks")?.GetValue("");
 		try
 		{

@@ -18,7 +18,7 @@ public class HardwarePagesTests
 		Snapshot snapshot = Take();
 		var page = new ProfileDetailsPanel(snapshot);
 
-		Assert.Equal(snapshot.b.a, Field<TextEdit>(page, "nameTextEdit").Text);
+		Assert.Equal(snapshot.BiosInfo.a, Field<TextEdit>(page, "nameTextEdit").Text);
 		Assert.Equal("8192 MB", Field<TextEdit>(page, "memoryExistingTextEdit").Text);
 		Assert.Equal("Test CPU", Field<TextEdit>(page, "osDiskTextEdit").Text);
 	}
@@ -39,7 +39,7 @@ public class HardwarePagesTests
 	public void PageChartControl_ScalesClocksIn500StepsAndTemperaturesTo120()
 	{
 		var chart = new PageChartControl();
-		chart.SetPages(Take().a[0]);
+		chart.SetPages(Take().ItemInfos[0]);
 		typeof(PageChartControl).GetField("meterImage", Private).SetValue(chart, new Bitmap(40, 120));
 		typeof(PageChartControl).GetField("meterWidth", Private).SetValue(chart, 40);
 		typeof(PageChartControl).GetField("meterHeight", Private).SetValue(chart, 120);

@@ -19,8 +19,8 @@ public class HardwareTests
 			Assert.Equal(cpus.Select(c => field(c, "physical id")).Distinct().Count(), snapshot.ItemInfos.Length);
 			Assert.Equal(field(cpus[0], "model name"), snapshot.ItemInfos[0].Label);
 			Assert.Equal(cpus.Count(c => field(c, "physical id") == field(cpus[0], "physical id")), snapshot.ItemInfos[0].Parts.Length);
-			Assert.Equal((int)(memTotalKb / 1024), snapshot.d.Single().Size);
-			Assert.Equal(Directory.GetDirectories("/sys/block").Count(d => Directory.Exists(Path.Combine(d, "device"))), snapshot.e.Length);
+			Assert.Equal((int)(memTotalKb / 1024), snapshot.Models.Single().Size);
+			Assert.Equal(Directory.GetDirectories("/sys/block").Count(d => Directory.Exists(Path.Combine(d, "device"))), snapshot.VideoAdapters.Length);
 			Assert.Empty(snapshot.Devices);
 		}
 	}
@@ -40,13 +40,13 @@ public class HardwareTests
 		Snapshot snapshot = Take(new RawMonitor());
 
 		Assert.Equal(50f, snapshot.ItemInfos[0].Weight);
-		Assert.Equal(2600f, snapshot.ItemInfos[0].Parts[0].b);
+		Assert.Equal(2600f, snapshot.ItemInfos[0].Parts[0].Clock);
 	}
 
 	[Fact]
 	public void TakeSnapshot_LeavesUnreadStorageValuesUnset()
 	{
-		VideoAdapter[] disks = Take(new RawMonitor()).e;
+		VideoAdapter[] disks = Take(new RawMonitor()).VideoAdapters;
 
 		Assert.Equal(new string[] { null, "50", "3" }, disks.Select(d => d.c));
 		Assert.Equal(new[] { 0, 40, 0 }, disks.Select(d => d.f));
@@ -55,7 +55,7 @@ public class HardwareTests
 	[Fact]
 	public void TakeSnapshot_BuildsJedecTableAndSkipsUnreadEntries()
 	{
-		Model.Part part = Take(new RawMonitor()).d.Single().Parts.Single();
+		Model.Part part = Take(new RawMonitor()).Models.Single().Parts.Single();
 
 		Assert.Equal(new[] { 800, 11, 11, 11, 28, 39 }, new[] { part.Index, part.Offset, part.Length, part.Flags, part.Kind, part.Group });
 		Assert.Equal(1.35f, part.Scale);
@@ -64,7 +64,7 @@ public class HardwareTests
 	[Fact]
 	public void TakeSnapshot_AmdTableReplacesJedecTable()
 	{
-		Model.Part part = Take(new RawMonitor { amd = 1 }).d.Single().Parts.Single();
+		Model.Part part = Take(new RawMonitor { amd = 1 }).Models.Single().Parts.Single();
 
 		Assert.Equal(new[] { 1600, 16, 16, 22, 24, 52 }, new[] { part.Index, part.Offset, part.Length, part.Flags, part.Kind, part.Group });
 	}
@@ -72,7 +72,7 @@ public class HardwareTests
 	[Fact]
 	public void TakeSnapshot_Ddr5TableUsesTheModulesMultiplierAndCas()
 	{
-		Model.Part part = Take(new RawMonitor { amd = 1, ddr5 = 1 }).d.Single().Parts.Single();
+		Model.Part part = Take(new RawMonitor { amd = 1, ddr5 = 1 }).Models.Single().Parts.Single();
 
 		Assert.Equal(new[] { 4800, 0, 44, 52, 48 }, new[] { part.Index, part.Offset, part.Length, part.Flags, part.Kind });
 		Assert.Equal(1.1f, part.Scale);

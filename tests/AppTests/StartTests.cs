@@ -251,8 +251,8 @@ public class StartTests
 			name.Text = "";
 			typeof(MainForm).GetField("shown", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, true);
 			Call(form, "OnTimerTick", form, EventArgs.Empty);
-			Assert.Equal(MainForm.Data.GetDevices()[0].Label, Find<DeviceStatusPanel>(pages[0].a[0].f).Single().Title);
-			Assert.Equal(MainForm.Data.b.a, name.Text);
+			Assert.Equal(MainForm.Data.ItemInfos[0].Label, Find<DeviceStatusPanel>(pages[0].a[0].f).Single().Title);
+			Assert.Equal(MainForm.Data.BiosInfo.a, name.Text);
 		}
 	}
 
