@@ -337,9 +337,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 							}
 						}
 						stateNotifier?.a(snapshot);
-						if (diskMonitor != null && snapshot.e() != null)
+						if (diskMonitor != null && snapshot.VideoAdapters != null)
 						{
-							diskMonitor.a(snapshot.e());
+							diskMonitor.a(snapshot.VideoAdapters);
 						}
 						cacheSink?.a(snapshot);
 					}

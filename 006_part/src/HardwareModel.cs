@@ -59,9 +59,9 @@ public class Frame
 /// <summary>System (software) information.</summary>
 public class BiosInfo
 {
-	public string a, b, c, d;
-	public int e, f;
-	public string g, h, i, j, k, l, m;
+	public string Name, Version, Type, d;
+	public int UsedMemory, TotalMemory;
+	public string ExistingMemory, Os, OsVersion, Resolution1, Resolution2, Graphics, m;
 	public int n;
 }
 
@@ -76,22 +76,22 @@ public class CpuInfo
 /// <summary>A storage device and its partitions.</summary>
 public class VideoAdapter
 {
-	public string a, b, c;
+	public string Name, b, LinkSpeed;
 	public int d;
-	public string e;
-	public int f;
-	public VideoTiming[] g;
-	public int h;
-	public float i, j, k;
+	public string MediumType;
+	public int RemainingLife;
+	public VideoTiming[] Partitions;
+	public int ActivePartition;
+	public float Temperature, SecondTemperature, ThirdTemperature;
 	public int l, m;
 	public string n, o;
-	public int p, q;
+	public int SlotMode, IOMode;
 
 	/// <summary>A partition (007 reads it as PageInfo.SubPageInfo and PartitionInfo).</summary>
 	public class SubPageInfo
 	{
-		public string a, b, c, d;
-		public float e, f, g;
+		public string Name, PathText, ModelText, d;
+		public float FirstValue, SecondValue, ThirdValue;
 	}
 
 	public class VideoTiming : SubPageInfo

@@ -441,27 +441,27 @@ public class HardwareMonitor : IDisposable
     {
         BiosInfo foSoftwareInfo = new BiosInfo
         {
-            a = this.monitor.mt(),
-            b = this.monitor.mu(),
-            c = this.monitor.mv(),
+            Name = this.monitor.mt(),
+            Version = this.monitor.mu(),
+            Type = this.monitor.mv(),
             d = this.monitor.mw(),
-            e = this.monitor.r(),
-            f = this.monitor.s(),
-            g = this.monitor.t(),
-            h = this.monitor.u(),
-            i = this.monitor.v()
+            UsedMemory = this.monitor.r(),
+            TotalMemory = this.monitor.s(),
+            ExistingMemory = this.monitor.t(),
+            Os = this.monitor.u(),
+            OsVersion = this.monitor.v()
         };
 
 
         string fcMicroCodeRevision = this.monitor.w();
         if (!String.IsNullOrEmpty(fcMicroCodeRevision))
         {
-            foSoftwareInfo.i += StringDecoder.Decode("", 6) + fcMicroCodeRevision;
+            foSoftwareInfo.OsVersion += StringDecoder.Decode("", 6) + fcMicroCodeRevision;
         }
 
-        foSoftwareInfo.j = this.monitor.x();
-        foSoftwareInfo.k = this.monitor.y();
-        foSoftwareInfo.l = this.monitor.z();
+        foSoftwareInfo.Resolution1 = this.monitor.x();
+        foSoftwareInfo.Resolution2 = this.monitor.y();
+        foSoftwareInfo.Graphics = this.monitor.z();
         try
         {
             int fnOsType = 4;
@@ -721,40 +721,40 @@ public class HardwareMonitor : IDisposable
         {
             VideoAdapter foStorageInfo = new VideoAdapter
             {
-                a = this.monitor.nc(fnStorageIndex),
+                Name = this.monitor.nc(fnStorageIndex),
                 b = this.monitor.aa(fnStorageIndex)
             };
             float fnLinkSpeedGbps = this.monitor.ad(fnStorageIndex);
             if (fnLinkSpeedGbps <= 0f)
             {
-                foStorageInfo.c = null;
+                foStorageInfo.LinkSpeed = null;
             }
             else if (fnLinkSpeedGbps < 0.1f)
             {
                 float fnLinkSpeedMbps = fnLinkSpeedGbps * 1000f;
-                foStorageInfo.c = System.Convert.ToString((int)(fnLinkSpeedMbps + 0.5f)) + StringDecoder.Decode("", 1);
+                foStorageInfo.LinkSpeed = System.Convert.ToString((int)(fnLinkSpeedMbps + 0.5f)) + StringDecoder.Decode("", 1);
             }
             else
             {
-                foStorageInfo.c = System.Convert.ToString(fnLinkSpeedGbps) + StringDecoder.Decode("", 7);
+                foStorageInfo.LinkSpeed = System.Convert.ToString(fnLinkSpeedGbps) + StringDecoder.Decode("", 7);
             }
             int portNumber = 0;
             if (this.monitor.d(fnStorageIndex, ref portNumber))
             {
                 foStorageInfo.d = portNumber;
             }
-            foStorageInfo.e = this.GetMediumType(fnStorageIndex);
+            foStorageInfo.MediumType = this.GetMediumType(fnStorageIndex);
 
             int remainingStorageLifePercentage = NativeMonitor.f7;
             if (this.monitor.e(fnStorageIndex, ref remainingStorageLifePercentage) && this.monitor.a(remainingStorageLifePercentage))
             {
-                foStorageInfo.f = remainingStorageLifePercentage;
+                foStorageInfo.RemainingLife = remainingStorageLifePercentage;
             }
-            foStorageInfo.g = this.ReadTimings(fnStorageIndex);
-            foStorageInfo.h = this.monitor.ac(fnStorageIndex);
-            foStorageInfo.i = this.monitor.h(fnStorageIndex, 0);
-            foStorageInfo.j = this.monitor.h(fnStorageIndex, 7);
-            foStorageInfo.k = this.monitor.h(fnStorageIndex, 4);
+            foStorageInfo.Partitions = this.ReadTimings(fnStorageIndex);
+            foStorageInfo.ActivePartition = this.monitor.ac(fnStorageIndex);
+            foStorageInfo.Temperature = this.monitor.h(fnStorageIndex, 0);
+            foStorageInfo.SecondTemperature = this.monitor.h(fnStorageIndex, 7);
+            foStorageInfo.ThirdTemperature = this.monitor.h(fnStorageIndex, 4);
             foStorageInfo.l = this.monitor.ae(fnStorageIndex);
             foStorageInfo.m = this.monitor.af(fnStorageIndex);
             foStorageInfo.n = this.monitor.af();
@@ -763,8 +763,8 @@ public class HardwareMonitor : IDisposable
             int fnIOMode = -1;
             if (this.monitor.b(fnStorageIndex, ref fnSlotMode, ref fnIOMode))
             {
-                foStorageInfo.p = fnSlotMode;
-                foStorageInfo.q = fnIOMode;
+                foStorageInfo.SlotMode = fnSlotMode;
+                foStorageInfo.IOMode = fnIOMode;
             }
             foStorageList[fnStorageIndex] = foStorageInfo;
         }
@@ -780,13 +780,13 @@ public class HardwareMonitor : IDisposable
         {
             VideoAdapter.VideoTiming foPartitionInfo = new VideoAdapter.VideoTiming
             {
-                a = this.monitor.g(index, fnStorageIndex),
-                b = this.monitor.b(index, fnStorageIndex, 0),
-                c = this.monitor.b(index, fnStorageIndex, 7),
+                Name = this.monitor.g(index, fnStorageIndex),
+                PathText = this.monitor.b(index, fnStorageIndex, 0),
+                ModelText = this.monitor.b(index, fnStorageIndex, 7),
                 d = this.monitor.b(index, fnStorageIndex, 4),
-                e = this.monitor.c(index, fnStorageIndex, 0),
-                f = this.monitor.c(index, fnStorageIndex, 7),
-                g = this.monitor.c(index, fnStorageIndex, 4)
+                FirstValue = this.monitor.c(index, fnStorageIndex, 0),
+                SecondValue = this.monitor.c(index, fnStorageIndex, 7),
+                ThirdValue = this.monitor.c(index, fnStorageIndex, 4)
             };
             foPartitionList[fnStorageIndex] = foPartitionInfo;
         }

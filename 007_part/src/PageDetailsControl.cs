@@ -44,26 +44,26 @@ public class PageDetailsControl : BaseUserControl {
             this.SetLabelTexts();
             this.a = true;
             this.pageIndex = pageIndex;
-            PageInfo page = catalog.e()[pageIndex];
-            this.c = page.a();
-            this.nameEdit.Text = page.a();
-            this.descriptionEdit.Text = page.b();
-            if (page.c() != null) {
-                this.extraEdit.Text = page.c();
+            PageInfo page = catalog.VideoAdapters[pageIndex];
+            this.c = page.Name;
+            this.nameEdit.Text = page.Name;
+            this.descriptionEdit.Text = page.b;
+            if (page.LinkSpeed != null) {
+                this.extraEdit.Text = page.LinkSpeed;
             } else {
                 this.extraEdit.Enabled = false;
             }
-            this.detailEdit.Text = page.n();
-            this.secondDetailEdit.Text = page.o();
-            if (page.d() > 0) {
-                this.degreeEdit.Text = page.d() + "°";
-                this.valueEdit.Text = page.e();
-                this.percentEdit.Text = page.f() + "%";
+            this.detailEdit.Text = page.n;
+            this.secondDetailEdit.Text = page.o;
+            if (page.d > 0) {
+                this.degreeEdit.Text = page.d + "°";
+                this.valueEdit.Text = page.MediumType;
+                this.percentEdit.Text = page.RemainingLife + "%";
             } else {
                 this.readingsGroup.Enabled = this.degreeEdit.Enabled = this.valueEdit.Enabled = this.percentEdit.Enabled = false;
             }
-            this.ShowPageDetails(catalog.e());
-            PageInfo.SubPageInfo[] subPages = page.g();
+            this.ShowPageDetails(catalog.VideoAdapters);
+            PageInfo.SubPageInfo[] subPages = page.Partitions;
             for (int index = 0; index < subPages.Length; ++index) {
                 PageInfo.SubPageInfo subPage = subPages[index];
                 this.subPagesPanel.Controls.Add(new SummaryControl(subPage));
@@ -94,26 +94,26 @@ public class PageDetailsControl : BaseUserControl {
                 return;
             }
             PageInfo page = pages[pageIndex];
-            if (page.h() >= 0 && page.h() < page.g().Length) {
-                this.activeItemEdit.Text = page.g()[page.h()].a();
+            if (page.ActivePartition >= 0 && page.ActivePartition < page.Partitions.Length) {
+                this.activeItemEdit.Text = page.Partitions[page.ActivePartition].Name;
             } else {
                 this.activeItemEdit.Enabled = false;
             }
-            if (page.i() > 0f) {
-                this.currentTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.i(), this.CelsiusToFahrenheit(page.i()));
-                if (page.j() > 0f) {
-                    this.secondTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.j(), this.CelsiusToFahrenheit(page.j()));
+            if (page.Temperature > 0f) {
+                this.currentTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.Temperature, this.CelsiusToFahrenheit(page.Temperature));
+                if (page.SecondTemperature > 0f) {
+                    this.secondTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.SecondTemperature, this.CelsiusToFahrenheit(page.SecondTemperature));
                 }
-                if (page.k() > 0f) {
-                    this.thirdTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.k(), this.CelsiusToFahrenheit(page.k()));
+                if (page.ThirdTemperature > 0f) {
+                    this.thirdTempEdit.Text = string.Format("{0:0.0}°C, {1:0.0}°F", page.ThirdTemperature, this.CelsiusToFahrenheit(page.ThirdTemperature));
                 }
             } else {
                 this.temperatureGroup.Enabled = false;
             }
-            if (page.l() > 0) {
-                this.secondDegreeEdit.Text = page.l() + "°";
-                if (page.m() != -1) {
-                    this.countEdit.Text = page.m().ToString(CultureInfo.InvariantCulture);
+            if (page.l > 0) {
+                this.secondDegreeEdit.Text = page.l + "°";
+                if (page.m != -1) {
+                    this.countEdit.Text = page.m.ToString(CultureInfo.InvariantCulture);
                     return;
                 }
             } else {

@@ -32,16 +32,16 @@ public class PartitionCard : LinkLabelPanel
         this.modelLabel.Visible = true;
         this.pathLabel.Visible = true;
         base.IsReady =
-            this.driveInfo.GetTitle();
-        this.pathLabel.Text = this.driveInfo.GetPathText();
-        this.modelLabel.Text = this.driveInfo.GetModelText();
+            this.driveInfo.Name;
+        this.pathLabel.Text = this.driveInfo.PathText;
+        this.modelLabel.Text = this.driveInfo.ModelText;
         this.pathLabel.Text +=
             string.Format(
                 StringLookup.Resolve(
                     "u9\"/sx",
                     1
                 ),
-                performance.GetSpeed()
+                performance.LinkSpeed
             );
     }
 

@@ -890,27 +890,27 @@ public class ProfileDetailsPanel : BaseUserControl
         {
             if (catalog != null)
             {
-                nameTextEdit.Text = catalog.b().a();
-                versionTextEdit.Text = catalog.b().b();
-                typeTextEdit.Text = catalog.b().c();
-                memoryUsageTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 8), catalog.b().e(), catalog.b().f());
-                memoryExistingTextEdit.Text = catalog.b().g();
-                osTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.b().h(), catalog.b().i());
-                resolution1TextEdit.Text = catalog.b().j();
-                resolution2TextEdit.Text = catalog.b().k();
-                graphicsTextEdit.Text = catalog.b().l();
-                osDiskPercentTextEdit.Text = catalog.c().a();
-                osDiskTextEdit.Text = catalog.c().b().ToString();
-                name1TextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.c().c());
+                nameTextEdit.Text = catalog.BiosInfo.Name;
+                versionTextEdit.Text = catalog.BiosInfo.Version;
+                typeTextEdit.Text = catalog.BiosInfo.Type;
+                memoryUsageTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 8), catalog.BiosInfo.UsedMemory, catalog.BiosInfo.TotalMemory);
+                memoryExistingTextEdit.Text = catalog.BiosInfo.ExistingMemory;
+                osTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.BiosInfo.Os, catalog.BiosInfo.OsVersion);
+                resolution1TextEdit.Text = catalog.BiosInfo.Resolution1;
+                resolution2TextEdit.Text = catalog.BiosInfo.Resolution2;
+                graphicsTextEdit.Text = catalog.BiosInfo.Graphics;
+                osDiskPercentTextEdit.Text = catalog.CpuInfo.a;
+                osDiskTextEdit.Text = catalog.CpuInfo.b.ToString();
+                name1TextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.CpuInfo.c);
                 name2CaptionLabelControl.Enabled = name2TextEdit.Enabled = false;
-                adapterNameTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.c().d());
+                adapterNameTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.CpuInfo.d);
                 adapterLinkCaptionLabelControl.Enabled = adapterLinkTextEdit.Enabled = false;
-                adapterDistanceTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 4), catalog.c().e());
-                adapterChannelTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.c().f());
-                adapterDescriptionTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.c().g());
-                interruptNumberTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.c().h());
+                adapterDistanceTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 4), catalog.CpuInfo.e);
+                adapterChannelTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.CpuInfo.f);
+                adapterDescriptionTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.CpuInfo.g);
+                interruptNumberTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.CpuInfo.h);
                 macAddressCaptionLabelControl.Enabled = macAddressTextEdit.Enabled = false;
-                adapterActiveTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 1), catalog.c().i());
+                adapterActiveTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 1), catalog.CpuInfo.i);
             }
         }
         catch (Exception Exc)

@@ -17,12 +17,12 @@ public sealed class SummaryControl : UserControl
     {
         InitializeComponent();
         if (Palette.ReplaceCaptions)
-            info.SetTitle(info.GetTitle().Replace(StringLookup.Resolve("", 3), StringLookup.Resolve("", 0)).Replace(StringLookup.Resolve("", 4), StringLookup.Resolve("", 8)).Replace(StringLookup.Resolve("", 0), StringLookup.Resolve("", 4)));
-        Text = info.GetTitle() + StringLookup.Resolve("", 6);
-        groupControl1.Text = info.GetTitle() + StringLookup.Resolve("", 2);
-        textEdit4.Text = string.Format(StringLookup.Resolve("", 4), info.GetFirstValue());
-        textEdit5.Text = string.Format(StringLookup.Resolve("", 4), info.GetSecondValue());
-        textEdit11.Text = string.Format(StringLookup.Resolve("", 4), info.GetThirdValue());
+            info.Name = info.Name.Replace(StringLookup.Resolve("", 3), StringLookup.Resolve("", 0)).Replace(StringLookup.Resolve("", 4), StringLookup.Resolve("", 8)).Replace(StringLookup.Resolve("", 0), StringLookup.Resolve("", 4));
+        Text = info.Name + StringLookup.Resolve("", 6);
+        groupControl1.Text = info.Name + StringLookup.Resolve("", 2);
+        textEdit4.Text = string.Format(StringLookup.Resolve("", 4), info.FirstValue);
+        textEdit5.Text = string.Format(StringLookup.Resolve("", 4), info.SecondValue);
+        textEdit11.Text = string.Format(StringLookup.Resolve("", 4), info.ThirdValue);
         ApplyLabels();
     }
 

@@ -18,7 +18,7 @@ public class HardwarePagesTests
 		Snapshot snapshot = Take();
 		var page = new ProfileDetailsPanel(snapshot);
 
-		Assert.Equal(snapshot.BiosInfo.a, Field<TextEdit>(page, "nameTextEdit").Text);
+		Assert.Equal(snapshot.BiosInfo.Name, Field<TextEdit>(page, "nameTextEdit").Text);
 		Assert.Equal("8192 MB", Field<TextEdit>(page, "memoryExistingTextEdit").Text);
 		Assert.Equal("Test CPU", Field<TextEdit>(page, "osDiskTextEdit").Text);
 	}

@@ -48,8 +48,8 @@ public class HardwareTests
 	{
 		VideoAdapter[] disks = Take(new RawMonitor()).VideoAdapters;
 
-		Assert.Equal(new string[] { null, "50", "3" }, disks.Select(d => d.c));
-		Assert.Equal(new[] { 0, 40, 0 }, disks.Select(d => d.f));
+		Assert.Equal(new string[] { null, "50", "3" }, disks.Select(d => d.LinkSpeed));
+		Assert.Equal(new[] { 0, 40, 0 }, disks.Select(d => d.RemainingLife));
 	}
 
 	[Fact]

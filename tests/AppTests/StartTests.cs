@@ -252,7 +252,7 @@ public class StartTests
 			typeof(MainForm).GetField("shown", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, true);
 			Call(form, "OnTimerTick", form, EventArgs.Empty);
 			Assert.Equal(MainForm.Data.ItemInfos[0].Label, Find<DeviceStatusPanel>(pages[0].a[0].f).Single().Title);
-			Assert.Equal(MainForm.Data.BiosInfo.a, name.Text);
+			Assert.Equal(MainForm.Data.BiosInfo.Name, name.Text);
 		}
 	}
 
