@@ -80,7 +80,7 @@ public class VideoAdapter
 	public int d;
 	public string MediumType;
 	public int RemainingLife;
-	public VideoTiming[] Partitions;
+	public SubPageInfo[] Partitions;
 	public int ActivePartition;
 	public float Temperature, SecondTemperature, ThirdTemperature;
 	public int l, m;
@@ -92,9 +92,5 @@ public class VideoAdapter
 	{
 		public string Name, PathText, ModelText, d;
 		public float FirstValue, SecondValue, ThirdValue;
-	}
-
-	public class VideoTiming : SubPageInfo
-	{
 	}
 }

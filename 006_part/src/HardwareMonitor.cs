@@ -750,7 +750,7 @@ public class HardwareMonitor : IDisposable
             {
                 foStorageInfo.RemainingLife = remainingStorageLifePercentage;
             }
-            foStorageInfo.Partitions = this.ReadTimings(fnStorageIndex);
+            foStorageInfo.Partitions = this.ReadPartitions(fnStorageIndex);
             foStorageInfo.ActivePartition = this.monitor.ac(fnStorageIndex);
             foStorageInfo.Temperature = this.monitor.h(fnStorageIndex, 0);
             foStorageInfo.SecondTemperature = this.monitor.h(fnStorageIndex, 7);
@@ -771,14 +771,14 @@ public class HardwareMonitor : IDisposable
         return foStorageList;
     }
 
-    private VideoAdapter.VideoTiming[] ReadTimings(int index)
+    private VideoAdapter.SubPageInfo[] ReadPartitions(int index)
     {
         int fnStorageCount = this.monitor.ab(index);
-        VideoAdapter.VideoTiming[] foPartitionList = new VideoAdapter.VideoTiming[fnStorageCount];
+        VideoAdapter.SubPageInfo[] foPartitionList = new VideoAdapter.SubPageInfo[fnStorageCount];
 
         for (int fnStorageIndex = 0; fnStorageIndex < fnStorageCount; fnStorageIndex++)
         {
-            VideoAdapter.VideoTiming foPartitionInfo = new VideoAdapter.VideoTiming
+            VideoAdapter.SubPageInfo foPartitionInfo = new VideoAdapter.SubPageInfo
             {
                 Name = this.monitor.g(index, fnStorageIndex),
                 PathText = this.monitor.b(index, fnStorageIndex, 0),
