@@ -13,12 +13,12 @@ using HDDObserver.Implementation;
 // The other half of the main window: the hardware data source and the pages the 3-second refresh feeds from it.
 internal sealed partial class MainForm
 {
-	private static DataSource hardware;
+	private static HardwareMonitor hardware;
 
 	// The hardware monitor (made on first use) and its current snapshot, which the hardware pages are built from.
-	internal static DataSource Hardware => hardware ?? (hardware = new DataSource());
+	internal static HardwareMonitor Hardware => hardware ?? (hardware = new HardwareMonitor());
 
-	internal static DataSnapshot Data => Hardware.TakeSnapshot();
+	internal static Snapshot Data => Hardware.TakeSnapshot();
 
 	private void d()
 	{
@@ -36,27 +36,27 @@ internal sealed partial class MainForm
 // A page fed by the refresh: it gets each snapshot.
 internal class PanelObserver
 {
-	private readonly Action<DataSnapshot> update;
+	private readonly Action<Snapshot> update;
 
-	public PanelObserver(Action<DataSnapshot> update)
+	public PanelObserver(Action<Snapshot> update)
 	{
 		this.update = update;
 	}
 
-	public void a(DataSnapshot snapshot) => update(snapshot);
+	public void a(Snapshot snapshot) => update(snapshot);
 }
 
 // The storage device pages fed by the refresh: they get the snapshot's storage devices.
 internal class DiskMonitor
 {
-	private readonly Action<PageInfo[]> update;
+	private readonly Action<VideoAdapter[]> update;
 
-	public DiskMonitor(Action<PageInfo[]> update)
+	public DiskMonitor(Action<VideoAdapter[]> update)
 	{
 		this.update = update;
 	}
 
-	public void a(PageInfo[] devices) => update(devices);
+	public void a(VideoAdapter[] devices) => update(devices);
 }
 
 // The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.c() between runs.

@@ -31,7 +31,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private ModuleEntry currentEntry;
 
-	private DataSource dataSource;
+	private HardwareMonitor dataSource;
 
 	private int tickCount;
 
@@ -324,7 +324,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			{
 				if (dataSource != null)
 				{
-					DataSnapshot snapshot = dataSource.TakeSnapshot();
+					Snapshot snapshot = dataSource.TakeSnapshot();
 					if (snapshot != null)
 					{
 						navigator?.a(snapshot);
@@ -346,7 +346,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				return;
 			}
-			navigator?.a((DataSnapshot)null);
+			navigator?.a((Snapshot)null);
 		}
 		catch (Exception ex)
 		{

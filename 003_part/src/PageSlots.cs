@@ -31,7 +31,7 @@ internal class NavigatorContent : DiskHealthPanel
 
 	public void a(HddInfo info) => SetHddInfo(info);
 
-	public void a(DataSnapshot data) => ShowReport(data);
+	public void a(Snapshot data) => ShowReport(data);
 
 	public void f() => Start();
 

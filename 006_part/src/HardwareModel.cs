@@ -1,4 +1,4 @@
-// The hardware model that HardwareMonitor fills (fields) and ReportWriter reads (named properties).
+// The hardware model that HardwareMonitor fills and the pages and ReportWriter read.
 
 public class Snapshot
 {
@@ -87,7 +87,7 @@ public class VideoAdapter
 	public string n, o;
 	public int SlotMode, IOMode;
 
-	/// <summary>A partition (007 reads it as PageInfo.SubPageInfo and PartitionInfo).</summary>
+	/// <summary>A partition.</summary>
 	public class SubPageInfo
 	{
 		public string Name, PathText, ModelText, d;

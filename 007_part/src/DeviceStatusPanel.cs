@@ -11,7 +11,7 @@ public class DeviceStatusPanel : LinkLabelPanel
 		Controls.Add(countLabel);
 	}
 
-	public void BindData(DeviceReport report)
+	public void BindData(ItemInfo report)
 	{
 		Title = report.Label;
 		countLabel.Text = (report.Parts == null ? 0 : report.Parts.Length).ToString(CultureInfo.InvariantCulture);

@@ -138,7 +138,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
         systemDrivePanel.SetStatusSource(request);
     }
 
-    public void ShowReport(Catalog data)
+    public void ShowReport(Snapshot data)
     {
         if (data != null)
         {

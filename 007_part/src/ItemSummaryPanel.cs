@@ -7,13 +7,13 @@ using DevExpress.XtraEditors;
 
 public class ItemSummaryPanel : LinkLabelPanel
 {
-	Catalog catalog;
+	Snapshot catalog;
 	System.ComponentModel.IContainer components;
 	Label maxValueCaptionLabel;
 	LabelControl maxValueLabel;
 	Label countCaptionLabel;
 	LabelControl countLabel;
-	public void SetCatalog(Catalog a)
+	public void SetCatalog(Snapshot a)
 	{
 		catalog = a;
 		if (catalog == null)

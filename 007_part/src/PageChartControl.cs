@@ -17,7 +17,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 
 	private int meterHeight;
 
-	private DeviceReport report;
+	private ItemInfo report;
 
 	private float valueScale;
 
@@ -139,7 +139,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		new SettingsForm().ShowDialog();
 	}
 
-	public void SetPages(DeviceReport deviceReport, bool limit = false)
+	public void SetPages(ItemInfo deviceReport, bool limit = false)
 	{
 		this.limitPages = limit;
 		report = deviceReport;

@@ -39,12 +39,12 @@ public class PageDetailsControl : BaseUserControl {
         private DevExpress.XtraEditors.TextEdit countEdit;
         private DevExpress.XtraEditors.LabelControl secondDegreeLabel;
 
-        public PageDetailsControl(Catalog catalog, int pageIndex) {
+        public PageDetailsControl(Snapshot catalog, int pageIndex) {
             this.InitializeComponent();
             this.SetLabelTexts();
             this.a = true;
             this.pageIndex = pageIndex;
-            PageInfo page = catalog.VideoAdapters[pageIndex];
+            VideoAdapter page = catalog.VideoAdapters[pageIndex];
             this.c = page.Name;
             this.nameEdit.Text = page.Name;
             this.descriptionEdit.Text = page.b;
@@ -63,9 +63,9 @@ public class PageDetailsControl : BaseUserControl {
                 this.readingsGroup.Enabled = this.degreeEdit.Enabled = this.valueEdit.Enabled = this.percentEdit.Enabled = false;
             }
             this.ShowPageDetails(catalog.VideoAdapters);
-            PageInfo.SubPageInfo[] subPages = page.Partitions;
+            VideoAdapter.SubPageInfo[] subPages = page.Partitions;
             for (int index = 0; index < subPages.Length; ++index) {
-                PageInfo.SubPageInfo subPage = subPages[index];
+                VideoAdapter.SubPageInfo subPage = subPages[index];
                 this.subPagesPanel.Controls.Add(new SummaryControl(subPage));
             }
         }
@@ -89,11 +89,11 @@ public class PageDetailsControl : BaseUserControl {
             this.countLabel.Text = StringResources.startPageTitle1;
             this.secondDegreeLabel.Text = StringResources.ST_CurrentInfo;
         }
-        public void ShowPageDetails(PageInfo[] pages) {
+        public void ShowPageDetails(VideoAdapter[] pages) {
             if (pages == null) {
                 return;
             }
-            PageInfo page = pages[pageIndex];
+            VideoAdapter page = pages[pageIndex];
             if (page.ActivePartition >= 0 && page.ActivePartition < page.Partitions.Length) {
                 this.activeItemEdit.Text = page.Partitions[page.ActivePartition].Name;
             } else {

@@ -5,7 +5,7 @@ using DevExpress.XtraEditors;
 
 public class PartitionCard : LinkLabelPanel
 {
-    private PartitionInfo driveInfo;
+    private VideoAdapter.SubPageInfo driveInfo;
 
     private IContainer components;
 
@@ -22,7 +22,7 @@ public class PartitionCard : LinkLabelPanel
         ));
     }
 
-    public void ShowDetails(PartitionInfo drive, DetailEventArgs performance)
+    public void ShowDetails(VideoAdapter.SubPageInfo drive, VideoAdapter performance)
     {
         this.driveInfo = drive;
         if (this.driveInfo == null)

@@ -61,7 +61,7 @@ public class ProfileDetailsPanel : BaseUserControl
     private DevExpress.XtraEditors.LabelControl macAddressCaptionLabelControl;
     private DevExpress.XtraEditors.TextEdit adapterActiveTextEdit;
     private DevExpress.XtraEditors.LabelControl adapterActiveCaptionLabelControl;
-    public ProfileDetailsPanel(Catalog catalog)
+    public ProfileDetailsPanel(Snapshot catalog)
     {
         InitializeComponent();
         base.a = true;
@@ -884,7 +884,7 @@ public class ProfileDetailsPanel : BaseUserControl
         adapterNameCaptionLabelControl.Text = StringLookup.Resolve("networkInformationCaptionLabelControl", 2);
         base.c = StringLookup.Resolve("computerInformationUserControl", 1);
     }
-    public void BindData(Catalog catalog)
+    public void BindData(Snapshot catalog)
     {
         try
         {

@@ -25,7 +25,7 @@ public class ReportRow : UserControl
 
   private TextEdit txtThirdValue;
 
-  public ReportRow(Catalog catalog,int folder,int item)
+  public ReportRow(Snapshot catalog,int folder,int item)
   {
     folderIndex = folder;
     itemIndex = item;
@@ -40,11 +40,11 @@ public class ReportRow : UserControl
     UpdateValues(catalog);
   }
 
-  public void UpdateValues(Catalog catalog)
+  public void UpdateValues(Snapshot catalog)
   {
     try
     {
-      GroupItem item = catalog.Devices[folderIndex].Rows[itemIndex];
+      Row item = catalog.Devices[folderIndex].Rows[itemIndex];
       string caption = GetFormatType(item);
       string name;
       if(caption.Length>0)
@@ -130,7 +130,7 @@ public class ReportRow : UserControl
     }
   }
 
-  private static string GetFormatType(GroupItem item)
+  private static string GetFormatType(Row item)
   {
     switch(item.GetItemKind())
     {
@@ -163,7 +163,7 @@ public class ReportRow : UserControl
     }
   }
 
-  private static string GetMeasureString(GroupItem item)
+  private static string GetMeasureString(Row item)
   {
     switch(item.GetItemKind())
     {

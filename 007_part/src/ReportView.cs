@@ -16,7 +16,7 @@ public class ReportView : BaseUserControl
 
   private Panel panel;
 
-  public ReportView(Catalog catalog)
+  public ReportView(Snapshot catalog)
   {
     rows = new List<ReportRow>();
     InitializeComponent();
@@ -33,7 +33,7 @@ public class ReportView : BaseUserControl
     }
   }
 
-  public void RefreshRows(Catalog catalog)
+  public void RefreshRows(Snapshot catalog)
   {
     foreach(var row in rows)
     {
@@ -97,7 +97,7 @@ public class ReportView : BaseUserControl
     return height;
   }
 
-  private void AddCategory(Folder folder,int ai,Catalog catalog)
+  private void AddCategory(Device folder,int ai,Snapshot catalog)
   {
     GroupControl group = new GroupControl();
     group.Text = folder.Name;

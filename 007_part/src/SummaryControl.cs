@@ -13,7 +13,7 @@ public sealed class SummaryControl : UserControl
     private TextEdit textEdit11;
     private LabelControl labelControl4;
 
-    public SummaryControl(PageInfo.SubPageInfo info)
+    public SummaryControl(VideoAdapter.SubPageInfo info)
     {
         InitializeComponent();
         if (Palette.ReplaceCaptions)

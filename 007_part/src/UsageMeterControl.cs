@@ -21,42 +21,42 @@ public partial class UsageMeterControl : LinkLabelPanel
         IsReady = "Partitions";
     }
 
-    private static bool IsLocalFixedDrive(Folder folder)
+    private static bool IsLocalFixedDrive(Device folder)
     {
         return (int)folder.Kind == LocalFixedKind;
     }
 
-    private static GroupItem GetMaxSizePartition(Folder folder)
+    private static Row GetMaxSizePartition(Device folder)
     {
         return folder.Rows.Where(HasWarning).MaxBy(GetPartitionData).First();
     }
 
-    private static bool HasHddUsage(GroupItem data)
+    private static bool HasHddUsage(Row data)
     {
         return data.Name == StringLookup.Resolve("", 4);
     }
 
-    private static bool HasSsdUsage(GroupItem data)
+    private static bool HasSsdUsage(Row data)
     {
         return data.Name == StringLookup.Resolve("", 8);
     }
 
-    private static bool HasRecUsage(GroupItem data)
+    private static bool HasRecUsage(Row data)
     {
         return data.Name == StringLookup.Resolve("", 1);
     }
 
-    private static bool HasWarning(GroupItem data)
+    private static bool HasWarning(Row data)
     {
         return data.Name == StringLookup.Resolve("", 5);
     }
 
-    private static float GetPartitionData(GroupItem data)
+    private static float GetPartitionData(Row data)
     {
         return data.Current;
     }
 
-    public void UpdateFromSource(Catalog source)
+    public void UpdateFromSource(Snapshot source)
     {
         var hddData = source.Devices.Where(IsLocalFixedDrive).ToArray();
         Visible = (hddData.Length != 0);
@@ -66,7 +66,7 @@ public partial class UsageMeterControl : LinkLabelPanel
         }
 
         var worstHdd = hddData.MaxBy(GetMaxSizePartition).First();
-        GroupItem[] partitions = worstHdd.Rows;
+        Row[] partitions = worstHdd.Rows;
 
         var hddUsage = partitions.FirstOrDefault(HasHddUsage);
         var recUsage = partitions.FirstOrDefault(HasSsdUsage);
