@@ -12,9 +12,9 @@ internal class ReportWriter
       foreach (Device device in snapshot.Devices)
       {
         Console.WriteLine();
-        Console.WriteLine("Distribution: {0:s} ({1:s})", (object) device.Name, (object) device.Index);
+        Console.WriteLine("Distribution: {0:s} ({1:s})", device.Name, device.Index);
         foreach (Row row in device.Rows)
-          Console.WriteLine("  WSL version: {0:g} Default: {1:g} VHD Size: {2:g}GB VHD Location: {3:s}", (object) row.Index, (object) row.DeviceIndex, (object) row.Current, (object) row.Name);
+          Console.WriteLine("  WSL version: {0:g} Default: {1:g} VHD Size: {2:g}GB VHD Location: {3:s}", row.Index, row.DeviceIndex, row.Current, row.Name);
       }
       Console.WriteLine("===============================================");
       foreach (ItemInfo info in snapshot.ItemInfos)
@@ -22,34 +22,34 @@ internal class ReportWriter
         List<string> itemPaths = new List<string>();
         foreach (Item item in info.Parts)
           itemPaths.Add(item.Clock.ToString());
-        Console.WriteLine("Kernel modules: {0:s}", (object) info.Width);
-        Console.WriteLine("       -> Kernel Modules paths {0:s}", (object) string.Join(",", itemPaths.ToArray()));
-        Console.WriteLine("       -> Image size {0:g}", (object) info.Frames.Length);
-        Console.WriteLine("       -> Version: {0:s}", (object) info.Description);
-        Console.WriteLine("       -> PackageInFullName: {0:s}", (object) info.Scale);
-        Console.WriteLine("       -> Name: {0:s}", (object) info.Cost);
-        Console.WriteLine("       -> IsResource: {0:s}", (object) info.Level);
-        Console.WriteLine("Path: {0:s}", (object) info.FlagName);
-        Console.WriteLine("       -> Kernel: {0:s}", (object) info.IsHidden);
-        Console.WriteLine("               -> isWSL1: {0}", (object) info.IsLocked);
-        Console.WriteLine("               -> isWSL2: {0}", (object) info.Flags);
-        Console.WriteLine("               -> isDefault: {0}", (object) string.Join(",", info.Aliases));
-        Console.WriteLine("               -> isDefaultExp: {0}", (object) info.Host);
-        Console.WriteLine("               -> SKU: {0:s}", (object) info.Duration);
-        Console.WriteLine("               -> KernelPath: {0:s}", (object) info.Rank);
-        Console.WriteLine("       -> GUID: {0:s}", (object) info.Label);
-        Console.WriteLine("       -> Utils: {0:s}", (object) info.Icon);
-        Console.WriteLine("       -> LogFiles: {0:s}", (object) info.Height);
-        Console.WriteLine("       -> KernelCmdline: {0:s}", (object) info.Summary);
-        Console.WriteLine("       -> VhdFileName: {0:s}", (object) info.Tag);
+        Console.WriteLine("Kernel modules: {0:s}", info.Width);
+        Console.WriteLine("       -> Kernel Modules paths {0:s}", string.Join(",", itemPaths.ToArray()));
+        Console.WriteLine("       -> Image size {0:g}", info.Frames.Length);
+        Console.WriteLine("       -> Version: {0:s}", info.Description);
+        Console.WriteLine("       -> PackageInFullName: {0:s}", info.Scale);
+        Console.WriteLine("       -> Name: {0:s}", info.Cost);
+        Console.WriteLine("       -> IsResource: {0:s}", info.Level);
+        Console.WriteLine("Path: {0:s}", info.FlagName);
+        Console.WriteLine("       -> Kernel: {0:s}", info.IsHidden);
+        Console.WriteLine("               -> isWSL1: {0}", info.IsLocked);
+        Console.WriteLine("               -> isWSL2: {0}", info.Flags);
+        Console.WriteLine("               -> isDefault: {0}", string.Join(",", info.Aliases));
+        Console.WriteLine("               -> isDefaultExp: {0}", info.Host);
+        Console.WriteLine("               -> SKU: {0:s}", info.Duration);
+        Console.WriteLine("               -> KernelPath: {0:s}", info.Rank);
+        Console.WriteLine("       -> GUID: {0:s}", info.Label);
+        Console.WriteLine("       -> Utils: {0:s}", info.Icon);
+        Console.WriteLine("       -> LogFiles: {0:s}", info.Height);
+        Console.WriteLine("       -> KernelCmdline: {0:s}", info.Summary);
+        Console.WriteLine("       -> VhdFileName: {0:s}", info.Tag);
         Console.WriteLine("ble" + info.Slot);
         Console.WriteLine("       -> NTEvents" + info.Phase);
         Console.WriteLine("               -> Count" + info.Offset);
-        Console.WriteLine("       -> CrashDumps: {0:s}", (object) info.Weight);
-        Console.WriteLine("       -> Driver: {0:s}", (object) info.Category);
-        Console.WriteLine("       -> WSL Docker Desktop Net IFACES: {0:s}", (object) info.Index);
-        Console.WriteLine("       -> WSL Task Manager Id: {0:s}", (object) info.IsVisible);
-        Console.WriteLine("       -> WSL Task Manager Version: {0:s}", (object) info.IsActive);
+        Console.WriteLine("       -> CrashDumps: {0:s}", info.Weight);
+        Console.WriteLine("       -> Driver: {0:s}", info.Category);
+        Console.WriteLine("       -> WSL Docker Desktop Net IFACES: {0:s}", info.Index);
+        Console.WriteLine("       -> WSL Task Manager Id: {0:s}", info.IsVisible);
+        Console.WriteLine("       -> WSL Task Manager Version: {0:s}", info.IsActive);
       }
     }
   }
