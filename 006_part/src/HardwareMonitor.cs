@@ -65,9 +65,9 @@ public class HardwareMonitor : IDisposable
         this.monitor.d();
 
         // 各ソケットの情報（プロセッサ情報、キャッシュ情報）を取得する
-        Device[] foSocketInfo = this.ReadDevices();
+        Device[] foDeviceList = this.ReadDevices();
         // 各コアの詳細情報を取得する
-        ItemInfo[] foCoreList = this.ReadItemInfos(foSocketInfo);
+        ItemInfo[] foCoreList = this.ReadItemInfos(foDeviceList);
 
         // ソフトウェア情報を取得する
         BiosInfo foSoftwareInfo = this.ReadBiosInfo();
@@ -83,7 +83,7 @@ public class HardwareMonitor : IDisposable
 
         // システム情報を作成する
         Snapshot foSystemInfo = new Snapshot();
-        foSystemInfo.Devices = foSocketInfo;
+        foSystemInfo.Devices = foDeviceList;
         foSystemInfo.ItemInfos = foCoreList;
         foSystemInfo.BiosInfo = foSoftwareInfo;
         foSystemInfo.CpuInfo = foHardwareInfo;
@@ -95,17 +95,17 @@ public class HardwareMonitor : IDisposable
     }
     private Device FindDevice(Device[] devices, DeviceType deviceType, int deviceIndex)
     {
-        int cacheMaxCount = 0;
-        foreach (Device foSocketInfo in devices)
+        int fnDeviceCount = 0;
+        foreach (Device foDevice in devices)
         {
-            if (foSocketInfo.Kind == deviceType)
+            if (foDevice.Kind == deviceType)
             {
-                if (cacheMaxCount == deviceIndex)
+                if (fnDeviceCount == deviceIndex)
                 {
-                    return foSocketInfo;
+                    return foDevice;
                 }
 
-                cacheMaxCount++;
+                fnDeviceCount++;
             }
         }
 
@@ -120,7 +120,7 @@ public class HardwareMonitor : IDisposable
     private ItemInfo[] ReadItemInfos(Device[] devices)
     {
         int count = this.monitor.f();
-        ItemInfo[] fiSocketCount = new ItemInfo[count];
+        ItemInfo[] foProcessorList = new ItemInfo[count];
 
         for (int fnSocketIndex = 0; fnSocketIndex < count; fnSocketIndex++)
         {
@@ -158,19 +158,19 @@ public class HardwareMonitor : IDisposable
             foProcessorInfo.Aliases = this.GetConfigNames(fnSocketIndex);
 
             // キャッシュ情報を作成する
-            int fnCacheCount = this.monitor.c(fnSocketIndex);
-            foProcessorInfo.Parts = new Item[fnCacheCount];
-            for (int fnCacheIndex = 0; fnCacheIndex < fnCacheCount; fnCacheIndex++)
+            int fnCpuCount = this.monitor.c(fnSocketIndex);
+            foProcessorInfo.Parts = new Item[fnCpuCount];
+            for (int fnCpuIndex = 0; fnCpuIndex < fnCpuCount; fnCpuIndex++)
             {
-                Item foCacheInfo = new Item();
-                foCacheInfo.Clock = (float)((int)(this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
-                foCacheInfo.Core = this.monitor.d(fnSocketIndex, fnCacheIndex);
-                foProcessorInfo.Parts[fnCacheIndex] = foCacheInfo;
+                Item foCpuInfo = new Item();
+                foCpuInfo.Clock = (float)((int)(this.monitor.c(fnSocketIndex, fnCpuIndex) * 10.0 + 0.5) / 10.0);
+                foCpuInfo.Core = this.monitor.d(fnSocketIndex, fnCpuIndex);
+                foProcessorInfo.Parts[fnCpuIndex] = foCpuInfo;
 
-                Row foSocketInfo = this.FindSensor(devices, DeviceType.Memory, fnSocketIndex, SensorType.Current, fnCacheIndex);
-                if (foSocketInfo != null)
+                Row foSensor = this.FindSensor(devices, DeviceType.Memory, fnSocketIndex, SensorType.Current, fnCpuIndex);
+                if (foSensor != null)
                 {
-                    foProcessorInfo.Parts[fnCacheIndex].Sensor = foSocketInfo;
+                    foProcessorInfo.Parts[fnCpuIndex].Sensor = foSensor;
                 }
             }
             foProcessorInfo.Width = (int)(this.monitor.g() * 10.0 + 0.5) / 10f;
@@ -193,25 +193,25 @@ public class HardwareMonitor : IDisposable
 
 
 
-            fiSocketCount[fnSocketIndex] = foProcessorInfo;
+            foProcessorList[fnSocketIndex] = foProcessorInfo;
         }
-        return fiSocketCount;
+        return foProcessorList;
     }
     public Row FindSensor(Device[] devices, DeviceType deviceType, int deviceIndex, SensorType sensorType, int sensorIndex)
     {
-        Device socket = this.FindDevice(devices, deviceType, deviceIndex);
-        if (socket == null) { return null; }
+        Device device = this.FindDevice(devices, deviceType, deviceIndex);
+        if (device == null) { return null; }
 
-        int fnCacheCount = 0;
-        foreach (Row foCacheInfo in socket.Rows)
+        int fnSensorCount = 0;
+        foreach (Row foSensor in device.Rows)
         {
-            if (foCacheInfo.Kind == sensorType)
+            if (foSensor.Kind == sensorType)
             {
-                if (fnCacheCount == sensorIndex)
+                if (fnSensorCount == sensorIndex)
                 {
-                    return foCacheInfo;
+                    return foSensor;
                 }
-                fnCacheCount++;
+                fnSensorCount++;
             }
         }
         return null;
@@ -773,22 +773,22 @@ public class HardwareMonitor : IDisposable
 
     private VideoAdapter.SubPageInfo[] ReadPartitions(int index)
     {
-        int fnStorageCount = this.monitor.ab(index);
-        VideoAdapter.SubPageInfo[] foPartitionList = new VideoAdapter.SubPageInfo[fnStorageCount];
+        int fnPartitionCount = this.monitor.ab(index);
+        VideoAdapter.SubPageInfo[] foPartitionList = new VideoAdapter.SubPageInfo[fnPartitionCount];
 
-        for (int fnStorageIndex = 0; fnStorageIndex < fnStorageCount; fnStorageIndex++)
+        for (int fnPartitionIndex = 0; fnPartitionIndex < fnPartitionCount; fnPartitionIndex++)
         {
             VideoAdapter.SubPageInfo foPartitionInfo = new VideoAdapter.SubPageInfo
             {
-                Name = this.monitor.g(index, fnStorageIndex),
-                PathText = this.monitor.b(index, fnStorageIndex, 0),
-                ModelText = this.monitor.b(index, fnStorageIndex, 7),
-                d = this.monitor.b(index, fnStorageIndex, 4),
-                FirstValue = this.monitor.c(index, fnStorageIndex, 0),
-                SecondValue = this.monitor.c(index, fnStorageIndex, 7),
-                ThirdValue = this.monitor.c(index, fnStorageIndex, 4)
+                Name = this.monitor.g(index, fnPartitionIndex),
+                PathText = this.monitor.b(index, fnPartitionIndex, 0),
+                ModelText = this.monitor.b(index, fnPartitionIndex, 7),
+                d = this.monitor.b(index, fnPartitionIndex, 4),
+                FirstValue = this.monitor.c(index, fnPartitionIndex, 0),
+                SecondValue = this.monitor.c(index, fnPartitionIndex, 7),
+                ThirdValue = this.monitor.c(index, fnPartitionIndex, 4)
             };
-            foPartitionList[fnStorageIndex] = foPartitionInfo;
+            foPartitionList[fnPartitionIndex] = foPartitionInfo;
         }
         return foPartitionList;
     }
@@ -821,22 +821,22 @@ public class HardwareMonitor : IDisposable
 
     private void FillRowDetails(Device[] devices)
     {
-        foreach (Device foSocketInfo in devices)
+        foreach (Device foDevice in devices)
         {
-            foreach (Row foCacheInfo in foSocketInfo.Rows)
+            foreach (Row foSensor in foDevice.Rows)
             {
                 string fcName = "";
                 int fnValue = 0;
                 float fnValue1 = 0f;
                 float fnValue2 = 0f;
                 float fnValue3 = 0f;
-                bool flag = this.monitor.a(foSocketInfo.Index, foCacheInfo.Index, (int)foCacheInfo.Kind, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
+                bool flag = this.monitor.a(foDevice.Index, foSensor.Index, (int)foSensor.Kind, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
                 if (flag)
                 {
-                    foCacheInfo.Value = fnValue;
-                    foCacheInfo.Current = fnValue1;
-                    foCacheInfo.Min = fnValue2;
-                    foCacheInfo.Max = fnValue3;
+                    foSensor.Value = fnValue;
+                    foSensor.Current = fnValue1;
+                    foSensor.Min = fnValue2;
+                    foSensor.Max = fnValue3;
                 }
             }
         }
@@ -844,26 +844,26 @@ public class HardwareMonitor : IDisposable
 
     private Row[] ReadRows(int index)
     {
-        List<Row> lstCache = new List<Row>();
+        List<Row> lstSensor = new List<Row>();
 
         // キャッシュ情報を作成する
         Array arrcType = Enum.GetValues(typeof(SensorType));
         foreach (SensorType type in arrcType)
-            for (int cacheCount = this.monitor.i(index, (int)type),
-                     fnCacheIndex = 0; fnCacheIndex < cacheCount; fnCacheIndex++)
+            for (int fnSensorCount = this.monitor.i(index, (int)type),
+                     fnSensorIndex = 0; fnSensorIndex < fnSensorCount; fnSensorIndex++)
             {
                 string fcName = "";
                 int fnValue = 0;
                 float fnValue1 = 0f;
                 float fnValue2 = 0f;
                 float fnValue3 = 0f;
-                bool flag = this.monitor.a(index, fnCacheIndex, (int)type, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
+                bool flag = this.monitor.a(index, fnSensorIndex, (int)type, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
                 if (flag)
                 {
-                    Row foCacheInfo = new Row
+                    Row foSensor = new Row
                     {
                         Name = fcName,
-                        Index = fnCacheIndex,
+                        Index = fnSensorIndex,
                         DeviceIndex = index,
                         Value = fnValue,
                         Current = fnValue1,
@@ -871,41 +871,41 @@ public class HardwareMonitor : IDisposable
                         Max = fnValue3,
                         Kind = type
                     };
-                    lstCache.Add(foCacheInfo);
+                    lstSensor.Add(foSensor);
                 }
             }
-        return lstCache.ToArray();
+        return lstSensor.ToArray();
     }
 
     private Device[] ReadDevices()
     {
         // ソケット数分ループする
-        List<Device> lstSocket = new List<Device>();
-        int fnSocketCount = this.monitor.ah();
-        for (int fnSocketIndex = 0; fnSocketIndex < fnSocketCount; fnSocketIndex++)
+        List<Device> lstDevice = new List<Device>();
+        int fnDeviceCount = this.monitor.ah();
+        for (int fnDeviceIndex = 0; fnDeviceIndex < fnDeviceCount; fnDeviceIndex++)
         {
             // キャッシュ情報を取得する
-            string fcName = this.monitor.ag(fnSocketIndex);
-            int fnType = this.monitor.ah(fnSocketIndex);
-            int fnCount = this.monitor.ai(fnSocketIndex);
+            string fcName = this.monitor.ag(fnDeviceIndex);
+            int fnType = this.monitor.ah(fnDeviceIndex);
+            int fnCount = this.monitor.ai(fnDeviceIndex);
 
-            Row[] foCacheList = this.ReadRows(fnSocketIndex);
-            if (foCacheList.Length > 0)
+            Row[] foSensorList = this.ReadRows(fnDeviceIndex);
+            if (foSensorList.Length > 0)
             {
                 // 各ソケットで使われているキャッシュ情報を作成する
-                lstSocket.Add(new Device()
+                lstDevice.Add(new Device()
                 {
                     Name = fcName,
                     Kind = (DeviceType)fnType,
-                    Index = fnSocketIndex,
+                    Index = fnDeviceIndex,
                     d = fnCount,
-                    Rows = foCacheList
+                    Rows = foSensorList
                 });
             }
         }
-        Device[] foSocketInfo = lstSocket.ToArray();
-        this.FillRowDetails(foSocketInfo);
-        return foSocketInfo;
+        Device[] foDeviceList = lstDevice.ToArray();
+        this.FillRowDetails(foDeviceList);
+        return foDeviceList;
     }
 
     #endregion
