@@ -129,11 +129,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		get
 		{
-			return SettingsStore.a<bool>("ConfirmAppExit", true);
+			return SettingsStore.GetValue<bool>("ConfirmAppExit", true);
 		}
 		set
 		{
-			SettingsStore.b<bool>("ShowBoostMessage", value);
+			SettingsStore.SetValue<bool>("ShowBoostMessage", value);
 		}
 	}
 
@@ -170,7 +170,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.ApplyCaptions();
 		this.UpdateStatusItems();
 		base.Text = Resources.VersionMessage;
-		SettingsStore.b<bool>("FirstWorkFlag", true);
+		SettingsStore.SetValue<bool>("FirstWorkFlag", true);
 		this.LoadContent();
 		this.navigator.f();
 	}
@@ -259,7 +259,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorHandler.IgnoreException(ex);
 			}
 		};
 		runable.Stopped += delegate
@@ -277,7 +277,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorHandler.IgnoreException(ex);
 			}
 		};
 	}
@@ -312,7 +312,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -351,7 +351,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -401,13 +401,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			int width = SettingsStore.a<int>("MainDockPanelWidth", 930);
-			int height = SettingsStore.a<int>("MainDockPanelHeight", 170);
+			int width = SettingsStore.GetValue<int>("MainDockPanelWidth", 930);
+			int height = SettingsStore.GetValue<int>("MainDockPanelHeight", 170);
 			this.logDockPanel.Size = new Size(width, height);
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -498,7 +498,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			navigator.l();
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 		try
 		{
@@ -506,7 +506,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex2)
 		{
-			ErrorHandler.b(ex2);
+			ErrorHandler.ReportException(ex2);
 		}
 	}
 
@@ -522,7 +522,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -530,7 +530,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (!Diagnostics2.b() && Diagnostics2.a() <= 0)
 		{
-			if (MessageBoxes.b(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
+			if (MessageBoxes.QuestionYesNo(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
 			{
 				return true;
 			}
@@ -575,7 +575,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -608,7 +608,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 			return false;
 		}
 		return true;
@@ -642,7 +642,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						text = string.Join(", ", array.Take(array.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + array[array.Length - 1].RunableName;
 						text = text + " " + Resources.AreRunning;
 					}
-					if (MessageBoxes.b(text) != DialogResult.Yes)
+					if (MessageBoxes.QuestionYesNo(text) != DialogResult.Yes)
 					{
 						A.Cancel = true;
 						return;
@@ -650,7 +650,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				if (SmartBackup.c())
 				{
-					DialogResult result = MessageBoxes.a(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
+					DialogResult result = MessageBoxes.ShowQuestion(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
 					switch (result)
 					{
 					case DialogResult.Cancel:
@@ -672,7 +672,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -680,18 +680,18 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (base.WindowState == FormWindowState.Normal)
 		{
-			SettingsStore.b<int>("MainWindowLocationX", base.Location.X);
-			SettingsStore.b<int>("MainWindowLocationY", base.Location.Y);
-			SettingsStore.b<int>("MainWindowWidth", base.Width);
-			SettingsStore.b<int>("MainWindowHeight", base.Height);
+			SettingsStore.SetValue<int>("MainWindowLocationX", base.Location.X);
+			SettingsStore.SetValue<int>("MainWindowLocationY", base.Location.Y);
+			SettingsStore.SetValue<int>("MainWindowWidth", base.Width);
+			SettingsStore.SetValue<int>("MainWindowHeight", base.Height);
 		}
 		if (base.WindowState != FormWindowState.Minimized)
 		{
-			SettingsStore.b<FormWindowState>("MainWindowState", base.WindowState);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", base.WindowState);
 		}
-		SettingsStore.b<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
-		SettingsStore.b<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
-		SettingsStore.b<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
+		SettingsStore.SetValue<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
+		SettingsStore.SetValue<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
+		SettingsStore.SetValue<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
 		SettingsStore.a();
 	}
 
@@ -699,17 +699,17 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			base.WindowState = SettingsStore.a<FormWindowState>("MainWindowState", FormWindowState.Normal);
+			base.WindowState = SettingsStore.GetValue<FormWindowState>("MainWindowState", FormWindowState.Normal);
 			if (base.WindowState == FormWindowState.Normal)
 			{
-				base.Width = SettingsStore.a<int>("MainWindowWidth", 1005);
-				base.Height = SettingsStore.a<int>("MainWindowHeight", 715);
-				base.Location = new Point(SettingsStore.a<int>("MainWindowLocationX", 50), SettingsStore.a<int>("MainWindowLocationY", 50));
+				base.Width = SettingsStore.GetValue<int>("MainWindowWidth", 1005);
+				base.Height = SettingsStore.GetValue<int>("MainWindowHeight", 715);
+				base.Location = new Point(SettingsStore.GetValue<int>("MainWindowLocationX", 50), SettingsStore.GetValue<int>("MainWindowLocationY", 50));
 			}
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorHandler.WriteToEventLog(ex);
 		}
 	}
 
@@ -720,7 +720,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnClearClick(object a, ItemClickEventArgs A)
 	{
-		if (MessageBoxes.b(Resources.CleanQuestion) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.CleanQuestion) == DialogResult.Yes)
 		{
 			BackgroundRunner.a(null, Resources.Clearing, delegate
 			{
@@ -732,7 +732,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnResetObserverClick(object a, ItemClickEventArgs A)
 	{
-		if (MessageBoxes.b(Resources.HDDObserverDefaults) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
 			SmartBackup.b();
 		}
@@ -833,7 +833,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -856,7 +856,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 
@@ -870,7 +870,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorHandler.ReportException(ex);
 		}
 	}
 

@@ -8,7 +8,7 @@ Public Class UtilityTests
         Dim key As String = "VbTests." & Guid.NewGuid().ToString("N")
         Dim changedKey As String = Nothing
         Dim handler As EventHandler(Of CatalogChangedArgs) = Sub(sender, e) changedKey = e.GetKey()
-        SettingsStore.Subscribe(handler)
+        SettingsStore.AddChangedHandler(handler)
         Try
             SettingsStore.SetValue(key, FormWindowState.Maximized)
             SettingsStore.a()
@@ -33,8 +33,8 @@ Public Class UtilityTests
         ErrorLogger.Configure("VbTests", path, "", 0, "", "", "")
         Try
             ErrorLogger.LogMessage("first")
-            ExceptionLogger.Log(New InvalidOperationException())
-            ExceptionLogger.Log(New IOException())
+            ErrorLogger.WriteToEventLog(New InvalidOperationException())
+            ErrorLogger.WriteToEventLog(New IOException())
             Assert.Equal(2, File.ReadAllLines(path).Length)
         Finally
             File.Delete(path)
