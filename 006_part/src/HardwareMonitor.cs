@@ -585,14 +585,14 @@ public class HardwareMonitor : IDisposable
         float timing2 = this.monitor.mv(index);
         float timing3 = this.monitor.mw(index);
         float timing4 = this.monitor.mx(index);
-        int x = this.monitor.na(index);
+        int fnEntryCount = this.monitor.na(index);
         List<Model.Part> lstJedec = new List<Model.Part>();
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             float frequency = NativeMonitor.f8;
             float cas = NativeMonitor.f8;
             float scale = NativeMonitor.f8;
-            this.monitor.a(index, fnModuleIndex, ref frequency, ref cas, ref scale);
+            this.monitor.a(index, fnEntryIndex, ref frequency, ref cas, ref scale);
 
             if (this.monitor.a(frequency))
             {
@@ -614,10 +614,10 @@ public class HardwareMonitor : IDisposable
     private Model.Part[] ReadAmdParts(int index)
     {
         int calculaterNumber = 0;
-        int x = this.monitor.a(index, ref calculaterNumber);
+        int fnEntryCount = this.monitor.a(index, ref calculaterNumber);
 
         List<Model.Part> lstSPDAmd = new List<Model.Part>();
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             float frequencyOrInterval = NativeMonitor.f8;
             float tCAS = NativeMonitor.f8;
@@ -629,7 +629,7 @@ public class HardwareMonitor : IDisposable
 
             this.monitor.a(
                     index,
-                    fnModuleIndex,
+                    fnEntryIndex,
                     ref frequencyOrInterval,
                     ref tCAS,
                     ref tCWL,
@@ -658,7 +658,7 @@ public class HardwareMonitor : IDisposable
     private Model.Part[] ReadDdr5Parts(int index)
     {
         int fnOption = 0;
-        int x = this.monitor.b(index, ref fnOption);
+        int fnEntryCount = this.monitor.b(index, ref fnOption);
 
         List<Model.Part> lstDdr5Spd = new List<Model.Part>();
         int fnMultiplier = NativeMonitor.f7;
@@ -668,11 +668,11 @@ public class HardwareMonitor : IDisposable
         float cas = NativeMonitor.f8;
         float tras = NativeMonitor.f8;
         float tmpRLmEtc = NativeMonitor.f8;
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             this.monitor.a(
                     index,
-                    fnModuleIndex,
+                    fnEntryIndex,
                     ref frequencyOrInterval,
                     ref cas,
                     ref trcd,
@@ -680,13 +680,13 @@ public class HardwareMonitor : IDisposable
                     ref fnMultiplier,
                     ref tras);
 
-            for (int fnPeriodIndex = 0; fnPeriodIndex < this.monitor.f(index, fnModuleIndex); fnPeriodIndex++)
+            for (int fnPeriodIndex = 0; fnPeriodIndex < this.monitor.f(index, fnEntryIndex); fnPeriodIndex++)
             {
                 float frequency = 0f;
                 float tras2 = NativeMonitor.f8;
                 this.monitor.a(
                         index,
-                        fnModuleIndex,
+                        fnEntryIndex,
                         fnPeriodIndex,
                         ref frequency,
                         ref tras2);

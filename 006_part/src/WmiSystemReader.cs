@@ -44,9 +44,8 @@ public static class WmiSystemReader
             foBiosInfo.Password = Convert.ToString(mo[StringDecoder.Decode("", 7)]);
             foBiosInfo.Username = Convert.ToString(mo[StringDecoder.Decode("", 0)]);
 
-            string riliDate = (string)mo[StringDecoder.Decode("", 3)];
-            DateTime odate = new DateTime(int.Parse(riliDate.Substring(0, 4)), int.Parse(riliDate.Substring(4, 2)), int.Parse(riliDate.Substring(6, 2)));
-            foBiosInfo.CreatedAt = odate;
+            string fcReleaseDate = (string)mo[StringDecoder.Decode("", 3)];
+            foBiosInfo.CreatedAt = new DateTime(int.Parse(fcReleaseDate.Substring(0, 4)), int.Parse(fcReleaseDate.Substring(4, 2)), int.Parse(fcReleaseDate.Substring(6, 2)));
 
             foBiosInfo.Protocol = Convert.ToString(mo[StringDecoder.Decode("", 3)]);
             foBiosInfo.Port = Convert.ToString(mo[StringDecoder.Decode("", 8)]);
