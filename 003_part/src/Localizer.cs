@@ -19,8 +19,6 @@ class Localizer
         return String.Intern(new string(data));
     }
 
-    internal static string a(string text, int seed) => DecodeString(text, seed);
-
     // A decoded text as a window may show it: a lone surrogate, which X11's UTF-8 cannot carry, becomes a replacement character.
     internal static string Displayable(string text) => Encoding.UTF8.GetString(Encoding.UTF8.GetBytes(text ?? ""));
 

@@ -8,22 +8,22 @@ internal static class SettingsPageBuilder
 		progress.a = 20;
 		Diagnostics2.b(false);
 		Startup.f();
-		string text = Localizer.a("뵛ᄒ", 1);
+		string text = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array = new ModuleEntry[2];
-		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new NavigatorContent() }), Localizer.a("춻ﰅ줯", 2), Localizer.a("跰폃첲僶", 7), Localizer.a("䷿䢐樟㣓", 4), false);
-		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileDetailsPanel(MainForm.Data) }), Localizer.a("陡猱", 1), Localizer.a("跰폃첲僶", 4), Localizer.a("춻ﰅ줯", 2), false);
+		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new NavigatorContent() }), Localizer.DecodeString("춻ﰅ줯", 2), Localizer.DecodeString("跰폃첲僶", 7), Localizer.DecodeString("䷿䢐樟㣓", 4), false);
+		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileDetailsPanel(MainForm.Data) }), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("춻ﰅ줯", 2), false);
 		ModulePage page1 = new ModulePage(text, array);
 		progress.a = 40;
-		string text2 = Localizer.a("뵛ᄒ", 1);
+		string text2 = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array2 = new ModuleEntry[8];
-		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ub() }), Localizer.a("죧쁯嘿悶", 3), Localizer.a("跰폃첲僶", 4), Localizer.a("陡猱", 1), false);
-		array2[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ReportView(MainForm.Data) }), Localizer.a("몜銐", 6), Localizer.a("◨彈晉竇", 8), Localizer.a("녓㮮㘈", 5), false);
-		array2[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tc() }), typeof(tc), Localizer.a("陡猱", 1), Localizer.a("陡猱", 1), Localizer.a("跰폃첲僶", 4), false);
-		array2[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tb() }), typeof(tb), Localizer.a("춉㶇", 7), Localizer.a("⛚躶㵐", 0), Localizer.a("屷聂", 2), true);
-		array2[4] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new s6() }), Localizer.a("죧쁯嘿悶", 3), Localizer.a("◨彈晉竇", 8), Localizer.a("跰폃첲僶", 4), false);
-		array2[5] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ViewContent() }), typeof(ViewContent), Localizer.a("죧쁯嘿悶", 3), Localizer.a("죧쁯嘿悶", 3), Localizer.a("跰폃첲僶", 4), true);
-		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new r8() }), typeof(r8), Localizer.a("몜銐", 6), Localizer.a("녓㮮㘈", 5), Localizer.a("녓㮮㘈", 5), true);
-		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(DetailView), Localizer.a("넃", 8), Localizer.a("屷聂", 2), Localizer.a("陡猱", 1), true);
+		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ub() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("陡猱", 1), false);
+		array2[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ReportView(MainForm.Data) }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("◨彈晉竇", 8), Localizer.DecodeString("녓㮮㘈", 5), false);
+		array2[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tc() }), typeof(tc), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), false);
+		array2[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tb() }), typeof(tb), Localizer.DecodeString("춉㶇", 7), Localizer.DecodeString("⛚躶㵐", 0), Localizer.DecodeString("屷聂", 2), true);
+		array2[4] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new s6() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("◨彈晉竇", 8), Localizer.DecodeString("跰폃첲僶", 4), false);
+		array2[5] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ViewContent() }), typeof(ViewContent), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), true);
+		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new r8() }), typeof(r8), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), true);
+		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(DetailView), Localizer.DecodeString("넃", 8), Localizer.DecodeString("屷聂", 2), Localizer.DecodeString("陡猱", 1), true);
 		ModulePage page2 = new ModulePage(text2, array2);
 		progress.a = 60;
 		if (AppPaths.__n5feceb66ffc86f38d952786c)
@@ -31,23 +31,23 @@ internal static class SettingsPageBuilder
 			Diagnostics2.b(false);
 		}
 		progress.a = 80;
-		string text3 = Localizer.a("⻀ⶃ", 0);
+		string text3 = Localizer.DecodeString("⻀ⶃ", 0);
 		ModuleEntry[] array3 = new ModuleEntry[4];
 		ModuleContent[] groups = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak14()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak14()) }),
 			null,
 			null
 		};
-		string text4 = Localizer.a("빠䅌", 2);
+		string text4 = Localizer.DecodeString("빠䅌", 2);
 		Control[] array4 = new Control[4];
 		array4[0] = TweakerAdapter.a((IIntervalSelecter)new DelaySetting(), 155);
 		array4[1] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak2(), 155);
 		array4[2] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak3(), 155);
 		array4[3] = TweakerAdapter.a((IIntervalSelecter)new LimitSetting(), 155);
 		groups[2] = new ControlGroup(155, text4, array4);
-		string text5 = Localizer.a("陬媠婇", 3);
+		string text5 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array5 = new Control[5];
 		array5[0] = TweakerAdapter.a((ISelectTweaker)new WindowsTweaks());
 		array5[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak15());
@@ -55,22 +55,22 @@ internal static class SettingsPageBuilder
 		array5[3] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak16());
 		array5[4] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak17());
 		groups[3] = new ControlGroup(text5, array5);
-		array3[0] = new ModuleEntry(new ContentGroup(groups), Localizer.a("陬媠婇", 3), Localizer.a("Ⱗ牢", 0), Localizer.a("陬媠婇", 3), true);
+		array3[0] = new ModuleEntry(new ContentGroup(groups), Localizer.DecodeString("陬媠婇", 3), Localizer.DecodeString("Ⱗ牢", 0), Localizer.DecodeString("陬媠婇", 3), true);
 		ModuleContent[] groups2 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.a((IBooleanTweaker)new UserTweakEight()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.a((IBooleanTweaker)new UserTweakEight()) }),
 			null,
 			null,
 			null
 		};
-		string text6 = Localizer.a("陬媠婇", 3);
+		string text6 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array6 = new Control[4];
 		array6[0] = TweakerAdapter.a((IBooleanTweaker)new VistaMachineTweak());
 		array6[1] = TweakerAdapter.a((IBooleanTweaker)new UserTweakNine());
 		array6[2] = TweakerAdapter.a((IBooleanTweaker)new UserTweakTen());
 		array6[3] = TweakerAdapter.a((IBooleanTweaker)new UserTweakEleven());
 		groups2[1] = new ControlGroup(text6, array6);
-		string text7 = Localizer.a("僔ṏ[", 6);
+		string text7 = Localizer.DecodeString("僔ṏ[", 6);
 		Control[] array7 = new Control[10];
 		array7[0] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleAlpha());
 		array7[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleBeta());
@@ -83,73 +83,73 @@ internal static class SettingsPageBuilder
 		array7[8] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleIota());
 		array7[9] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleKappa());
 		groups2[2] = new ControlGroup(text7, array7);
-		string text8 = Localizer.a("障奬", 2);
+		string text8 = Localizer.DecodeString("障奬", 2);
 		Control[] array8 = new Control[3];
 		array8[0] = TweakerAdapter.a((IBooleanTweaker)new DeletableValueTweak());
 		array8[1] = TweakerAdapter.a((IBooleanTweaker)new MultiStringValueTweak());
 		array8[2] = TweakerAdapter.a((IBooleanTweaker)new TemplateFileTweak());
 		groups2[3] = new ControlGroup(text8, array8);
-		array3[1] = new ModuleEntry(new ContentGroup(groups2), Localizer.a("䘳ⰵ", 7), Localizer.a("⏝私", 5), Localizer.a("障奬", 2), true);
+		array3[1] = new ModuleEntry(new ContentGroup(groups2), Localizer.DecodeString("䘳ⰵ", 7), Localizer.DecodeString("⏝私", 5), Localizer.DecodeString("障奬", 2), true);
 		ModuleContent[] groups3 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.a((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.a((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.a((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.a((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.a((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.a((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.a((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new InternalFlagTweak()) }),
-			new ControlGroup(Localizer.a("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.a((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.a((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.a((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineOptionTweak()) })
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.a((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.a((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.a((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.a((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.a((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.a((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.a((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new InternalFlagTweak()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.a((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.a((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.a((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineOptionTweak()) })
 		};
-		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.a("⻀ⶃ", 0), Localizer.a("Ⱗ牢", 5), Localizer.a("생峓", 6), true);
-		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new Q6() }), Localizer.a("듥䪔湡", 4), Localizer.a("Ⱗ牢", 5), Localizer.a("ウ佡", 8), false);
+		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.DecodeString("⻀ⶃ", 0), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("생峓", 6), true);
+		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new Q6() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
 		ModulePage page3 = new ModulePage(text3, array3);
 		progress.a = 90;
-		string text9 = Localizer.a("陡猱", 1);
+		string text9 = Localizer.DecodeString("陡猱", 1);
 		ModuleEntry[] array9 = new ModuleEntry[3];
-		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tf() }), Localizer.a("몜銐", 6), Localizer.a("춻ﰅ줯", 4), "", false);
+		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tf() }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("춻ﰅ줯", 4), "", false);
 		ModuleContent[] groups4 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("陡猱", 1), TweakerAdapter.a(n1.a())),
-			new ControlGroup(Localizer.a("녓㮮㘈", 5), TweakerAdapter.a(n1.e()))
+			new ControlGroup(Localizer.DecodeString("陡猱", 1), TweakerAdapter.a(n1.a())),
+			new ControlGroup(Localizer.DecodeString("녓㮮㘈", 5), TweakerAdapter.a(n1.e()))
 		};
-		array9[1] = new ModuleEntry(new ContentGroup(groups4), Localizer.a("춉㶇", 7), Localizer.a("녓㮮㘈", 5), "", false);
+		array9[1] = new ModuleEntry(new ContentGroup(groups4), Localizer.DecodeString("춉㶇", 7), Localizer.DecodeString("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups5 = new ModuleContent[3]
 		{
-			new ControlGroup(Localizer.a("䒴⎨映襂", 5), TweakerAdapter.a(n1.c())),
-			new ControlGroup(Localizer.a("", 3), TweakerAdapter.a(n1.d())),
-			new ControlGroup(Localizer.a("", 2), TweakerAdapter.a(n1.b()))
+			new ControlGroup(Localizer.DecodeString("䒴⎨映襂", 5), TweakerAdapter.a(n1.c())),
+			new ControlGroup(Localizer.DecodeString("", 3), TweakerAdapter.a(n1.d())),
+			new ControlGroup(Localizer.DecodeString("", 2), TweakerAdapter.a(n1.b()))
 		};
-		array9[2] = new ModuleEntry(new ContentGroup(groups5), Localizer.a("", 0), Localizer.a("", 6), "", true);
+		array9[2] = new ModuleEntry(new ContentGroup(groups5), Localizer.DecodeString("", 0), Localizer.DecodeString("", 6), "", true);
 		ModulePage page4 = new ModulePage(text9, array9);
 		progress.a = 95;
-		string text11 = Localizer.a("〿좃", 6);
+		string text11 = Localizer.DecodeString("〿좃", 6);
 		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ExplorerTweaks()) }),
-			new ControlGroup(Localizer.a("〿좃", 6), new Control[] { TweakerAdapter.a((ISelectTweaker)new ShellTweaks()) })
+			new ControlGroup(Localizer.DecodeString("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ExplorerTweaks()) }),
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), new Control[] { TweakerAdapter.a((ISelectTweaker)new ShellTweaks()) })
 		};
-		array11[0] = new ModuleEntry(new ContentGroup(groups6), Localizer.a("녓㮮㘈", 5), Localizer.a("녓㮮㘈", 5), "", false);
+		array11[0] = new ModuleEntry(new ContentGroup(groups6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups7 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaLevelTweak()) }),
-			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.a((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new MachineIntervalTweak(), 200) })
+			new ControlGroup(Localizer.DecodeString("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaLevelTweak()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.a((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new MachineIntervalTweak(), 200) })
 		};
-		array11[1] = new ModuleEntry(new ContentGroup(groups7), Localizer.a("障奬", 2), Localizer.a("녓㮮㘈", 4), "", false);
+		array11[1] = new ModuleEntry(new ContentGroup(groups7), Localizer.DecodeString("障奬", 2), Localizer.DecodeString("녓㮮㘈", 4), "", false);
 		ModuleContent[] groups8 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.a("〿좃", 6), 2, new Control[] { TweakerAdapter.a((IBooleanTweaker)new LevelTweak()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakC()) }),
-			new ControlGroup(Localizer.a("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), 2, new Control[] { TweakerAdapter.a((IBooleanTweaker)new LevelTweak()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakC()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
 		};
-		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.a("障奬", 5), Localizer.a("輶㢗ꌛ", 5), "", false);
+		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.DecodeString("障奬", 5), Localizer.DecodeString("輶㢗ꌛ", 5), "", false);
 		ModulePage page5 = new ModulePage(text11, array11);
 		progress.a = 97;
-		string text12 = Localizer.a("μ⺗狗먰", 4);
+		string text12 = Localizer.DecodeString("μ⺗狗먰", 4);
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.a("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new ShellIconPolicyTweak()) }),
-			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
-			new ControlGroup(Localizer.a("줄헲丟", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.a((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.a((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.a((IBooleanTweaker)new UserToggle()) }),
-			new ControlGroup(Localizer.a("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.a((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
+			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new ShellIconPolicyTweak()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
+			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.a((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.a((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.a((IBooleanTweaker)new UserToggle()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.a((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
 		};
-		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.a("⮦㭿䃣塷", 4), Localizer.a("㼬铰", 8), "", false);
-		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.a("㼬铰", 8), Localizer.a("輶㢗ꌛ", 7), "", true);
+		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.DecodeString("⮦㭿䃣塷", 4), Localizer.DecodeString("㼬铰", 8), "", false);
+		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);
 		ModulePage page6 = new ModulePage(text12, array12);
 		progress.a = 100;
 		ModulePage[] array13 = new ModulePage[6];
