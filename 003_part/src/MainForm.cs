@@ -145,10 +145,10 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			.Select(page => page.a.First())
 			.Select(entry => entry.f.c().First())
 			.First(content => content is NavigatorContent);
-		ViewContent view = (ViewContent)modulePages
+		ScanRequest view = (ScanRequest)modulePages
 			.SelectMany(page => page.a)
 			.Select(entry => entry.f.c().First())
-			.First(content => content is ViewContent);
+			.First(content => content is ScanRequest);
 		this.navigator.a(new Action<Type>(this.ShowModule));
 		this.navigator.a(view);
 		this.InitializeModules();

@@ -1,20 +1,3 @@
-// The pages of SettingsPageBuilder's slots and the views the dashboard asks for are the 007 pages under other names.
-global using ub = PageGridControl;
-global using tc = ScanForm;
-global using tb = TempFilesPanel;
-global using s6 = ScanControl;
-global using ViewContent = ScanRequest;
-global using r8 = SyncForm;
-global using Q6 = ConfigurationPanel;
-global using tf = ProfileHost;
-global using tq = SystemToolsControl;
-global using EntryPanel = ScanForm;
-global using ModuleType = TempFilesPanel;
-global using CompareView = SyncForm;
-global using DetailView = PageDetailsControl;
-global using SettingsView = ReportView;
-global using Qy = RequiredFieldValidator;
-global using Qw = RequiredFieldValidator;
 using System;
 using System.Linq;
 using System.Windows.Forms;
@@ -191,7 +174,7 @@ internal static class TweakerAdapter
 	}
 }
 
-// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator (Qy, Qw); the request button is refused while a field is empty.
+// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator; the request button is refused while a field is empty.
 internal class Qs : ValidatorGroup
 {
 	public void a(Control trigger)

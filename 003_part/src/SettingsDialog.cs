@@ -23,9 +23,9 @@ internal class SettingsDialog : Form
         this.InitializeComponent();
         this.background = new Bitmap(typeof(SettingsDialog).Assembly.GetManifestResourceStream("Alvatix.pcsuite.png"));
         var validator = new Qs();
-        validator.a(new Qy(this.nameEdit, "The first name cannot be empty. Please specify it."));
+        validator.a(new RequiredFieldValidator(this.nameEdit, "The first name cannot be empty. Please specify it."));
         validator.a(this.requestButton);
-        validator.a(new Qw(this.emailEdit, "The email cannot be empty. Please specify it."));
+        validator.a(new RequiredFieldValidator(this.emailEdit, "The email cannot be empty. Please specify it."));
         validator.a(this.requestButton);
         if (productRegistered)
         {

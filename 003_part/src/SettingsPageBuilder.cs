@@ -16,14 +16,14 @@ internal static class SettingsPageBuilder
 		progress.a = 40;
 		string text2 = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array2 = new ModuleEntry[8];
-		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ub() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("陡猱", 1), false);
+		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageGridControl() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("陡猱", 1), false);
 		array2[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ReportView(MainForm.Data) }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("◨彈晉竇", 8), Localizer.DecodeString("녓㮮㘈", 5), false);
-		array2[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tc() }), typeof(tc), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), false);
-		array2[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tb() }), typeof(tb), Localizer.DecodeString("춉㶇", 7), Localizer.DecodeString("⛚躶㵐", 0), Localizer.DecodeString("屷聂", 2), true);
-		array2[4] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new s6() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("◨彈晉竇", 8), Localizer.DecodeString("跰폃첲僶", 4), false);
-		array2[5] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ViewContent() }), typeof(ViewContent), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), true);
-		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new r8() }), typeof(r8), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), true);
-		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(DetailView), Localizer.DecodeString("넃", 8), Localizer.DecodeString("屷聂", 2), Localizer.DecodeString("陡猱", 1), true);
+		array2[2] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ScanForm() }), typeof(ScanForm), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), false);
+		array2[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new TempFilesPanel() }), typeof(TempFilesPanel), Localizer.DecodeString("춉㶇", 7), Localizer.DecodeString("⛚躶㵐", 0), Localizer.DecodeString("屷聂", 2), true);
+		array2[4] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ScanControl() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("◨彈晉竇", 8), Localizer.DecodeString("跰폃첲僶", 4), false);
+		array2[5] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ScanRequest() }), typeof(ScanRequest), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), true);
+		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SyncForm() }), typeof(SyncForm), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), true);
+		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(PageDetailsControl), Localizer.DecodeString("넃", 8), Localizer.DecodeString("屷聂", 2), Localizer.DecodeString("陡猱", 1), true);
 		ModulePage page2 = new ModulePage(text2, array2);
 		progress.a = 60;
 		if (AppPaths.__n5feceb66ffc86f38d952786c)
@@ -96,12 +96,12 @@ internal static class SettingsPageBuilder
 			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.a((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.a((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.a((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineOptionTweak()) })
 		};
 		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.DecodeString("⻀ⶃ", 0), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("생峓", 6), true);
-		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new Q6() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
+		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ConfigurationPanel() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
 		ModulePage page3 = new ModulePage(text3, array3);
 		progress.a = 90;
 		string text9 = Localizer.DecodeString("陡猱", 1);
 		ModuleEntry[] array9 = new ModuleEntry[3];
-		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tf() }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("춻ﰅ줯", 4), "", false);
+		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileHost() }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("춻ﰅ줯", 4), "", false);
 		ModuleContent[] groups4 = new ModuleContent[2]
 		{
 			new ControlGroup(Localizer.DecodeString("陡猱", 1), TweakerAdapter.a(n1.a())),
@@ -149,7 +149,7 @@ internal static class SettingsPageBuilder
 			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.a((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
 		};
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.DecodeString("⮦㭿䃣塷", 4), Localizer.DecodeString("㼬铰", 8), "", false);
-		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new tq() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);
+		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SystemToolsControl() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);
 		ModulePage page6 = new ModulePage(text12, array12);
 		progress.a = 100;
 		ModulePage[] array13 = new ModulePage[6];

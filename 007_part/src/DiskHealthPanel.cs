@@ -166,7 +166,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
     {
         if (ViewRequested != null)
         {
-            ViewRequested(typeof (SettingsView));
+            ViewRequested(typeof (ReportView));
         }
     }
 
@@ -174,7 +174,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
     {
         if (ViewRequested != null)
         {
-            ViewRequested(typeof (EntryPanel));
+            ViewRequested(typeof (ScanForm));
         }
     }
 
@@ -190,7 +190,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
     {
         if (ViewRequested != null)
         {
-            ViewRequested(typeof (ModuleType));
+            ViewRequested(typeof (TempFilesPanel));
         }
     }
 
@@ -198,7 +198,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
     {
         if (ViewRequested != null)
         {
-            ViewRequested(typeof (DetailView));
+            ViewRequested(typeof (PageDetailsControl));
         }
     }
 
@@ -214,7 +214,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
     {
         if (ViewRequested != null)
         {
-            ViewRequested(typeof (CompareView));
+            ViewRequested(typeof (SyncForm));
         }
     }
 
