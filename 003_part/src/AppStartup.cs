@@ -23,7 +23,7 @@ internal static class AppStartup
         {
             Notifier.a("Trace...");
             AppRegistrar.a("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
-            ErrorHandler.a(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
+            ErrorLogger.a(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
             ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
             AppLifecycle.a();
             if (!createdNew)
@@ -47,7 +47,7 @@ internal static class AppStartup
                 Application.ThreadException +=
                     AppStartup.OnThreadException;
                 AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
-                ErrorHandler.a("Trace...");
+                ErrorLogger.a("Trace...");
                 VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
                 if (File.Exists(AppPaths.b()) && new FileInfo(AppPaths.b()).Length > 5242880L)
                 {
@@ -56,7 +56,7 @@ internal static class AppStartup
             }
             catch (Exception ex)
             {
-                ErrorHandler.b(ex);
+                ErrorLogger.b(ex);
             }
             try
             {
@@ -72,7 +72,7 @@ internal static class AppStartup
             }
             catch (Exception ex)
             {
-                ErrorHandler.b(ex);
+                ErrorLogger.b(ex);
                 Application.Exit();
             }
         }
@@ -90,12 +90,12 @@ internal static class AppStartup
         var exception = args.ExceptionObject as Exception;
         if (exception != null)
         {
-            ErrorHandler.a("Okay", exception);
+            ErrorLogger.a("Okay", exception);
         }
     }
 
     private static void OnThreadException(object sender, ThreadExceptionEventArgs args)
     {
-        ErrorHandler.b(args.Exception);
+        ErrorLogger.b(args.Exception);
     }
 }

@@ -47,7 +47,7 @@ internal sealed class BuildProgress : Form
             {
                 Invoke(new MethodInvoker(Close));
 
-                owner.Invoke(new MethodInvoker(() => ErrorHandler.a(Localizer.DecodeString("(3og+ss{o~{nss", 8), ex)));
+                owner.Invoke(new MethodInvoker(() => ErrorLogger.a(Localizer.DecodeString("(3og+ss{o~{nss", 8), ex)));
             }
         };
 

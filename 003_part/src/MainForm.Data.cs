@@ -1,7 +1,3 @@
-global using LogView = ModuleList;
-global using StateNotifier = PanelObserver;
-global using CacheSink = PanelObserver;
-global using ExtraHook = PanelObserver;
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -39,13 +39,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private PanelObserver[] panelObservers;
 
-	private StateNotifier stateNotifier;
+	private PanelObserver stateNotifier;
 
-	private ExtraHook[] extraHooks;
+	private PanelObserver[] extraHooks;
 
 	private DiskMonitor diskMonitor;
 
-	private CacheSink cacheSink;
+	private PanelObserver cacheSink;
 
 	private bool dataEnabled;
 
@@ -202,7 +202,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.moduleList.a(new EventHandler(this.OnModuleListChanged));
 		this.moduleList.c(new EventHandler(this.OnModuleListHide));
 		this.moduleList.c(AppPaths.c());
-		Logger.a((LogView)this.moduleList);
+		Logger.a(this.moduleList);
 		this.logDockPanel.HideSliding();
 		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.__ne15302cfc0d00347230a94f36);
 		RecentFiles.a(AppPaths.a());
@@ -259,7 +259,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorLogger.c(ex);
 			}
 		};
 		runable.Stopped += delegate
@@ -277,7 +277,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.c(ex);
+				ErrorLogger.c(ex);
 			}
 		};
 	}
@@ -312,7 +312,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorLogger.a(ex);
 		}
 	}
 
@@ -351,7 +351,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -407,7 +407,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorLogger.a(ex);
 		}
 	}
 
@@ -485,7 +485,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -498,7 +498,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			navigator.l();
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 		try
 		{
@@ -506,7 +506,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex2)
 		{
-			ErrorHandler.b(ex2);
+			ErrorLogger.b(ex2);
 		}
 	}
 
@@ -522,7 +522,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -575,7 +575,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -608,7 +608,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 			return false;
 		}
 		return true;
@@ -672,7 +672,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -709,7 +709,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorLogger.a(ex);
 		}
 	}
 
@@ -833,7 +833,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -856,7 +856,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -870,7 +870,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 

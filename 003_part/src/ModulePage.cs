@@ -65,7 +65,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.a("Exception caught", ex);
+            ErrorLogger.a("Exception caught", ex);
         }
     }
 
@@ -134,7 +134,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.b(ex);
+            ErrorLogger.b(ex);
         }
     }
 
@@ -153,10 +153,10 @@ internal class ModulePage : RibbonPage
             {
                 Notifier.d(
                     "Due to technical reasons Settings are not available when accessed through different applications. ReBound will be restarted to take effect.");
-                ErrorHandler.a(ex);
+                ErrorLogger.a(ex);
                 return;
             }
-            ErrorHandler.b(ex);
+            ErrorLogger.b(ex);
         }
     }
 

@@ -108,7 +108,7 @@ internal static class TweakerAdapter
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.b(ex);
+				ErrorLogger.b(ex);
 			}
 		};
 		return button;
@@ -141,7 +141,7 @@ internal static class TweakerAdapter
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.a(ex);
+			ErrorLogger.a(ex);
 			return default(T);
 		}
 	}

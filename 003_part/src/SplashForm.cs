@@ -52,7 +52,7 @@ internal sealed class SplashForm : BaseForm
         }
         catch (System.Exception x)
         {
-            ErrorHandler.b(x);
+            ErrorLogger.b(x);
         }
     }
 

@@ -1,4 +1,3 @@
-global using Startup = StartupTasks;
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -116,9 +115,9 @@ internal class NotificationMessage
 // Writes notifications into the log view (the main window's ModuleList).
 internal static class Logger
 {
-	private static LogView view;
+	private static ModuleList view;
 
-	public static void a(LogView logView) => view = logView;
+	public static void a(ModuleList logView) => view = logView;
 
 	public static void a(NotificationMessage message) => view?.Add(message.ToString());
 }

@@ -75,7 +75,7 @@ Public Module ErrorLogger
     Public Sub IgnoreExceptionQuietly(ByVal ex As Exception, ByVal quiet As Boolean)
     End Sub
 
-    ' The short names the C# parts call this module by (003 calls it ErrorHandler): configure, log, report, ignore.
+    ' The short names the C# parts call this module by: configure, log, report, ignore.
     Public Sub a(ByVal appName As String, ByVal logFilePath As String, ByVal recipientsPrimary As String, ByVal reportNumber As Integer, ByVal recipientsSecondary As String, ByVal reportText As String, ByVal reportDetail As String)
         Configure(appName, logFilePath, recipientsPrimary, reportNumber, recipientsSecondary, reportText, reportDetail)
     End Sub

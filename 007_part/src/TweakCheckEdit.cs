@@ -43,7 +43,7 @@ public class TweakCheckEdit : CheckEdit
 		catch (Exception ex)
 		{
 			// A tweak whose setting this machine lacks shows unchecked; the failure goes to the log.
-			ErrorHandler.a(ex);
+			ErrorLogger.a(ex);
 		}
 		loading = false;
 	}
