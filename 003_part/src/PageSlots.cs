@@ -78,17 +78,17 @@ internal class s3 : SimpleButton
 // control is disabled where VistaOnlyAttribute.IsDisabled says so.
 internal static class TweakerAdapter
 {
-	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
+	public static Control CreateControl(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 
-	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
+	public static Control CreateControl(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
 
-	public static Control a(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
+	public static Control CreateControl(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
-	public static Control a(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
+	public static Control CreateControl(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
-	public static Control a(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
+	public static Control CreateControl(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
 
-	public static Control a(ISelectBooleanComponent tweak)
+	public static Control CreateControl(ISelectBooleanComponent tweak)
 	{
 		Control panel = Choice(tweak, tweak.BoolVals);
 		CheckEdit check = new CheckEdit { Checked = Read(() => tweak.Value), Dock = DockStyle.Left, Width = 20 };
@@ -97,7 +97,7 @@ internal static class TweakerAdapter
 		return panel;
 	}
 
-	public static Control a(IProgramsLauncher tweak, int width)
+	public static Control CreateControl(IProgramsLauncher tweak, int width)
 	{
 		SimpleButton button = new SimpleButton { Text = tweak.Name, Width = width, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 		button.Click += (s, e) =>
@@ -114,23 +114,23 @@ internal static class TweakerAdapter
 		return button;
 	}
 
-	public static Control a(IFolderTweaker tweak)
+	public static Control CreateControl(IFolderTweaker tweak)
 	{
 		TextEdit path = new TextEdit { Text = Read(() => tweak.FolderPath), Width = 200 };
 		path.Validated += (s, e) => tweak.FolderPath = path.Text;
 		return Labeled(tweak, path, 400);
 	}
 
-	// n1's groups: one control per tweak, by the interface it has.
-	public static Control[] a(ITweaker[] tweaks) => tweaks.Select(tweak =>
-		tweak is IBooleanTweaker boolean ? a(boolean) :
-		tweak is IIntervalSelecter interval ? a(interval, 155) :
-		tweak is IUpDownBooleanComponent upDownBoolean ? a(upDownBoolean) :
-		tweak is IUpDownSelector upDown ? a(upDown) :
-		tweak is ISelectBooleanComponent selectBoolean ? a(selectBoolean) :
-		tweak is ISelectTweaker select ? a(select) :
-		tweak is IFolderTweaker folder ? a(folder) :
-		a((IProgramsLauncher)tweak, 150)).ToArray();
+	// TweakGroups: one control per tweak, by the interface it has.
+	public static Control[] CreateControls(ITweaker[] tweaks) => tweaks.Select(tweak =>
+		tweak is IBooleanTweaker boolean ? CreateControl(boolean) :
+		tweak is IIntervalSelecter interval ? CreateControl(interval, 155) :
+		tweak is IUpDownBooleanComponent upDownBoolean ? CreateControl(upDownBoolean) :
+		tweak is IUpDownSelector upDown ? CreateControl(upDown) :
+		tweak is ISelectBooleanComponent selectBoolean ? CreateControl(selectBoolean) :
+		tweak is ISelectTweaker select ? CreateControl(select) :
+		tweak is IFolderTweaker folder ? CreateControl(folder) :
+		CreateControl((IProgramsLauncher)tweak, 150)).ToArray();
 
 	// A value this machine's settings don't hold reads as the default; the failure goes to the log.
 	private static T Read<T>(Func<T> read)

@@ -35,65 +35,65 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array3 = new ModuleEntry[4];
 		ModuleContent[] groups = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak14()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.CreateControl((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak14()) }),
 			null,
 			null
 		};
 		string text4 = Localizer.DecodeString("빠䅌", 2);
 		Control[] array4 = new Control[4];
-		array4[0] = TweakerAdapter.a((IIntervalSelecter)new DelaySetting(), 155);
-		array4[1] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak2(), 155);
-		array4[2] = TweakerAdapter.a((IIntervalSelecter)new IntervalTweak3(), 155);
-		array4[3] = TweakerAdapter.a((IIntervalSelecter)new LimitSetting(), 155);
+		array4[0] = TweakerAdapter.CreateControl((IIntervalSelecter)new DelaySetting(), 155);
+		array4[1] = TweakerAdapter.CreateControl((IIntervalSelecter)new IntervalTweak2(), 155);
+		array4[2] = TweakerAdapter.CreateControl((IIntervalSelecter)new IntervalTweak3(), 155);
+		array4[3] = TweakerAdapter.CreateControl((IIntervalSelecter)new LimitSetting(), 155);
 		groups[2] = new ControlGroup(155, text4, array4);
 		string text5 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array5 = new Control[5];
-		array5[0] = TweakerAdapter.a((ISelectTweaker)new WindowsTweaks());
-		array5[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak15());
-		array5[2] = TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector());
-		array5[3] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak16());
-		array5[4] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweak17());
+		array5[0] = TweakerAdapter.CreateControl((ISelectTweaker)new WindowsTweaks());
+		array5[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak15());
+		array5[2] = TweakerAdapter.CreateControl((IUpDownSelector)new ByteRangeSelector());
+		array5[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak16());
+		array5[4] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak17());
 		groups[3] = new ControlGroup(text5, array5);
 		array3[0] = new ModuleEntry(new ContentGroup(groups), Localizer.DecodeString("陬媠婇", 3), Localizer.DecodeString("Ⱗ牢", 0), Localizer.DecodeString("陬媠婇", 3), true);
 		ModuleContent[] groups2 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.a((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.a((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.a((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.a((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.a((IBooleanTweaker)new UserTweakEight()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakEight()) }),
 			null,
 			null,
 			null
 		};
 		string text6 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array6 = new Control[4];
-		array6[0] = TweakerAdapter.a((IBooleanTweaker)new VistaMachineTweak());
-		array6[1] = TweakerAdapter.a((IBooleanTweaker)new UserTweakNine());
-		array6[2] = TweakerAdapter.a((IBooleanTweaker)new UserTweakTen());
-		array6[3] = TweakerAdapter.a((IBooleanTweaker)new UserTweakEleven());
+		array6[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new VistaMachineTweak());
+		array6[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakNine());
+		array6[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakTen());
+		array6[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakEleven());
 		groups2[1] = new ControlGroup(text6, array6);
 		string text7 = Localizer.DecodeString("僔ṏ[", 6);
 		Control[] array7 = new Control[10];
-		array7[0] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleAlpha());
-		array7[1] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleBeta());
-		array7[2] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleGamma());
-		array7[3] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleDelta());
-		array7[4] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleEpsilon());
-		array7[5] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleZeta());
-		array7[6] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleEta());
-		array7[7] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTheta());
-		array7[8] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleIota());
-		array7[9] = TweakerAdapter.a((IBooleanTweaker)new RegistryToggleKappa());
+		array7[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleAlpha());
+		array7[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleBeta());
+		array7[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleGamma());
+		array7[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleDelta());
+		array7[4] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleEpsilon());
+		array7[5] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleZeta());
+		array7[6] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleEta());
+		array7[7] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTheta());
+		array7[8] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleIota());
+		array7[9] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleKappa());
 		groups2[2] = new ControlGroup(text7, array7);
 		string text8 = Localizer.DecodeString("障奬", 2);
 		Control[] array8 = new Control[3];
-		array8[0] = TweakerAdapter.a((IBooleanTweaker)new DeletableValueTweak());
-		array8[1] = TweakerAdapter.a((IBooleanTweaker)new MultiStringValueTweak());
-		array8[2] = TweakerAdapter.a((IBooleanTweaker)new TemplateFileTweak());
+		array8[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new DeletableValueTweak());
+		array8[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new MultiStringValueTweak());
+		array8[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new TemplateFileTweak());
 		groups2[3] = new ControlGroup(text8, array8);
 		array3[1] = new ModuleEntry(new ContentGroup(groups2), Localizer.DecodeString("䘳ⰵ", 7), Localizer.DecodeString("⏝私", 5), Localizer.DecodeString("障奬", 2), true);
 		ModuleContent[] groups3 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.a((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.a((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.a((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.a((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.a((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.a((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.a((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.a((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.a((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.a((IBooleanTweaker)new InternalFlagTweak()) }),
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.a((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.a((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.a((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.a((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.a((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new LocalMachineOptionTweak()) })
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.CreateControl((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.CreateControl((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.CreateControl((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.CreateControl((IBooleanTweaker)new InternalFlagTweak()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineOptionTweak()) })
 		};
 		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.DecodeString("⻀ⶃ", 0), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("생峓", 6), true);
 		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ConfigurationPanel() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
@@ -104,15 +104,15 @@ internal static class SettingsPageBuilder
 		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileHost() }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("춻ﰅ줯", 4), "", false);
 		ModuleContent[] groups4 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("陡猱", 1), TweakerAdapter.a(n1.a())),
-			new ControlGroup(Localizer.DecodeString("녓㮮㘈", 5), TweakerAdapter.a(n1.e()))
+			new ControlGroup(Localizer.DecodeString("陡猱", 1), TweakerAdapter.CreateControls(TweakGroups.Launchers())),
+			new ControlGroup(Localizer.DecodeString("녓㮮㘈", 5), TweakerAdapter.CreateControls(TweakGroups.FolderAndOtherTweaks()))
 		};
 		array9[1] = new ModuleEntry(new ContentGroup(groups4), Localizer.DecodeString("춉㶇", 7), Localizer.DecodeString("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups5 = new ModuleContent[3]
 		{
-			new ControlGroup(Localizer.DecodeString("䒴⎨映襂", 5), TweakerAdapter.a(n1.c())),
-			new ControlGroup(Localizer.DecodeString("", 3), TweakerAdapter.a(n1.d())),
-			new ControlGroup(Localizer.DecodeString("", 2), TweakerAdapter.a(n1.b()))
+			new ControlGroup(Localizer.DecodeString("䒴⎨映襂", 5), TweakerAdapter.CreateControls(TweakGroups.RegistryTweaks())),
+			new ControlGroup(Localizer.DecodeString("", 3), TweakerAdapter.CreateControls(TweakGroups.RegistryToggleTweaks())),
+			new ControlGroup(Localizer.DecodeString("", 2), TweakerAdapter.CreateControls(TweakGroups.RegistryFlagToggles()))
 		};
 		array9[2] = new ModuleEntry(new ContentGroup(groups5), Localizer.DecodeString("", 0), Localizer.DecodeString("", 6), "", true);
 		ModulePage page4 = new ModulePage(text9, array9);
@@ -121,20 +121,20 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("陡猱", 1), new Control[] { TweakerAdapter.a((ISelectTweaker)new ExplorerTweaks()) }),
-			new ControlGroup(Localizer.DecodeString("〿좃", 6), new Control[] { TweakerAdapter.a((ISelectTweaker)new ShellTweaks()) })
+			new ControlGroup(Localizer.DecodeString("陡猱", 1), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new ExplorerTweaks()) }),
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new ShellTweaks()) })
 		};
 		array11[0] = new ModuleEntry(new ContentGroup(groups6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups7 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.a((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new VistaLevelTweak()) }),
-			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.a((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.a((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.a((IIntervalSelecter)new MachineIntervalTweak(), 200) })
+			new ControlGroup(Localizer.DecodeString("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new VistaLevelTweak()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.CreateControl((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.CreateControl((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.CreateControl((IIntervalSelecter)new MachineIntervalTweak(), 200) })
 		};
 		array11[1] = new ModuleEntry(new ContentGroup(groups7), Localizer.DecodeString("障奬", 2), Localizer.DecodeString("녓㮮㘈", 4), "", false);
 		ModuleContent[] groups8 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("〿좃", 6), 2, new Control[] { TweakerAdapter.a((IBooleanTweaker)new LevelTweak()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.a((IBooleanTweaker)new LevelTweakC()) }),
-			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.a((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.a((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), 2, new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweakC()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.CreateControl((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
 		};
 		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.DecodeString("障奬", 5), Localizer.DecodeString("輶㢗ꌛ", 5), "", false);
 		ModulePage page5 = new ModulePage(text11, array11);
@@ -143,10 +143,10 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.a((IBooleanTweaker)new ShellIconPolicyTweak()) }),
-			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
-			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.a((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.a((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.a((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.a((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.a((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.a((IBooleanTweaker)new UserToggle()) }),
-			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.a((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.a((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
+			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.CreateControl((IBooleanTweaker)new ShellIconPolicyTweak()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
+			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserToggle()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
 		};
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.DecodeString("⮦㭿䃣塷", 4), Localizer.DecodeString("㼬铰", 8), "", false);
 		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SystemToolsControl() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);

@@ -1,14 +1,14 @@
 using Interfaces;
 
 /// <summary>
-/// The 001 tweak classes that no slot of SettingsPageBuilder takes, in five groups for TweakerAdapter.a(ITweaker[]).
+/// The tweak classes that no slot of SettingsPageBuilder takes, in five groups for TweakerAdapter.CreateControls.
 /// </summary>
-internal static class n1
+internal static class TweakGroups
 {
 	/// <summary>
 	/// The launchers: shell-folder launchers (Generated.vb, SomebodyTweaks.vb) and program launchers (Anti-SPY.vb).
 	/// </summary>
-	public static ITweaker[] a()
+	public static ITweaker[] Launchers()
 	{
 		return new ITweaker[]
 		{
@@ -23,7 +23,7 @@ internal static class n1
 	/// <summary>
 	/// Boolean batches: dz.vb, Anti-SPY.vb, Generated.vb.
 	/// </summary>
-	public static ITweaker[] b()
+	public static ITweaker[] RegistryFlagToggles()
 	{
 		return new ITweaker[]
 		{
@@ -36,7 +36,7 @@ internal static class n1
 	/// <summary>
 	/// Boolean batches: RegistryTweak01-18, h.vb, Administrator.vb.
 	/// </summary>
-	public static ITweaker[] c()
+	public static ITweaker[] RegistryTweaks()
 	{
 		return new ITweaker[]
 		{
@@ -49,7 +49,7 @@ internal static class n1
 	/// <summary>
 	/// Boolean batches: RegistryToggleTweak013-152, RegistryToggleTweakOne-Fifteen, File_Explorer.vb.
 	/// </summary>
-	public static ITweaker[] d()
+	public static ITweaker[] RegistryToggleTweaks()
 	{
 		return new ITweaker[]
 		{
@@ -62,7 +62,7 @@ internal static class n1
 	/// <summary>
 	/// The folder tweakers and the small batches: Tweaker.vb, RegistryTweaks.vb, Undocumented.vb, the ClassesRoot and command tweaks.
 	/// </summary>
-	public static ITweaker[] e()
+	public static ITweaker[] FolderAndOtherTweaks()
 	{
 		return new ITweaker[]
 		{
