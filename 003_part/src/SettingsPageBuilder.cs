@@ -35,65 +35,65 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array3 = new ModuleEntry[4];
 		ModuleContent[] groups = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak01()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak02()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak03()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak04()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak05()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak06()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak07()), TweakerAdapter.CreateControl((IProgramsLauncher)new ProgramLaunchTweak(), 150) }),
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak08()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak09()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak10()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak11()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak12()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak13()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak14()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl(new RegistryToggleTweak01()), TweakerAdapter.CreateControl(new RegistryToggleTweak02()), TweakerAdapter.CreateControl(new RegistryToggleTweak03()), TweakerAdapter.CreateControl(new RegistryToggleTweak04()), TweakerAdapter.CreateControl(new RegistryToggleTweak05()), TweakerAdapter.CreateControl(new RegistryToggleTweak06()), TweakerAdapter.CreateControl(new RegistryToggleTweak07()), TweakerAdapter.CreateControl(new ProgramLaunchTweak(), 150) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl(new RegistryToggleTweak08()), TweakerAdapter.CreateControl(new RegistryToggleTweak09()), TweakerAdapter.CreateControl(new RegistryToggleTweak10()), TweakerAdapter.CreateControl(new RegistryToggleTweak11()), TweakerAdapter.CreateControl(new RegistryToggleTweak12()), TweakerAdapter.CreateControl(new RegistryToggleTweak13()), TweakerAdapter.CreateControl(new RegistryToggleTweak14()) }),
 			null,
 			null
 		};
 		string text4 = Localizer.DecodeString("빠䅌", 2);
 		Control[] array4 = new Control[4];
-		array4[0] = TweakerAdapter.CreateControl((IIntervalSelecter)new DelaySetting(), 155);
-		array4[1] = TweakerAdapter.CreateControl((IIntervalSelecter)new IntervalTweak2(), 155);
-		array4[2] = TweakerAdapter.CreateControl((IIntervalSelecter)new IntervalTweak3(), 155);
-		array4[3] = TweakerAdapter.CreateControl((IIntervalSelecter)new LimitSetting(), 155);
+		array4[0] = TweakerAdapter.CreateControl(new DelaySetting(), 155);
+		array4[1] = TweakerAdapter.CreateControl(new IntervalTweak2(), 155);
+		array4[2] = TweakerAdapter.CreateControl(new IntervalTweak3(), 155);
+		array4[3] = TweakerAdapter.CreateControl(new LimitSetting(), 155);
 		groups[2] = new ControlGroup(155, text4, array4);
 		string text5 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array5 = new Control[5];
-		array5[0] = TweakerAdapter.CreateControl((ISelectTweaker)new WindowsTweaks());
-		array5[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak15());
-		array5[2] = TweakerAdapter.CreateControl((IUpDownSelector)new ByteRangeSelector());
-		array5[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak16());
-		array5[4] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweak17());
+		array5[0] = TweakerAdapter.CreateControl(new WindowsTweaks());
+		array5[1] = TweakerAdapter.CreateControl(new RegistryToggleTweak15());
+		array5[2] = TweakerAdapter.CreateControl(new ByteRangeSelector());
+		array5[3] = TweakerAdapter.CreateControl(new RegistryToggleTweak16());
+		array5[4] = TweakerAdapter.CreateControl(new RegistryToggleTweak17());
 		groups[3] = new ControlGroup(text5, array5);
 		array3[0] = new ModuleEntry(new ContentGroup(groups), Localizer.DecodeString("陬媠婇", 3), Localizer.DecodeString("Ⱗ牢", 0), Localizer.DecodeString("陬媠婇", 3), true);
 		ModuleContent[] groups2 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakOne()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakTwo()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineTweakOne()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakThree()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakFour()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakFive()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakSix()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineTweakTwo()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakSeven()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakEight()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 5), new Control[] { TweakerAdapter.CreateControl(new UserTweakOne()), TweakerAdapter.CreateControl(new UserTweakTwo()), TweakerAdapter.CreateControl(new MachineTweakOne()), TweakerAdapter.CreateControl(new UserTweakThree()), TweakerAdapter.CreateControl(new UserTweakFour()), TweakerAdapter.CreateControl(new UserTweakFive()), TweakerAdapter.CreateControl(new UserTweakSix()), TweakerAdapter.CreateControl(new MachineTweakTwo()), TweakerAdapter.CreateControl(new UserTweakSeven()), TweakerAdapter.CreateControl(new UserTweakEight()) }),
 			null,
 			null,
 			null
 		};
 		string text6 = Localizer.DecodeString("陬媠婇", 3);
 		Control[] array6 = new Control[4];
-		array6[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new VistaMachineTweak());
-		array6[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakNine());
-		array6[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakTen());
-		array6[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new UserTweakEleven());
+		array6[0] = TweakerAdapter.CreateControl(new VistaMachineTweak());
+		array6[1] = TweakerAdapter.CreateControl(new UserTweakNine());
+		array6[2] = TweakerAdapter.CreateControl(new UserTweakTen());
+		array6[3] = TweakerAdapter.CreateControl(new UserTweakEleven());
 		groups2[1] = new ControlGroup(text6, array6);
 		string text7 = Localizer.DecodeString("僔ṏ[", 6);
 		Control[] array7 = new Control[10];
-		array7[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleAlpha());
-		array7[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleBeta());
-		array7[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleGamma());
-		array7[3] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleDelta());
-		array7[4] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleEpsilon());
-		array7[5] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleZeta());
-		array7[6] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleEta());
-		array7[7] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTheta());
-		array7[8] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleIota());
-		array7[9] = TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleKappa());
+		array7[0] = TweakerAdapter.CreateControl(new RegistryToggleAlpha());
+		array7[1] = TweakerAdapter.CreateControl(new RegistryToggleBeta());
+		array7[2] = TweakerAdapter.CreateControl(new RegistryToggleGamma());
+		array7[3] = TweakerAdapter.CreateControl(new RegistryToggleDelta());
+		array7[4] = TweakerAdapter.CreateControl(new RegistryToggleEpsilon());
+		array7[5] = TweakerAdapter.CreateControl(new RegistryToggleZeta());
+		array7[6] = TweakerAdapter.CreateControl(new RegistryToggleEta());
+		array7[7] = TweakerAdapter.CreateControl(new RegistryToggleTheta());
+		array7[8] = TweakerAdapter.CreateControl(new RegistryToggleIota());
+		array7[9] = TweakerAdapter.CreateControl(new RegistryToggleKappa());
 		groups2[2] = new ControlGroup(text7, array7);
 		string text8 = Localizer.DecodeString("障奬", 2);
 		Control[] array8 = new Control[3];
-		array8[0] = TweakerAdapter.CreateControl((IBooleanTweaker)new DeletableValueTweak());
-		array8[1] = TweakerAdapter.CreateControl((IBooleanTweaker)new MultiStringValueTweak());
-		array8[2] = TweakerAdapter.CreateControl((IBooleanTweaker)new TemplateFileTweak());
+		array8[0] = TweakerAdapter.CreateControl(new DeletableValueTweak());
+		array8[1] = TweakerAdapter.CreateControl(new MultiStringValueTweak());
+		array8[2] = TweakerAdapter.CreateControl(new TemplateFileTweak());
 		groups2[3] = new ControlGroup(text8, array8);
 		array3[1] = new ModuleEntry(new ContentGroup(groups2), Localizer.DecodeString("䘳ⰵ", 7), Localizer.DecodeString("⏝私", 5), Localizer.DecodeString("障奬", 2), true);
 		ModuleContent[] groups3 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new InvertedDwordTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new PairedBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CombinedStateTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineValueTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineFlagTweak3()), TweakerAdapter.CreateControl((IBooleanTweaker)new DwordToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserBoolTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new SystemDwordTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserRegistryToggle()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineAndUserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new HelperFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineValueMatchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new DualHiveFlagTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new ByteRangeSelector()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new ScaleUpDownComponent()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new CounterUpDownComponent()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineFlagTweak()), TweakerAdapter.CreateControl((ISelectBooleanComponent)new IntervalOptionsComponent()), TweakerAdapter.CreateControl((ISelectBooleanComponent)new TimeoutTweak()), TweakerAdapter.CreateControl((IUpDownBooleanComponent)new NumericSpinnerTweak()), TweakerAdapter.CreateControl((IUpDownSelector)new RefreshIntervalSelector()), TweakerAdapter.CreateControl((IBooleanTweaker)new InternalFlagTweak()) }),
-			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineStateTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ValueCheckTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ByteFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakOne2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakTwo2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakThree2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakFour2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryToggleTweakFive2()), TweakerAdapter.CreateControl((IBooleanTweaker)new RegistryFlagSetTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UnsignedValueTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CompositeFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LocalMachineOptionTweak()) })
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl(new InvertedDwordTweak()), TweakerAdapter.CreateControl(new PairedBoolTweak()), TweakerAdapter.CreateControl(new CombinedStateTweak()), TweakerAdapter.CreateControl(new LocalMachineValueTweak2()), TweakerAdapter.CreateControl(new LocalMachineFlagTweak3()), TweakerAdapter.CreateControl(new DwordToggleTweak()), TweakerAdapter.CreateControl(new CurrentUserValueTweak()), TweakerAdapter.CreateControl(new LocalMachineBoolTweak()), TweakerAdapter.CreateControl(new CurrentUserBoolTweak()), TweakerAdapter.CreateControl(new CurrentUserFlagTweak2()), TweakerAdapter.CreateControl(new SystemDwordTweak()), TweakerAdapter.CreateControl(new RefreshIntervalSelector()), TweakerAdapter.CreateControl(new UserRegistryToggle()), TweakerAdapter.CreateControl(new UserFlagTweak()), TweakerAdapter.CreateControl(new MachineAndUserFlagTweak()), TweakerAdapter.CreateControl(new HelperFlagTweak()), TweakerAdapter.CreateControl(new MachineValueMatchTweak()), TweakerAdapter.CreateControl(new DualHiveFlagTweak()), TweakerAdapter.CreateControl(new ByteRangeSelector()), TweakerAdapter.CreateControl(new ScaleUpDownComponent()), TweakerAdapter.CreateControl(new CounterUpDownComponent()), TweakerAdapter.CreateControl(new MachineFlagTweak()), TweakerAdapter.CreateControl(new IntervalOptionsComponent()), TweakerAdapter.CreateControl(new TimeoutTweak()), TweakerAdapter.CreateControl(new NumericSpinnerTweak()), TweakerAdapter.CreateControl(new RefreshIntervalSelector()), TweakerAdapter.CreateControl(new InternalFlagTweak()) }),
+			new ControlGroup(Localizer.DecodeString("ﱈ䳵刵味", 0), new Control[] { TweakerAdapter.CreateControl(new LocalMachineFlagTweak()), TweakerAdapter.CreateControl(new LocalMachineValueTweak()), TweakerAdapter.CreateControl(new LocalMachineStateTweak()), TweakerAdapter.CreateControl(new LocalMachineToggleTweak()), TweakerAdapter.CreateControl(new ValueCheckTweak()), TweakerAdapter.CreateControl(new ByteFlagTweak()), TweakerAdapter.CreateControl(new RegistryToggleTweakOne2()), TweakerAdapter.CreateControl(new RegistryToggleTweakTwo2()), TweakerAdapter.CreateControl(new RegistryToggleTweakThree2()), TweakerAdapter.CreateControl(new RegistryToggleTweakFour2()), TweakerAdapter.CreateControl(new RegistryToggleTweakFive2()), TweakerAdapter.CreateControl(new RegistryFlagSetTweak()), TweakerAdapter.CreateControl(new LocalMachineSwitchTweak()), TweakerAdapter.CreateControl(new UnsignedValueTweak()), TweakerAdapter.CreateControl(new CompositeFlagTweak()), TweakerAdapter.CreateControl(new LocalMachineOptionTweak()) })
 		};
 		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.DecodeString("⻀ⶃ", 0), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("생峓", 6), true);
 		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ConfigurationPanel() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
@@ -121,20 +121,20 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("陡猱", 1), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new ExplorerTweaks()) }),
-			new ControlGroup(Localizer.DecodeString("〿좃", 6), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new ShellTweaks()) })
+			new ControlGroup(Localizer.DecodeString("陡猱", 1), new Control[] { TweakerAdapter.CreateControl(new ExplorerTweaks()) }),
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), new Control[] { TweakerAdapter.CreateControl(new ShellTweaks()) })
 		};
 		array11[0] = new ModuleEntry(new ContentGroup(groups6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), "", false);
 		ModuleContent[] groups7 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new MachineFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new ServiceToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineModeTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new VistaModeTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new MachineSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new VistaLevelTweak()) }),
-			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new MachineRegistryFlag()), TweakerAdapter.CreateControl((IIntervalSelecter)new UserIntervalTweak(), 200), TweakerAdapter.CreateControl((IIntervalSelecter)new UserTimeoutTweak(), 200), TweakerAdapter.CreateControl((IIntervalSelecter)new MachineIntervalTweak(), 200) })
+			new ControlGroup(Localizer.DecodeString("똘∝裐澆妱", 8), new Control[] { TweakerAdapter.CreateControl(new MachineFlagTweak2()), TweakerAdapter.CreateControl(new ServiceToggleTweak()), TweakerAdapter.CreateControl(new MachineModeTweak()), TweakerAdapter.CreateControl(new VistaModeTweak()), TweakerAdapter.CreateControl(new MachineSwitchTweak()), TweakerAdapter.CreateControl(new VistaLevelTweak()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl(new MachineRegistryFlag()), TweakerAdapter.CreateControl(new UserIntervalTweak(), 200), TweakerAdapter.CreateControl(new UserTimeoutTweak(), 200), TweakerAdapter.CreateControl(new MachineIntervalTweak(), 200) })
 		};
 		array11[1] = new ModuleEntry(new ContentGroup(groups7), Localizer.DecodeString("障奬", 2), Localizer.DecodeString("녓㮮㘈", 4), "", false);
 		ModuleContent[] groups8 = new ModuleContent[2]
 		{
-			new ControlGroup(Localizer.DecodeString("〿좃", 6), 2, new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweakB()), TweakerAdapter.CreateControl((IBooleanTweaker)new LevelTweakC()) }),
-			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl((ISelectTweaker)new WindowsTweaks()), TweakerAdapter.CreateControl((IProgramsLauncher)new ProgramLaunchTweak(), 150) })
+			new ControlGroup(Localizer.DecodeString("〿좃", 6), 2, new Control[] { TweakerAdapter.CreateControl(new LevelTweak()), TweakerAdapter.CreateControl(new LevelTweakB()), TweakerAdapter.CreateControl(new LevelTweakC()) }),
+			new ControlGroup(Localizer.DecodeString("障奬", 2), new Control[] { TweakerAdapter.CreateControl(new WindowsTweaks()), TweakerAdapter.CreateControl(new ProgramLaunchTweak(), 150) })
 		};
 		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.DecodeString("障奬", 5), Localizer.DecodeString("輶㢗ꌛ", 5), "", false);
 		ModulePage page5 = new ModulePage(text11, array11);
@@ -143,10 +143,10 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.CreateControl((IBooleanTweaker)new ShellIconPolicyTweak()) }),
-			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserDwordTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserFlagTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserOptionTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserPreferenceTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserSettingTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserStartupTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserSwitchTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new CurrentUserVisibilityTweak()) }),
-			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new UserDwordToggle()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserDwordToggleTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserFlagTweak2()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserRegistryFlag()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserStringTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new UserToggle()) }),
-			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl((IBooleanTweaker)new ClassesRootTweak()), TweakerAdapter.CreateControl((IBooleanTweaker)new ClassesRootDefaultTweak2()) })
+			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.CreateControl(new ShellIconPolicyTweak()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl(new CurrentUserDwordTweak()), TweakerAdapter.CreateControl(new CurrentUserFlagTweak()), TweakerAdapter.CreateControl(new CurrentUserOptionTweak()), TweakerAdapter.CreateControl(new CurrentUserPreferenceTweak()), TweakerAdapter.CreateControl(new CurrentUserSettingTweak()), TweakerAdapter.CreateControl(new CurrentUserStartupTweak()), TweakerAdapter.CreateControl(new CurrentUserSwitchTweak()), TweakerAdapter.CreateControl(new CurrentUserToggleTweak()), TweakerAdapter.CreateControl(new CurrentUserVisibilityTweak()) }),
+			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.CreateControl(new UserDwordToggle()), TweakerAdapter.CreateControl(new UserDwordToggleTweak()), TweakerAdapter.CreateControl(new UserFlagTweak2()), TweakerAdapter.CreateControl(new UserRegistryFlag()), TweakerAdapter.CreateControl(new UserStringTweak()), TweakerAdapter.CreateControl(new UserToggle()) }),
+			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl(new ClassesRootTweak()), TweakerAdapter.CreateControl(new ClassesRootDefaultTweak2()) })
 		};
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.DecodeString("⮦㭿䃣塷", 4), Localizer.DecodeString("㼬铰", 8), "", false);
 		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SystemToolsControl() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);
