@@ -125,13 +125,6 @@ internal sealed class BuildProgress : Form
         base.OnHandleCreated(e);
     }
 
-    // The name SettingsPageBuilder sets the progress by.
-    public int a
-    {
-        get => Progress;
-        set => Progress = value;
-    }
-
     protected override void Dispose(bool disposing)
     {
         if (disposing && (components != null)) components.Dispose();

@@ -15,6 +15,4 @@ internal class EntryEventArgs : EventArgs
             this.tool = value;
         }
     }
-
-    public ModuleEntry a => this.tool;
 }

@@ -19,7 +19,7 @@ internal sealed partial class MainForm
 	private void d()
 	{
 		this.dataSource = Hardware;
-		ModuleContent[] contents = this.pages.SelectMany(page => page.a).SelectMany(entry => entry.f.c()).ToArray();
+		ModuleContent[] contents = this.pages.SelectMany(page => page.Entries).SelectMany(entry => entry.Owner.GetContents()).ToArray();
 		this.panelObservers = contents.OfType<ReportView>().Select(view => new PanelObserver(view.RefreshRows))
 			.Concat(contents.OfType<ProfileDetailsPanel>().Select(panel => new PanelObserver(panel.BindData))).ToArray();
 		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
@@ -94,7 +94,7 @@ internal class ModuleList : Panel
 	public void d(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
 }
 
-// What a drive page tells when its drive's state changes: the drive's index (a) and what was read (b).
+// What a drive page tells when its drive's state changes: the drive's index and what was read.
 internal class StateChangedArgs : EventArgs
 {
 	private readonly int index;
@@ -106,9 +106,9 @@ internal class StateChangedArgs : EventArgs
 		this.info = info;
 	}
 
-	public int a() => index;
+	public int GetIndex() => index;
 
-	public HddInfo b() => info;
+	public HddInfo GetInfo() => info;
 }
 
 // The page of one drive: its SMART readings, read again on each show, and its state changes told to the main window.

@@ -142,12 +142,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		InitializeComponent();
 		pages = modulePages;
 		navigator = (NavigatorContent)modulePages
-			.Select(page => page.a.First())
-			.Select(entry => entry.f.c().First())
+			.Select(page => page.Entries.First())
+			.Select(entry => entry.Owner.GetContents().First())
 			.First(content => content is NavigatorContent);
 		ScanRequest view = (ScanRequest)modulePages
-			.SelectMany(page => page.a)
-			.Select(entry => entry.f.c().First())
+			.SelectMany(page => page.Entries)
+			.Select(entry => entry.Owner.GetContents().First())
 			.First(content => content is ScanRequest);
 		this.navigator.a(new Action<Type>(this.ShowModule));
 		this.navigator.a(view);
@@ -211,20 +211,20 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		ModulePage[] array = this.pages;
 		foreach (ModulePage page in array)
 		{
-			if (page.bk.Count != 0)
+			if (page.Items.Count != 0)
 			{
 				page.Text = page.Text.ToUpperInvariant();
 				this.ribbonControl.Pages.Add(page);
 				page.ToolSelected += new EventHandler<EntryEventArgs>(this.OnEntrySelected);
-				this.ribbonControl.Items.AddRange(page.bk.ToArray());
+				this.ribbonControl.Items.AddRange(page.Items.ToArray());
 			}
 		}
 		array = this.pages;
 		for (int i = 0; i < array.Length; i++)
 		{
-			foreach (ModuleEntry item in array[i].a)
+			foreach (ModuleEntry item in array[i].Entries)
 			{
-				foreach (ModuleContent item2 in item.f.c())
+				foreach (ModuleContent item2 in item.Owner.GetContents())
 				{
 					if (item2 is IRunable runable)
 					{
@@ -233,9 +233,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 			}
 		}
-		if (this.pages[0].a.Count > 0)
+		if (this.pages[0].Entries.Count > 0)
 		{
-			this.pages[0].c(this.pages[0].a[0]);
+			this.pages[0].RaiseToolSelected(this.pages[0].Entries[0]);
 		}
 		this.mainPanel.BackColor = AppPaths.__nef2d127de37b942baad06145;
 		base.Shown += this.OnShown;
@@ -305,9 +305,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
-				int added = page.bk.Count;
+				int added = page.Items.Count;
 				page.AddTool(entry);
-				ribbonControl.Items.AddRange(page.bk.Skip(added).ToArray());
+				ribbonControl.Items.AddRange(page.Items.Skip(added).ToArray());
 			}
 		}
 		catch (Exception ex)
@@ -355,7 +355,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnModuleListChanged(object a, EventArgs A)
+	private void OnModuleListChanged(object sender, EventArgs e)
 	{
 		int num = this.moduleList.g();
 		switch (num)
@@ -372,21 +372,21 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void ShowModule(Type a)
+	private void ShowModule(Type type)
 	{
 		ModulePage[] array = this.pages;
 		foreach (ModulePage page in array)
 		{
-			foreach (ModuleEntry item in page.a)
+			foreach (ModuleEntry item in page.Entries)
 			{
-				if (item.a != a && item.f.c()[0].GetType() != a && item.f.GetType() != a)
+				if (item.ItemType != type && item.Owner.GetContents()[0].GetType() != type && item.Owner.GetType() != type)
 				{
 					continue;
 				}
 				if (this.ActivateEntry(item))
 				{
 					Application.DoEvents();
-					if (item.f.c()[0] is IRunable runable && item.f.Enabled)
+					if (item.Owner.GetContents()[0] is IRunable runable && item.Owner.Enabled)
 					{
 						runable.StartRun();
 					}
@@ -411,7 +411,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnDiagnosticsChanged(object a, EventArgs A)
+	private void OnDiagnosticsChanged(object sender, EventArgs e)
 	{
 		UpdateStatusItems();
 	}
@@ -434,7 +434,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnShown(object a, EventArgs A)
+	private void OnShown(object sender, EventArgs e)
 	{
 		try
 		{
@@ -545,7 +545,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		return dialog.ShowDialog() == DialogResult.OK;
 	}
 
-	private void OnFormClosed(object a, FormClosedEventArgs A)
+	private void OnFormClosed(object sender, FormClosedEventArgs e)
 	{
 		Registry.ClassesRoot.Close();
 		Registry.CurrentUser.Close();
@@ -557,20 +557,20 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		RecentFiles.b(AppPaths.a());
 	}
 
-	private void OnEntrySelected(object a, EntryEventArgs A)
+	private void OnEntrySelected(object sender, EntryEventArgs e)
 	{
 		try
 		{
-			if (A.a.f.a() && (!A.a.e || !AppPaths.__n5feceb66ffc86f38d952786c))
+			if (e.Tool.Owner.IsLongJob() && (!e.Tool.IsPrimary || !AppPaths.__n5feceb66ffc86f38d952786c))
 			{
 				BackgroundRunner.a(this, Resources.ScanErrorMessage, delegate
 				{
-					this.ActivateEntry(A.a);
+					this.ActivateEntry(e.Tool);
 				});
 			}
 			else
 			{
-				this.ActivateEntry(A.a);
+				this.ActivateEntry(e.Tool);
 			}
 		}
 		catch (Exception ex)
@@ -579,32 +579,32 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private bool ActivateEntry(ModuleEntry a)
+	private bool ActivateEntry(ModuleEntry entry)
 	{
 		try
 		{
-			if (a.e && AppPaths.__n5feceb66ffc86f38d952786c)
+			if (entry.IsPrimary && AppPaths.__n5feceb66ffc86f38d952786c)
 			{
-				new DetailsDialog(a.c).ShowDialog();
+				new DetailsDialog(entry.Caption).ShowDialog();
 				this.UpdateButtonStates();
 				return false;
 			}
-			if (this.currentEntry == a)
+			if (this.currentEntry == entry)
 			{
 				return true;
 			}
-			this.currentEntry = a;
-			a.f.a(a.c + a.d);
+			this.currentEntry = entry;
+			entry.Owner.SetCaption(entry.Caption + entry.Description);
 			this.UpdateButtonStates();
 			Application.DoEvents();
 			this.mainPanel.Controls.Clear();
-			a.f.Size = this.mainPanel.ClientSize;
-			a.f.Location = new Point(0, 0);
-			a.f.Dock = DockStyle.Fill;
-			this.mainPanel.Controls.Add(a.f);
+			entry.Owner.Size = this.mainPanel.ClientSize;
+			entry.Owner.Location = new Point(0, 0);
+			entry.Owner.Dock = DockStyle.Fill;
+			this.mainPanel.Controls.Add(entry.Owner);
 			Application.DoEvents();
-			a.f.j();
-			a.f.k();
+			entry.Owner.StartContents();
+			entry.Owner.RefreshContents();
 		}
 		catch (Exception ex)
 		{
@@ -626,7 +626,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnFormClosing(object a, FormClosingEventArgs A)
+	private void OnFormClosing(object sender, FormClosingEventArgs e)
 	{
 		try
 		{
@@ -644,7 +644,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					}
 					if (MessageBoxes.b(text) != DialogResult.Yes)
 					{
-						A.Cancel = true;
+						e.Cancel = true;
 						return;
 					}
 				}
@@ -654,7 +654,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					switch (result)
 					{
 					case DialogResult.Cancel:
-						A.Cancel = true;
+						e.Cancel = true;
 						return;
 					case DialogResult.No:
 						SmartBackup.b();
@@ -713,12 +713,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnAboutClick(object a, ItemClickEventArgs A)
+	private void OnAboutClick(object sender, ItemClickEventArgs e)
 	{
 		new AboutDialog().ShowDialog();
 	}
 
-	private void OnClearClick(object a, ItemClickEventArgs A)
+	private void OnClearClick(object sender, ItemClickEventArgs e)
 	{
 		if (MessageBoxes.b(Resources.CleanQuestion) == DialogResult.Yes)
 		{
@@ -730,7 +730,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnResetObserverClick(object a, ItemClickEventArgs A)
+	private void OnResetObserverClick(object sender, ItemClickEventArgs e)
 	{
 		if (MessageBoxes.b(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
@@ -738,27 +738,27 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnExitClick(object a, ItemClickEventArgs A)
+	private void OnExitClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
 		base.Close();
 	}
 
-	private void OnRestartClick(object a, ItemClickEventArgs A)
+	private void OnRestartClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
 		ExitCodes.a(ExitKind.Restart);
 		base.Close();
 	}
 
-	private void OnSleepClick(object a, ItemClickEventArgs A)
+	private void OnSleepClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
 		ExitCodes.a(ExitKind.Sleep);
 		base.Close();
 	}
 
-	private void OnShutdownClick(object a, ItemClickEventArgs A)
+	private void OnShutdownClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
 		ExitCodes.a(ExitKind.Shutdown);
@@ -837,7 +837,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnUpdateClick(object a, ItemClickEventArgs A)
+	private void OnUpdateClick(object sender, ItemClickEventArgs e)
 	{
 		ShowVersionInfo();
 	}
@@ -1193,26 +1193,26 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	[DllImport("shell32.dll", EntryPoint = "SHChangeNotify", CharSet = CharSet.Auto)]
 	private static extern void SHChangeNotify(uint eventId, uint flags, nint item1, nint item2);
 
-	private static void OnCalendarClick(object a, ItemClickEventArgs A)
+	private static void OnCalendarClick(object sender, ItemClickEventArgs e)
 	{
 		ShowVersionInfo();
 	}
 
-	private void OnModuleListHide(object a, EventArgs A)
+	private void OnModuleListHide(object sender, EventArgs e)
 	{
 		this.logDockPanel.HideSliding();
 	}
 
-	private void OnStartupTaskRequested(object a, EventArgs A)
+	private void OnStartupTaskRequested(object sender, EventArgs e)
 	{
-		this.ShowModule((Type)a);
+		this.ShowModule((Type)sender);
 	}
 
-	private void OnDiskStateChanged(object a, StateChangedArgs A)
+	private void OnDiskStateChanged(object sender, StateChangedArgs e)
 	{
-		if (A.a() == 0)
+		if (e.GetIndex() == 0)
 		{
-			this.navigator.a(A.b());
+			this.navigator.a(e.GetInfo());
 		}
 	}
 }

@@ -97,11 +97,4 @@ internal class ModuleEntry
             return this.owner;
         }
     }
-
-    // The names MainForm reads them by.
-    public Type a => this.ItemType;
-    public string c => this.Caption;
-    public string d => this.Description;
-    public bool e => this.IsPrimary;
-    public ContentGroup f => this.owner;
 }

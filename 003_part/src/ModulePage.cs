@@ -71,9 +71,9 @@ internal class ModulePage : RibbonPage
 
     private void AddCommandItems(ModuleEntry tool, RibbonPageGroup group)
     {
-        if (tool.Owner.c() != null && tool.Owner.c().Length == 1)
+        if (tool.Owner.GetContents() != null && tool.Owner.GetContents().Length == 1)
         {
-            ModuleContent content = tool.Owner.c()[0];
+            ModuleContent content = tool.Owner.GetContents()[0];
             if (content.Commands != null)
             {
                 foreach (CommandItem item in content.Commands)
@@ -161,9 +161,4 @@ internal class ModulePage : RibbonPage
     }
 
     public event EventHandler<EntryEventArgs> ToolSelected;
-
-    // The names MainForm calls them by.
-    public List<ModuleEntry> a => this.Entries;
-    public List<BarItem> bk => this.Items;
-    public void c(ModuleEntry tool) => this.RaiseToolSelected(tool);
 }

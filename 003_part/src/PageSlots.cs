@@ -39,15 +39,15 @@ internal class ContentGroup : Panel
 		Controls.Add(header);
 	}
 
-	public ModuleContent[] c() => contents;
+	public ModuleContent[] GetContents() => contents;
 
 	// Whether opening it is a long job to run behind the wait dialog.
-	public bool a() => contents.Any(content => content.a);
+	public bool IsLongJob() => contents.Any(content => content.a);
 
-	public void a(string caption) => header.Text = Localizer.Displayable(caption);
+	public void SetCaption(string caption) => header.Text = Localizer.Displayable(caption);
 
 	// After showing: the pages that start or load then do so.
-	public void j()
+	public void StartContents()
 	{
 		foreach (IStartable content in contents.OfType<IStartable>())
 		{
@@ -55,7 +55,7 @@ internal class ContentGroup : Panel
 		}
 	}
 
-	public void k()
+	public void RefreshContents()
 	{
 		foreach (IRefreshable2 content in contents.OfType<IRefreshable2>())
 		{

@@ -5,7 +5,7 @@ internal static class SettingsPageBuilder
 {
 	public static ModulePage[] BuildPages(BuildProgress progress)
 	{
-		progress.a = 20;
+		progress.Progress = 20;
 		Diagnostics2.b(false);
 		StartupTasks.f();
 		string text = Localizer.DecodeString("뵛ᄒ", 1);
@@ -13,7 +13,7 @@ internal static class SettingsPageBuilder
 		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new NavigatorContent() }), Localizer.DecodeString("춻ﰅ줯", 2), Localizer.DecodeString("跰폃첲僶", 7), Localizer.DecodeString("䷿䢐樟㣓", 4), false);
 		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileDetailsPanel(MainForm.Data) }), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("춻ﰅ줯", 2), false);
 		ModulePage page1 = new ModulePage(text, array);
-		progress.a = 40;
+		progress.Progress = 40;
 		string text2 = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array2 = new ModuleEntry[8];
 		array2[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageGridControl() }), Localizer.DecodeString("죧쁯嘿悶", 3), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("陡猱", 1), false);
@@ -25,12 +25,12 @@ internal static class SettingsPageBuilder
 		array2[6] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SyncForm() }), typeof(SyncForm), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("녓㮮㘈", 5), Localizer.DecodeString("녓㮮㘈", 5), true);
 		array2[7] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new PageDetailsControl(MainForm.Data, 0) }), typeof(PageDetailsControl), Localizer.DecodeString("넃", 8), Localizer.DecodeString("屷聂", 2), Localizer.DecodeString("陡猱", 1), true);
 		ModulePage page2 = new ModulePage(text2, array2);
-		progress.a = 60;
+		progress.Progress = 60;
 		if (AppPaths.__n5feceb66ffc86f38d952786c)
 		{
 			Diagnostics2.b(false);
 		}
-		progress.a = 80;
+		progress.Progress = 80;
 		string text3 = Localizer.DecodeString("⻀ⶃ", 0);
 		ModuleEntry[] array3 = new ModuleEntry[4];
 		ModuleContent[] groups = new ModuleContent[4]
@@ -98,7 +98,7 @@ internal static class SettingsPageBuilder
 		array3[2] = new ModuleEntry(new ContentGroup(groups3), Localizer.DecodeString("⻀ⶃ", 0), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("생峓", 6), true);
 		array3[3] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ConfigurationPanel() }), Localizer.DecodeString("듥䪔湡", 4), Localizer.DecodeString("Ⱗ牢", 5), Localizer.DecodeString("ウ佡", 8), false);
 		ModulePage page3 = new ModulePage(text3, array3);
-		progress.a = 90;
+		progress.Progress = 90;
 		string text9 = Localizer.DecodeString("陡猱", 1);
 		ModuleEntry[] array9 = new ModuleEntry[3];
 		array9[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileHost() }), Localizer.DecodeString("몜銐", 6), Localizer.DecodeString("춻ﰅ줯", 4), "", false);
@@ -116,7 +116,7 @@ internal static class SettingsPageBuilder
 		};
 		array9[2] = new ModuleEntry(new ContentGroup(groups5), Localizer.DecodeString("", 0), Localizer.DecodeString("", 6), "", true);
 		ModulePage page4 = new ModulePage(text9, array9);
-		progress.a = 95;
+		progress.Progress = 95;
 		string text11 = Localizer.DecodeString("〿좃", 6);
 		ModuleEntry[] array11 = new ModuleEntry[3];
 		ModuleContent[] groups6 = new ModuleContent[2]
@@ -138,7 +138,7 @@ internal static class SettingsPageBuilder
 		};
 		array11[2] = new ModuleEntry(new ContentGroup(groups8), Localizer.DecodeString("障奬", 5), Localizer.DecodeString("輶㢗ꌛ", 5), "", false);
 		ModulePage page5 = new ModulePage(text11, array11);
-		progress.a = 97;
+		progress.Progress = 97;
 		string text12 = Localizer.DecodeString("μ⺗狗먰", 4);
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
@@ -151,7 +151,7 @@ internal static class SettingsPageBuilder
 		array12[0] = new ModuleEntry(new ContentGroup(groups10), Localizer.DecodeString("⮦㭿䃣塷", 4), Localizer.DecodeString("㼬铰", 8), "", false);
 		array12[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new SystemToolsControl() }), Localizer.DecodeString("㼬铰", 8), Localizer.DecodeString("輶㢗ꌛ", 7), "", true);
 		ModulePage page6 = new ModulePage(text12, array12);
-		progress.a = 100;
+		progress.Progress = 100;
 		ModulePage[] array13 = new ModulePage[6];
 		array13[0] = page1;
 		array13[1] = page2;

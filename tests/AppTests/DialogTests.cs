@@ -96,10 +96,10 @@ public class DialogTests
 		Registry.CurrentUser.CreateSubKey(key).SetValue(value, Path.GetTempPath());
 		try
 		{
-			ModulePage page = StartTests.Build().Single(p => p.a.Any(entry => entry.f.c()[0] is ProfileHost));
-			ProfileHost host = (ProfileHost)page.a.Select(entry => entry.f.c()[0]).Single(content => content is ProfileHost);
+			ModulePage page = StartTests.Build().Single(p => p.Entries.Any(entry => entry.Owner.GetContents()[0] is ProfileHost));
+			ProfileHost host = (ProfileHost)page.Entries.Select(entry => entry.Owner.GetContents()[0]).Single(content => content is ProfileHost);
 			// The page's command follows its button on the ribbon page.
-			BarItem command = page.bk[page.bk.FindIndex(item => item.Tag is ModuleEntry entry && entry.f.c()[0] == host) + 1];
+			BarItem command = page.Items[page.Items.FindIndex(item => item.Tag is ModuleEntry entry && entry.Owner.GetContents()[0] == host) + 1];
 			using (Form form = new Form())
 			{
 				form.Controls.Add(host);

@@ -32,15 +32,15 @@ public class StartTests
 		using (var form = new MainForm(pages))
 		{
 			Assert.Equal(6, form.Ribbon.Pages.Count);
-			Assert.IsType<NavigatorContent>(pages[0].a[0].f.c()[0]);
-			Assert.IsType<ProfileDetailsPanel>(pages[0].a[1].f.c()[0]);
+			Assert.IsType<NavigatorContent>(pages[0].Entries[0].Owner.GetContents()[0]);
+			Assert.IsType<ProfileDetailsPanel>(pages[0].Entries[1].Owner.GetContents()[0]);
 			Assert.Equal(new[] { typeof(PageGridControl), typeof(ReportView), typeof(ScanForm), typeof(TempFilesPanel), typeof(ScanControl), typeof(ScanRequest), typeof(SyncForm), typeof(PageDetailsControl) },
-				pages[1].a.Select(entry => entry.f.c()[0].GetType()));
-			Assert.Equal(4, pages[2].a[0].f.c().Length);
-			Assert.IsType<ConfigurationPanel>(pages[2].a[3].f.c()[0]);
-			Assert.IsType<SystemToolsControl>(pages[5].a.Last().f.c()[0]);
-			Assert.All(pages, page => Assert.Equal(page.a.Count, page.bk.OfType<DevExpress.XtraBars.BarButtonItem>().Count()));
-			Assert.Equal(pages.SelectMany(page => page.bk).Count(), pages.SelectMany(page => page.bk).Select(item => item.Id).Distinct().Count());
+				pages[1].Entries.Select(entry => entry.Owner.GetContents()[0].GetType()));
+			Assert.Equal(4, pages[2].Entries[0].Owner.GetContents().Length);
+			Assert.IsType<ConfigurationPanel>(pages[2].Entries[3].Owner.GetContents()[0]);
+			Assert.IsType<SystemToolsControl>(pages[5].Entries.Last().Owner.GetContents()[0]);
+			Assert.All(pages, page => Assert.Equal(page.Entries.Count, page.Items.OfType<DevExpress.XtraBars.BarButtonItem>().Count()));
+			Assert.Equal(pages.SelectMany(page => page.Items).Count(), pages.SelectMany(page => page.Items).Select(item => item.Id).Distinct().Count());
 		}
 	}
 
@@ -79,7 +79,7 @@ public class StartTests
 	public void BooleanTweakControl_TogglesItsValueAndShowsItAfterAReload()
 	{
 		const string path = @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced";
-		Func<TweakCheckEdit> find = () => Find<TweakCheckEdit>(Build()[5].a[0].f).Single(check => check.Tweaker is UserDwordToggleTweak);
+		Func<TweakCheckEdit> find = () => Find<TweakCheckEdit>(Build()[5].Entries[0].Owner).Single(check => check.Tweaker is UserDwordToggleTweak);
 		RestoringUserValue(path, "DisableThumbnailOnNetworkFolders", () =>
 		{
 			TweakCheckEdit check = find();
@@ -93,7 +93,7 @@ public class StartTests
 	[Fact]
 	public void VistaOnlyTweakControl_IsDisabledUnlessOnVista()
 	{
-		Func<TweakCheckEdit> find = () => Build().SelectMany(page => page.a).SelectMany(entry => Find<TweakCheckEdit>(entry.f)).Single(check => check.Tweaker is VistaMachineTweak);
+		Func<TweakCheckEdit> find = () => Build().SelectMany(page => page.Entries).SelectMany(entry => Find<TweakCheckEdit>(entry.Owner)).Single(check => check.Tweaker is VistaMachineTweak);
 		bool before = VistaOnlyAttribute.IsOnVista;
 		try
 		{
@@ -112,7 +112,7 @@ public class StartTests
 	public void IntervalControl_WritesItsValue()
 	{
 		const string path = @"Control Panel\Desktop";
-		Func<SpinEdit> find = () => Find<SpinEdit>(Build()[2].a[0].f.c()[2]).ElementAt(1);
+		Func<SpinEdit> find = () => Find<SpinEdit>(Build()[2].Entries[0].Owner.GetContents()[2]).ElementAt(1);
 		RestoringUserValue(path, "HungAppTimeout", () =>
 		{
 			SpinEdit spin = find();
@@ -205,9 +205,9 @@ public class StartTests
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
-			var navigator = (NavigatorContent)pages[0].a[0].f.c()[0];
+			var navigator = (NavigatorContent)pages[0].Entries[0].Owner.GetContents()[0];
 			navigator.ViewRequested(typeof(ScanForm));
-			Assert.NotNull(pages[1].a[2].f.Parent);
+			Assert.NotNull(pages[1].Entries[2].Owner.Parent);
 			Assert.Same(pages[1], form.Ribbon.SelectedPage);
 		}
 	}
@@ -227,15 +227,15 @@ public class StartTests
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
-			ModuleEntry entry = pages.SelectMany(page => page.a).Single(item => item.f.c()[0].GetType() == type);
-			bool stopped = !(entry.f.c()[0] is IRunable);
-			if (entry.f.c()[0] is IRunable runable)
+			ModuleEntry entry = pages.SelectMany(page => page.Entries).Single(item => item.Owner.GetContents()[0].GetType() == type);
+			bool stopped = !(entry.Owner.GetContents()[0] is IRunable);
+			if (entry.Owner.GetContents()[0] is IRunable runable)
 			{
 				// A page that runs when opened (the update-file cleanup) ends its run before the window goes.
 				runable.Stopped += (s, e) => stopped = true;
 			}
 			Call(form, "ShowModule", type);
-			Assert.NotNull(entry.f.Parent);
+			Assert.NotNull(entry.Owner.Parent);
 			Assert.True(ToolPagesTests.PumpUntil(() => stopped));
 		}
 	}
@@ -247,11 +247,11 @@ public class StartTests
 		using (var form = new MainForm(pages))
 		{
 			Call(form, "ShowModule", typeof(ProfileDetailsPanel));
-			var name = (TextEdit)typeof(ProfileDetailsPanel).GetField("nameTextEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(pages[0].a[1].f.c()[0]);
+			var name = (TextEdit)typeof(ProfileDetailsPanel).GetField("nameTextEdit", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(pages[0].Entries[1].Owner.GetContents()[0]);
 			name.Text = "";
 			typeof(MainForm).GetField("shown", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(form, true);
 			Call(form, "OnTimerTick", form, EventArgs.Empty);
-			Assert.Equal(MainForm.Data.GetDevices()[0].Label, Find<DeviceStatusPanel>(pages[0].a[0].f).Single().Title);
+			Assert.Equal(MainForm.Data.GetDevices()[0].Label, Find<DeviceStatusPanel>(pages[0].Entries[0].Owner).Single().Title);
 			Assert.Equal(MainForm.Data.b.a, name.Text);
 		}
 	}
@@ -289,7 +289,7 @@ public class StartTests
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
-			var page = (TempFilesPanel)pages[1].a[3].f.c()[0];
+			var page = (TempFilesPanel)pages[1].Entries[3].Owner.GetContents()[0];
 			int stops = 0;
 			page.Stopped += (s, e) => stops++;
 			Call(form, "ShowModule", typeof(TempFilesPanel));
@@ -307,7 +307,7 @@ public class StartTests
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
-			var page = (TempFilesPanel)pages[1].a[3].f.c()[0];
+			var page = (TempFilesPanel)pages[1].Entries[3].Owner.GetContents()[0];
 			var box = (CheckEdit)DialogTests.Field<List<TweakerNode<DiskItem>>>(page, "nodes")[0].c();
 			bool was = box.Checked;
 			var threads = new List<int>();
@@ -320,7 +320,7 @@ public class StartTests
 				Assert.NotEqual(IntPtr.Zero, page.Handle); // its window made, as when the main window shows it
 				Call(form, "ShowModule", typeof(TempFilesPanel));
 				Assert.True(ToolPagesTests.PumpUntil(() => stops == 1));
-				var command = pages[1].bk.OfType<DevExpress.XtraBars.BarCheckItem>().Single();
+				var command = pages[1].Items.OfType<DevExpress.XtraBars.BarCheckItem>().Single();
 				Assert.True(command.Enabled);
 
 				typeof(DevExpress.XtraBars.BarItem).GetMethod("PerformClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(command, null);

@@ -81,13 +81,13 @@ public class ToolPagesTests
 			ModulePage[] pages = StartTests.Build();
 			using (MainForm form = new MainForm(pages))
 			{
-				PageGridControl page = (PageGridControl)pages[1].a[0].f.c()[0];
+				PageGridControl page = (PageGridControl)pages[1].Entries[0].Owner.GetContents()[0];
 				// Opened as the ribbon opens it, then again from the dashboard's tile after another page: no error box.
 				Assert.Equal(0, Answering(() =>
 				{
 					StartTests.Call(form, "ShowModule", typeof(PageGridControl));
 					StartTests.Call(form, "ShowModule", typeof(ReportView));
-					((NavigatorContent)pages[0].a[0].f.c()[0]).ViewRequested(typeof(PageGridControl));
+					((NavigatorContent)pages[0].Entries[0].Owner.GetContents()[0]).ViewRequested(typeof(PageGridControl));
 				}));
 				GridView view = DialogTests.Field<GridView>(page, "gridView");
 				Assert.Contains(DialogTests.Field<GridControl>(page, "gridControl").Rows.Cast<DataGridViewRow>(), row => Equals(view.GetRowCellValue((int)row.Tag, "1"), name));
@@ -199,7 +199,7 @@ public class ToolPagesTests
 		{
 			using (Form form = new Form())
 			{
-				SystemToolsControl page = (SystemToolsControl)StartTests.Build()[5].a.Last().f.c()[0];
+				SystemToolsControl page = (SystemToolsControl)StartTests.Build()[5].Entries.Last().Owner.GetContents()[0];
 				form.Controls.Add(page);
 				TreeList tree = DialogTests.Field<TreeList>(page, "TreeList1");
 				BarItem delete = DialogTests.Field<BarItem>(page, "BarButtonItem2");
