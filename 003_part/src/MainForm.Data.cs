@@ -25,7 +25,7 @@ internal sealed partial class MainForm
 		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
 		this.diskMonitor = new DiskMonitor(devices => Array.ForEach(details, page => page.ShowPageDetails(devices)));
 		this.dataEnabled = true;
-		this.navigator.a(this.dataSource.a());
+		this.navigator.ShowReport(this.dataSource.a());
 	}
 }
 

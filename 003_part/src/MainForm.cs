@@ -49,7 +49,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private bool dataEnabled;
 
-	private readonly NavigatorContent navigator;
+	private readonly DiskHealthPanel navigator;
 
 	private readonly List<IRunable> runningRunables = new List<IRunable>();
 
@@ -141,16 +141,16 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		InitializeComponent();
 		pages = modulePages;
-		navigator = (NavigatorContent)modulePages
+		navigator = (DiskHealthPanel)modulePages
 			.Select(page => page.Entries.First())
 			.Select(entry => entry.Owner.GetContents().First())
-			.First(content => content is NavigatorContent);
+			.First(content => content is DiskHealthPanel);
 		ScanRequest view = (ScanRequest)modulePages
 			.SelectMany(page => page.Entries)
 			.Select(entry => entry.Owner.GetContents().First())
 			.First(content => content is ScanRequest);
-		this.navigator.a(new Action<Type>(this.ShowModule));
-		this.navigator.a(view);
+		this.navigator.ViewRequested = this.ShowModule;
+		this.navigator.HandleScanRequest(view);
 		this.InitializeModules();
 		FormStyler.a(this);
 		FormStyler.e();
@@ -172,7 +172,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		base.Text = Resources.VersionMessage;
 		SettingsStore.b<bool>("FirstWorkFlag", true);
 		this.LoadContent();
-		this.navigator.f();
+		this.navigator.Start();
 	}
 
 	public void Save()
@@ -301,7 +301,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				content.a(new EventHandler<StateChangedArgs>(this.OnDiskStateChanged));
 				if (index == 0)
 				{
-					this.navigator.a(hddInfo);
+					this.navigator.SetHddInfo(hddInfo);
 				}
 				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
@@ -327,7 +327,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					DataSnapshot snapshot = dataSource.a();
 					if (snapshot != null)
 					{
-						navigator?.a(snapshot);
+						navigator?.ShowReport(snapshot);
 						if (panelObservers != null)
 						{
 							PanelObserver[] array = panelObservers;
@@ -346,7 +346,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				return;
 			}
-			navigator?.a((DataSnapshot)null);
+			navigator?.ShowReport(null);
 		}
 		catch (Exception ex)
 		{
@@ -497,7 +497,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			navigator.l();
+			navigator.HideSidePanels();
 			ErrorLogger.b(ex);
 		}
 		try
@@ -1212,7 +1212,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (e.GetIndex() == 0)
 		{
-			this.navigator.a(e.GetInfo());
+			this.navigator.SetHddInfo(e.GetInfo());
 		}
 	}
 }

@@ -2,24 +2,7 @@ using System;
 using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
-using HDDObserver.Implementation;
 using Interfaces;
-
-// NavigatorContent (003) is the dashboard, DiskHealthPanel (007), under the names MainForm calls.
-internal class NavigatorContent : DiskHealthPanel
-{
-	public void a(Action<Type> navigate) => ViewRequested = navigate;
-
-	public void a(ScanRequest request) => HandleScanRequest(request);
-
-	public void a(HddInfo info) => SetHddInfo(info);
-
-	public void a(DataSnapshot data) => ShowReport(data);
-
-	public void f() => Start();
-
-	public void l() => HideSidePanels();
-}
 
 // The content of a ribbon entry: its pages, one under the other, under a header with the entry's caption.
 internal class ContentGroup : Panel

@@ -10,7 +10,7 @@ internal static class SettingsPageBuilder
 		StartupTasks.f();
 		string text = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array = new ModuleEntry[2];
-		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new NavigatorContent() }), Localizer.DecodeString("춻ﰅ줯", 2), Localizer.DecodeString("跰폃첲僶", 7), Localizer.DecodeString("䷿䢐樟㣓", 4), false);
+		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new DiskHealthPanel() }), Localizer.DecodeString("춻ﰅ줯", 2), Localizer.DecodeString("跰폃첲僶", 7), Localizer.DecodeString("䷿䢐樟㣓", 4), false);
 		array[1] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new ProfileDetailsPanel(MainForm.Data) }), Localizer.DecodeString("陡猱", 1), Localizer.DecodeString("跰폃첲僶", 4), Localizer.DecodeString("춻ﰅ줯", 2), false);
 		ModulePage page1 = new ModulePage(text, array);
 		progress.Progress = 40;

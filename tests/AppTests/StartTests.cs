@@ -32,7 +32,7 @@ public class StartTests
 		using (var form = new MainForm(pages))
 		{
 			Assert.Equal(6, form.Ribbon.Pages.Count);
-			Assert.IsType<NavigatorContent>(pages[0].Entries[0].Owner.GetContents()[0]);
+			Assert.IsType<DiskHealthPanel>(pages[0].Entries[0].Owner.GetContents()[0]);
 			Assert.IsType<ProfileDetailsPanel>(pages[0].Entries[1].Owner.GetContents()[0]);
 			Assert.Equal(new[] { typeof(PageGridControl), typeof(ReportView), typeof(ScanForm), typeof(TempFilesPanel), typeof(ScanControl), typeof(ScanRequest), typeof(SyncForm), typeof(PageDetailsControl) },
 				pages[1].Entries.Select(entry => entry.Owner.GetContents()[0].GetType()));
@@ -205,7 +205,7 @@ public class StartTests
 		ModulePage[] pages = Build();
 		using (var form = new MainForm(pages))
 		{
-			var navigator = (NavigatorContent)pages[0].Entries[0].Owner.GetContents()[0];
+			var navigator = (DiskHealthPanel)pages[0].Entries[0].Owner.GetContents()[0];
 			navigator.ViewRequested(typeof(ScanForm));
 			Assert.NotNull(pages[1].Entries[2].Owner.Parent);
 			Assert.Same(pages[1], form.Ribbon.SelectedPage);

@@ -87,7 +87,7 @@ public class ToolPagesTests
 				{
 					StartTests.Call(form, "ShowModule", typeof(PageGridControl));
 					StartTests.Call(form, "ShowModule", typeof(ReportView));
-					((NavigatorContent)pages[0].Entries[0].Owner.GetContents()[0]).ViewRequested(typeof(PageGridControl));
+					((DiskHealthPanel)pages[0].Entries[0].Owner.GetContents()[0]).ViewRequested(typeof(PageGridControl));
 				}));
 				GridView view = DialogTests.Field<GridView>(page, "gridView");
 				Assert.Contains(DialogTests.Field<GridControl>(page, "gridControl").Rows.Cast<DataGridViewRow>(), row => Equals(view.GetRowCellValue((int)row.Tag, "1"), name));
