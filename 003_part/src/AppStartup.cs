@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Reflection;
 using System.Threading;
@@ -21,11 +22,11 @@ internal static class AppStartup
         mutex = new Mutex(true, string.Format("ReBound_{0}", "5FF21FC9-F17D-4AFD-B7EE-2E70B1CE288D"), out createdNew);
         try
         {
-            Notifier.a("Trace...");
-            AppRegistrar.a("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
+            Trace.WriteLine("Trace...");
+            AppRegistrar.Register("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
             ErrorLogger.a(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
             ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
-            AppLifecycle.a();
+            AppLifecycle.Start();
             if (!createdNew)
             {
                 MessageBox.Show(
@@ -48,7 +49,7 @@ internal static class AppStartup
                     AppStartup.OnThreadException;
                 AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
                 ErrorLogger.a("Trace...");
-                VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
+                VistaOnlyAttribute.IsOnVista = OsChecker.IsVista() || OsChecker.IsWindows7OrLater();
                 if (File.Exists(AppPaths.b()) && new FileInfo(AppPaths.b()).Length > 5242880L)
                 {
                     File.Delete(AppPaths.b());
@@ -66,9 +67,9 @@ internal static class AppStartup
                 var form = new MainForm(pages);
                 progress.Close();
                 Application.DoEvents();
-                BackgroundRunner.ParentForm = form;
+                WaitDialog.ParentForm = form;
                 Application.Run(form);
-                AppLifecycle.b();
+                AppLifecycle.End();
             }
             catch (Exception ex)
             {

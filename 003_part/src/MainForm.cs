@@ -152,8 +152,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.navigator.ViewRequested = this.ShowModule;
 		this.navigator.HandleScanRequest(view);
 		this.InitializeModules();
-		FormStyler.a(this);
-		FormStyler.e();
+		FormStyler.ApplyColors(this);
+		FormStyler.EnableSkins();
 		base.HelpButton = false;
 		observerItem.Visibility = BarItemVisibility.Never;
 		this.barController.LookAndFeel.SkinName = "DevExpress Dark Style";
@@ -202,10 +202,10 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.moduleList.a(new EventHandler(this.OnModuleListChanged));
 		this.moduleList.c(new EventHandler(this.OnModuleListHide));
 		this.moduleList.c(AppPaths.c());
-		Logger.a(this.moduleList);
+		Logger.SetView(this.moduleList);
 		this.logDockPanel.HideSliding();
 		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.__ne15302cfc0d00347230a94f36);
-		RecentFiles.a(AppPaths.a());
+		RecentFiles.Load(AppPaths.a());
 		Diagnostics2.a(new EventHandler(this.OnDiagnosticsChanged));
 		this.ribbonControl.Pages.Clear();
 		ModulePage[] array = this.pages;
@@ -243,9 +243,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.RestoreWindowState();
 		this.statusBar.AutoSize = false;
 		this.statusBar.Height = 50;
-		StartupTasks.a();
+		StartupTasks.RemoveHandlers();
 		this.RestoreDockPanelSize();
-		StartupTasks.a(new EventHandler(this.OnStartupTaskRequested));
+		StartupTasks.AddHandler(new EventHandler(this.OnStartupTaskRequested));
 	}
 
 	private void WatchRunable(IRunable runable)
@@ -255,7 +255,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			try
 			{
 				runningRunables.Add(runable);
-				WindowMessenger.a(this.Handle, WindowMessage.Busy);
+				WindowMessenger.Send(this.Handle, WindowMessage.Busy);
 			}
 			catch (Exception ex)
 			{
@@ -271,7 +271,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					this.runningRunables.Remove(runable);
 					if (this.runningRunables.Count == 0)
 					{
-						WindowMessenger.a(base.Handle, WindowMessage.Idle);
+						WindowMessenger.Send(base.Handle, WindowMessage.Idle);
 					}
 				}
 			}
@@ -478,7 +478,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			if (Environment.MachineName.ToLower() == "devbox.example")
 			{
-				Logger.a(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.StartTime).TotalMilliseconds}"));
+				Logger.Write(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.StartTime).TotalMilliseconds}"));
 			}
 			this.Activate();
 			shown = true;
@@ -514,7 +514,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			BackgroundRunner.a(null, Resources.HistoryMessage, delegate
+			WaitDialog.Execute(null, Resources.HistoryMessage, delegate
 			{
 				Application.DoEvents();
 				new BrowserLauncher($"{Resources.AlvatixLink}{Resources.History}").Launch();
@@ -553,8 +553,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		Registry.Users.Close();
 		Registry.CurrentConfig.Close();
 		this.moduleList.d(AppPaths.c());
-		Scaners.Base.UnselectedItems.a(AppPaths.a()).a();
-		RecentFiles.b(AppPaths.a());
+		Scaners.Base.UnselectedItems.Get(AppPaths.a()).Save();
+		RecentFiles.Save(AppPaths.a());
 	}
 
 	private void OnEntrySelected(object sender, EntryEventArgs e)
@@ -563,7 +563,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		{
 			if (e.Tool.Owner.IsLongJob() && (!e.Tool.IsPrimary || !AppPaths.__n5feceb66ffc86f38d952786c))
 			{
-				BackgroundRunner.a(this, Resources.ScanErrorMessage, delegate
+				WaitDialog.Execute(this, Resources.ScanErrorMessage, delegate
 				{
 					this.ActivateEntry(e.Tool);
 				});
@@ -630,7 +630,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			StartupTasks.b();
+			StartupTasks.Clear();
 			if (ConfirmExit)
 			{
 				IRunable[] array = this.runningRunables.ToArray();
@@ -648,7 +648,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						return;
 					}
 				}
-				if (SmartBackup.c())
+				if (SmartBackup.Exists())
 				{
 					DialogResult result = MessageBoxes.a(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
 					switch (result)
@@ -657,8 +657,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						e.Cancel = true;
 						return;
 					case DialogResult.No:
-						SmartBackup.b();
-						SmartBackup.a();
+						SmartBackup.Delete();
+						SmartBackup.Save();
 						break;
 					}
 				}
@@ -722,7 +722,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (MessageBoxes.b(Resources.CleanQuestion) == DialogResult.Yes)
 		{
-			BackgroundRunner.a(null, Resources.Clearing, delegate
+			WaitDialog.Execute(null, Resources.Clearing, delegate
 			{
 				new BrowserLauncher($"{Resources.AlvatixLink}{Resources.Releases}").Launch();
 			});
@@ -734,7 +734,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (MessageBoxes.b(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
-			SmartBackup.b();
+			SmartBackup.Delete();
 		}
 	}
 
@@ -747,21 +747,21 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	private void OnRestartClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Restart);
+		PowerActions.Run(ExitKind.Restart);
 		base.Close();
 	}
 
 	private void OnSleepClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Sleep);
+		PowerActions.Run(ExitKind.Sleep);
 		base.Close();
 	}
 
 	private void OnShutdownClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Shutdown);
+		PowerActions.Run(ExitKind.Shutdown);
 		base.Close();
 	}
 

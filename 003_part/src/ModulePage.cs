@@ -151,7 +151,7 @@ internal class ModulePage : RibbonPage
         {
             if (ex.Message.Contains("the responsibility of the client class"))
             {
-                Notifier.d(
+                MessageBoxes.c(
                     "Due to technical reasons Settings are not available when accessed through different applications. ReBound will be restarted to take effect.");
                 ErrorLogger.a(ex);
                 return;

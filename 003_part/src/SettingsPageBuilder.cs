@@ -7,7 +7,7 @@ internal static class SettingsPageBuilder
 	{
 		progress.Progress = 20;
 		Diagnostics2.b(false);
-		StartupTasks.f();
+		StartupTasks.ReadCommandLine();
 		string text = Localizer.DecodeString("뵛ᄒ", 1);
 		ModuleEntry[] array = new ModuleEntry[2];
 		array[0] = new ModuleEntry(new ContentGroup(new ModuleContent[] { new DiskHealthPanel() }), Localizer.DecodeString("춻ﰅ줯", 2), Localizer.DecodeString("跰폃첲僶", 7), Localizer.DecodeString("䷿䢐樟㣓", 4), false);

@@ -8,20 +8,12 @@ using Microsoft.Win32;
 
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("AppTests")]
 
-// The services AppStartup and MainForm call at start and at exit, written from their calls.
-
-// Traces (a) and tells the user (d).
-internal static class Notifier
-{
-	public static void a(string message) => Trace.WriteLine(message);
-
-	public static void d(string message) => MessageBoxes.c(message);
-}
+// The services AppStartup and MainForm call at start and at exit.
 
 // Records the program under its company's key: the name and the program's id.
 internal static class AppRegistrar
 {
-	public static void a(string name, string value, Guid id)
+	public static void Register(string name, string value, Guid id)
 	{
 		using (RegistryKey key = Registry.CurrentUser.CreateSubKey(@"Software\" + AppInfo.CompanyName + @"\" + AppInfo.ProductName))
 		{
@@ -30,47 +22,47 @@ internal static class AppRegistrar
 	}
 }
 
-// Start (a) and end (b) of the program's run: the process tracker runs while the program does; settings are written at the end.
+// Start and end of the program's run: the process tracker runs while the program does; settings are written at the end.
 internal static class AppLifecycle
 {
-	public static void a() => ProcessTracker.StartMonitoring();
+	public static void Start() => ProcessTracker.StartMonitoring();
 
-	public static void b()
+	public static void End()
 	{
 		ProcessTracker.StopMonitoring();
 		SettingsStore.a();
 	}
 }
 
-// Windows versions: b() Vista, e() Windows 7 or later.
+// Windows versions: Vista, and Windows 7 or later.
 internal static class OsChecker
 {
 	private static Version Version => Environment.OSVersion.Platform == PlatformID.Win32NT ? Environment.OSVersion.Version : new Version(0, 0);
 
-	public static bool b() => Version.Major == 6 && Version.Minor == 0;
+	public static bool IsVista() => Version.Major == 6 && Version.Minor == 0;
 
-	public static bool e() => Version >= new Version(6, 1);
+	public static bool IsWindows7OrLater() => Version >= new Version(6, 1);
 }
 
-// The main window's look: the program's colours (a) and the form skins (e).
+// The main window's look: the program's colours and the form skins.
 internal static class FormStyler
 {
-	public static void a(Form form) => form.ForeColor = AppInfo.ForegroundColor;
+	public static void ApplyColors(Form form) => form.ForeColor = AppInfo.ForegroundColor;
 
-	public static void e() => DevExpress.Skins.SkinManager.EnableFormSkins();
+	public static void EnableSkins() => DevExpress.Skins.SkinManager.EnableFormSkins();
 }
 
-// Start-up tasks: a module named on the command line (its type name) is opened once the main window listens (a(handler)).
+// Start-up tasks: a module named on the command line (its type name) is opened once the main window listens.
 internal static class StartupTasks
 {
 	private static Type requested;
 	private static event EventHandler Requested;
 
-	public static void f() => requested = Environment.GetCommandLineArgs().Skip(1).Select(arg => typeof(StartupTasks).Assembly.GetType(arg.TrimStart('/', '-'))).FirstOrDefault(type => type != null);
+	public static void ReadCommandLine() => requested = Environment.GetCommandLineArgs().Skip(1).Select(arg => typeof(StartupTasks).Assembly.GetType(arg.TrimStart('/', '-'))).FirstOrDefault(type => type != null);
 
-	public static void a() => Requested = null;
+	public static void RemoveHandlers() => Requested = null;
 
-	public static void a(EventHandler handler)
+	public static void AddHandler(EventHandler handler)
 	{
 		Requested += handler;
 		if (requested != null)
@@ -79,7 +71,7 @@ internal static class StartupTasks
 		}
 	}
 
-	public static void b()
+	public static void Clear()
 	{
 		requested = null;
 		Requested = null;
@@ -117,9 +109,9 @@ internal static class Logger
 {
 	private static ModuleList view;
 
-	public static void a(ModuleList logView) => view = logView;
+	public static void SetView(ModuleList logView) => view = logView;
 
-	public static void a(NotificationMessage message) => view?.Add(message.ToString());
+	public static void Write(NotificationMessage message) => view?.Add(message.ToString());
 }
 
 // The recently used files, kept in the data folder.
@@ -127,7 +119,7 @@ internal static class RecentFiles
 {
 	public static readonly List<string> Items = new List<string>();
 
-	public static void a(string folder)
+	public static void Load(string folder)
 	{
 		Items.Clear();
 		if (File.Exists(folder + "RecentFiles.txt"))
@@ -136,7 +128,7 @@ internal static class RecentFiles
 		}
 	}
 
-	public static void b(string folder) => File.WriteAllLines(folder + "RecentFiles.txt", Items);
+	public static void Save(string folder) => File.WriteAllLines(folder + "RecentFiles.txt", Items);
 }
 
 namespace Scaners.Base
@@ -157,9 +149,9 @@ namespace Scaners.Base
 			}
 		}
 
-		public static UnselectedItems a(string folder) => lists.TryGetValue(folder, out UnselectedItems list) ? list : lists[folder] = new UnselectedItems(folder);
+		public static UnselectedItems Get(string folder) => lists.TryGetValue(folder, out UnselectedItems list) ? list : lists[folder] = new UnselectedItems(folder);
 
-		public void a() => File.WriteAllLines(file, Items);
+		public void Save() => File.WriteAllLines(file, Items);
 	}
 }
 
@@ -172,7 +164,7 @@ internal enum WindowMessage
 // Shows a window busy while a job runs and idle again after.
 internal static class WindowMessenger
 {
-	public static void a(IntPtr handle, WindowMessage message)
+	public static void Send(IntPtr handle, WindowMessage message)
 	{
 		Control window = Control.FromHandle(handle);
 		if (window != null)
@@ -195,16 +187,16 @@ internal class BrowserLauncher
 	public void Launch() => Process.Start(new ProcessStartInfo(url) { UseShellExecute = true });
 }
 
-// The HDD Observer's backup of its settings: c() whether one is kept, b() drops it (back to the defaults), a() writes the settings.
+// The HDD Observer's backup of its settings: whether one is kept, dropping it (back to the defaults), and writing the settings.
 internal static class SmartBackup
 {
 	private static string File => AppPaths.a() + "SmartBackup.xml";
 
-	public static bool c() => System.IO.File.Exists(File);
+	public static bool Exists() => System.IO.File.Exists(File);
 
-	public static void b() => System.IO.File.Delete(File);
+	public static void Delete() => System.IO.File.Delete(File);
 
-	public static void a() => SettingsStore.a();
+	public static void Save() => SettingsStore.a();
 }
 
 internal enum ExitKind
@@ -215,9 +207,9 @@ internal enum ExitKind
 }
 
 // Restarts, sends to sleep or shuts down the machine through the system's own command.
-internal static class ExitCodes
+internal static class PowerActions
 {
-	public static void a(ExitKind kind)
+	public static void Run(ExitKind kind)
 	{
 		switch (kind)
 		{
@@ -232,15 +224,4 @@ internal static class ExitCodes
 			break;
 		}
 	}
-}
-
-// BackgroundRunner (003) is WaitDialog (007): the owner of its dialogs and the run of a job behind it.
-internal static class BackgroundRunner
-{
-	public static Form ParentForm
-	{
-		set => WaitDialog.ParentForm = value;
-	}
-
-	public static void a(Form owner, string message, MethodInvoker callback) => WaitDialog.Execute(owner, message, callback);
 }

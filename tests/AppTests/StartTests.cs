@@ -97,7 +97,7 @@ public class StartTests
 		bool before = VistaOnlyAttribute.IsOnVista;
 		try
 		{
-			VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
+			VistaOnlyAttribute.IsOnVista = OsChecker.IsVista() || OsChecker.IsWindows7OrLater();
 			Assert.False(find().Enabled);
 			VistaOnlyAttribute.IsOnVista = true;
 			Assert.True(find().Enabled);
