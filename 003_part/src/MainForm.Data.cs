@@ -16,7 +16,7 @@ internal sealed partial class MainForm
 
 	internal static DataSnapshot Data => Hardware.a();
 
-	private void d()
+	private void BindDataSource()
 	{
 		this.dataSource = Hardware;
 		ModuleContent[] contents = this.pages.SelectMany(page => page.Entries).SelectMany(entry => entry.Owner.GetContents()).ToArray();
@@ -39,7 +39,7 @@ internal class PanelObserver
 		this.update = update;
 	}
 
-	public void a(DataSnapshot snapshot) => update(snapshot);
+	public void Update(DataSnapshot snapshot) => update(snapshot);
 }
 
 // The storage device pages fed by the refresh: they get the snapshot's storage devices.
@@ -52,7 +52,7 @@ internal class DiskMonitor
 		this.update = update;
 	}
 
-	public void a(PageInfo[] devices) => update(devices);
+	public void Update(PageInfo[] devices) => update(devices);
 }
 
 // The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.c() between runs.
@@ -74,15 +74,13 @@ internal class ModuleList : Panel
 		Changed?.Invoke(this, EventArgs.Empty);
 	}
 
-	public void a(EventHandler handler) => Changed += handler;
+	public void AddChangedHandler(EventHandler handler) => Changed += handler;
 
-	public void c(EventHandler handler) => HideRequested += handler;
+	public void AddHideRequestedHandler(EventHandler handler) => HideRequested += handler;
 
-	public void c() => CreateControl();
+	public int Count() => list.Items.Count;
 
-	public int g() => list.Items.Count;
-
-	public void c(string file)
+	public void Load(string file)
 	{
 		if (File.Exists(file))
 		{
@@ -91,7 +89,7 @@ internal class ModuleList : Panel
 		}
 	}
 
-	public void d(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
+	public void Save(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
 }
 
 // What a drive page tells when its drive's state changes: the drive's index and what was read.
@@ -130,7 +128,7 @@ internal class DiskContent : ModuleContent
 		VisibleChanged += (s, e) => Read();
 	}
 
-	public void a(EventHandler<StateChangedArgs> handler) => StateChanged += handler;
+	public void AddStateChangedHandler(EventHandler<StateChangedArgs> handler) => StateChanged += handler;
 
 	private void Read()
 	{

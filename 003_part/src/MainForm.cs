@@ -177,7 +177,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	public void Save()
 	{
-		this.moduleList.d(AppPaths.c());
+		this.moduleList.Save(AppPaths.c());
 	}
 
 	private void ApplyCaptions()
@@ -199,9 +199,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void InitializeModules()
 	{
-		this.moduleList.a(new EventHandler(this.OnModuleListChanged));
-		this.moduleList.c(new EventHandler(this.OnModuleListHide));
-		this.moduleList.c(AppPaths.c());
+		this.moduleList.AddChangedHandler(new EventHandler(this.OnModuleListChanged));
+		this.moduleList.AddHideRequestedHandler(new EventHandler(this.OnModuleListHide));
+		this.moduleList.Load(AppPaths.c());
 		Logger.SetView(this.moduleList);
 		this.logDockPanel.HideSliding();
 		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.__ne15302cfc0d00347230a94f36);
@@ -298,7 +298,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					continue;
 				}
 				DiskContent content = new DiskContent(reader, index);
-				content.a(new EventHandler<StateChangedArgs>(this.OnDiskStateChanged));
+				content.AddStateChangedHandler(new EventHandler<StateChangedArgs>(this.OnDiskStateChanged));
 				if (index == 0)
 				{
 					this.navigator.SetHddInfo(hddInfo);
@@ -333,15 +333,15 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 							PanelObserver[] array = panelObservers;
 							foreach (PanelObserver observer in array)
 							{
-								observer?.a(snapshot);
+								observer?.Update(snapshot);
 							}
 						}
-						stateNotifier?.a(snapshot);
+						stateNotifier?.Update(snapshot);
 						if (diskMonitor != null && snapshot.e() != null)
 						{
-							diskMonitor.a(snapshot.e());
+							diskMonitor.Update(snapshot.e());
 						}
-						cacheSink?.a(snapshot);
+						cacheSink?.Update(snapshot);
 					}
 				}
 				return;
@@ -357,7 +357,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnModuleListChanged(object sender, EventArgs e)
 	{
-		int num = this.moduleList.g();
+		int num = this.moduleList.Count();
 		switch (num)
 		{
 		case 0:
@@ -401,8 +401,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			int width = SettingsStore.a<int>("MainDockPanelWidth", 930);
-			int height = SettingsStore.a<int>("MainDockPanelHeight", 170);
+			int width = SettingsStore.a<int>(DockPanelWidthKey, 930);
+			int height = SettingsStore.a<int>(DockPanelHeightKey, 170);
 			this.logDockPanel.Size = new Size(width, height);
 		}
 		catch (Exception ex)
@@ -451,7 +451,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			if (!this.moduleList.IsHandleCreated)
 			{
-				this.moduleList.c();
+				this.moduleList.CreateControl();
 			}
 			MainForm.startedBefore = SettingsStore.a<bool>("FirstRunMessageShown", false);
 			if (!MainForm.startedBefore)
@@ -493,7 +493,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			this.d();
+			this.BindDataSource();
 		}
 		catch (Exception ex)
 		{
@@ -552,7 +552,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		Registry.LocalMachine.Close();
 		Registry.Users.Close();
 		Registry.CurrentConfig.Close();
-		this.moduleList.d(AppPaths.c());
+		this.moduleList.Save(AppPaths.c());
 		Scaners.Base.UnselectedItems.Get(AppPaths.a()).Save();
 		RecentFiles.Save(AppPaths.a());
 	}
@@ -689,9 +689,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		{
 			SettingsStore.b<FormWindowState>("MainWindowState", base.WindowState);
 		}
-		SettingsStore.b<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
-		SettingsStore.b<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
-		SettingsStore.b<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
+		SettingsStore.b<DockVisibility>(DockPanelStateKey, this.logDockPanel.Visibility);
+		SettingsStore.b<int>(DockPanelWidthKey, this.logDockPanel.Size.Width);
+		SettingsStore.b<int>(DockPanelHeightKey, this.logDockPanel.Size.Height);
 		SettingsStore.a();
 	}
 
