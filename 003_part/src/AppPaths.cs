@@ -3,16 +3,16 @@ using System;
 using System.Drawing;
 using System.IO;
 
-// The program's folders, colours and flags: 003 calls this class AppPaths, 007 calls it Palette.
-// AppInfo (002) builds its folder paths from hidden strings, which are empty here, so the data folder is made from its names.
+// The program's folders, colours and flags (the pages call the class Palette).
+// AppInfo builds its folder paths from hidden strings, which are empty here, so the data folder is made from its names.
 internal class AppPaths
 {
-	public static readonly string y = AppInfo.Version;
+	public static readonly string Version = AppInfo.Version;
 	public static readonly int ad = AppInfo.VersionCode;
 	public static readonly string z = AppInfo.ProductName;
-	public static readonly string __ne15302cfc0d00347230a94f36 = AppInfo.Edition;
-	public static readonly Color __nef2d127de37b942baad06145 = AppInfo.PanelBackColor;
-	public static readonly Color __ne7f6c011776e8db7cd330b54 = AppInfo.LabelTextColor;
+	public static readonly string Edition = AppInfo.Edition;
+	public static readonly Color PanelBackColor = AppInfo.PanelBackColor;
+	public static readonly Color LabelTextColor = AppInfo.LabelTextColor;
 	public static readonly Color ButtonForeColor = AppInfo.ForegroundColor;
 	public static readonly Color MainFormTxtColor = AppInfo.HeaderTextColor;
 	// The edition flag: false, so the licence and trial checks stay in force.
@@ -23,20 +23,20 @@ internal class AppPaths
 	public static readonly bool ReplaceCaptions = false;
 
 	// The data folder, ending in a separator.
-	public static string a()
+	public static string DataFolder()
 	{
 		return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), AppInfo.CompanyName, AppInfo.ProductName) + Path.DirectorySeparatorChar;
 	}
 
 	// The log file.
-	public static string b()
+	public static string LogFile()
 	{
-		return a() + AppInfo.ProductName + ".log";
+		return DataFolder() + AppInfo.ProductName + ".log";
 	}
 
 	// The file the module list (the log dock panel) is kept in.
-	public static string c()
+	public static string ModuleListFile()
 	{
-		return a() + "ModuleList.xml";
+		return DataFolder() + "ModuleList.xml";
 	}
 }

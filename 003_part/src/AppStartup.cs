@@ -24,7 +24,7 @@ internal static class AppStartup
         {
             Trace.WriteLine("Trace...");
             AppRegistrar.Register("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
-            ErrorLogger.a(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
+            ErrorLogger.a(" build " + AppPaths.Version, AppPaths.LogFile(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
             ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
             AppLifecycle.Start();
             if (!createdNew)
@@ -41,18 +41,18 @@ internal static class AppStartup
             OfficeSkins.Register();
             try
             {
-                if (!Directory.Exists(AppPaths.a()))
+                if (!Directory.Exists(AppPaths.DataFolder()))
                 {
-                    Directory.CreateDirectory(AppPaths.a());
+                    Directory.CreateDirectory(AppPaths.DataFolder());
                 }
                 Application.ThreadException +=
                     AppStartup.OnThreadException;
                 AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
                 ErrorLogger.a("Trace...");
                 VistaOnlyAttribute.IsOnVista = OsChecker.IsVista() || OsChecker.IsWindows7OrLater();
-                if (File.Exists(AppPaths.b()) && new FileInfo(AppPaths.b()).Length > 5242880L)
+                if (File.Exists(AppPaths.LogFile()) && new FileInfo(AppPaths.LogFile()).Length > 5242880L)
                 {
-                    File.Delete(AppPaths.b());
+                    File.Delete(AppPaths.LogFile());
                 }
             }
             catch (Exception ex)

@@ -55,7 +55,7 @@ internal class DiskMonitor
 	public void Update(PageInfo[] devices) => update(devices);
 }
 
-// The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.c() between runs.
+// The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.ModuleListFile() between runs.
 internal class ModuleList : Panel
 {
 	private readonly ListBox list = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, BorderStyle = BorderStyle.None };

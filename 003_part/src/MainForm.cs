@@ -161,7 +161,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.ribbonControl.ColorScheme = RibbonControlColorScheme.Green;
 		this.ribbonControl.RibbonStyle = RibbonControlStyle.MacOffice;
 		this.ribbonControl.ShowFullScreenButton = DevExpress.Utils.DefaultBoolean.False;
-		this.ribbonControl.AutoSaveLayoutToXmlPath = AppPaths.a() + "RibbonState.xml";
+		this.ribbonControl.AutoSaveLayoutToXmlPath = AppPaths.DataFolder() + "RibbonState.xml";
 		this.ribbonControl.AutoSaveLayoutToXml = true;
 		this.calendarItem.ItemClick += OnCalendarClick;
 		this.refreshTimer.Interval = 3000;
@@ -177,7 +177,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	public void Save()
 	{
-		this.moduleList.Save(AppPaths.c());
+		this.moduleList.Save(AppPaths.ModuleListFile());
 	}
 
 	private void ApplyCaptions()
@@ -201,11 +201,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		this.moduleList.AddChangedHandler(new EventHandler(this.OnModuleListChanged));
 		this.moduleList.AddHideRequestedHandler(new EventHandler(this.OnModuleListHide));
-		this.moduleList.Load(AppPaths.c());
+		this.moduleList.Load(AppPaths.ModuleListFile());
 		Logger.SetView(this.moduleList);
 		this.logDockPanel.HideSliding();
-		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.__ne15302cfc0d00347230a94f36);
-		RecentFiles.Load(AppPaths.a());
+		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.Edition);
+		RecentFiles.Load(AppPaths.DataFolder());
 		Diagnostics2.a(new EventHandler(this.OnDiagnosticsChanged));
 		this.ribbonControl.Pages.Clear();
 		ModulePage[] array = this.pages;
@@ -237,7 +237,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		{
 			this.pages[0].RaiseToolSelected(this.pages[0].Entries[0]);
 		}
-		this.mainPanel.BackColor = AppPaths.__nef2d127de37b942baad06145;
+		this.mainPanel.BackColor = AppPaths.PanelBackColor;
 		base.Shown += this.OnShown;
 		base.FormClosed += this.OnFormClosed;
 		this.RestoreWindowState();
@@ -552,9 +552,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		Registry.LocalMachine.Close();
 		Registry.Users.Close();
 		Registry.CurrentConfig.Close();
-		this.moduleList.Save(AppPaths.c());
-		Scaners.Base.UnselectedItems.Get(AppPaths.a()).Save();
-		RecentFiles.Save(AppPaths.a());
+		this.moduleList.Save(AppPaths.ModuleListFile());
+		Scaners.Base.UnselectedItems.Get(AppPaths.DataFolder()).Save();
+		RecentFiles.Save(AppPaths.DataFolder());
 	}
 
 	private void OnEntrySelected(object sender, EntryEventArgs e)

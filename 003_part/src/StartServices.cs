@@ -190,7 +190,7 @@ internal class BrowserLauncher
 // The HDD Observer's backup of its settings: whether one is kept, dropping it (back to the defaults), and writing the settings.
 internal static class SmartBackup
 {
-	private static string File => AppPaths.a() + "SmartBackup.xml";
+	private static string File => AppPaths.DataFolder() + "SmartBackup.xml";
 
 	public static bool Exists() => System.IO.File.Exists(File);
 

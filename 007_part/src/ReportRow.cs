@@ -30,7 +30,7 @@ public class ReportRow : UserControl
     folderIndex = folder;
     itemIndex = item;
     InitializeComponent();
-    var foreColor = Palette.__ne7f6c011776e8db7cd330b54;
+    var foreColor = Palette.LabelTextColor;
     txtThirdValue.ForeColor = foreColor;
     txtSecondValue.ForeColor = foreColor;
     txtFirstValue.ForeColor = foreColor;

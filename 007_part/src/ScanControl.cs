@@ -97,7 +97,7 @@ public class ScanControl : BaseUserControl, IRunable
 		this.lastCleanupLabel.Text = ((!(this.sampleSource.i() != default(DateTime))) ? StringLookup.Resolve(Constants.str_No, 7) : string.Format(StringLookup.Resolve(Constants.str_Last_Cleanup_00, 3), this.sampleSource.i()));
 		this.cleanButton.Appearance.Options.UseForeColor = true;
 		this.cleanButton.LookAndFeel.UseDefaultLookAndFeel = false;
-		this.cleanButton.Appearance.ForeColor = Palette.__ne7f6c011776e8db7cd330b54;
+		this.cleanButton.Appearance.ForeColor = Palette.LabelTextColor;
 	}
 
 	private void OnCustomUnboundColumnData(object sender, CustomColumnDataEventArgs e)

@@ -30,7 +30,7 @@ public class WaitDialog : BaseForm
     {
         this.InitializeComponent();
         this.groupControl.LookAndFeel.SkinName = StringLookup.Resolve("", 3);
-        this.groupControl.BackColor = Palette.__nef2d127de37b942baad06145;
+        this.groupControl.BackColor = Palette.PanelBackColor;
         this.ApplyTitle();
     }
     private void ApplyTitle()
