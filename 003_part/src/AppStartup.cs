@@ -25,7 +25,7 @@ internal static class AppStartup
             Trace.WriteLine("Trace...");
             AppRegistrar.Register("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
             ErrorLogger.a(" build " + AppPaths.Version, AppPaths.LogFile(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
-            ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
+            ResourceImages.Initialize(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
             AppLifecycle.Start();
             if (!createdNew)
             {

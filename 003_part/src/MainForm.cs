@@ -817,12 +817,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				if (blinkUpdateItem)
 				{
 					this.updateItem.Caption = null;
-					Bitmap glyph = ImageLoader.b(Resources.UpdateGlyph);
+					Bitmap glyph = ImageLoader.GetBitmap(Resources.UpdateGlyph);
 					this.updateItem.Glyph = glyph;
 				}
 				else
 				{
-					Bitmap glyph = ImageLoader.b(Resources.UpdateGlyph);
+					Bitmap glyph = ImageLoader.GetBitmap(Resources.UpdateGlyph);
 					this.updateItem.Glyph = glyph;
 					string caption = AppPaths.__n5feceb66ffc86f38d952786c ? "Version is locked, license is valid" : string.Format(Resources.UpdateMessage, Diagnostics2.a());
 					this.updateItem.Caption = caption;

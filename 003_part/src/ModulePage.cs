@@ -47,8 +47,8 @@ internal class ModulePage : RibbonPage
             if (tool.ImagePath != null)
             {
                 button.LargeGlyph = tool.ImagePath.EndsWith("ico")
-                                   ? ImageLoader.a(tool.ImagePath).ToBitmap()
-                                   : (Image) ImageLoader.b(tool.ImagePath);
+                                   ? ResourceImages.GetIcon(tool.ImagePath).ToBitmap()
+                                   : ImageLoader.GetBitmap(tool.ImagePath);
             }
             button.LargeWidth = 80;
             button.ButtonStyle = BarButtonStyle.Check;

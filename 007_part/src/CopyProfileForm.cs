@@ -25,7 +25,7 @@ public class CopyProfileForm : BaseForm
     public CopyProfileForm()
     {
         InitializeComponent();
-        pictureEdit1.Image = (Image)ImageLoader.getObject(StringLookup.Resolve("Image_20Label", 3));
+        pictureEdit1.Image = ImageLoader.GetBitmap(StringLookup.Resolve("Image_20Label", 3));
         if (ActiveHost.listView1.SelectedItems.Count != 0)
         {
             label1.Text   = ActiveHost.listView1.SelectedItems[0].Text;

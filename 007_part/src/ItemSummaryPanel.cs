@@ -40,7 +40,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	{
 		InitializeComponent();
 		base.IsReady = StringLookup.Resolve("", 6);
-		base.Thumbnail = (Image)ImageLoader.b(StringLookup.Resolve("", 6));
+		base.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
 		SettingsStore.a(OnSettingChanged);
 	}
 	protected override void Dispose(bool disposing)

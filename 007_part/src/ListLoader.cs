@@ -65,7 +65,7 @@ public partial class ListLoader
         G.Items.Clear();
         checked
         {
-            Bitmap image = ImageLoader.b(StringLookup.Resolve("", 5));
+            Bitmap image = ImageLoader.GetBitmap(StringLookup.Resolve("", 5));
             H.Images.Add(image);
             try
             {

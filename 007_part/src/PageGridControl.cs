@@ -93,10 +93,10 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         this.barManager.AllowQuickCustomization = false;
         this.barManager.AllowCustomization = false;
         this.barManager.ShowFullMenus = false;
-        this.refreshButton.Glyph = ImageLoader.b("search.ico");
-        this.detailsButton.Glyph = ImageLoader.b("file_x.ico");
-        this.removeButton.Glyph = ImageLoader.b("information.ico");
-        this.launchButton.Glyph = ImageLoader.b("file_x.ico");
+        this.refreshButton.Glyph = ImageLoader.GetBitmap("search.ico");
+        this.detailsButton.Glyph = ImageLoader.GetBitmap("file_x.ico");
+        this.removeButton.Glyph = ImageLoader.GetBitmap("information.ico");
+        this.launchButton.Glyph = ImageLoader.GetBitmap("file_x.ico");
         this.ApplyTexts();
     }
 
@@ -117,10 +117,10 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             {
                 ImageScalingSize = new Size(24, 24)
             };
-            contextMenuStrip.Items.Add("8", (Image)ImageLoader.b("button_cancel.ico"), this.OnRefreshClick);
-            contextMenuStrip.Items.Add("/", (Image)ImageLoader.b("file_x.ico"), this.OnShowDetails);
-            contextMenuStrip.Items.Add("8", (Image)ImageLoader.b("search.ico"), this.OnRemove);
-            contextMenuStrip.Items.Add("#", (Image)ImageLoader.b("information.ico"), this.OnLaunch);
+            contextMenuStrip.Items.Add("8", (Image)ImageLoader.GetBitmap("button_cancel.ico"), this.OnRefreshClick);
+            contextMenuStrip.Items.Add("/", (Image)ImageLoader.GetBitmap("file_x.ico"), this.OnShowDetails);
+            contextMenuStrip.Items.Add("8", (Image)ImageLoader.GetBitmap("search.ico"), this.OnRemove);
+            contextMenuStrip.Items.Add("#", (Image)ImageLoader.GetBitmap("information.ico"), this.OnLaunch);
             this.gridControl.ContextMenuStrip = contextMenuStrip;
         }
         catch (Exception ex)

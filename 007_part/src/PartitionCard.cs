@@ -16,7 +16,7 @@ public class PartitionCard : LinkLabelPanel
     public PartitionCard()
     {
         this.InitializeComponent();
-        this.Thumbnail = (Image)ImageLoader.Load(StringLookup.Resolve(
+        this.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             8
         ));

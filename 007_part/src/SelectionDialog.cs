@@ -27,7 +27,7 @@ public class SelectionDialog : Form
 	public SelectionDialog()
 	{
 		InitializeComponent();
-		this.Icon = System.Drawing.Icon.FromHandle(ImageLoader.Load(StringLookup.Resolve("", 7)).GetHicon());
+		this.Icon = System.Drawing.Icon.FromHandle(ImageLoader.GetBitmap(StringLookup.Resolve("", 7)).GetHicon());
 		this.btbFix.LookAndFeel.SkinName = StringLookup.Resolve("", 8);
 		this.btnForce.LookAndFeel.SkinName = StringLookup.Resolve("", 5);
 		this.btbFix.Appearance.Options.UseForeColor = true;

@@ -42,14 +42,14 @@ public class SyncForm : BaseUserControl, IRefreshable2
         this.serviceLoader = new ListLoader();
         this.contextMenu = new System.Windows.Forms.ContextMenuStrip();
         this.contextMenu.ImageScalingSize = new System.Drawing.Size(24, 24);
-        this.contextMenu.Items.Add(StringLookup.Resolve("yyyy4", 3), ImageLoader.b(StringLookup.Resolve("yyyyc7", 6)), new System.EventHandler(this.startToolStripMenuItem_Click));
-        this.contextMenu.Items.Add(StringLookup.Resolve("yyyyc", 7), ImageLoader.b(StringLookup.Resolve("yyyyc9", 8)), new System.EventHandler(this.stopToolStripMenuItem_Click));
+        this.contextMenu.Items.Add(StringLookup.Resolve("yyyy4", 3), ImageLoader.GetBitmap(StringLookup.Resolve("yyyyc7", 6)), new System.EventHandler(this.startToolStripMenuItem_Click));
+        this.contextMenu.Items.Add(StringLookup.Resolve("yyyyc", 7), ImageLoader.GetBitmap(StringLookup.Resolve("yyyyc9", 8)), new System.EventHandler(this.stopToolStripMenuItem_Click));
         this.MainList.ContextMenuStrip = this.contextMenu;
         this.barManager.AllowQuickCustomization = false;
         this.barManager.AllowCustomization = false;
         this.barManager.ShowFullMenus = false;
-        this.startButton.Glyph = ImageLoader.b(StringLookup.Resolve("yyyy7", 0));
-        this.stopButton.Glyph = ImageLoader.b(StringLookup.Resolve("yyyyc9", 8));
+        this.startButton.Glyph = ImageLoader.GetBitmap(StringLookup.Resolve("yyyy7", 0));
+        this.stopButton.Glyph = ImageLoader.GetBitmap(StringLookup.Resolve("yyyyc9", 8));
         this.LocalizeDisplay();
     }
 

@@ -29,7 +29,7 @@ public class TemperatureCard : LinkLabelPanel
         this.toolTip = new ToolTipController();
         this.InitializeComponent();
         SettingsStore.Subscribe(new EventHandler<CatalogChangedArgs>(this.Handler));
-        base.Thumbnail = (Image)ImageLoader.Load(StringLookup.Resolve(
+        base.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             4
         ));
