@@ -22,11 +22,11 @@ internal class SettingsDialog : Form
     {
         this.InitializeComponent();
         this.background = new Bitmap(typeof(SettingsDialog).Assembly.GetManifestResourceStream("Alvatix.pcsuite.png"));
-        var validator = new Qs();
+        var validator = new RequestValidatorGroup();
         validator.a(new RequiredFieldValidator(this.nameEdit, "The first name cannot be empty. Please specify it."));
-        validator.a(this.requestButton);
+        validator.SetTrigger(this.requestButton);
         validator.a(new RequiredFieldValidator(this.emailEdit, "The email cannot be empty. Please specify it."));
-        validator.a(this.requestButton);
+        validator.SetTrigger(this.requestButton);
         if (productRegistered)
         {
             this.Text = "PcSuite Pro";

@@ -143,7 +143,7 @@ internal static class SettingsPageBuilder
 		ModuleEntry[] array12 = new ModuleEntry[2];
 		ModuleContent[] groups10 = new ModuleContent[4]
 		{
-			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new s3(), TweakerAdapter.CreateControl(new ShellIconPolicyTweak()) }),
+			new ControlGroup(Localizer.DecodeString("生Ḗ", 5), new Control[] { new OptionsButton(), TweakerAdapter.CreateControl(new ShellIconPolicyTweak()) }),
 			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl(new CurrentUserDwordTweak()), TweakerAdapter.CreateControl(new CurrentUserFlagTweak()), TweakerAdapter.CreateControl(new CurrentUserOptionTweak()), TweakerAdapter.CreateControl(new CurrentUserPreferenceTweak()), TweakerAdapter.CreateControl(new CurrentUserSettingTweak()), TweakerAdapter.CreateControl(new CurrentUserStartupTweak()), TweakerAdapter.CreateControl(new CurrentUserSwitchTweak()), TweakerAdapter.CreateControl(new CurrentUserToggleTweak()), TweakerAdapter.CreateControl(new CurrentUserVisibilityTweak()) }),
 			new ControlGroup(Localizer.DecodeString("줄헲丟", 5), new Control[] { TweakerAdapter.CreateControl(new UserDwordToggle()), TweakerAdapter.CreateControl(new UserDwordToggleTweak()), TweakerAdapter.CreateControl(new UserFlagTweak2()), TweakerAdapter.CreateControl(new UserRegistryFlag()), TweakerAdapter.CreateControl(new UserStringTweak()), TweakerAdapter.CreateControl(new UserToggle()) }),
 			new ControlGroup(Localizer.DecodeString("陬媠婇", 3), new Control[] { TweakerAdapter.CreateControl(new ClassesRootTweak()), TweakerAdapter.CreateControl(new ClassesRootDefaultTweak2()) })

@@ -20,11 +20,11 @@ internal sealed class SplashForm : BaseForm
     private Label messageLabel;
     private ProgressBarControl progressBar;
 
-    public SplashForm(string loc)
+    public SplashForm(string message)
     {
         this.InitializeComponent();
         this.Text = Resources.UpdateForm_UpdateForm_New_version_available_;
-        this.messageLabel.Text = loc;
+        this.messageLabel.Text = message;
         Stream manifestResourceStream = typeof(SplashForm).Assembly.GetManifestResourceStream(Resources.UpdateForm_UpdateForm_VCU_New_version_since_jpg);
         if (manifestResourceStream != null)
         {

@@ -48,9 +48,9 @@ internal class ContentGroup : Panel
 }
 
 // The last page's options button: opens the secure deletion options.
-internal class s3 : SimpleButton
+internal class OptionsButton : SimpleButton
 {
-	public s3()
+	public OptionsButton()
 	{
 		Text = "Options...";
 		Click += (s, e) => new OptionsDialog().ShowDialog();
@@ -158,9 +158,9 @@ internal static class TweakerAdapter
 }
 
 // SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator; the request button is refused while a field is empty.
-internal class Qs : ValidatorGroup
+internal class RequestValidatorGroup : ValidatorGroup
 {
-	public void a(Control trigger)
+	public void SetTrigger(Control trigger)
 	{
 		this.trigger = trigger;
 		// Only the request is refused: the dialog closes whatever its fields hold.
