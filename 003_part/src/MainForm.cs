@@ -208,8 +208,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		RecentFiles.Load(AppPaths.DataFolder());
 		Diagnostics2.a(new EventHandler(this.OnDiagnosticsChanged));
 		this.ribbonControl.Pages.Clear();
-		ModulePage[] array = this.pages;
-		foreach (ModulePage page in array)
+		foreach (ModulePage page in this.pages)
 		{
 			if (page.Items.Count != 0)
 			{
@@ -219,14 +218,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				this.ribbonControl.Items.AddRange(page.Items.ToArray());
 			}
 		}
-		array = this.pages;
-		for (int i = 0; i < array.Length; i++)
+		for (int i = 0; i < this.pages.Length; i++)
 		{
-			foreach (ModuleEntry item in array[i].Entries)
+			foreach (ModuleEntry entry in this.pages[i].Entries)
 			{
-				foreach (ModuleContent item2 in item.Owner.GetContents())
+				foreach (ModuleContent content in entry.Owner.GetContents())
 				{
-					if (item2 is IRunable runable)
+					if (content is IRunable runable)
 					{
 						this.WatchRunable(runable);
 					}
@@ -330,8 +328,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						navigator?.ShowReport(snapshot);
 						if (panelObservers != null)
 						{
-							PanelObserver[] array = panelObservers;
-							foreach (PanelObserver observer in array)
+							foreach (PanelObserver observer in panelObservers)
 							{
 								observer?.Update(snapshot);
 							}
@@ -374,8 +371,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void ShowModule(Type type)
 	{
-		ModulePage[] array = this.pages;
-		foreach (ModulePage page in array)
+		foreach (ModulePage page in this.pages)
 		{
 			foreach (ModuleEntry item in page.Entries)
 			{
@@ -633,13 +629,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			StartupTasks.Clear();
 			if (ConfirmExit)
 			{
-				IRunable[] array = this.runningRunables.ToArray();
-				if (array.Length != 0)
+				IRunable[] running = this.runningRunables.ToArray();
+				if (running.Length != 0)
 				{
-					string text = array[0].RunableName + " " + Resources.IsRunning;
-					if (array.Length > 1)
+					string text = running[0].RunableName + " " + Resources.IsRunning;
+					if (running.Length > 1)
 					{
-						text = string.Join(", ", array.Take(array.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + array[array.Length - 1].RunableName;
+						text = string.Join(", ", running.Take(running.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + running[running.Length - 1].RunableName;
 						text = text + " " + Resources.AreRunning;
 					}
 					if (MessageBoxes.b(text) != DialogResult.Yes)
