@@ -98,8 +98,7 @@ internal class ModulePage : RibbonPage
                                               checkItem.Description = checkItem.Hint = command.Hint;
                                           });
                         refresh();
-                        command.Changed += ((s,
-                               S) => refresh());
+                        command.Changed += ((s, e) => refresh());
                     }
                     else
                     {
