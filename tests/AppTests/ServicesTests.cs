@@ -38,7 +38,7 @@ public class ServicesTests
 	}
 
 	[Fact]
-	public void ErrorHandler_WritesTheLogFileItWasConfiguredWith()
+	public void ErrorLogger_WritesTheLogFileItWasConfiguredWith()
 	{
 		string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".log");
 		ErrorLogger.a("AppTests", path, "", 0, "", "", "");
