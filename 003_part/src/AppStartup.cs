@@ -24,7 +24,7 @@ internal static class AppStartup
         {
             Trace.WriteLine("Trace...");
             AppRegistrar.Register("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
-            ErrorLogger.a(" build " + AppPaths.Version, AppPaths.LogFile(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
+            ErrorLogger.Configure(" build " + AppPaths.Version, AppPaths.LogFile(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
             ResourceImages.Initialize(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
             AppLifecycle.Start();
             if (!createdNew)
@@ -48,7 +48,7 @@ internal static class AppStartup
                 Application.ThreadException +=
                     AppStartup.OnThreadException;
                 AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
-                ErrorLogger.a("Trace...");
+                ErrorLogger.LogMessage("Trace...");
                 VistaOnlyAttribute.IsOnVista = OsChecker.IsVista() || OsChecker.IsWindows7OrLater();
                 if (File.Exists(AppPaths.LogFile()) && new FileInfo(AppPaths.LogFile()).Length > 5242880L)
                 {
@@ -57,7 +57,7 @@ internal static class AppStartup
             }
             catch (Exception ex)
             {
-                ErrorLogger.b(ex);
+                ErrorLogger.ReportException(ex);
             }
             try
             {
@@ -73,7 +73,7 @@ internal static class AppStartup
             }
             catch (Exception ex)
             {
-                ErrorLogger.b(ex);
+                ErrorLogger.ReportException(ex);
                 Application.Exit();
             }
         }
@@ -91,12 +91,12 @@ internal static class AppStartup
         var exception = args.ExceptionObject as Exception;
         if (exception != null)
         {
-            ErrorLogger.a("Okay", exception);
+            ErrorLogger.ShowErrorReport("Okay", exception);
         }
     }
 
     private static void OnThreadException(object sender, ThreadExceptionEventArgs args)
     {
-        ErrorLogger.b(args.Exception);
+        ErrorLogger.ReportException(args.Exception);
     }
 }

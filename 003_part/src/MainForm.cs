@@ -129,11 +129,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		get
 		{
-			return SettingsStore.a<bool>("ConfirmAppExit", true);
+			return SettingsStore.GetValue<bool>("ConfirmAppExit", true);
 		}
 		set
 		{
-			SettingsStore.b<bool>("ShowBoostMessage", value);
+			SettingsStore.SetValue<bool>("ShowBoostMessage", value);
 		}
 	}
 
@@ -170,7 +170,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.ApplyCaptions();
 		this.UpdateStatusItems();
 		base.Text = Resources.VersionMessage;
-		SettingsStore.b<bool>("FirstWorkFlag", true);
+		SettingsStore.SetValue<bool>("FirstWorkFlag", true);
 		this.LoadContent();
 		this.navigator.Start();
 	}
@@ -257,7 +257,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.c(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		};
 		runable.Stopped += delegate
@@ -275,7 +275,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.c(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		};
 	}
@@ -310,7 +310,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.a(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
@@ -348,7 +348,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -397,13 +397,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			int width = SettingsStore.a<int>(DockPanelWidthKey, 930);
-			int height = SettingsStore.a<int>(DockPanelHeightKey, 170);
+			int width = SettingsStore.GetValue<int>(DockPanelWidthKey, 930);
+			int height = SettingsStore.GetValue<int>(DockPanelHeightKey, 170);
 			this.logDockPanel.Size = new Size(width, height);
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.a(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
@@ -494,7 +494,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			navigator.HideSidePanels();
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 		try
 		{
@@ -502,7 +502,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex2)
 		{
-			ErrorLogger.b(ex2);
+			ErrorLogger.ReportException(ex2);
 		}
 	}
 
@@ -518,7 +518,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -526,7 +526,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (!Diagnostics2.b() && Diagnostics2.a() <= 0)
 		{
-			if (MessageBoxes.b(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
+			if (MessageBoxes.QuestionYesNo(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
 			{
 				return true;
 			}
@@ -571,7 +571,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -604,7 +604,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 			return false;
 		}
 		return true;
@@ -638,7 +638,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 						text = string.Join(", ", running.Take(running.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + running[running.Length - 1].RunableName;
 						text = text + " " + Resources.AreRunning;
 					}
-					if (MessageBoxes.b(text) != DialogResult.Yes)
+					if (MessageBoxes.QuestionYesNo(text) != DialogResult.Yes)
 					{
 						e.Cancel = true;
 						return;
@@ -646,7 +646,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				}
 				if (SmartBackup.Exists())
 				{
-					DialogResult result = MessageBoxes.a(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
+					DialogResult result = MessageBoxes.ShowQuestion(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
 					switch (result)
 					{
 					case DialogResult.Cancel:
@@ -668,7 +668,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -676,18 +676,18 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (base.WindowState == FormWindowState.Normal)
 		{
-			SettingsStore.b<int>("MainWindowLocationX", base.Location.X);
-			SettingsStore.b<int>("MainWindowLocationY", base.Location.Y);
-			SettingsStore.b<int>("MainWindowWidth", base.Width);
-			SettingsStore.b<int>("MainWindowHeight", base.Height);
+			SettingsStore.SetValue<int>("MainWindowLocationX", base.Location.X);
+			SettingsStore.SetValue<int>("MainWindowLocationY", base.Location.Y);
+			SettingsStore.SetValue<int>("MainWindowWidth", base.Width);
+			SettingsStore.SetValue<int>("MainWindowHeight", base.Height);
 		}
 		if (base.WindowState != FormWindowState.Minimized)
 		{
-			SettingsStore.b<FormWindowState>("MainWindowState", base.WindowState);
+			SettingsStore.SetValue<FormWindowState>("MainWindowState", base.WindowState);
 		}
-		SettingsStore.b<DockVisibility>(DockPanelStateKey, this.logDockPanel.Visibility);
-		SettingsStore.b<int>(DockPanelWidthKey, this.logDockPanel.Size.Width);
-		SettingsStore.b<int>(DockPanelHeightKey, this.logDockPanel.Size.Height);
+		SettingsStore.SetValue<DockVisibility>(DockPanelStateKey, this.logDockPanel.Visibility);
+		SettingsStore.SetValue<int>(DockPanelWidthKey, this.logDockPanel.Size.Width);
+		SettingsStore.SetValue<int>(DockPanelHeightKey, this.logDockPanel.Size.Height);
 		SettingsStore.a();
 	}
 
@@ -695,17 +695,17 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			base.WindowState = SettingsStore.a<FormWindowState>("MainWindowState", FormWindowState.Normal);
+			base.WindowState = SettingsStore.GetValue<FormWindowState>("MainWindowState", FormWindowState.Normal);
 			if (base.WindowState == FormWindowState.Normal)
 			{
-				base.Width = SettingsStore.a<int>("MainWindowWidth", 1005);
-				base.Height = SettingsStore.a<int>("MainWindowHeight", 715);
-				base.Location = new Point(SettingsStore.a<int>("MainWindowLocationX", 50), SettingsStore.a<int>("MainWindowLocationY", 50));
+				base.Width = SettingsStore.GetValue<int>("MainWindowWidth", 1005);
+				base.Height = SettingsStore.GetValue<int>("MainWindowHeight", 715);
+				base.Location = new Point(SettingsStore.GetValue<int>("MainWindowLocationX", 50), SettingsStore.GetValue<int>("MainWindowLocationY", 50));
 			}
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.a(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
@@ -716,7 +716,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnClearClick(object sender, ItemClickEventArgs e)
 	{
-		if (MessageBoxes.b(Resources.CleanQuestion) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.CleanQuestion) == DialogResult.Yes)
 		{
 			WaitDialog.Execute(null, Resources.Clearing, delegate
 			{
@@ -728,7 +728,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnResetObserverClick(object sender, ItemClickEventArgs e)
 	{
-		if (MessageBoxes.b(Resources.HDDObserverDefaults) == DialogResult.Yes)
+		if (MessageBoxes.QuestionYesNo(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
 			SmartBackup.Delete();
 		}
@@ -829,7 +829,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -852,7 +852,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -866,7 +866,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.b(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 

@@ -65,7 +65,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorLogger.a("Exception caught", ex);
+            ErrorLogger.ShowErrorReport("Exception caught", ex);
         }
     }
 
@@ -133,7 +133,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -152,10 +152,10 @@ internal class ModulePage : RibbonPage
             {
                 MessageBoxes.c(
                     "Due to technical reasons Settings are not available when accessed through different applications. ReBound will be restarted to take effect.");
-                ErrorLogger.a(ex);
+                ErrorLogger.WriteToEventLog(ex);
                 return;
             }
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 

@@ -91,7 +91,7 @@ internal static class TweakerAdapter
 			}
 			catch (Exception ex)
 			{
-				ErrorLogger.b(ex);
+				ErrorLogger.ReportException(ex);
 			}
 		};
 		return button;
@@ -124,7 +124,7 @@ internal static class TweakerAdapter
 		}
 		catch (Exception ex)
 		{
-			ErrorLogger.a(ex);
+			ErrorLogger.WriteToEventLog(ex);
 			return default(T);
 		}
 	}

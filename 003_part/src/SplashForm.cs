@@ -52,7 +52,7 @@ internal sealed class SplashForm : BaseForm
         }
         catch (System.Exception x)
         {
-            ErrorLogger.b(x);
+            ErrorLogger.ReportException(x);
         }
     }
 

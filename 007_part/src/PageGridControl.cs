@@ -125,7 +125,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -177,7 +177,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -193,7 +193,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                 List<string> list = new List<string>();
                 if (!File.Exists(selectedCellValue.ToString()))
                 {
-                    MessageService.d(string.Format("00000000000000", selectedCellValue));
+                    MessageBoxes.d(string.Format("00000000000000", selectedCellValue));
                 }
                 else
                 {
@@ -216,7 +216,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     }
                     catch (Exception ex)
                     {
-                        ErrorLogger.b(ex);
+                        ErrorLogger.ReportException(ex);
                     }
                     Image image = null;
                     try
@@ -225,7 +225,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                     }
                     catch (Exception ex)
                     {
-                        ErrorLogger.a(ex);
+                        ErrorLogger.WriteToEventLog(ex);
                     }
                     ImageInfoForm s = new ImageInfoForm(list, image, selectedCellValue_1.ToString());
                     s.ShowDialog();
@@ -233,12 +233,12 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             }
             catch (Exception ex)
             {
-                ErrorLogger.b(ex);
+                ErrorLogger.ReportException(ex);
             }
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -249,7 +249,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             var selectedCellValue0 = gridView.GetRowCellDisplayText(gridView.GetSelectedRows()[0], gridView.Columns["8"]);
             var selectedCellValue1 = int.Parse(gridView.GetSelectedRows().GetValue(0).ToString());
             EntryData entry = this.scanner.entries[selectedCellValue1];
-            if (MessageService.b(string.Format("0000000000000000", selectedCellValue0)) == DialogResult.Yes)
+            if (MessageBoxes.QuestionYesNo(string.Format("0000000000000000", selectedCellValue0)) == DialogResult.Yes)
             {
                 try
                 {
@@ -258,7 +258,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
                 }
                 catch (Exception ex)
                 {
-                    ErrorLogger.b(ex);
+                    ErrorLogger.ReportException(ex);
                 }
                 finally
                 {
@@ -270,7 +270,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -292,7 +292,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
         finally
         {
@@ -318,7 +318,7 @@ public class PageGridControl : BaseUserControl, IRefreshable2
         }
         catch (Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
         finally
         {

@@ -58,7 +58,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -72,7 +72,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -86,7 +86,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     private void WaitDialog_Shown(object sender, System.EventArgs e)
@@ -101,7 +101,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Exception ex)
         {
-            ErrorLogger.b(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
     /// <summary>
@@ -122,7 +122,7 @@ public class WaitDialog : BaseForm
         }
         catch (System.Threading.ThreadAbortException)
         {
-            MessageService.d(StringLookup.Resolve("", 1));
+            MessageBoxes.d(StringLookup.Resolve("", 1));
         }
         catch (System.Exception ex)
         {
@@ -134,17 +134,17 @@ public class WaitDialog : BaseForm
                     new System.Windows.Forms.MethodInvoker(
                         () =>
                         {
-                            MessageService.d(StringLookup.Resolve("", 3));
+                            MessageBoxes.d(StringLookup.Resolve("", 3));
                         }
                     )
                 );
-                ErrorLogger.a(error);
+                ErrorLogger.WriteToEventLog(error);
             }
             else
             {
                 ParentForm.Invoke(
                     new System.Windows.Forms.MethodInvoker(
-                        () => { ErrorLogger.b(error); }
+                        () => { ErrorLogger.ReportException(error); }
                     )
                 );
             }
@@ -158,7 +158,7 @@ public class WaitDialog : BaseForm
             }
             catch (System.Exception ex)
             {
-                ErrorLogger.c(ex);
+                ErrorLogger.IgnoreException(ex);
             }
         }
     }
