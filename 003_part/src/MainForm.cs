@@ -286,7 +286,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		reader.Init();
 		try
 		{
-			int num = 1;
+			int driveNumber = 1;
 			for (int i = 0; i < reader.HddCount; i++)
 			{
 				int index = i;
@@ -301,7 +301,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				{
 					this.navigator.SetHddInfo(hddInfo);
 				}
-				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
+				ModuleEntry entry = new ModuleEntry(new ContentGroup(new ModuleContent[1] { content }), Resources.Main, $"Drive {driveNumber++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
 				int added = page.Items.Count;
 				page.AddTool(entry);
@@ -354,8 +354,8 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void OnModuleListChanged(object sender, EventArgs e)
 	{
-		int num = this.moduleList.Count();
-		switch (num)
+		int count = this.moduleList.Count();
+		switch (count)
 		{
 		case 0:
 			this.logDockPanel.Text = Resources.Empty;
@@ -364,7 +364,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			this.logDockPanel.Text = Resources.CleanedFilesBeta;
 			break;
 		default:
-			this.logDockPanel.Text = string.Format(Resources.CleanedFiles, num);
+			this.logDockPanel.Text = string.Format(Resources.CleanedFiles, count);
 			break;
 		}
 	}
