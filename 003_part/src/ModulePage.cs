@@ -47,8 +47,8 @@ internal class ModulePage : RibbonPage
             if (tool.ImagePath != null)
             {
                 button.LargeGlyph = tool.ImagePath.EndsWith("ico")
-                                   ? ImageLoader.a(tool.ImagePath).ToBitmap()
-                                   : (Image) ImageLoader.b(tool.ImagePath);
+                                   ? ResourceImages.GetIcon(tool.ImagePath).ToBitmap()
+                                   : ImageLoader.GetBitmap(tool.ImagePath);
             }
             button.LargeWidth = 80;
             button.ButtonStyle = BarButtonStyle.Check;
@@ -65,15 +65,15 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.ShowErrorReport("Exception caught", ex);
+            ErrorLogger.ShowErrorReport("Exception caught", ex);
         }
     }
 
     private void AddCommandItems(ModuleEntry tool, RibbonPageGroup group)
     {
-        if (tool.Owner.c() != null && tool.Owner.c().Length == 1)
+        if (tool.Owner.GetContents() != null && tool.Owner.GetContents().Length == 1)
         {
-            ModuleContent content = tool.Owner.c()[0];
+            ModuleContent content = tool.Owner.GetContents()[0];
             if (content.Commands != null)
             {
                 foreach (CommandItem item in content.Commands)
@@ -98,8 +98,7 @@ internal class ModulePage : RibbonPage
                                               checkItem.Description = checkItem.Hint = command.Hint;
                                           });
                         refresh();
-                        command.Changed += ((s,
-                               S) => refresh());
+                        command.Changed += ((s, e) => refresh());
                     }
                     else
                     {
@@ -134,7 +133,7 @@ internal class ModulePage : RibbonPage
         }
         catch (Exception ex)
         {
-            ErrorHandler.ReportException(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
@@ -151,19 +150,14 @@ internal class ModulePage : RibbonPage
         {
             if (ex.Message.Contains("the responsibility of the client class"))
             {
-                Notifier.d(
+                MessageBoxes.c(
                     "Due to technical reasons Settings are not available when accessed through different applications. ReBound will be restarted to take effect.");
-                ErrorHandler.WriteToEventLog(ex);
+                ErrorLogger.WriteToEventLog(ex);
                 return;
             }
-            ErrorHandler.ReportException(ex);
+            ErrorLogger.ReportException(ex);
         }
     }
 
     public event EventHandler<EntryEventArgs> ToolSelected;
-
-    // The names MainForm calls them by.
-    public List<ModuleEntry> a => this.Entries;
-    public List<BarItem> bk => this.Items;
-    public void c(ModuleEntry tool) => this.RaiseToolSelected(tool);
 }
