@@ -1,7 +1,3 @@
-global using LogView = ModuleList;
-global using StateNotifier = PanelObserver;
-global using CacheSink = PanelObserver;
-global using ExtraHook = PanelObserver;
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -13,53 +9,53 @@ using HDDObserver.Implementation;
 // The other half of the main window: the hardware data source and the pages the 3-second refresh feeds from it.
 internal sealed partial class MainForm
 {
-	private static DataSource hardware;
+	private static HardwareMonitor hardware;
 
 	// The hardware monitor (made on first use) and its current snapshot, which the hardware pages are built from.
-	internal static DataSource Hardware => hardware ?? (hardware = new DataSource());
+	internal static HardwareMonitor Hardware => hardware ?? (hardware = new HardwareMonitor());
 
-	internal static DataSnapshot Data => Hardware.a();
+	internal static Snapshot Data => Hardware.TakeSnapshot();
 
-	private void d()
+	private void BindDataSource()
 	{
 		this.dataSource = Hardware;
-		ModuleContent[] contents = this.pages.SelectMany(page => page.a).SelectMany(entry => entry.f.c()).ToArray();
+		ModuleContent[] contents = this.pages.SelectMany(page => page.Entries).SelectMany(entry => entry.Owner.GetContents()).ToArray();
 		this.panelObservers = contents.OfType<ReportView>().Select(view => new PanelObserver(view.RefreshRows))
 			.Concat(contents.OfType<ProfileDetailsPanel>().Select(panel => new PanelObserver(panel.BindData))).ToArray();
 		PageDetailsControl[] details = contents.OfType<PageDetailsControl>().ToArray();
 		this.diskMonitor = new DiskMonitor(devices => Array.ForEach(details, page => page.ShowPageDetails(devices)));
 		this.dataEnabled = true;
-		this.navigator.a(this.dataSource.a());
+		this.navigator.ShowReport(this.dataSource.TakeSnapshot());
 	}
 }
 
 // A page fed by the refresh: it gets each snapshot.
 internal class PanelObserver
 {
-	private readonly Action<DataSnapshot> update;
+	private readonly Action<Snapshot> update;
 
-	public PanelObserver(Action<DataSnapshot> update)
+	public PanelObserver(Action<Snapshot> update)
 	{
 		this.update = update;
 	}
 
-	public void a(DataSnapshot snapshot) => update(snapshot);
+	public void Update(Snapshot snapshot) => update(snapshot);
 }
 
 // The storage device pages fed by the refresh: they get the snapshot's storage devices.
 internal class DiskMonitor
 {
-	private readonly Action<PageInfo[]> update;
+	private readonly Action<VideoAdapter[]> update;
 
-	public DiskMonitor(Action<PageInfo[]> update)
+	public DiskMonitor(Action<VideoAdapter[]> update)
 	{
 		this.update = update;
 	}
 
-	public void a(PageInfo[] devices) => update(devices);
+	public void Update(VideoAdapter[] devices) => update(devices);
 }
 
-// The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.c() between runs.
+// The log panel docked at the bottom of the main window: the program's notifications, kept in AppPaths.ModuleListFile() between runs.
 internal class ModuleList : Panel
 {
 	private readonly ListBox list = new ListBox { Dock = DockStyle.Fill, IntegralHeight = false, BorderStyle = BorderStyle.None };
@@ -78,15 +74,13 @@ internal class ModuleList : Panel
 		Changed?.Invoke(this, EventArgs.Empty);
 	}
 
-	public void a(EventHandler handler) => Changed += handler;
+	public void AddChangedHandler(EventHandler handler) => Changed += handler;
 
-	public void c(EventHandler handler) => HideRequested += handler;
+	public void AddHideRequestedHandler(EventHandler handler) => HideRequested += handler;
 
-	public void c() => CreateControl();
+	public int Count() => list.Items.Count;
 
-	public int g() => list.Items.Count;
-
-	public void c(string file)
+	public void Load(string file)
 	{
 		if (File.Exists(file))
 		{
@@ -95,10 +89,10 @@ internal class ModuleList : Panel
 		}
 	}
 
-	public void d(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
+	public void Save(string file) => new XElement("ModuleList", list.Items.Cast<object>().Select(item => new XElement("Item", item))).Save(file);
 }
 
-// What a drive page tells when its drive's state changes: the drive's index (a) and what was read (b).
+// What a drive page tells when its drive's state changes: the drive's index and what was read.
 internal class StateChangedArgs : EventArgs
 {
 	private readonly int index;
@@ -110,9 +104,9 @@ internal class StateChangedArgs : EventArgs
 		this.info = info;
 	}
 
-	public int a() => index;
+	public int GetIndex() => index;
 
-	public HddInfo b() => info;
+	public HddInfo GetInfo() => info;
 }
 
 // The page of one drive: its SMART readings, read again on each show, and its state changes told to the main window.
@@ -134,7 +128,7 @@ internal class DiskContent : ModuleContent
 		VisibleChanged += (s, e) => Read();
 	}
 
-	public void a(EventHandler<StateChangedArgs> handler) => StateChanged += handler;
+	public void AddStateChangedHandler(EventHandler<StateChangedArgs> handler) => StateChanged += handler;
 
 	private void Read()
 	{

@@ -65,9 +65,9 @@ public class HardwareMonitor : IDisposable
         this.monitor.d();
 
         // 各ソケットの情報（プロセッサ情報、キャッシュ情報）を取得する
-        Device[] foSocketInfo = this.ReadDevices();
+        Device[] foDeviceList = this.ReadDevices();
         // 各コアの詳細情報を取得する
-        ItemInfo[] foCoreList = this.ReadItemInfos(foSocketInfo);
+        ItemInfo[] foCoreList = this.ReadItemInfos(foDeviceList);
 
         // ソフトウェア情報を取得する
         BiosInfo foSoftwareInfo = this.ReadBiosInfo();
@@ -83,29 +83,29 @@ public class HardwareMonitor : IDisposable
 
         // システム情報を作成する
         Snapshot foSystemInfo = new Snapshot();
-        foSystemInfo.f = foSocketInfo;
-        foSystemInfo.a = foCoreList;
-        foSystemInfo.b = foSoftwareInfo;
-        foSystemInfo.c = foHardwareInfo;
-        foSystemInfo.d = foMemoryList;
-        foSystemInfo.e = foStorageList;
-        foSystemInfo.g = this.DeviceCount;
+        foSystemInfo.Devices = foDeviceList;
+        foSystemInfo.ItemInfos = foCoreList;
+        foSystemInfo.BiosInfo = foSoftwareInfo;
+        foSystemInfo.CpuInfo = foHardwareInfo;
+        foSystemInfo.Models = foMemoryList;
+        foSystemInfo.VideoAdapters = foStorageList;
+        foSystemInfo.DeviceCount = this.DeviceCount;
 
         return foSystemInfo;
     }
     private Device FindDevice(Device[] devices, DeviceType deviceType, int deviceIndex)
     {
-        int cacheMaxCount = 0;
-        foreach (Device foSocketInfo in devices)
+        int fnDeviceCount = 0;
+        foreach (Device foDevice in devices)
         {
-            if (foSocketInfo.b == deviceType)
+            if (foDevice.Kind == deviceType)
             {
-                if (cacheMaxCount == deviceIndex)
+                if (fnDeviceCount == deviceIndex)
                 {
-                    return foSocketInfo;
+                    return foDevice;
                 }
 
-                cacheMaxCount++;
+                fnDeviceCount++;
             }
         }
 
@@ -120,7 +120,7 @@ public class HardwareMonitor : IDisposable
     private ItemInfo[] ReadItemInfos(Device[] devices)
     {
         int count = this.monitor.f();
-        ItemInfo[] fiSocketCount = new ItemInfo[count];
+        ItemInfo[] foProcessorList = new ItemInfo[count];
 
         for (int fnSocketIndex = 0; fnSocketIndex < count; fnSocketIndex++)
         {
@@ -158,19 +158,19 @@ public class HardwareMonitor : IDisposable
             foProcessorInfo.Aliases = this.GetConfigNames(fnSocketIndex);
 
             // キャッシュ情報を作成する
-            int fnCacheCount = this.monitor.c(fnSocketIndex);
-            foProcessorInfo.Parts = new Item[fnCacheCount];
-            for (int fnCacheIndex = 0; fnCacheIndex < fnCacheCount; fnCacheIndex++)
+            int fnCpuCount = this.monitor.c(fnSocketIndex);
+            foProcessorInfo.Parts = new Item[fnCpuCount];
+            for (int fnCpuIndex = 0; fnCpuIndex < fnCpuCount; fnCpuIndex++)
             {
-                Item foCacheInfo = new Item();
-                foCacheInfo.b = (float)((int)(this.monitor.c(fnSocketIndex, fnCacheIndex) * 10.0 + 0.5) / 10.0);
-                foCacheInfo.c = this.monitor.d(fnSocketIndex, fnCacheIndex);
-                foProcessorInfo.Parts[fnCacheIndex] = foCacheInfo;
+                Item foCpuInfo = new Item();
+                foCpuInfo.Clock = (float)((int)(this.monitor.c(fnSocketIndex, fnCpuIndex) * 10.0 + 0.5) / 10.0);
+                foCpuInfo.Core = this.monitor.d(fnSocketIndex, fnCpuIndex);
+                foProcessorInfo.Parts[fnCpuIndex] = foCpuInfo;
 
-                Row foSocketInfo = this.FindSensor(devices, DeviceType.Memory, fnSocketIndex, SensorType.Current, fnCacheIndex);
-                if (foSocketInfo != null)
+                Row foSensor = this.FindSensor(devices, DeviceType.Memory, fnSocketIndex, SensorType.Current, fnCpuIndex);
+                if (foSensor != null)
                 {
-                    foProcessorInfo.Parts[fnCacheIndex].d = foSocketInfo;
+                    foProcessorInfo.Parts[fnCpuIndex].Sensor = foSensor;
                 }
             }
             foProcessorInfo.Width = (int)(this.monitor.g() * 10.0 + 0.5) / 10f;
@@ -193,25 +193,25 @@ public class HardwareMonitor : IDisposable
 
 
 
-            fiSocketCount[fnSocketIndex] = foProcessorInfo;
+            foProcessorList[fnSocketIndex] = foProcessorInfo;
         }
-        return fiSocketCount;
+        return foProcessorList;
     }
     public Row FindSensor(Device[] devices, DeviceType deviceType, int deviceIndex, SensorType sensorType, int sensorIndex)
     {
-        Device socket = this.FindDevice(devices, deviceType, deviceIndex);
-        if (socket == null) { return null; }
+        Device device = this.FindDevice(devices, deviceType, deviceIndex);
+        if (device == null) { return null; }
 
-        int fnCacheCount = 0;
-        foreach (Row foCacheInfo in socket.e)
+        int fnSensorCount = 0;
+        foreach (Row foSensor in device.Rows)
         {
-            if (foCacheInfo.h == sensorType)
+            if (foSensor.Kind == sensorType)
             {
-                if (fnCacheCount == sensorIndex)
+                if (fnSensorCount == sensorIndex)
                 {
-                    return foCacheInfo;
+                    return foSensor;
                 }
-                fnCacheCount++;
+                fnSensorCount++;
             }
         }
         return null;
@@ -242,10 +242,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Low
+                    Kind = EventKind.Low
                 });
             }
 
@@ -258,10 +258,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.High
+                    Kind = EventKind.High
                 });
             }
 
@@ -274,10 +274,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Critical
+                    Kind = EventKind.Critical
                 });
             }
 
@@ -290,10 +290,10 @@ public class HardwareMonitor : IDisposable
                 {
                     b = fnValue,
                     a = fnCache,
-                    c = fnCoreIndex,
+                    Core = fnCoreIndex,
                     d = fnDetail1,
                     e = fnDetail2,
-                    f = EventKind.Shutdown
+                    Kind = EventKind.Shutdown
                 });
             }
         }
@@ -441,27 +441,27 @@ public class HardwareMonitor : IDisposable
     {
         BiosInfo foSoftwareInfo = new BiosInfo
         {
-            a = this.monitor.mt(),
-            b = this.monitor.mu(),
-            c = this.monitor.mv(),
+            Name = this.monitor.mt(),
+            Version = this.monitor.mu(),
+            Type = this.monitor.mv(),
             d = this.monitor.mw(),
-            e = this.monitor.r(),
-            f = this.monitor.s(),
-            g = this.monitor.t(),
-            h = this.monitor.u(),
-            i = this.monitor.v()
+            UsedMemory = this.monitor.r(),
+            TotalMemory = this.monitor.s(),
+            ExistingMemory = this.monitor.t(),
+            Os = this.monitor.u(),
+            OsVersion = this.monitor.v()
         };
 
 
         string fcMicroCodeRevision = this.monitor.w();
         if (!String.IsNullOrEmpty(fcMicroCodeRevision))
         {
-            foSoftwareInfo.i += StringDecoder.Decode("", 6) + fcMicroCodeRevision;
+            foSoftwareInfo.OsVersion += StringDecoder.Decode("", 6) + fcMicroCodeRevision;
         }
 
-        foSoftwareInfo.j = this.monitor.x();
-        foSoftwareInfo.k = this.monitor.y();
-        foSoftwareInfo.l = this.monitor.z();
+        foSoftwareInfo.Resolution1 = this.monitor.x();
+        foSoftwareInfo.Resolution2 = this.monitor.y();
+        foSoftwareInfo.Graphics = this.monitor.z();
         try
         {
             int fnOsType = 4;
@@ -585,14 +585,14 @@ public class HardwareMonitor : IDisposable
         float timing2 = this.monitor.mv(index);
         float timing3 = this.monitor.mw(index);
         float timing4 = this.monitor.mx(index);
-        int x = this.monitor.na(index);
+        int fnEntryCount = this.monitor.na(index);
         List<Model.Part> lstJedec = new List<Model.Part>();
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             float frequency = NativeMonitor.f8;
             float cas = NativeMonitor.f8;
             float scale = NativeMonitor.f8;
-            this.monitor.a(index, fnModuleIndex, ref frequency, ref cas, ref scale);
+            this.monitor.a(index, fnEntryIndex, ref frequency, ref cas, ref scale);
 
             if (this.monitor.a(frequency))
             {
@@ -614,10 +614,10 @@ public class HardwareMonitor : IDisposable
     private Model.Part[] ReadAmdParts(int index)
     {
         int calculaterNumber = 0;
-        int x = this.monitor.a(index, ref calculaterNumber);
+        int fnEntryCount = this.monitor.a(index, ref calculaterNumber);
 
         List<Model.Part> lstSPDAmd = new List<Model.Part>();
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             float frequencyOrInterval = NativeMonitor.f8;
             float tCAS = NativeMonitor.f8;
@@ -629,7 +629,7 @@ public class HardwareMonitor : IDisposable
 
             this.monitor.a(
                     index,
-                    fnModuleIndex,
+                    fnEntryIndex,
                     ref frequencyOrInterval,
                     ref tCAS,
                     ref tCWL,
@@ -658,7 +658,7 @@ public class HardwareMonitor : IDisposable
     private Model.Part[] ReadDdr5Parts(int index)
     {
         int fnOption = 0;
-        int x = this.monitor.b(index, ref fnOption);
+        int fnEntryCount = this.monitor.b(index, ref fnOption);
 
         List<Model.Part> lstDdr5Spd = new List<Model.Part>();
         int fnMultiplier = NativeMonitor.f7;
@@ -668,11 +668,11 @@ public class HardwareMonitor : IDisposable
         float cas = NativeMonitor.f8;
         float tras = NativeMonitor.f8;
         float tmpRLmEtc = NativeMonitor.f8;
-        for (int fnModuleIndex = 0; fnModuleIndex < x; fnModuleIndex++)
+        for (int fnEntryIndex = 0; fnEntryIndex < fnEntryCount; fnEntryIndex++)
         {
             this.monitor.a(
                     index,
-                    fnModuleIndex,
+                    fnEntryIndex,
                     ref frequencyOrInterval,
                     ref cas,
                     ref trcd,
@@ -680,13 +680,13 @@ public class HardwareMonitor : IDisposable
                     ref fnMultiplier,
                     ref tras);
 
-            for (int fnPeriodIndex = 0; fnPeriodIndex < this.monitor.f(index, fnModuleIndex); fnPeriodIndex++)
+            for (int fnPeriodIndex = 0; fnPeriodIndex < this.monitor.f(index, fnEntryIndex); fnPeriodIndex++)
             {
                 float frequency = 0f;
                 float tras2 = NativeMonitor.f8;
                 this.monitor.a(
                         index,
-                        fnModuleIndex,
+                        fnEntryIndex,
                         fnPeriodIndex,
                         ref frequency,
                         ref tras2);
@@ -721,40 +721,40 @@ public class HardwareMonitor : IDisposable
         {
             VideoAdapter foStorageInfo = new VideoAdapter
             {
-                a = this.monitor.nc(fnStorageIndex),
+                Name = this.monitor.nc(fnStorageIndex),
                 b = this.monitor.aa(fnStorageIndex)
             };
             float fnLinkSpeedGbps = this.monitor.ad(fnStorageIndex);
             if (fnLinkSpeedGbps <= 0f)
             {
-                foStorageInfo.c = null;
+                foStorageInfo.LinkSpeed = null;
             }
             else if (fnLinkSpeedGbps < 0.1f)
             {
                 float fnLinkSpeedMbps = fnLinkSpeedGbps * 1000f;
-                foStorageInfo.c = System.Convert.ToString((int)(fnLinkSpeedMbps + 0.5f)) + StringDecoder.Decode("", 1);
+                foStorageInfo.LinkSpeed = System.Convert.ToString((int)(fnLinkSpeedMbps + 0.5f)) + StringDecoder.Decode("", 1);
             }
             else
             {
-                foStorageInfo.c = System.Convert.ToString(fnLinkSpeedGbps) + StringDecoder.Decode("", 7);
+                foStorageInfo.LinkSpeed = System.Convert.ToString(fnLinkSpeedGbps) + StringDecoder.Decode("", 7);
             }
             int portNumber = 0;
             if (this.monitor.d(fnStorageIndex, ref portNumber))
             {
                 foStorageInfo.d = portNumber;
             }
-            foStorageInfo.e = this.GetMediumType(fnStorageIndex);
+            foStorageInfo.MediumType = this.GetMediumType(fnStorageIndex);
 
             int remainingStorageLifePercentage = NativeMonitor.f7;
             if (this.monitor.e(fnStorageIndex, ref remainingStorageLifePercentage) && this.monitor.a(remainingStorageLifePercentage))
             {
-                foStorageInfo.f = remainingStorageLifePercentage;
+                foStorageInfo.RemainingLife = remainingStorageLifePercentage;
             }
-            foStorageInfo.g = this.ReadTimings(fnStorageIndex);
-            foStorageInfo.h = this.monitor.ac(fnStorageIndex);
-            foStorageInfo.i = this.monitor.h(fnStorageIndex, 0);
-            foStorageInfo.j = this.monitor.h(fnStorageIndex, 7);
-            foStorageInfo.k = this.monitor.h(fnStorageIndex, 4);
+            foStorageInfo.Partitions = this.ReadPartitions(fnStorageIndex);
+            foStorageInfo.ActivePartition = this.monitor.ac(fnStorageIndex);
+            foStorageInfo.Temperature = this.monitor.h(fnStorageIndex, 0);
+            foStorageInfo.SecondTemperature = this.monitor.h(fnStorageIndex, 7);
+            foStorageInfo.ThirdTemperature = this.monitor.h(fnStorageIndex, 4);
             foStorageInfo.l = this.monitor.ae(fnStorageIndex);
             foStorageInfo.m = this.monitor.af(fnStorageIndex);
             foStorageInfo.n = this.monitor.af();
@@ -763,32 +763,32 @@ public class HardwareMonitor : IDisposable
             int fnIOMode = -1;
             if (this.monitor.b(fnStorageIndex, ref fnSlotMode, ref fnIOMode))
             {
-                foStorageInfo.p = fnSlotMode;
-                foStorageInfo.q = fnIOMode;
+                foStorageInfo.SlotMode = fnSlotMode;
+                foStorageInfo.IOMode = fnIOMode;
             }
             foStorageList[fnStorageIndex] = foStorageInfo;
         }
         return foStorageList;
     }
 
-    private VideoAdapter.VideoTiming[] ReadTimings(int index)
+    private VideoAdapter.SubPageInfo[] ReadPartitions(int index)
     {
-        int fnStorageCount = this.monitor.ab(index);
-        VideoAdapter.VideoTiming[] foPartitionList = new VideoAdapter.VideoTiming[fnStorageCount];
+        int fnPartitionCount = this.monitor.ab(index);
+        VideoAdapter.SubPageInfo[] foPartitionList = new VideoAdapter.SubPageInfo[fnPartitionCount];
 
-        for (int fnStorageIndex = 0; fnStorageIndex < fnStorageCount; fnStorageIndex++)
+        for (int fnPartitionIndex = 0; fnPartitionIndex < fnPartitionCount; fnPartitionIndex++)
         {
-            VideoAdapter.VideoTiming foPartitionInfo = new VideoAdapter.VideoTiming
+            VideoAdapter.SubPageInfo foPartitionInfo = new VideoAdapter.SubPageInfo
             {
-                a = this.monitor.g(index, fnStorageIndex),
-                b = this.monitor.b(index, fnStorageIndex, 0),
-                c = this.monitor.b(index, fnStorageIndex, 7),
-                d = this.monitor.b(index, fnStorageIndex, 4),
-                e = this.monitor.c(index, fnStorageIndex, 0),
-                f = this.monitor.c(index, fnStorageIndex, 7),
-                g = this.monitor.c(index, fnStorageIndex, 4)
+                Name = this.monitor.g(index, fnPartitionIndex),
+                PathText = this.monitor.b(index, fnPartitionIndex, 0),
+                ModelText = this.monitor.b(index, fnPartitionIndex, 7),
+                d = this.monitor.b(index, fnPartitionIndex, 4),
+                FirstValue = this.monitor.c(index, fnPartitionIndex, 0),
+                SecondValue = this.monitor.c(index, fnPartitionIndex, 7),
+                ThirdValue = this.monitor.c(index, fnPartitionIndex, 4)
             };
-            foPartitionList[fnStorageIndex] = foPartitionInfo;
+            foPartitionList[fnPartitionIndex] = foPartitionInfo;
         }
         return foPartitionList;
     }
@@ -821,22 +821,22 @@ public class HardwareMonitor : IDisposable
 
     private void FillRowDetails(Device[] devices)
     {
-        foreach (Device foSocketInfo in devices)
+        foreach (Device foDevice in devices)
         {
-            foreach (Row foCacheInfo in foSocketInfo.e)
+            foreach (Row foSensor in foDevice.Rows)
             {
                 string fcName = "";
                 int fnValue = 0;
                 float fnValue1 = 0f;
                 float fnValue2 = 0f;
                 float fnValue3 = 0f;
-                bool flag = this.monitor.a(foSocketInfo.c, foCacheInfo.b, (int)foCacheInfo.h, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
+                bool flag = this.monitor.a(foDevice.Index, foSensor.Index, (int)foSensor.Kind, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
                 if (flag)
                 {
-                    foCacheInfo.d = fnValue;
-                    foCacheInfo.e = fnValue1;
-                    foCacheInfo.f = fnValue2;
-                    foCacheInfo.g = fnValue3;
+                    foSensor.Value = fnValue;
+                    foSensor.Current = fnValue1;
+                    foSensor.Min = fnValue2;
+                    foSensor.Max = fnValue3;
                 }
             }
         }
@@ -844,68 +844,68 @@ public class HardwareMonitor : IDisposable
 
     private Row[] ReadRows(int index)
     {
-        List<Row> lstCache = new List<Row>();
+        List<Row> lstSensor = new List<Row>();
 
         // キャッシュ情報を作成する
         Array arrcType = Enum.GetValues(typeof(SensorType));
         foreach (SensorType type in arrcType)
-            for (int cacheCount = this.monitor.i(index, (int)type),
-                     fnCacheIndex = 0; fnCacheIndex < cacheCount; fnCacheIndex++)
+            for (int fnSensorCount = this.monitor.i(index, (int)type),
+                     fnSensorIndex = 0; fnSensorIndex < fnSensorCount; fnSensorIndex++)
             {
                 string fcName = "";
                 int fnValue = 0;
                 float fnValue1 = 0f;
                 float fnValue2 = 0f;
                 float fnValue3 = 0f;
-                bool flag = this.monitor.a(index, fnCacheIndex, (int)type, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
+                bool flag = this.monitor.a(index, fnSensorIndex, (int)type, ref fcName, ref fnValue, ref fnValue1, ref fnValue2, ref fnValue3);
                 if (flag)
                 {
-                    Row foCacheInfo = new Row
+                    Row foSensor = new Row
                     {
-                        a = fcName,
-                        b = fnCacheIndex,
-                        c = index,
-                        d = fnValue,
-                        e = fnValue1,
-                        f = fnValue2,
-                        g = fnValue3,
-                        h = type
+                        Name = fcName,
+                        Index = fnSensorIndex,
+                        DeviceIndex = index,
+                        Value = fnValue,
+                        Current = fnValue1,
+                        Min = fnValue2,
+                        Max = fnValue3,
+                        Kind = type
                     };
-                    lstCache.Add(foCacheInfo);
+                    lstSensor.Add(foSensor);
                 }
             }
-        return lstCache.ToArray();
+        return lstSensor.ToArray();
     }
 
     private Device[] ReadDevices()
     {
         // ソケット数分ループする
-        List<Device> lstSocket = new List<Device>();
-        int fnSocketCount = this.monitor.ah();
-        for (int fnSocketIndex = 0; fnSocketIndex < fnSocketCount; fnSocketIndex++)
+        List<Device> lstDevice = new List<Device>();
+        int fnDeviceCount = this.monitor.ah();
+        for (int fnDeviceIndex = 0; fnDeviceIndex < fnDeviceCount; fnDeviceIndex++)
         {
             // キャッシュ情報を取得する
-            string fcName = this.monitor.ag(fnSocketIndex);
-            int fnType = this.monitor.ah(fnSocketIndex);
-            int fnCount = this.monitor.ai(fnSocketIndex);
+            string fcName = this.monitor.ag(fnDeviceIndex);
+            int fnType = this.monitor.ah(fnDeviceIndex);
+            int fnCount = this.monitor.ai(fnDeviceIndex);
 
-            Row[] foCacheList = this.ReadRows(fnSocketIndex);
-            if (foCacheList.Length > 0)
+            Row[] foSensorList = this.ReadRows(fnDeviceIndex);
+            if (foSensorList.Length > 0)
             {
                 // 各ソケットで使われているキャッシュ情報を作成する
-                lstSocket.Add(new Device()
+                lstDevice.Add(new Device()
                 {
-                    a = fcName,
-                    b = (DeviceType)fnType,
-                    c = fnSocketIndex,
+                    Name = fcName,
+                    Kind = (DeviceType)fnType,
+                    Index = fnDeviceIndex,
                     d = fnCount,
-                    e = foCacheList
+                    Rows = foSensorList
                 });
             }
         }
-        Device[] foSocketInfo = lstSocket.ToArray();
-        this.FillRowDetails(foSocketInfo);
-        return foSocketInfo;
+        Device[] foDeviceList = lstDevice.ToArray();
+        this.FillRowDetails(foDeviceList);
+        return foDeviceList;
     }
 
     #endregion

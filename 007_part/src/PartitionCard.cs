@@ -5,7 +5,7 @@ using DevExpress.XtraEditors;
 
 public class PartitionCard : LinkLabelPanel
 {
-    private PartitionInfo driveInfo;
+    private VideoAdapter.SubPageInfo driveInfo;
 
     private IContainer components;
 
@@ -16,13 +16,13 @@ public class PartitionCard : LinkLabelPanel
     public PartitionCard()
     {
         this.InitializeComponent();
-        this.Thumbnail = (Image)ImageLoader.Load(StringLookup.Resolve(
+        this.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             8
         ));
     }
 
-    public void ShowDetails(PartitionInfo drive, DetailEventArgs performance)
+    public void ShowDetails(VideoAdapter.SubPageInfo drive, VideoAdapter performance)
     {
         this.driveInfo = drive;
         if (this.driveInfo == null)
@@ -32,16 +32,16 @@ public class PartitionCard : LinkLabelPanel
         this.modelLabel.Visible = true;
         this.pathLabel.Visible = true;
         base.IsReady =
-            this.driveInfo.GetTitle();
-        this.pathLabel.Text = this.driveInfo.GetPathText();
-        this.modelLabel.Text = this.driveInfo.GetModelText();
+            this.driveInfo.Name;
+        this.pathLabel.Text = this.driveInfo.PathText;
+        this.modelLabel.Text = this.driveInfo.ModelText;
         this.pathLabel.Text +=
             string.Format(
                 StringLookup.Resolve(
                     "u9\"/sx",
                     1
                 ),
-                performance.GetSpeed()
+                performance.LinkSpeed
             );
     }
 
