@@ -4,32 +4,32 @@ Public Class RegistryFlagTweakOne
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0),
                        RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value,
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value,
                        RegistryView.Registry32)
         End Set
     End Property
@@ -39,32 +39,32 @@ Public Class RegistryFlagTweakTwo
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -74,32 +74,32 @@ Public Class RegistryFlagTweakThree
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -109,32 +109,32 @@ Public Class RegistryFlagTweakFour
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 0),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -144,32 +144,32 @@ Public Class RegistryFlagTweakFive
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -179,32 +179,32 @@ Public Class RegistryFlagTweakSix
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 7)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -214,32 +214,32 @@ Public Class RegistryFlagTweakSeven
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 2)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -249,32 +249,32 @@ Public Class RegistryFlagTweakEight
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 5)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -284,32 +284,32 @@ Public Class RegistryFlagTweakNine
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -319,21 +319,21 @@ Public Class LaunchProgramEight
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -346,21 +346,21 @@ Public Class LaunchProgramThree
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -373,21 +373,21 @@ Public Class LaunchProgramTwo
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 1)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -400,21 +400,21 @@ Public Class LaunchProgramOne
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -427,21 +427,21 @@ Public Class LaunchProgramSeven
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
@@ -454,32 +454,32 @@ Public Class RegistryFlagTweakTen
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 3)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -489,32 +489,32 @@ Public Class RegistryFlagTweakEleven
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 0)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 0),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -524,32 +524,32 @@ Public Class RegistryFlagTweakTwelve
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 6)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 1),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 7),
                            Value, RegistryView.Registry32)
         End Set
     End Property
@@ -559,32 +559,32 @@ Public Class RegistryFlagTweakThirteen
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
 
-    Private _key As String
+    Private _description As String
 
-    ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return _
                 StringTable.GetString("", 8)
         End Get
     End Property
 
-    Property Key As String Implements Interfaces.ITweaker.Description
+    Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _key
+            Return _description
         End Get
         Private Set(value As String)
-            _key = value
+            _description = value
         End Set
     End Property
 
     Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return _
-                RegistryHelper.ReadBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6),
+                RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6),
                            RegistryView.Registry32)
         End Get
         Set(Value As Boolean)
-            RegistryHelper.WriteBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 8),
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 8),
                            Value, RegistryView.Registry32)
         End Set
     End Property

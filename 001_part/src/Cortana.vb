@@ -3,29 +3,29 @@ Imports Interfaces
 
 Public Class LocalMachineFlagTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -33,29 +33,29 @@ End Class
 
 Public Class LocalMachineValueTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -63,29 +63,29 @@ End Class
 
 Public Class LocalMachineStateTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -93,29 +93,29 @@ End Class
 
 Public Class LocalMachineToggleTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -123,29 +123,29 @@ End Class
 
 Public Class ValueCheckTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -153,32 +153,32 @@ End Class
 
 Public Class ByteFlagTweak : Implements IBooleanTweaker
 
-    Private _identifier As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Public Property Identifier As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _identifier
+            Return _description
         End Get
         Private Set(value As String)
-            _identifier = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim data() As Byte = RegistryHelper.b(Of Byte())(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 4), RegistryView.Registry32)
+            Dim data() As Byte = RegistryHelper.GetValue(Of Byte())(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 4), RegistryView.Registry32)
             Return data(0) = 23
         End Get
         Set(value As Boolean)
             Dim bytes() As Byte
             bytes = {CType(If(value = True, 23, 0), Byte), 0, 0, 0}
-            RegistryHelper.a(Of Byte())(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), bytes, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Byte())(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), bytes, RegistryView.Registry32)
         End Set
     End Property
 

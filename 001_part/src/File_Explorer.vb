@@ -5,28 +5,28 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweak012
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), value, RegistryView.Default)
         End Set
     End Property
 
@@ -35,28 +35,28 @@ End Class
 Public Class RegistryToggleTweak022
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), StringTable.a("", 0), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), value, StringTable.a("", 2), StringTable.a("", 0), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), value, StringTable.GetString("", 2), StringTable.GetString("", 0), RegistryView.Default)
         End Set
     End Property
 
@@ -65,28 +65,28 @@ End Class
 Public Class RegistryToggleTweak032
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -95,28 +95,28 @@ End Class
 Public Class RegistryToggleTweak042
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -125,28 +125,28 @@ End Class
 Public Class RegistryToggleTweak052
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -155,28 +155,28 @@ End Class
 Public Class RegistryToggleTweak062
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 6), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 6), StringTable.GetString("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), value, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Default)
         End Set
     End Property
 
@@ -185,28 +185,28 @@ End Class
 Public Class RegistryToggleTweak072
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 7), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 7), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 5), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 5), value, RegistryView.Default)
         End Set
     End Property
 
@@ -215,28 +215,28 @@ End Class
 Public Class RegistryToggleTweak082
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 
@@ -245,33 +245,33 @@ End Class
 Public Class RegistryToggleTweak092
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return Not RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), RegistryView.Default)
+            Return Not RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Default) Then
-                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 6), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), If(value = True, 2, 1), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), If(value = True, 2, 1), RegistryView.Default)
 
         End Set
     End Property
@@ -281,33 +281,33 @@ End Class
 Public Class RegistryToggleTweak102
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
 
-            If RegistryHelper.b(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 0), RegistryView.Default) Then
-                RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 2), 3, RegistryView.Default)
+            If RegistryHelper.ValueExists(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 0), RegistryView.Default) Then
+                RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.a(Of Integer)(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), If(value = True, 0, 2), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), If(value = True, 0, 2), RegistryView.Default)
 
         End Set
     End Property
@@ -317,28 +317,28 @@ End Class
 Public Class RegistryToggleTweak112
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 1), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 1), value, RegistryView.Default)
         End Set
     End Property
 
@@ -347,28 +347,28 @@ End Class
 Public Class RegistryToggleTweak122
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 4), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 4), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 7), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 7), value, RegistryView.Default)
         End Set
     End Property
 
@@ -377,28 +377,28 @@ End Class
 Public Class RegistryToggleTweak132
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 3), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 3), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), value, RegistryView.Default)
         End Set
     End Property
 
@@ -407,28 +407,28 @@ End Class
 Public Class RegistryToggleTweak142
     Implements Interfaces.IBooleanTweaker
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Private _statusText As String
-    Public Property StatusText As String Implements Interfaces.ITweaker.Description
+    Private _description As String
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _statusText
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _statusText = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), RegistryView.Default)
+            Return RegistryHelper.GetBoolean(Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), RegistryView.Default)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 4), value, RegistryView.Default)
+            RegistryHelper.SetBoolean(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 4), value, RegistryView.Default)
         End Set
     End Property
 

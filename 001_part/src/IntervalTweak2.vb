@@ -16,14 +16,14 @@ Public Class IntervalTweak2
 
 	Public Property Interval() As Integer Implements IIntervalSelecter.Interval
 		Get
-			Return Convert.ToInt32(RegistryHelper2.ReadValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", 20000))
+			Return Convert.ToInt32(RegistryHelper2.GetValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", 20000))
 		End Get
 		Set(value As Integer)
-			RegistryHelper2.WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", value, Microsoft.Win32.RegistryValueKind.String)
+			RegistryHelper2.SetValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\Desktop", "HungAppTimeout", value, Microsoft.Win32.RegistryValueKind.String)
 		End Set
 	End Property
 
-	Public ReadOnly Property DefaultInterval() As Integer Implements IIntervalSelecter.Maximum
+	Public ReadOnly Property Maximum() As Integer Implements IIntervalSelecter.Maximum
 		Get
 			Return 20000
 		End Get
@@ -35,7 +35,7 @@ Public Class IntervalTweak2
 		End Get
 	End Property
 
-	Public ReadOnly Property FallbackInterval() As Integer Implements IIntervalSelecter.Increment
+	Public ReadOnly Property Increment() As Integer Implements IIntervalSelecter.Increment
 		Get
 			Return 2000
 		End Get

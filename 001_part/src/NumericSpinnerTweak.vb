@@ -1,7 +1,7 @@
 Public Class NumericSpinnerTweak
     Implements Interfaces.IUpDownBooleanComponent, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -19,7 +19,7 @@ Public Class NumericSpinnerTweak
         End Get
     End Property
 
-    Public ReadOnly Property DefaultValue As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
+    Public ReadOnly Property MaxValue As Integer Implements Interfaces.IUpDownBooleanComponent.MaxValue
         Get
             Return 0
         End Get
@@ -34,7 +34,7 @@ Public Class NumericSpinnerTweak
         End Set
     End Property
 
-    Public ReadOnly Property [Step] As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
+    Public ReadOnly Property BooleanValue As Integer Implements Interfaces.IUpDownBooleanComponent.BooleanValue
         Get
             Return 0
         End Get

@@ -3,29 +3,29 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweak11
     Implements Interfaces.IBooleanTweaker
 
-    Private _status As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Status As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _status
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _status = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

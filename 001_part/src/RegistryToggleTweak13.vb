@@ -3,29 +3,29 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweak13
     Implements Interfaces.IBooleanTweaker
 
-    Private _status As String
+    Private _description As String
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Public Property Status As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _status
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _status = value
+            _description = value
         End Set
     End Property
 
     Public Property IsEnabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

@@ -3,29 +3,29 @@ Imports Microsoft.Win32
 Public Class RegistryToggleTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Private _CurrentValue As String
+    Private _description As String
 
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public Property CurrentValue As String Implements Interfaces.ITweaker.Description
+    Public Property Description As String Implements Interfaces.ITweaker.Description
         Get
-            Return _CurrentValue
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _CurrentValue = value
+            _description = value
         End Set
     End Property
 
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.SetFlag(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

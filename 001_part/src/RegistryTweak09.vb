@@ -3,28 +3,28 @@ Imports Interfaces
 
 Public Class RegistryTweak09
     Implements IBooleanTweaker, ITweaker
-    Private _summary As String
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Private _description As String
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public Property Summary As String Implements ITweaker.Description
+    Public Property Description As String Implements ITweaker.Description
         Get
-            Return _summary
+            Return _description
         End Get
         Private Set(ByVal value As String)
-            _summary = value
+            _description = value
         End Set
     End Property
 
     Public Property Enabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 1), StringTable.a("", 1), RegistryView.Registry64)
+            Return RegistryHelper.GetFlag(Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 1), StringTable.GetString("", 1), RegistryView.Registry64)
         End Get
         Set(ByVal value As Boolean)
-            RegistryHelper.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), value, StringTable.a("", 1), RegistryView.Registry64)
+            RegistryHelper.SetFlag(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), value, StringTable.GetString("", 1), RegistryView.Registry64)
         End Set
     End Property
 End Class

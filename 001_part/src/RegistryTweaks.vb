@@ -2,13 +2,13 @@ Imports Interfaces
 Imports Microsoft.Win32
 
 Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Save Path"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -16,25 +16,25 @@ Public Class CurrentUserRegistryToggle : Inherits RegistryTweakBase : Implements
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\Shell\Bags\AllFolders\Shell", "FolderType", value)
 		End Set
 	End Property
 End Class
 
 
 Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Save Files' State"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -42,24 +42,24 @@ Public Class CurrentUserRegistryValueToggle : Inherits RegistryTweakBase : Imple
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Classes\Local Settings\Software\Microsoft\Windows\CurrentVersion\Explorer\Modules\GlobalSettings\Sizer", "PersistBrowsers", value)
 		End Set
 	End Property
 End Class
 
 Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Aero Peek"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -67,24 +67,24 @@ Public Class CurrentUserRegistryFlagToggle : Inherits RegistryTweakBase : Implem
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
 		End Set
 	End Property
 End Class
 
 Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Implements IBooleanTweaker
-	Public ReadOnly Property Caption As String Implements ITweaker.Name
+	Public ReadOnly Property Name As String Implements ITweaker.Name
 		Get
 			Return "Aero Fade"
 		End Get
 	End Property
 
-	Public ReadOnly Property Note As String Implements ITweaker.Description
+	Public ReadOnly Property Description As String Implements ITweaker.Description
 		Get
 			Return Nothing
 		End Get
@@ -92,12 +92,12 @@ Public Class CurrentUserRegistryOptionToggle : Inherits RegistryTweakBase : Impl
 
 	Public Property Enabled As Boolean Implements IBooleanTweaker.Value
 		Get
-			CurrentRoot = Registry.CurrentUser
-			Return RegistryBoolHelper.GetValueFromRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
+			CurrentRegKey = Registry.CurrentUser
+			Return RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking")
 		End Get
 		Set(value As Boolean)
-			CurrentRoot = Registry.CurrentUser
-			RegistryBoolHelper.SetValueInRegistry("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
+			CurrentRegKey = Registry.CurrentUser
+			RegistryBoolHelper.Flag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisallowShaking", value)
 		End Set
 	End Property
 End Class

@@ -3,13 +3,13 @@ Imports Microsoft.Win32
 Public Class UserTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -17,13 +17,13 @@ Public Class UserTweakOne
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -32,13 +32,13 @@ End Class
 Public Class UserTweakTwo
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -46,13 +46,13 @@ Public Class UserTweakTwo
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 2), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 2), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 6), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 6), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -61,13 +61,13 @@ End Class
 Public Class MachineTweakOne
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -75,13 +75,13 @@ Public Class MachineTweakOne
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 4), 1, False)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), 1, False)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 7), 0, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -90,13 +90,13 @@ End Class
 Public Class UserTweakThree
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -104,13 +104,13 @@ Public Class UserTweakThree
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 6), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 6), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -119,13 +119,13 @@ End Class
 Public Class UserTweakFour
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -133,13 +133,13 @@ Public Class UserTweakFour
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 8), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 8), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -148,13 +148,13 @@ End Class
 Public Class UserTweakFive
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -162,13 +162,13 @@ Public Class UserTweakFive
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 4), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 4), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -177,13 +177,13 @@ End Class
 Public Class UserTweakSix
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -191,13 +191,13 @@ Public Class UserTweakSix
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -206,13 +206,13 @@ End Class
 Public Class MachineTweakTwo
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -220,13 +220,13 @@ Public Class MachineTweakTwo
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 7), 0, False)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), 0, False)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), 1, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -3,13 +3,13 @@ Imports Microsoft.Win32
 Public Class UserTweakSeven
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -17,13 +17,13 @@ Public Class UserTweakSeven
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 8), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 8), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 5), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 5), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 0), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -32,13 +32,13 @@ End Class
 Public Class UserTweakEight
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -46,13 +46,13 @@ Public Class UserTweakEight
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 7), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 7), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 7), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 7), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -62,13 +62,13 @@ End Class
 Public Class VistaMachineTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -76,13 +76,13 @@ Public Class VistaMachineTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 6), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 6), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 5), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 5), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -91,13 +91,13 @@ End Class
 Public Class UserTweakNine
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -105,13 +105,13 @@ Public Class UserTweakNine
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 0), StringTable.a("", 7), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 0), StringTable.GetString("", 7), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 2), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 2), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 2), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -120,13 +120,13 @@ End Class
 Public Class UserTweakTen
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -134,13 +134,13 @@ Public Class UserTweakTen
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 3), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 1), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 1), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -149,13 +149,13 @@ End Class
 Public Class UserTweakEleven
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
-    Public ReadOnly Property Notes() As String Implements Interfaces.ITweaker.Description
+    Public ReadOnly Property Description() As String Implements Interfaces.ITweaker.Description
         Get
             Return Nothing
         End Get
@@ -163,13 +163,13 @@ Public Class UserTweakEleven
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 3), 0, True)
+            Return RegistryHelper2.CheckValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 3), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), 1, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 8), 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper2.a(Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 4), 0, RegistryValueKind.DWord)
+                RegistryHelper2.SetValue(Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 4), 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

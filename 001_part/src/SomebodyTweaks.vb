@@ -2,9 +2,9 @@ Imports Microsoft.Win32
 Public Class ShellStartMenuLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -14,13 +14,13 @@ Public Class ShellStartMenuLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 2),
-                .Parameters = StringTable.a("", 7),
+                .File = StringTable.GetString("", 2),
+                .Parameters = StringTable.GetString("", 7),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -30,9 +30,9 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaStartMenuLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 5)
+            Return StringTable.GetString("", 5)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -42,13 +42,13 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
-                .Parameters = StringTable.a("", 4),
+                .File = StringTable.GetString("", 1),
+                .Parameters = StringTable.GetString("", 4),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -58,9 +58,9 @@ End Class
 Public Class ShellDesktopLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -70,12 +70,12 @@ Public Class ShellDesktopLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 4),
+                .File = StringTable.GetString("", 4),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -86,9 +86,9 @@ End Class
 Public Class ShellRecycleLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -98,12 +98,12 @@ Public Class ShellRecycleLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -114,9 +114,9 @@ End Class
 Public Class ShellTempLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -126,13 +126,13 @@ Public Class ShellTempLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H25, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.System, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 8),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 8),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -142,9 +142,9 @@ End Class
 Public Class ShellDocumentsLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -154,13 +154,13 @@ Public Class ShellDocumentsLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 0),
-                .Parameters = StringTable.a("", 2),
+                .File = StringTable.GetString("", 0),
+                .Parameters = StringTable.GetString("", 2),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -170,9 +170,9 @@ End Class
 Public Class ShellSystemLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -182,13 +182,13 @@ Public Class ShellSystemLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 8),
-                .Parameters = StringTable.a("", 5),
+                .File = StringTable.GetString("", 8),
+                .Parameters = StringTable.GetString("", 5),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -198,9 +198,9 @@ End Class
 Public Class ShellFontsLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -210,13 +210,13 @@ Public Class ShellFontsLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 4),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 4),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -226,9 +226,9 @@ End Class
 Public Class ShellNetworkLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -238,13 +238,13 @@ Public Class ShellNetworkLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
-                .Parameters = StringTable.a("", 2),
+                .File = StringTable.GetString("", 1),
+                .Parameters = StringTable.GetString("", 2),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -254,9 +254,9 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaNetworkLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -266,12 +266,12 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -282,9 +282,9 @@ End Class
 Public Class ShellPrinterLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -294,12 +294,12 @@ Public Class ShellPrinterLauncher
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 1),
+                .File = StringTable.GetString("", 1),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -310,9 +310,9 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaPrinterLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -322,13 +322,13 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 7),
-                .Parameters = StringTable.a("", 0),
+                .File = StringTable.GetString("", 7),
+                .Parameters = StringTable.GetString("", 0),
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
             info.Execute()
@@ -338,9 +338,9 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaFavoritesLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -350,12 +350,12 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 5),
+                .File = StringTable.GetString("", 5),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -366,9 +366,9 @@ End Class
 <Interfaces.VistaOnly()> Public Class VistaHistoryLauncher
     Implements Interfaces.IProgramsLauncher
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -378,12 +378,12 @@ End Class
     End Property
     Public Sub Launch() Implements Interfaces.IProgramsLauncher.Launch
         Dim buf As New System.Text.StringBuilder(260)
-        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, &H24, IntPtr.Zero, CUInt(0), buf)
+        Dim returnValue As Integer = NativeShell.SHGetFolderPath(IntPtr.Zero, Environment.SpecialFolder.Windows, IntPtr.Zero, 0UI, buf)
         If returnValue = 0 Then
             Dim info As New ShellExecuteInfo With {
                 .WindowHandle = IntPtr.Zero,
                 .Verb = Nothing,
-                .File = StringTable.a("", 4),
+                .File = StringTable.GetString("", 4),
                 .Parameters = Nothing,
                 .Directory = buf.ToString,
                 .Show = ShellExecuteInfo.ShowCommand.Show}
@@ -394,9 +394,9 @@ End Class
 Public Class RegistryToggleAlpha
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 0)
+            Return StringTable.GetString("", 0)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -406,19 +406,19 @@ Public Class RegistryToggleAlpha
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleBeta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -428,19 +428,19 @@ Public Class RegistryToggleBeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 4), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 4), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleGamma
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -450,19 +450,19 @@ Public Class RegistryToggleGamma
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 6), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleDelta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -472,19 +472,19 @@ Public Class RegistryToggleDelta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleEpsilon
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -494,19 +494,19 @@ Public Class RegistryToggleEpsilon
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 7), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleZeta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -516,19 +516,19 @@ Public Class RegistryToggleZeta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 3), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 3), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleEta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -538,19 +538,19 @@ Public Class RegistryToggleEta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 2), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 2), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 1), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 1), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleTheta
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 8)
+            Return StringTable.GetString("", 8)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -560,19 +560,19 @@ Public Class RegistryToggleTheta
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 8), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 8), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleIota
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -582,19 +582,19 @@ Public Class RegistryToggleIota
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 6), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 6), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 4), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 4), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 End Class
 Public Class RegistryToggleKappa
     Implements Interfaces.IBooleanTweaker
     Implements Interfaces.ITweaker
-    Public ReadOnly Property DisplayName As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
     Public ReadOnly Property Description As String Implements Interfaces.ITweaker.Description
@@ -604,10 +604,10 @@ Public Class RegistryToggleKappa
     End Property
     Public Property Enabled As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 1), StringTable.a("", 2), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 1), StringTable.GetString("", 2), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, StringTable.a("", 5), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.CurrentUser, StringTable.GetString("", 5), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 End Class

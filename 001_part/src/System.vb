@@ -11,7 +11,7 @@ Public Class InvertedDwordTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Windows Error Reporting"
         End Get
@@ -28,18 +28,16 @@ Public Class InvertedDwordTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Dim value As Integer = RegistryDwordHelper.DwordValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled")
 
             Return Convert.ToBoolean(value)
         End Get
         Set(ByVal value As Boolean)
-            Dim enable As Boolean = value
+            Dim enValue As Integer = Convert.ToInt32(value)
 
-            Dim enValue As Integer = Convert.ToInt32(enable)
-
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryDwordHelper.DwordValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "Disabled", enValue)
         End Set
@@ -61,7 +59,7 @@ Public Class PairedBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Action Center"
         End Get
@@ -78,15 +76,15 @@ Public Class PairedBoolTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth")
+            Return RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth", value)
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "DisableNotificationCenter", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "HideSCAHealth", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Policies\Microsoft\Windows\Explorer", "DisableNotificationCenter", value)
         End Set
     End Property
 
@@ -109,7 +107,7 @@ Public Class CombinedStateTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable GameExplorer"
         End Get
@@ -214,7 +212,7 @@ Public Class LocalMachineValueTweak2
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "DisableWERPolicy"
         End Get
@@ -230,12 +228,12 @@ Public Class LocalMachineValueTweak2
 #Region "IBooleanTweak Members"
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Return RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryKeyValueHelper.KeyValue("SOFTWARE\Microsoft\Windows\Windows Error Reporting", "LoggingDisabled", "", value)
         End Set
@@ -257,7 +255,7 @@ Public Class LocalMachineFlagTweak3
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show Hidden Files"
         End Get
@@ -274,14 +272,14 @@ Public Class LocalMachineFlagTweak3
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden")
+            Return RegistryBoolHelper.Flag(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
-            RegistryBoolHelper.KeyExistsValue(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden", value)
+            RegistryBoolHelper.Flag(True, "SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "ShowSuperHidden", value)
         End Set
     End Property
 
@@ -301,7 +299,7 @@ Public Class DwordToggleTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show full path"
         End Get
@@ -318,7 +316,7 @@ Public Class DwordToggleTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             Dim value As Integer = RegistryDwordHelper.DwordValue("Software\Microsoft\Windows\CurrentVersion\Explorer", "FullPath")
 
@@ -327,7 +325,7 @@ Public Class DwordToggleTweak
         Set(ByVal value As Boolean)
             Dim enValue As Integer = If(value, 3, 0)
 
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine
+            CurrentRegKey = Microsoft.Win32.Registry.LocalMachine
 
             RegistryDwordHelper.DwordValue("Software\Microsoft\Windows\CurrentVersion\Explorer", "FullPath", enValue)
         End Set
@@ -349,7 +347,7 @@ Public Class CurrentUserValueTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -366,12 +364,12 @@ Public Class CurrentUserValueTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
             Return RegistryKeyValueHelper.KeyValue("", "", "")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
             RegistryKeyValueHelper.KeyValue("", "", "", value)
         End Set
@@ -393,7 +391,7 @@ Public Class LocalMachineBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Display Windows Signature"
         End Get
@@ -409,14 +407,14 @@ Public Class LocalMachineBoolTweak
 #Region "IBooleanTweak Members"
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion")
+            Return RegistryBoolHelper.Flag(True, "Control Panel\Desktop", "PaintDesktopVersion")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue(True, "Control Panel\Desktop", "PaintDesktopVersion", value)
+            RegistryBoolHelper.Flag(True, "Control Panel\Desktop", "PaintDesktopVersion", value)
         End Set
     End Property
 
@@ -436,7 +434,7 @@ Public Class CurrentUserBoolTweak
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Show file extension"
         End Get
@@ -453,14 +451,14 @@ Public Class CurrentUserBoolTweak
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt")
+            Return RegistryBoolHelper.InvertedFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt", value)
+            RegistryBoolHelper.InvertedFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "HideFileExt", value)
         End Set
     End Property
 
@@ -480,7 +478,7 @@ Public Class CurrentUserFlagTweak2
 
 #Region "ITweak Members"
 
-    Public ReadOnly Property Title() As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name() As String Implements Interfaces.ITweaker.Name
         Get
             Return "Disable Aero Flip 3D"
         End Get
@@ -497,14 +495,14 @@ Public Class CurrentUserFlagTweak2
 
     Public Property IsEnabled() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            Return RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d")
+            Return RegistryBoolHelper.Flag(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d")
         End Get
         Set(ByVal value As Boolean)
-            CurrentKey = Microsoft.Win32.Registry.CurrentUser
+            CurrentRegKey = Microsoft.Win32.Registry.CurrentUser
 
-            RegistryBoolHelper.KeyExistsValue(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", value)
+            RegistryBoolHelper.Flag(True, "Software\Policies\Microsoft\Windows\DWM", "DisallowFlip3d", value)
         End Set
     End Property
 

@@ -3,7 +3,7 @@ Imports System.IO
 Public Class TemplateFileTweak
     Implements Interfaces.IBooleanTweaker, Interfaces.ITweaker
 
-    Public ReadOnly Property Title As String Implements Interfaces.ITweaker.Name
+    Public ReadOnly Property Name As String Implements Interfaces.ITweaker.Name
         Get
             Return ""
         End Get
@@ -21,9 +21,9 @@ Public Class TemplateFileTweak
         End Get
         Set(value As Boolean)
             If value Then
-                RegistryHelper2.Execute("")
+                RegistryHelper2.RunCommand("")
             Else
-                RegistryHelper2.Execute("")
+                RegistryHelper2.RunCommand("")
             End If
         End Set
     End Property

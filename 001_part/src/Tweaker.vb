@@ -5,9 +5,9 @@ Public Class CompositeRegistryTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -22,38 +22,38 @@ Public Class CompositeRegistryTweak
 
     Public Property AllKeysApplied As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim d As Integer = 0
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 5), RegistryView.Registry32)
-                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 3), RegistryView.Registry32)
-                    If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), RegistryView.Registry32) Then
-                        d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                        If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                            d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 6), RegistryView.Registry32)
-                            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                                d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
-                                If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), RegistryView.Registry32) Then
-                                    d += RegistryHelper.b(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            Dim total As Integer = 0
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 5), RegistryView.Registry32)
+                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry32) Then
+                    total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 3), RegistryView.Registry32)
+                    If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), RegistryView.Registry32) Then
+                        total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
+                        If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), RegistryView.Registry32) Then
+                            total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 6), RegistryView.Registry32)
+                            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                                total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
+                                If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), RegistryView.Registry32) Then
+                                    total += RegistryHelper.GetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), RegistryView.Registry32)
                                 End If
                             End If
                         End If
                     End If
                 End If
             End If
-            Return d = 4
+            Return total = 4
         End Get
         Set(value As Boolean)
-            Dim d As Integer = 0
+            Dim data As Integer = 0
             If value Then
-                d = 1
+                data = 1
             End If
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 1), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 5), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), d, RegistryView.Registry32)
-            RegistryHelper.a(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 2), d, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 8), data, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 1), data, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), data, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 5), data, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), data, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of Integer)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 2), data, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -69,9 +69,9 @@ Public Class FolderPathTweak
 #Region "Properties"
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 2)
+            Return StringTable.GetString("", 2)
         End Get
     End Property
 
@@ -86,33 +86,33 @@ Public Class FolderPathTweak
 
     Public Property FolderPath As String Implements IFolderTweaker.FolderPath
         Get
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 2), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 2), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 8), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 8), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 1), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 1), RegistryView.Registry32)
             End If
-            If RegistryHelper.b(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), RegistryView.Registry32) Then
-                Return RegistryHelper.b(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 4), RegistryView.Registry32)
+            If RegistryHelper.KeyExists(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), RegistryView.Registry32) Then
+                Return RegistryHelper.GetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 4), RegistryView.Registry32)
             End If
             Return ""
         End Get
         Set(value As String)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 5), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 4), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 1), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 6), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 2), StringTable.a("", 8), value, RegistryView.Registry32)
-            RegistryHelper.a(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 3), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 4), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 6), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 2), StringTable.GetString("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetValue(Of String)(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 3), value, RegistryView.Registry32)
         End Set
     End Property
 #End Region
@@ -128,9 +128,9 @@ Public Class FeatureOneTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 4)
+            Return StringTable.GetString("", 4)
         End Get
     End Property
 
@@ -145,10 +145,10 @@ Public Class FeatureOneTweak
 
     Public Property IsFeatureOneEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 7), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 7), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 7), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -162,9 +162,9 @@ Public Class FeatureTwoTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -179,10 +179,10 @@ Public Class FeatureTwoTweak
 
     Public Property IsFeatureTwoEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 8), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 5), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 5), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -196,9 +196,9 @@ Public Class FeatureThreeTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 6)
+            Return StringTable.GetString("", 6)
         End Get
     End Property
 
@@ -213,10 +213,10 @@ Public Class FeatureThreeTweak
 
     Public Property IsFeatureThreeEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 5), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 5), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -230,9 +230,9 @@ Public Class FeatureFourTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 1)
+            Return StringTable.GetString("", 1)
         End Get
     End Property
 
@@ -247,10 +247,10 @@ Public Class FeatureFourTweak
 
     Public Property IsFeatureFourEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 3), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 3), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 3), StringTable.a("", 2), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 3), StringTable.GetString("", 2), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -264,9 +264,9 @@ Public Class FeatureFiveTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 3)
+            Return StringTable.GetString("", 3)
         End Get
     End Property
 
@@ -281,10 +281,10 @@ Public Class FeatureFiveTweak
 
     Public Property IsFeatureFiveEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 4), StringTable.a("", 1), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 4), StringTable.GetString("", 1), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 5), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 
@@ -298,9 +298,9 @@ Public Class FeatureSixTweak
     Implements IBooleanTweaker
     Private _tweakFile As String
 
-    Public ReadOnly Property Title As String Implements ITweaker.Name
+    Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
-            Return StringTable.a("", 7)
+            Return StringTable.GetString("", 7)
         End Get
     End Property
 
@@ -315,10 +315,10 @@ Public Class FeatureSixTweak
 
     Public Property IsFeatureSixEnabled As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 6), StringTable.a("", 0), RegistryView.Registry32)
+            Return RegistryHelper.GetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 0), RegistryView.Registry32)
         End Get
         Set(value As Boolean)
-            RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, StringTable.a("", 0), StringTable.a("", 8), value, RegistryView.Registry32)
+            RegistryHelper.SetBoolean(Microsoft.Win32.Registry.LocalMachine, StringTable.GetString("", 0), StringTable.GetString("", 8), value, RegistryView.Registry32)
         End Set
     End Property
 

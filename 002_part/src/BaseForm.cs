@@ -1,7 +1,6 @@
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
-using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Security.Principal;
 using System.Security.Permissions;
@@ -67,6 +66,5 @@ public class BaseForm : Form
 
 	private System.ComponentModel.IContainer components;
     protected Panel ContentPanel;
-    protected Panel contentPanel => this.ContentPanel;
     protected Panel b => this.ContentPanel;
 }

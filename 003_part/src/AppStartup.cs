@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Reflection;
 using System.Threading;
@@ -21,11 +22,11 @@ internal static class AppStartup
         mutex = new Mutex(true, string.Format("ReBound_{0}", "5FF21FC9-F17D-4AFD-B7EE-2E70B1CE288D"), out createdNew);
         try
         {
-            Notifier.a("Trace...");
-            AppRegistrar.a("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
-            ErrorHandler.Configure(" build " + AppPaths.y, AppPaths.b(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
-            ImageLoader.a(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
-            AppLifecycle.a();
+            Trace.WriteLine("Trace...");
+            AppRegistrar.Register("Trace...", "", new Guid("3E7FA692-6800-435d-8408-8519CBCA3F7A"));
+            ErrorLogger.Configure(" build " + AppPaths.Version, AppPaths.LogFile(), "Trace...", AppPaths.ad, "Trace...", "", "Trace...");
+            ResourceImages.Initialize(Assembly.GetAssembly(typeof (AppPaths)), "Trace...", "portable_app");
+            AppLifecycle.Start();
             if (!createdNew)
             {
                 MessageBox.Show(
@@ -40,23 +41,23 @@ internal static class AppStartup
             OfficeSkins.Register();
             try
             {
-                if (!Directory.Exists(AppPaths.a()))
+                if (!Directory.Exists(AppPaths.DataFolder()))
                 {
-                    Directory.CreateDirectory(AppPaths.a());
+                    Directory.CreateDirectory(AppPaths.DataFolder());
                 }
                 Application.ThreadException +=
                     AppStartup.OnThreadException;
                 AppDomain.CurrentDomain.UnhandledException += AppStartup.OnUnhandledException;
-                ErrorHandler.LogMessage("Trace...");
-                VistaOnlyAttribute.IsOnVista = OsChecker.b() || OsChecker.e();
-                if (File.Exists(AppPaths.b()) && new FileInfo(AppPaths.b()).Length > 5242880L)
+                ErrorLogger.LogMessage("Trace...");
+                VistaOnlyAttribute.IsOnVista = OsChecker.IsVista() || OsChecker.IsWindows7OrLater();
+                if (File.Exists(AppPaths.LogFile()) && new FileInfo(AppPaths.LogFile()).Length > 5242880L)
                 {
-                    File.Delete(AppPaths.b());
+                    File.Delete(AppPaths.LogFile());
                 }
             }
             catch (Exception ex)
             {
-                ErrorHandler.ReportException(ex);
+                ErrorLogger.ReportException(ex);
             }
             try
             {
@@ -66,13 +67,13 @@ internal static class AppStartup
                 var form = new MainForm(pages);
                 progress.Close();
                 Application.DoEvents();
-                BackgroundRunner.ParentForm = form;
+                WaitDialog.ParentForm = form;
                 Application.Run(form);
-                AppLifecycle.b();
+                AppLifecycle.End();
             }
             catch (Exception ex)
             {
-                ErrorHandler.ReportException(ex);
+                ErrorLogger.ReportException(ex);
                 Application.Exit();
             }
         }
@@ -90,12 +91,12 @@ internal static class AppStartup
         var exception = args.ExceptionObject as Exception;
         if (exception != null)
         {
-            ErrorHandler.ShowErrorReport("Okay", exception);
+            ErrorLogger.ShowErrorReport("Okay", exception);
         }
     }
 
     private static void OnThreadException(object sender, ThreadExceptionEventArgs args)
     {
-        ErrorHandler.ReportException(args.Exception);
+        ErrorLogger.ReportException(args.Exception);
     }
 }

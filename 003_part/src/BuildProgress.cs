@@ -47,7 +47,7 @@ internal sealed class BuildProgress : Form
             {
                 Invoke(new MethodInvoker(Close));
 
-                owner.Invoke(new MethodInvoker(() => ErrorHandler.ShowErrorReport(Localizer.DecodeString("(3og+ss{o~{nss", 8), ex)));
+                owner.Invoke(new MethodInvoker(() => ErrorLogger.ShowErrorReport(Localizer.DecodeString("(3og+ss{o~{nss", 8), ex)));
             }
         };
 
@@ -123,13 +123,6 @@ internal sealed class BuildProgress : Form
     {
         Localizer.Displayable(this);
         base.OnHandleCreated(e);
-    }
-
-    // The name SettingsPageBuilder sets the progress by.
-    public int a
-    {
-        get => Progress;
-        set => Progress = value;
     }
 
     protected override void Dispose(bool disposing)

@@ -31,7 +31,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private ModuleEntry currentEntry;
 
-	private DataSource dataSource;
+	private HardwareMonitor dataSource;
 
 	private int tickCount;
 
@@ -39,17 +39,17 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private PanelObserver[] panelObservers;
 
-	private StateNotifier stateNotifier;
+	private PanelObserver stateNotifier;
 
-	private ExtraHook[] extraHooks;
+	private PanelObserver[] extraHooks;
 
 	private DiskMonitor diskMonitor;
 
-	private CacheSink cacheSink;
+	private PanelObserver cacheSink;
 
 	private bool dataEnabled;
 
-	private readonly NavigatorContent navigator;
+	private readonly DiskHealthPanel navigator;
 
 	private readonly List<IRunable> runningRunables = new List<IRunable>();
 
@@ -141,19 +141,19 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		InitializeComponent();
 		pages = modulePages;
-		navigator = (NavigatorContent)modulePages
-			.Select(page => page.a.First())
-			.Select(entry => entry.f.c().First())
-			.First(content => content is NavigatorContent);
-		ViewContent view = (ViewContent)modulePages
-			.SelectMany(page => page.a)
-			.Select(entry => entry.f.c().First())
-			.First(content => content is ViewContent);
-		this.navigator.a(new Action<Type>(this.ShowModule));
-		this.navigator.a(view);
+		navigator = (DiskHealthPanel)modulePages
+			.Select(page => page.Entries.First())
+			.Select(entry => entry.Owner.GetContents().First())
+			.First(content => content is DiskHealthPanel);
+		ScanRequest view = (ScanRequest)modulePages
+			.SelectMany(page => page.Entries)
+			.Select(entry => entry.Owner.GetContents().First())
+			.First(content => content is ScanRequest);
+		this.navigator.ViewRequested = this.ShowModule;
+		this.navigator.HandleScanRequest(view);
 		this.InitializeModules();
-		FormStyler.a(this);
-		FormStyler.e();
+		FormStyler.ApplyColors(this);
+		FormStyler.EnableSkins();
 		base.HelpButton = false;
 		observerItem.Visibility = BarItemVisibility.Never;
 		this.barController.LookAndFeel.SkinName = "DevExpress Dark Style";
@@ -161,7 +161,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		this.ribbonControl.ColorScheme = RibbonControlColorScheme.Green;
 		this.ribbonControl.RibbonStyle = RibbonControlStyle.MacOffice;
 		this.ribbonControl.ShowFullScreenButton = DevExpress.Utils.DefaultBoolean.False;
-		this.ribbonControl.AutoSaveLayoutToXmlPath = AppPaths.a() + "RibbonState.xml";
+		this.ribbonControl.AutoSaveLayoutToXmlPath = AppPaths.DataFolder() + "RibbonState.xml";
 		this.ribbonControl.AutoSaveLayoutToXml = true;
 		this.calendarItem.ItemClick += OnCalendarClick;
 		this.refreshTimer.Interval = 3000;
@@ -172,12 +172,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		base.Text = Resources.VersionMessage;
 		SettingsStore.SetValue<bool>("FirstWorkFlag", true);
 		this.LoadContent();
-		this.navigator.f();
+		this.navigator.Start();
 	}
 
 	public void Save()
 	{
-		this.moduleList.d(AppPaths.c());
+		this.moduleList.Save(AppPaths.ModuleListFile());
 	}
 
 	private void ApplyCaptions()
@@ -199,53 +199,51 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 
 	private void InitializeModules()
 	{
-		this.moduleList.a(new EventHandler(this.OnModuleListChanged));
-		this.moduleList.c(new EventHandler(this.OnModuleListHide));
-		this.moduleList.c(AppPaths.c());
-		Logger.a((LogView)this.moduleList);
+		this.moduleList.AddChangedHandler(new EventHandler(this.OnModuleListChanged));
+		this.moduleList.AddHideRequestedHandler(new EventHandler(this.OnModuleListHide));
+		this.moduleList.Load(AppPaths.ModuleListFile());
+		Logger.SetView(this.moduleList);
 		this.logDockPanel.HideSliding();
-		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.__ne15302cfc0d00347230a94f36);
-		RecentFiles.a(AppPaths.a());
+		base.Text = string.Format(Resources.MainWindowTitle, Resources.Version, Resources.Beta, AppPaths.Edition);
+		RecentFiles.Load(AppPaths.DataFolder());
 		Diagnostics2.a(new EventHandler(this.OnDiagnosticsChanged));
 		this.ribbonControl.Pages.Clear();
-		ModulePage[] array = this.pages;
-		foreach (ModulePage page in array)
+		foreach (ModulePage page in this.pages)
 		{
-			if (page.bk.Count != 0)
+			if (page.Items.Count != 0)
 			{
 				page.Text = page.Text.ToUpperInvariant();
 				this.ribbonControl.Pages.Add(page);
 				page.ToolSelected += new EventHandler<EntryEventArgs>(this.OnEntrySelected);
-				this.ribbonControl.Items.AddRange(page.bk.ToArray());
+				this.ribbonControl.Items.AddRange(page.Items.ToArray());
 			}
 		}
-		array = this.pages;
-		for (int i = 0; i < array.Length; i++)
+		for (int i = 0; i < this.pages.Length; i++)
 		{
-			foreach (ModuleEntry item in array[i].a)
+			foreach (ModuleEntry entry in this.pages[i].Entries)
 			{
-				foreach (BaseUserControl item2 in item.f.c())
+				foreach (BaseUserControl content in entry.Owner.GetContents())
 				{
-					if (item2 is IRunable runable)
+					if (content is IRunable runable)
 					{
 						this.WatchRunable(runable);
 					}
 				}
 			}
 		}
-		if (this.pages[0].a.Count > 0)
+		if (this.pages[0].Entries.Count > 0)
 		{
-			this.pages[0].c(this.pages[0].a[0]);
+			this.pages[0].RaiseToolSelected(this.pages[0].Entries[0]);
 		}
-		this.mainPanel.BackColor = AppPaths.__nef2d127de37b942baad06145;
+		this.mainPanel.BackColor = AppPaths.PanelBackColor;
 		base.Shown += this.OnShown;
 		base.FormClosed += this.OnFormClosed;
 		this.RestoreWindowState();
 		this.statusBar.AutoSize = false;
 		this.statusBar.Height = 50;
-		StartupTasks.a();
+		StartupTasks.RemoveHandlers();
 		this.RestoreDockPanelSize();
-		StartupTasks.a(new EventHandler(this.OnStartupTaskRequested));
+		StartupTasks.AddHandler(new EventHandler(this.OnStartupTaskRequested));
 	}
 
 	private void WatchRunable(IRunable runable)
@@ -255,11 +253,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			try
 			{
 				runningRunables.Add(runable);
-				WindowMessenger.a(this.Handle, WindowMessage.Busy);
+				WindowMessenger.Send(this.Handle, WindowMessage.Busy);
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.IgnoreException(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		};
 		runable.Stopped += delegate
@@ -271,13 +269,13 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					this.runningRunables.Remove(runable);
 					if (this.runningRunables.Count == 0)
 					{
-						WindowMessenger.a(base.Handle, WindowMessage.Idle);
+						WindowMessenger.Send(base.Handle, WindowMessage.Idle);
 					}
 				}
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.IgnoreException(ex);
+				ErrorLogger.IgnoreException(ex);
 			}
 		};
 	}
@@ -288,7 +286,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		reader.Init();
 		try
 		{
-			int num = 1;
+			int driveNumber = 1;
 			for (int i = 0; i < reader.HddCount; i++)
 			{
 				int index = i;
@@ -298,21 +296,21 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 					continue;
 				}
 				DiskContent content = new DiskContent(reader, index);
-				content.a(new EventHandler<StateChangedArgs>(this.OnDiskStateChanged));
+				content.AddStateChangedHandler(new EventHandler<StateChangedArgs>(this.OnDiskStateChanged));
 				if (index == 0)
 				{
-					this.navigator.a(hddInfo);
+					this.navigator.SetHddInfo(hddInfo);
 				}
-				ModuleEntry entry = new ModuleEntry(new ContentGroup(new BaseUserControl[1] { content }), Resources.Main, $"Drive {num++}", Resources.Main, true);
+				ModuleEntry entry = new ModuleEntry(new ContentGroup(new BaseUserControl[1] { content }), Resources.Main, $"Drive {driveNumber++}", Resources.Main, true);
 				ModulePage page = (ModulePage)ribbonControl.Pages[0];
-				int added = page.bk.Count;
+				int added = page.Items.Count;
 				page.AddTool(entry);
-				ribbonControl.Items.AddRange(page.bk.Skip(added).ToArray());
+				ribbonControl.Items.AddRange(page.Items.Skip(added).ToArray());
 			}
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.WriteToEventLog(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
@@ -324,41 +322,40 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			{
 				if (dataSource != null)
 				{
-					DataSnapshot snapshot = dataSource.a();
+					Snapshot snapshot = dataSource.TakeSnapshot();
 					if (snapshot != null)
 					{
-						navigator?.a(snapshot);
+						navigator?.ShowReport(snapshot);
 						if (panelObservers != null)
 						{
-							PanelObserver[] array = panelObservers;
-							foreach (PanelObserver observer in array)
+							foreach (PanelObserver observer in panelObservers)
 							{
-								observer?.a(snapshot);
+								observer?.Update(snapshot);
 							}
 						}
-						stateNotifier?.a(snapshot);
-						if (diskMonitor != null && snapshot.e() != null)
+						stateNotifier?.Update(snapshot);
+						if (diskMonitor != null && snapshot.VideoAdapters != null)
 						{
-							diskMonitor.a(snapshot.e());
+							diskMonitor.Update(snapshot.VideoAdapters);
 						}
-						cacheSink?.a(snapshot);
+						cacheSink?.Update(snapshot);
 					}
 				}
 				return;
 			}
-			navigator?.a((DataSnapshot)null);
+			navigator?.ShowReport(null);
 		}
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
-	private void OnModuleListChanged(object a, EventArgs A)
+	private void OnModuleListChanged(object sender, EventArgs e)
 	{
-		int num = this.moduleList.g();
-		switch (num)
+		int count = this.moduleList.Count();
+		switch (count)
 		{
 		case 0:
 			this.logDockPanel.Text = Resources.Empty;
@@ -367,26 +364,25 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			this.logDockPanel.Text = Resources.CleanedFilesBeta;
 			break;
 		default:
-			this.logDockPanel.Text = string.Format(Resources.CleanedFiles, num);
+			this.logDockPanel.Text = string.Format(Resources.CleanedFiles, count);
 			break;
 		}
 	}
 
-	private void ShowModule(Type a)
+	private void ShowModule(Type type)
 	{
-		ModulePage[] array = this.pages;
-		foreach (ModulePage page in array)
+		foreach (ModulePage page in this.pages)
 		{
-			foreach (ModuleEntry item in page.a)
+			foreach (ModuleEntry item in page.Entries)
 			{
-				if (item.a != a && item.f.c()[0].GetType() != a && item.f.GetType() != a)
+				if (item.ItemType != type && item.Owner.GetContents()[0].GetType() != type && item.Owner.GetType() != type)
 				{
 					continue;
 				}
 				if (this.ActivateEntry(item))
 				{
 					Application.DoEvents();
-					if (item.f.c()[0] is IRunable runable && item.f.Enabled)
+					if (item.Owner.GetContents()[0] is IRunable runable && item.Owner.Enabled)
 					{
 						runable.StartRun();
 					}
@@ -401,17 +397,17 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			int width = SettingsStore.GetValue<int>("MainDockPanelWidth", 930);
-			int height = SettingsStore.GetValue<int>("MainDockPanelHeight", 170);
+			int width = SettingsStore.GetValue<int>(DockPanelWidthKey, 930);
+			int height = SettingsStore.GetValue<int>(DockPanelHeightKey, 170);
 			this.logDockPanel.Size = new Size(width, height);
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.WriteToEventLog(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
-	private void OnDiagnosticsChanged(object a, EventArgs A)
+	private void OnDiagnosticsChanged(object sender, EventArgs e)
 	{
 		UpdateStatusItems();
 	}
@@ -434,7 +430,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnShown(object a, EventArgs A)
+	private void OnShown(object sender, EventArgs e)
 	{
 		try
 		{
@@ -451,7 +447,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			if (!this.moduleList.IsHandleCreated)
 			{
-				this.moduleList.c();
+				this.moduleList.CreateControl();
 			}
 			MainForm.startedBefore = SettingsStore.a<bool>("FirstRunMessageShown", false);
 			if (!MainForm.startedBefore)
@@ -478,14 +474,14 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 			}
 			if (Environment.MachineName.ToLower() == "devbox.example")
 			{
-				Logger.a(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.StartTime).TotalMilliseconds}"));
+				Logger.Write(new NotificationMessage("Attempt to start software", NotificationKind.Debug, "No license required", $"User authorization {(DateTime.Now - AppStartup.StartTime).TotalMilliseconds}"));
 			}
 			this.Activate();
 			shown = true;
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.b(ex);
+			ErrorLogger.b(ex);
 		}
 	}
 
@@ -493,12 +489,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			this.d();
+			this.BindDataSource();
 		}
 		catch (Exception ex)
 		{
-			navigator.l();
-			ErrorHandler.ReportException(ex);
+			navigator.HideSidePanels();
+			ErrorLogger.ReportException(ex);
 		}
 		try
 		{
@@ -506,7 +502,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex2)
 		{
-			ErrorHandler.ReportException(ex2);
+			ErrorLogger.ReportException(ex2);
 		}
 	}
 
@@ -514,7 +510,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		try
 		{
-			BackgroundRunner.a(null, Resources.HistoryMessage, delegate
+			WaitDialog.Execute(null, Resources.HistoryMessage, delegate
 			{
 				Application.DoEvents();
 				new BrowserLauncher($"{Resources.AlvatixLink}{Resources.History}").Launch();
@@ -522,7 +518,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -545,70 +541,70 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		return dialog.ShowDialog() == DialogResult.OK;
 	}
 
-	private void OnFormClosed(object a, FormClosedEventArgs A)
+	private void OnFormClosed(object sender, FormClosedEventArgs e)
 	{
 		Registry.ClassesRoot.Close();
 		Registry.CurrentUser.Close();
 		Registry.LocalMachine.Close();
 		Registry.Users.Close();
 		Registry.CurrentConfig.Close();
-		this.moduleList.d(AppPaths.c());
-		Scaners.Base.UnselectedItems.a(AppPaths.a()).a();
-		RecentFiles.b(AppPaths.a());
+		this.moduleList.Save(AppPaths.ModuleListFile());
+		Scaners.Base.UnselectedItems.Get(AppPaths.DataFolder()).Save();
+		RecentFiles.Save(AppPaths.DataFolder());
 	}
 
-	private void OnEntrySelected(object a, EntryEventArgs A)
+	private void OnEntrySelected(object sender, EntryEventArgs e)
 	{
 		try
 		{
-			if (A.a.f.a() && (!A.a.e || !AppPaths.__n5feceb66ffc86f38d952786c))
+			if (e.Tool.Owner.IsLongJob() && (!e.Tool.IsPrimary || !AppPaths.__n5feceb66ffc86f38d952786c))
 			{
-				BackgroundRunner.a(this, Resources.ScanErrorMessage, delegate
+				WaitDialog.Execute(this, Resources.ScanErrorMessage, delegate
 				{
-					this.ActivateEntry(A.a);
+					this.ActivateEntry(e.Tool);
 				});
 			}
 			else
 			{
-				this.ActivateEntry(A.a);
+				this.ActivateEntry(e.Tool);
 			}
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
-	private bool ActivateEntry(ModuleEntry a)
+	private bool ActivateEntry(ModuleEntry entry)
 	{
 		try
 		{
-			if (a.e && AppPaths.__n5feceb66ffc86f38d952786c)
+			if (entry.IsPrimary && AppPaths.__n5feceb66ffc86f38d952786c)
 			{
-				new DetailsDialog(a.c).ShowDialog();
+				new DetailsDialog(entry.Caption).ShowDialog();
 				this.UpdateButtonStates();
 				return false;
 			}
-			if (this.currentEntry == a)
+			if (this.currentEntry == entry)
 			{
 				return true;
 			}
-			this.currentEntry = a;
-			a.f.a(a.c + a.d);
+			this.currentEntry = entry;
+			entry.Owner.SetCaption(entry.Caption + entry.Description);
 			this.UpdateButtonStates();
 			Application.DoEvents();
 			this.mainPanel.Controls.Clear();
-			a.f.Size = this.mainPanel.ClientSize;
-			a.f.Location = new Point(0, 0);
-			a.f.Dock = DockStyle.Fill;
-			this.mainPanel.Controls.Add(a.f);
+			entry.Owner.Size = this.mainPanel.ClientSize;
+			entry.Owner.Location = new Point(0, 0);
+			entry.Owner.Dock = DockStyle.Fill;
+			this.mainPanel.Controls.Add(entry.Owner);
 			Application.DoEvents();
-			a.f.j();
-			a.f.k();
+			entry.Owner.StartContents();
+			entry.Owner.RefreshContents();
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 			return false;
 		}
 		return true;
@@ -626,39 +622,39 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnFormClosing(object a, FormClosingEventArgs A)
+	private void OnFormClosing(object sender, FormClosingEventArgs e)
 	{
 		try
 		{
-			StartupTasks.b();
+			StartupTasks.Clear();
 			if (ConfirmExit)
 			{
-				IRunable[] array = this.runningRunables.ToArray();
-				if (array.Length != 0)
+				IRunable[] running = this.runningRunables.ToArray();
+				if (running.Length != 0)
 				{
-					string text = array[0].RunableName + " " + Resources.IsRunning;
-					if (array.Length > 1)
+					string text = running[0].RunableName + " " + Resources.IsRunning;
+					if (running.Length > 1)
 					{
-						text = string.Join(", ", array.Take(array.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + array[array.Length - 1].RunableName;
+						text = string.Join(", ", running.Take(running.Length - 1).Select(runable => runable.RunableName)) + " " + Resources.And + " " + running[running.Length - 1].RunableName;
 						text = text + " " + Resources.AreRunning;
 					}
 					if (MessageBoxes.QuestionYesNo(text) != DialogResult.Yes)
 					{
-						A.Cancel = true;
+						e.Cancel = true;
 						return;
 					}
 				}
-				if (SmartBackup.c())
+				if (SmartBackup.Exists())
 				{
 					DialogResult result = MessageBoxes.ShowQuestion(Resources.SmartBackupMessage, MessageBoxButtons.YesNoCancel);
 					switch (result)
 					{
 					case DialogResult.Cancel:
-						A.Cancel = true;
+						e.Cancel = true;
 						return;
 					case DialogResult.No:
-						SmartBackup.b();
-						SmartBackup.a();
+						SmartBackup.Delete();
+						SmartBackup.Save();
 						break;
 					}
 				}
@@ -672,7 +668,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -689,9 +685,9 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		{
 			SettingsStore.SetValue<FormWindowState>("MainWindowState", base.WindowState);
 		}
-		SettingsStore.SetValue<DockVisibility>("MainDockPanelState", this.logDockPanel.Visibility);
-		SettingsStore.SetValue<int>("MainDockPanelWidth", this.logDockPanel.Size.Width);
-		SettingsStore.SetValue<int>("MainDockPanelHeight", this.logDockPanel.Size.Height);
+		SettingsStore.SetValue<DockVisibility>(DockPanelStateKey, this.logDockPanel.Visibility);
+		SettingsStore.SetValue<int>(DockPanelWidthKey, this.logDockPanel.Size.Width);
+		SettingsStore.SetValue<int>(DockPanelHeightKey, this.logDockPanel.Size.Height);
 		SettingsStore.a();
 	}
 
@@ -709,20 +705,20 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.WriteToEventLog(ex);
+			ErrorLogger.WriteToEventLog(ex);
 		}
 	}
 
-	private void OnAboutClick(object a, ItemClickEventArgs A)
+	private void OnAboutClick(object sender, ItemClickEventArgs e)
 	{
 		new AboutDialog().ShowDialog();
 	}
 
-	private void OnClearClick(object a, ItemClickEventArgs A)
+	private void OnClearClick(object sender, ItemClickEventArgs e)
 	{
 		if (MessageBoxes.QuestionYesNo(Resources.CleanQuestion) == DialogResult.Yes)
 		{
-			BackgroundRunner.a(null, Resources.Clearing, delegate
+			WaitDialog.Execute(null, Resources.Clearing, delegate
 			{
 				new BrowserLauncher($"{Resources.AlvatixLink}{Resources.Releases}").Launch();
 			});
@@ -730,38 +726,38 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 	}
 
-	private void OnResetObserverClick(object a, ItemClickEventArgs A)
+	private void OnResetObserverClick(object sender, ItemClickEventArgs e)
 	{
 		if (MessageBoxes.QuestionYesNo(Resources.HDDObserverDefaults) == DialogResult.Yes)
 		{
-			SmartBackup.b();
+			SmartBackup.Delete();
 		}
 	}
 
-	private void OnExitClick(object a, ItemClickEventArgs A)
+	private void OnExitClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
 		base.Close();
 	}
 
-	private void OnRestartClick(object a, ItemClickEventArgs A)
+	private void OnRestartClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Restart);
+		PowerActions.Run(ExitKind.Restart);
 		base.Close();
 	}
 
-	private void OnSleepClick(object a, ItemClickEventArgs A)
+	private void OnSleepClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Sleep);
+		PowerActions.Run(ExitKind.Sleep);
 		base.Close();
 	}
 
-	private void OnShutdownClick(object a, ItemClickEventArgs A)
+	private void OnShutdownClick(object sender, ItemClickEventArgs e)
 	{
 		ConfirmExit = false;
-		ExitCodes.a(ExitKind.Shutdown);
+		PowerActions.Run(ExitKind.Shutdown);
 		base.Close();
 	}
 
@@ -817,12 +813,12 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 				if (blinkUpdateItem)
 				{
 					this.updateItem.Caption = null;
-					Bitmap glyph = ImageLoader.b(Resources.UpdateGlyph);
+					Bitmap glyph = ImageLoader.GetBitmap(Resources.UpdateGlyph);
 					this.updateItem.Glyph = glyph;
 				}
 				else
 				{
-					Bitmap glyph = ImageLoader.b(Resources.UpdateGlyph);
+					Bitmap glyph = ImageLoader.GetBitmap(Resources.UpdateGlyph);
 					this.updateItem.Glyph = glyph;
 					string caption = AppPaths.__n5feceb66ffc86f38d952786c ? "Version is locked, license is valid" : string.Format(Resources.UpdateMessage, Diagnostics2.a());
 					this.updateItem.Caption = caption;
@@ -833,11 +829,11 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		catch (Exception ex)
 		{
 			refreshTimer.Enabled = false;
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
-	private void OnUpdateClick(object a, ItemClickEventArgs A)
+	private void OnUpdateClick(object sender, ItemClickEventArgs e)
 	{
 		ShowVersionInfo();
 	}
@@ -856,7 +852,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -870,7 +866,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.ReportException(ex);
+			ErrorLogger.ReportException(ex);
 		}
 	}
 
@@ -1193,26 +1189,26 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	[DllImport("shell32.dll", EntryPoint = "SHChangeNotify", CharSet = CharSet.Auto)]
 	private static extern void SHChangeNotify(uint eventId, uint flags, nint item1, nint item2);
 
-	private static void OnCalendarClick(object a, ItemClickEventArgs A)
+	private static void OnCalendarClick(object sender, ItemClickEventArgs e)
 	{
 		ShowVersionInfo();
 	}
 
-	private void OnModuleListHide(object a, EventArgs A)
+	private void OnModuleListHide(object sender, EventArgs e)
 	{
 		this.logDockPanel.HideSliding();
 	}
 
-	private void OnStartupTaskRequested(object a, EventArgs A)
+	private void OnStartupTaskRequested(object sender, EventArgs e)
 	{
-		this.ShowModule((Type)a);
+		this.ShowModule((Type)sender);
 	}
 
-	private void OnDiskStateChanged(object a, StateChangedArgs A)
+	private void OnDiskStateChanged(object sender, StateChangedArgs e)
 	{
-		if (A.a() == 0)
+		if (e.GetIndex() == 0)
 		{
-			this.navigator.a(A.b());
+			this.navigator.SetHddInfo(e.GetInfo());
 		}
 	}
 }

@@ -1,45 +1,33 @@
-// The hardware model that HardwareMonitor fills (fields) and ReportWriter reads (named properties).
+// The hardware model that HardwareMonitor fills and the pages and ReportWriter read.
 
 public class Snapshot
 {
-	public ItemInfo[] a;
-	public BiosInfo b;
-	public CpuInfo c;
-	public Model[] d;
-	public VideoAdapter[] e;
-	public Device[] f;
-	public int g;
-
-	public Device[] Devices => this.f;
-	public ItemInfo[] ItemInfos => this.a;
+	public ItemInfo[] ItemInfos;
+	public BiosInfo BiosInfo;
+	public CpuInfo CpuInfo;
+	public Model[] Models;
+	public VideoAdapter[] VideoAdapters;
+	public Device[] Devices;
+	public int DeviceCount;
 }
 
 /// <summary>A sensor device and its sensors.</summary>
 public class Device
 {
-	public string a;
-	public DeviceType b;
-	public int c;
+	public string Name;
+	public DeviceType Kind;
+	public int Index;
 	public int d;
-	public Row[] e;
-
-	public string Name => this.a;
-	public int Id => this.c;
-	public Row[] Rows => this.e;
+	public Row[] Rows;
 }
 
 /// <summary>A sensor: name, index, device index, value and current/min/max readings.</summary>
 public class Row
 {
-	public string a;
-	public int b, c, d;
-	public float e, f, g;
-	public SensorType h;
-
-	public int Version => this.b;
-	public int IsDefault => this.c;
-	public float Size => this.e;
-	public string Location => this.a;
+	public string Name;
+	public int Index, DeviceIndex, Value;
+	public float Current, Min, Max;
+	public SensorType Kind;
 }
 
 /// <summary>A processor socket.</summary>
@@ -57,25 +45,23 @@ public class ItemInfo
 /// <summary>A logical processor of a socket: clock, core and its sensor.</summary>
 public class Item
 {
-	public float b;
-	public int c;
-	public Row d;
-
-	public float Path => this.b;
+	public float Clock;
+	public int Core;
+	public Row Sensor;
 }
 
 public class Frame
 {
-	public int a, b, c, d, e;
-	public EventKind f;
+	public int a, b, Core, d, e;
+	public EventKind Kind;
 }
 
 /// <summary>System (software) information.</summary>
 public class BiosInfo
 {
-	public string a, b, c, d;
-	public int e, f;
-	public string g, h, i, j, k, l, m;
+	public string Name, Version, Type, d;
+	public int UsedMemory, TotalMemory;
+	public string ExistingMemory, Os, OsVersion, Resolution1, Resolution2, Graphics, m;
 	public int n;
 }
 
@@ -90,25 +76,21 @@ public class CpuInfo
 /// <summary>A storage device and its partitions.</summary>
 public class VideoAdapter
 {
-	public string a, b, c;
+	public string Name, b, LinkSpeed;
 	public int d;
-	public string e;
-	public int f;
-	public VideoTiming[] g;
-	public int h;
-	public float i, j, k;
+	public string MediumType;
+	public int RemainingLife;
+	public SubPageInfo[] Partitions;
+	public int ActivePartition;
+	public float Temperature, SecondTemperature, ThirdTemperature;
 	public int l, m;
 	public string n, o;
-	public int p, q;
+	public int SlotMode, IOMode;
 
-	/// <summary>A partition (007 reads it as PageInfo.SubPageInfo and PartitionInfo).</summary>
+	/// <summary>A partition.</summary>
 	public class SubPageInfo
 	{
-		public string a, b, c, d;
-		public float e, f, g;
-	}
-
-	public class VideoTiming : SubPageInfo
-	{
+		public string Name, PathText, ModelText, d;
+		public float FirstValue, SecondValue, ThirdValue;
 	}
 }

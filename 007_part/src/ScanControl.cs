@@ -94,7 +94,7 @@ public class ScanControl : BaseUserControl, IRunable
 		this.lastCleanupLabel.Text = ((!(this.sampleSource.LastCleanup() != default(DateTime))) ? StringLookup.Resolve(Constants.str_No, 7) : string.Format(StringLookup.Resolve(Constants.str_Last_Cleanup_00, 3), this.sampleSource.LastCleanup()));
 		this.cleanButton.Appearance.Options.UseForeColor = true;
 		this.cleanButton.LookAndFeel.UseDefaultLookAndFeel = false;
-		this.cleanButton.Appearance.ForeColor = Palette.__ne7f6c011776e8db7cd330b54;
+		this.cleanButton.Appearance.ForeColor = Palette.LabelTextColor;
 	}
 
 	private void OnCustomUnboundColumnData(object sender, CustomColumnDataEventArgs e)

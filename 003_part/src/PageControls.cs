@@ -1,42 +1,8 @@
-// The pages of SettingsPageBuilder's slots and the views the dashboard asks for are the 007 pages under other names.
-global using ub = PageGridControl;
-global using tc = ScanForm;
-global using tb = TempFilesPanel;
-global using s6 = ScanControl;
-global using ViewContent = ScanRequest;
-global using r8 = SyncForm;
-global using Q6 = ConfigurationPanel;
-global using tf = ProfileHost;
-global using tq = SystemToolsControl;
-global using EntryPanel = ScanForm;
-global using ModuleType = TempFilesPanel;
-global using CompareView = SyncForm;
-global using DetailView = PageDetailsControl;
-global using SettingsView = ReportView;
-global using Qy = RequiredFieldValidator;
-global using Qw = RequiredFieldValidator;
 using System;
 using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
-using HDDObserver.Implementation;
 using Interfaces;
-
-// NavigatorContent (003) is the dashboard, DiskHealthPanel (007), under the names MainForm calls.
-internal class NavigatorContent : DiskHealthPanel
-{
-	public void a(Action<Type> navigate) => ViewRequested = navigate;
-
-	public void a(ScanRequest request) => HandleScanRequest(request);
-
-	public void a(HddInfo info) => SetHddInfo(info);
-
-	public void a(DataSnapshot data) => ShowReport(data);
-
-	public void f() => Start();
-
-	public void l() => HideSidePanels();
-}
 
 // The content of a ribbon entry: its pages, one under the other, under a header with the entry's caption.
 internal class ContentGroup : Panel
@@ -56,15 +22,15 @@ internal class ContentGroup : Panel
 		Controls.Add(header);
 	}
 
-	public BaseUserControl[] c() => contents;
+	public BaseUserControl[] GetContents() => contents;
 
 	// Whether opening it is a long job to run behind the wait dialog.
-	public bool a() => contents.Any(content => content.OpensSlowly);
+	public bool IsLongJob() => contents.Any(content => content.OpensSlowly);
 
-	public void a(string caption) => header.Text = Localizer.Displayable(caption);
+	public void SetCaption(string caption) => header.Text = Localizer.Displayable(caption);
 
 	// After showing: the pages that start or load then do so.
-	public void j()
+	public void StartContents()
 	{
 		foreach (IStartable content in contents.OfType<IStartable>())
 		{
@@ -72,7 +38,7 @@ internal class ContentGroup : Panel
 		}
 	}
 
-	public void k()
+	public void RefreshContents()
 	{
 		foreach (IRefreshable2 content in contents.OfType<IRefreshable2>())
 		{
@@ -82,9 +48,9 @@ internal class ContentGroup : Panel
 }
 
 // The last page's options button: opens the secure deletion options.
-internal class s3 : SimpleButton
+internal class OptionsButton : SimpleButton
 {
-	public s3()
+	public OptionsButton()
 	{
 		Text = "Options...";
 		Click += (s, e) => new OptionsDialog().ShowDialog();
@@ -95,17 +61,17 @@ internal class s3 : SimpleButton
 // control is disabled where VistaOnlyAttribute.IsDisabled says so.
 internal static class TweakerAdapter
 {
-	public static Control a(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
+	public static Control CreateControl(IBooleanTweaker tweak) => new TweakCheckEdit { Text = tweak.Name, Tweaker = tweak, AutoSize = true, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 
-	public static Control a(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
+	public static Control CreateControl(IIntervalSelecter tweak, int width) => Number(tweak, tweak.Minimum, tweak.Maximum, tweak.Increment, Read(() => tweak.Interval), value => tweak.Interval = value, width);
 
-	public static Control a(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
+	public static Control CreateControl(IUpDownSelector tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
-	public static Control a(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
+	public static Control CreateControl(IUpDownBooleanComponent tweak) => Number(tweak, tweak.MinValue, tweak.MaxValue, 1, Read(() => tweak.SelectedValue), value => tweak.SelectedValue = value, 200);
 
-	public static Control a(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
+	public static Control CreateControl(ISelectTweaker tweak) => Choice(tweak, tweak.SubTweaks);
 
-	public static Control a(ISelectBooleanComponent tweak)
+	public static Control CreateControl(ISelectBooleanComponent tweak)
 	{
 		Control panel = Choice(tweak, tweak.BoolVals);
 		CheckEdit check = new CheckEdit { Checked = Read(() => tweak.Value), Dock = DockStyle.Left, Width = 20 };
@@ -114,7 +80,7 @@ internal static class TweakerAdapter
 		return panel;
 	}
 
-	public static Control a(IProgramsLauncher tweak, int width)
+	public static Control CreateControl(IProgramsLauncher tweak, int width)
 	{
 		SimpleButton button = new SimpleButton { Text = tweak.Name, Width = width, Enabled = !VistaOnlyAttribute.IsDisabled(tweak, false) };
 		button.Click += (s, e) =>
@@ -125,29 +91,29 @@ internal static class TweakerAdapter
 			}
 			catch (Exception ex)
 			{
-				ErrorHandler.ReportException(ex);
+				ErrorLogger.ReportException(ex);
 			}
 		};
 		return button;
 	}
 
-	public static Control a(IFolderTweaker tweak)
+	public static Control CreateControl(IFolderTweaker tweak)
 	{
 		TextEdit path = new TextEdit { Text = Read(() => tweak.FolderPath), Width = 200 };
 		path.Validated += (s, e) => tweak.FolderPath = path.Text;
 		return Labeled(tweak, path, 400);
 	}
 
-	// n1's groups: one control per tweak, by the interface it has.
-	public static Control[] a(ITweaker[] tweaks) => tweaks.Select(tweak =>
-		tweak is IBooleanTweaker boolean ? a(boolean) :
-		tweak is IIntervalSelecter interval ? a(interval, 155) :
-		tweak is IUpDownBooleanComponent upDownBoolean ? a(upDownBoolean) :
-		tweak is IUpDownSelector upDown ? a(upDown) :
-		tweak is ISelectBooleanComponent selectBoolean ? a(selectBoolean) :
-		tweak is ISelectTweaker select ? a(select) :
-		tweak is IFolderTweaker folder ? a(folder) :
-		a((IProgramsLauncher)tweak, 150)).ToArray();
+	// TweakGroups: one control per tweak, by the interface it has.
+	public static Control[] CreateControls(ITweaker[] tweaks) => tweaks.Select(tweak =>
+		tweak is IBooleanTweaker boolean ? CreateControl(boolean) :
+		tweak is IIntervalSelecter interval ? CreateControl(interval, 155) :
+		tweak is IUpDownBooleanComponent upDownBoolean ? CreateControl(upDownBoolean) :
+		tweak is IUpDownSelector upDown ? CreateControl(upDown) :
+		tweak is ISelectBooleanComponent selectBoolean ? CreateControl(selectBoolean) :
+		tweak is ISelectTweaker select ? CreateControl(select) :
+		tweak is IFolderTweaker folder ? CreateControl(folder) :
+		CreateControl((IProgramsLauncher)tweak, 150)).ToArray();
 
 	// A value this machine's settings don't hold reads as the default; the failure goes to the log.
 	private static T Read<T>(Func<T> read)
@@ -158,7 +124,7 @@ internal static class TweakerAdapter
 		}
 		catch (Exception ex)
 		{
-			ErrorHandler.WriteToEventLog(ex);
+			ErrorLogger.WriteToEventLog(ex);
 			return default(T);
 		}
 	}
@@ -191,10 +157,10 @@ internal static class TweakerAdapter
 	}
 }
 
-// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator (Qy, Qw); the request button is refused while a field is empty.
-internal class Qs : ValidatorGroup
+// SettingsDialog's validators: ValidatorGroup and RequiredFieldValidator; the request button is refused while a field is empty.
+internal class RequestValidatorGroup : ValidatorGroup
 {
-	public void a(Control trigger)
+	public void SetTrigger(Control trigger)
 	{
 		this.trigger = trigger;
 		// Only the request is refused: the dialog closes whatever its fields hold.
