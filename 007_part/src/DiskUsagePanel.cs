@@ -60,7 +60,7 @@ public class DiskUsagePanel : ResultSourceBase<DiskItem>
             "_GS<hjkwZG",
             0
         );
-        this.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
+        this.Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             3
         ));

@@ -40,7 +40,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	{
 		InitializeComponent();
 		base.Title = StringLookup.Resolve("", 6);
-		base.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
+		base.Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
 		SettingsStore.AddChangedHandler(OnSettingChanged);
 	}
 	protected override void Dispose(bool disposing)

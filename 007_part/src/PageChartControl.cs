@@ -33,7 +33,7 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		}
 		if (meterImage == null)
 		{
-			meterImage = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("DginGru'~y},v|z}blMzm{x", 4));
+			meterImage = ImageLoader.GetBitmap(StringLookup.Resolve("DginGru'~y},v|z}blMzm{x", 4));
 			meterWidth = meterImage.Width;
 			meterHeight = meterImage.Height;
 		}

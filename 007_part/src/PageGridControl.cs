@@ -117,10 +117,10 @@ public class PageGridControl : BaseUserControl, IRefreshable2
             {
                 ImageScalingSize = new Size(24, 24)
             };
-            contextMenuStrip.Items.Add("8", (Image)ImageLoader.GetBitmap("button_cancel.ico"), this.OnRefreshClick);
-            contextMenuStrip.Items.Add("/", (Image)ImageLoader.GetBitmap("file_x.ico"), this.OnShowDetails);
-            contextMenuStrip.Items.Add("8", (Image)ImageLoader.GetBitmap("search.ico"), this.OnRemove);
-            contextMenuStrip.Items.Add("#", (Image)ImageLoader.GetBitmap("information.ico"), this.OnLaunch);
+            contextMenuStrip.Items.Add("8", ImageLoader.GetBitmap("button_cancel.ico"), this.OnRefreshClick);
+            contextMenuStrip.Items.Add("/", ImageLoader.GetBitmap("file_x.ico"), this.OnShowDetails);
+            contextMenuStrip.Items.Add("8", ImageLoader.GetBitmap("search.ico"), this.OnRemove);
+            contextMenuStrip.Items.Add("#", ImageLoader.GetBitmap("information.ico"), this.OnLaunch);
             this.gridControl.ContextMenuStrip = contextMenuStrip;
         }
         catch (Exception ex)

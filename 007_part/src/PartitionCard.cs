@@ -16,7 +16,7 @@ public class PartitionCard : LinkLabelPanel
     public PartitionCard()
     {
         this.InitializeComponent();
-        this.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
+        this.Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             8
         ));

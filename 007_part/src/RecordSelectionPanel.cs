@@ -61,7 +61,7 @@ public class RecordSelectionPanel : LinkLabelPanel
 	{
 		InitializeComponent();
 		base.Title = StringLookup.Resolve("", 2);
-		Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 8));
+		Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve("", 8));
 		scanner = new StartupScanner();
 		StartupScanner.Faulted += OnScannerChanged;
 		StartupScanner.Refreshed += OnScannerChanged;

@@ -7,7 +7,7 @@ public class SettingsForm : Form {
 
  public SettingsForm() {
   this.InitializeComponent();
-  pictureBox.Image = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
+  pictureBox.Image = ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
  checkEdit.Tweaker = new SettingTweaker(StringLookup.Resolve("", 6), false);
  this.ApplyTexts();
 }

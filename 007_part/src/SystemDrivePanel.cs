@@ -44,7 +44,7 @@ public partial class SystemDrivePanel : LinkLabelPanel
 		InitializeComponent();
 		var driveLetter = new string(System.IO.Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.System) + System.IO.Path.DirectorySeparatorChar).Where(char.IsLetter).ToArray()).ToUpper();
 		base.Title = StringLookup.Resolve("", 5);
-		base.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 5));
+		base.Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve("", 5));
 		driveLabel.Text = string.Format(StringLookup.Resolve("", 4), driveLetter);
 	}
 	void OnStatusChanged(object sender, StatusChangedArgs e)

@@ -30,8 +30,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	InitializeComponent();
 	GroupControl1.LookAndFeel.SkinName = "Money Twins";
 	GroupControl2.LookAndFeel.SkinName = "Onion Sky";
-	PictureEdit2.Image = (Image)ImageLoader.GetBitmap("a8ebdd05-0e75-44a1-9505-21f2a2be2bd6");
-	PictureEdit4.Image = (Image)ImageLoader.GetBitmap("6268e060-1d53-41f8-a3aa-509cac2c0d52");
+	PictureEdit2.Image = ImageLoader.GetBitmap("a8ebdd05-0e75-44a1-9505-21f2a2be2bd6");
+	PictureEdit4.Image = ImageLoader.GetBitmap("6268e060-1d53-41f8-a3aa-509cac2c0d52");
 
     // Shortcuts Menu
 	ContextMenuStrip shortcutMenu;
@@ -39,8 +39,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	{
 		ImageScalingSize = new System.Drawing.Size(24, 24)
 	};
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), (Image)ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"), new EventHandler(this._UI_Shortcuts));
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), (Image)ImageLoader.GetBitmap("81a2c086-0e49-4e1c-b706-81f7d6268f94"), new EventHandler(this._Shortcut_Click));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"), new EventHandler(this._UI_Shortcuts));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), ImageLoader.GetBitmap("81a2c086-0e49-4e1c-b706-81f7d6268f94"), new EventHandler(this._Shortcut_Click));
 	TreeList1.ContextMenuStrip = shortcutMenu;
 
     // Disable customization for this control
@@ -51,8 +51,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
     // Set captions
 	ApplyCaptions();
 
-	BarButtonItem1.Glyph = (Image)ImageLoader.GetBitmap("6610dceb-5487-44f7-8b21-e6fb8939c71a");
-	BarButtonItem2.Glyph = (Image)ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351");
+	BarButtonItem1.Glyph = ImageLoader.GetBitmap("6610dceb-5487-44f7-8b21-e6fb8939c71a");
+	BarButtonItem2.Glyph = ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351");
 
 	PanelControl2.AutoScroll = true;
     }

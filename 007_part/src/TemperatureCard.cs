@@ -29,7 +29,7 @@ public class TemperatureCard : LinkLabelPanel
         this.toolTip = new ToolTipController();
         this.InitializeComponent();
         SettingsStore.AddChangedHandler(new EventHandler<CatalogChangedArgs>(this.OnSettingChanged));
-        base.Thumbnail = (Image)ImageLoader.GetBitmap(StringLookup.Resolve(
+        base.Thumbnail = ImageLoader.GetBitmap(StringLookup.Resolve(
             "",
             4
         ));

@@ -58,7 +58,7 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
    void CreateRunCommand()
    {
       var command = new CommandItem(StringLookup.Resolve("", 0), StringLookup.Resolve("", 6), RunCommand_Execute, RunCommand_CanExecute);
-      command.Icon = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 1));
+      command.Icon = ImageLoader.GetBitmap(StringLookup.Resolve("", 1));
       runCommand = command;
       base.Commands = new CommandItem[] { runCommand };
    }
@@ -312,14 +312,14 @@ public abstract partial class TweakerListPanel<T> : BaseUserControl, IRunable wh
          Started(this, EventArgs.Empty);
 
       runCommand.Caption = StringLookup.Resolve("", 7);
-      runCommand.Icon = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
+      runCommand.Icon = ImageLoader.GetBitmap(StringLookup.Resolve("", 6));
       runCommand.RaiseChanged();
    }
 
    protected virtual void OnStopped()
    {
       runCommand.Caption = StringLookup.Resolve("", 2);
-      runCommand.Icon = (Image)ImageLoader.GetBitmap(StringLookup.Resolve("", 7));
+      runCommand.Icon = ImageLoader.GetBitmap(StringLookup.Resolve("", 7));
       runCommand.RaiseChanged();
 
       if (Stopped != null)

@@ -15,7 +15,7 @@ using Interfaces;
 using Microsoft.Win32;
 using Xunit;
 
-// The tool pages (issue 7), each on data made for the test: HKCU keys, temp folders, a process the test starts.
+// The tool pages, each on data made for the test: HKCU keys, temp folders, a process the test starts.
 public class ToolPagesTests
 {
 	private static string NewName() => "h7test" + Guid.NewGuid().ToString("N");
