@@ -145,7 +145,7 @@ public class DiskHealthPanel : BaseUserControl, IStartable
             usageMeterControl.UpdateFromSource(data);
             deviceStatusPanel.BindData(data.ItemInfos[0]);
             partitionCard.ShowDetails(data.GetPartitionInfo(), data.GetVolumeInfo());
-            itemSummaryPanel.SetCatalog(data);
+            itemSummaryPanel.SetSnapshot(data);
         }
 
         if (hddInfo != null)

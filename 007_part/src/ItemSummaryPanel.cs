@@ -7,25 +7,25 @@ using DevExpress.XtraEditors;
 
 public class ItemSummaryPanel : LinkLabelPanel
 {
-	Snapshot catalog;
+	Snapshot snapshot;
 	System.ComponentModel.IContainer components;
 	Label maxValueCaptionLabel;
 	LabelControl maxValueLabel;
 	Label countCaptionLabel;
 	LabelControl countLabel;
-	public void SetCatalog(Snapshot source)
+	public void SetSnapshot(Snapshot source)
 	{
-		catalog = source;
-		if (catalog == null)
+		snapshot = source;
+		if (snapshot == null)
 		{
 			countLabel.Text = StringLookup.Resolve("", 3);
 			maxValueLabel.Text = StringLookup.Resolve("", 4);
 		}
 		else
 		{
-			catalog = source;
-			countLabel.Text = source.Devices.SelectMany(folder => folder.Rows).Count().ToString(CultureInfo.InvariantCulture);
-			var items = source.Devices.SelectMany(folder => folder.Rows).Where(item => (int)item.GetItemKind() == 512).ToArray();
+			snapshot = source;
+			countLabel.Text = source.Devices.SelectMany(device => device.Rows).Count().ToString(CultureInfo.InvariantCulture);
+			var items = source.Devices.SelectMany(device => device.Rows).Where(item => (int)item.GetItemKind() == 512).ToArray();
 			maxValueLabel.Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.Current)) : StringLookup.Resolve("", 6));
 		}
 	}
@@ -33,7 +33,7 @@ public class ItemSummaryPanel : LinkLabelPanel
 	{
 		if (e.GetKey() == StringLookup.Resolve("", 0))
 		{
-			SetCatalog(catalog);
+			SetSnapshot(snapshot);
 		}
 	}
 	public ItemSummaryPanel() : base()

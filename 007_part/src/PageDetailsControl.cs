@@ -39,12 +39,12 @@ public class PageDetailsControl : BaseUserControl {
         private DevExpress.XtraEditors.TextEdit countEdit;
         private DevExpress.XtraEditors.LabelControl secondDegreeLabel;
 
-        public PageDetailsControl(Snapshot catalog, int pageIndex) {
+        public PageDetailsControl(Snapshot snapshot, int pageIndex) {
             this.InitializeComponent();
             this.SetLabelTexts();
             this.OpensSlowly = true;
             this.pageIndex = pageIndex;
-            VideoAdapter page = catalog.VideoAdapters[pageIndex];
+            VideoAdapter page = snapshot.VideoAdapters[pageIndex];
             this.Appearance = page.Name;
             this.nameEdit.Text = page.Name;
             this.descriptionEdit.Text = page.b;
@@ -62,7 +62,7 @@ public class PageDetailsControl : BaseUserControl {
             } else {
                 this.readingsGroup.Enabled = this.degreeEdit.Enabled = this.valueEdit.Enabled = this.percentEdit.Enabled = false;
             }
-            this.ShowPageDetails(catalog.VideoAdapters);
+            this.ShowPageDetails(snapshot.VideoAdapters);
             VideoAdapter.SubPageInfo[] subPages = page.Partitions;
             for (int index = 0; index < subPages.Length; ++index) {
                 VideoAdapter.SubPageInfo subPage = subPages[index];

@@ -61,11 +61,11 @@ public class ProfileDetailsPanel : BaseUserControl
     private DevExpress.XtraEditors.LabelControl macAddressCaptionLabelControl;
     private DevExpress.XtraEditors.TextEdit adapterActiveTextEdit;
     private DevExpress.XtraEditors.LabelControl adapterActiveCaptionLabelControl;
-    public ProfileDetailsPanel(Snapshot catalog)
+    public ProfileDetailsPanel(Snapshot snapshot)
     {
         InitializeComponent();
         base.OpensSlowly = true;
-        BindData(catalog);
+        BindData(snapshot);
         LocalizeCaptions();
     }
     protected override void Dispose(bool disposing)
@@ -884,33 +884,33 @@ public class ProfileDetailsPanel : BaseUserControl
         adapterNameCaptionLabelControl.Text = StringLookup.Resolve("networkInformationCaptionLabelControl", 2);
         base.Appearance = StringLookup.Resolve("computerInformationUserControl", 1);
     }
-    public void BindData(Snapshot catalog)
+    public void BindData(Snapshot snapshot)
     {
         try
         {
-            if (catalog != null)
+            if (snapshot != null)
             {
-                nameTextEdit.Text = catalog.BiosInfo.Name;
-                versionTextEdit.Text = catalog.BiosInfo.Version;
-                typeTextEdit.Text = catalog.BiosInfo.Type;
-                memoryUsageTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 8), catalog.BiosInfo.UsedMemory, catalog.BiosInfo.TotalMemory);
-                memoryExistingTextEdit.Text = catalog.BiosInfo.ExistingMemory;
-                osTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.BiosInfo.Os, catalog.BiosInfo.OsVersion);
-                resolution1TextEdit.Text = catalog.BiosInfo.Resolution1;
-                resolution2TextEdit.Text = catalog.BiosInfo.Resolution2;
-                graphicsTextEdit.Text = catalog.BiosInfo.Graphics;
-                osDiskPercentTextEdit.Text = catalog.CpuInfo.a;
-                osDiskTextEdit.Text = catalog.CpuInfo.b.ToString();
-                name1TextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.CpuInfo.c);
+                nameTextEdit.Text = snapshot.BiosInfo.Name;
+                versionTextEdit.Text = snapshot.BiosInfo.Version;
+                typeTextEdit.Text = snapshot.BiosInfo.Type;
+                memoryUsageTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 8), snapshot.BiosInfo.UsedMemory, snapshot.BiosInfo.TotalMemory);
+                memoryExistingTextEdit.Text = snapshot.BiosInfo.ExistingMemory;
+                osTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), snapshot.BiosInfo.Os, snapshot.BiosInfo.OsVersion);
+                resolution1TextEdit.Text = snapshot.BiosInfo.Resolution1;
+                resolution2TextEdit.Text = snapshot.BiosInfo.Resolution2;
+                graphicsTextEdit.Text = snapshot.BiosInfo.Graphics;
+                osDiskPercentTextEdit.Text = snapshot.CpuInfo.a;
+                osDiskTextEdit.Text = snapshot.CpuInfo.b.ToString();
+                name1TextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), snapshot.CpuInfo.c);
                 name2CaptionLabelControl.Enabled = name2TextEdit.Enabled = false;
-                adapterNameTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.CpuInfo.d);
+                adapterNameTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), snapshot.CpuInfo.d);
                 adapterLinkCaptionLabelControl.Enabled = adapterLinkTextEdit.Enabled = false;
-                adapterDistanceTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 4), catalog.CpuInfo.e);
-                adapterChannelTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), catalog.CpuInfo.f);
-                adapterDescriptionTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), catalog.CpuInfo.g);
-                interruptNumberTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), catalog.CpuInfo.h);
+                adapterDistanceTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 4), snapshot.CpuInfo.e);
+                adapterChannelTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 7), snapshot.CpuInfo.f);
+                adapterDescriptionTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 5), snapshot.CpuInfo.g);
+                interruptNumberTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 6), snapshot.CpuInfo.h);
                 macAddressCaptionLabelControl.Enabled = macAddressTextEdit.Enabled = false;
-                adapterActiveTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 1), catalog.CpuInfo.i);
+                adapterActiveTextEdit.Text = string.Format(StringLookup.Resolve("computerInformationUserControl", 1), snapshot.CpuInfo.i);
             }
         }
         catch (Exception ex)

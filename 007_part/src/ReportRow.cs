@@ -7,7 +7,7 @@ using DevExpress.XtraEditors;
 
 public class ReportRow : UserControl
 {
-  private readonly int folderIndex;
+  private readonly int deviceIndex;
 
   private readonly int itemIndex;
 
@@ -25,9 +25,9 @@ public class ReportRow : UserControl
 
   private TextEdit txtThirdValue;
 
-  public ReportRow(Snapshot catalog,int folder,int item)
+  public ReportRow(Snapshot snapshot,int device,int item)
   {
-    folderIndex = folder;
+    deviceIndex = device;
     itemIndex = item;
     InitializeComponent();
     var foreColor = Palette.LabelTextColor;
@@ -37,14 +37,14 @@ public class ReportRow : UserControl
     lblName.Text = StringLookup.Resolve("",1);
     lblSecondCaption.Text = StringLookup.Resolve("",3);
     lblThirdCaption.Text = StringLookup.Resolve("",3);
-    UpdateValues(catalog);
+    UpdateValues(snapshot);
   }
 
-  public void UpdateValues(Snapshot catalog)
+  public void UpdateValues(Snapshot snapshot)
   {
     try
     {
-      Row item = catalog.Devices[folderIndex].Rows[itemIndex];
+      Row item = snapshot.Devices[deviceIndex].Rows[itemIndex];
       string caption = GetFormatType(item);
       string name;
       if(caption.Length>0)

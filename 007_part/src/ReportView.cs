@@ -16,7 +16,7 @@ public class ReportView : BaseUserControl
 
   private Panel panel;
 
-  public ReportView(Snapshot catalog)
+  public ReportView(Snapshot snapshot)
   {
     rows = new List<ReportRow>();
     InitializeComponent();
@@ -25,19 +25,19 @@ public class ReportView : BaseUserControl
     groups = new List<GroupControl>();
     panel.Layout += OnPanelLayout;
 
-    for(int index = 0; index<catalog.Devices.Length; index++)
+    for(int index = 0; index<snapshot.Devices.Length; index++)
     {
-      var folder = catalog.Devices[index];
-      AddCategory(folder, index, catalog);
-      Height = 27+catalog.Devices[index].Rows.Length*23;
+      var device = snapshot.Devices[index];
+      AddCategory(device, index, snapshot);
+      Height = 27+snapshot.Devices[index].Rows.Length*23;
     }
   }
 
-  public void RefreshRows(Snapshot catalog)
+  public void RefreshRows(Snapshot snapshot)
   {
     foreach(var row in rows)
     {
-      row.UpdateValues(catalog);
+      row.UpdateValues(snapshot);
     }
   }
 
@@ -97,14 +97,14 @@ public class ReportView : BaseUserControl
     return height;
   }
 
-  private void AddCategory(Device folder,int folderIndex,Snapshot catalog)
+  private void AddCategory(Device device,int deviceIndex,Snapshot snapshot)
   {
     GroupControl group = new GroupControl();
-    group.Text = folder.Name;
+    group.Text = device.Name;
     group.Size = new Size(ColumnWidth+5,10);
-    for(int itemIndex = 0; itemIndex<folder.Rows.Length; itemIndex++)
+    for(int itemIndex = 0; itemIndex<device.Rows.Length; itemIndex++)
     {
-      ReportRow row = new ReportRow(catalog,folderIndex,itemIndex);
+      ReportRow row = new ReportRow(snapshot,deviceIndex,itemIndex);
       rows.Add(row);
       AddCategoryParameter(group,itemIndex,row);
     }

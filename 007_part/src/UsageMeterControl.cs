@@ -21,14 +21,14 @@ public partial class UsageMeterControl : LinkLabelPanel
         Title = "Partitions";
     }
 
-    private static bool IsLocalFixedDrive(Device folder)
+    private static bool IsLocalFixedDrive(Device device)
     {
-        return (int)folder.Kind == LocalFixedKind;
+        return (int)device.Kind == LocalFixedKind;
     }
 
-    private static Row GetMaxSizePartition(Device folder)
+    private static Row GetMaxSizePartition(Device device)
     {
-        return folder.Rows.Where(HasWarning).MaxBy(GetPartitionData).First();
+        return device.Rows.Where(HasWarning).MaxBy(GetPartitionData).First();
     }
 
     private static bool IsFreeReading(Row data)

@@ -160,7 +160,7 @@ public class DashboardTests
 		// The item card redraws when the temperature unit changes (its key is a hidden string, empty here).
 		var card = new ItemSummaryPanel();
 		Snapshot snapshot = DiskSnapshot(50);
-		card.SetCatalog(snapshot);
+		card.SetSnapshot(snapshot);
 		snapshot.Devices[0].Rows = new[] { new Row(), new Row() };
 		object unit = Registry.CurrentUser.OpenSubKey(@"Software\Tweaks")?.GetValue("");
 		try
