@@ -43,14 +43,14 @@ public class PageChartControl : System.Windows.Forms.UserControl
 		}
 		Font font = new Font(FontFamily.GenericSansSerif, 7f);
 		Graphics graphics = e.Graphics;
-		bool flag = SettingsStore.GetValue<bool>(StringLookup.Resolve("", 1), false);
-		int num = ((int)report.Parts.Length <= 4 || !limitPages ? (int)report.Parts.Length : 4);
-		Size = new Size(PageWidth * num, base.Size.Height);
+		bool fahrenheit = SettingsStore.GetValue<bool>(StringLookup.Resolve("", 1), false);
+		int pageCount = (report.Parts.Length <= 4 || !limitPages ? report.Parts.Length : 4);
+		Size = new Size(PageWidth * pageCount, base.Size.Height);
 		Point location = default(Point);
-		for (int i = 0; i < num; i++)
+		for (int i = 0; i < pageCount; i++)
 		{
 			location = new Point(30 + PageWidth * i, 40);
-			int num2 = report.__n5feceb66ffc86f38d952786c();
+			int frequency = report.__n5feceb66ffc86f38d952786c();
 			float value = report.Parts[i].Clock;
 			if (valueScale < value)
 			{
@@ -63,63 +63,63 @@ public class PageChartControl : System.Windows.Forms.UserControl
 			Font font1 = new Font(this.Font, FontStyle.Bold);
 			graphics.DrawString(string.Concat(StringLookup.Resolve("*a}p", 8), i + 1), font1, black, (float)location.X, (float)(location.Y - 35));
 			font1.Dispose();
-			string item = string.Concat(value, StringLookup.Resolve("Pw", 6));
+			string caption = string.Concat(value, StringLookup.Resolve("Pw", 6));
 			if (report.Parts[i].Sensor != null)
 			{
-				string str = (!flag ? string.Concat((int)report.Parts[i].Sensor.Current, StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Current), StringLookup.Resolve("Pw", 7)));
-				item = string.Concat(item, StringLookup.Resolve("Pw", 7), str);
+				string temperatureText = (!fahrenheit ? string.Concat((int)report.Parts[i].Sensor.Current, StringLookup.Resolve("Pw", 7)) : string.Concat(PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Current), StringLookup.Resolve("Pw", 7)));
+				caption = string.Concat(caption, StringLookup.Resolve("Pw", 7), temperatureText);
 			}
-			int num3 = TextMeasure.TextWidth(font, item);
-			graphics.DrawString(item, font, black, (float)(location.X + 20 - num3 / 2), (float)(location.Y - 23));
-			int num4 = meterHeight / 5;
+			int captionWidth = TextMeasure.TextWidth(font, caption);
+			graphics.DrawString(caption, font, black, (float)(location.X + 20 - captionWidth / 2), (float)(location.Y - 23));
+			int tickSpacing = meterHeight / 5;
 			for (int j = 0; j <= 5; j++)
 			{
-				float single = j * valueScale / 5f;
-				string str1 = single.ToString();
+				float clock = j * valueScale / 5f;
+				string clockLabel = clock.ToString();
 				if (j == 0)
 				{
-					str1 = string.Concat(str1, StringLookup.Resolve("aJR", 3));
+					clockLabel = string.Concat(clockLabel, StringLookup.Resolve("aJR", 3));
 				}
-				int num5 = TextMeasure.TextWidth(font, str1);
-				graphics.DrawString(str1, font, gray, (float)(location.X - num5), (float)(meterHeight + location.Y - num4 * j - 5));
+				int labelWidth = TextMeasure.TextWidth(font, clockLabel);
+				graphics.DrawString(clockLabel, font, gray, (float)(location.X - labelWidth), (float)(meterHeight + location.Y - tickSpacing * j - 5));
 			}
-			if (num2 <= valueScale)
+			if (frequency <= valueScale)
 			{
-				float y = location.Y + meterHeight - num2 * meterHeight / valueScale;
+				float y = location.Y + meterHeight - frequency * meterHeight / valueScale;
 				graphics.DrawLine(Pens.Black, (float)(location.X + 7), y, (float)(location.X + meterWidth / 2), y);
 			}
-			num4 = meterHeight / 6;
+			tickSpacing = meterHeight / 6;
 			for (int k = 0; k <= 6; k++)
 			{
 				int degrees = k * ScaleMax / 6;
-				string item1 = (!flag ? degrees.ToString() : PageChartControl.ToFahrenheit(degrees).ToString());
+				string degreeLabel = (!fahrenheit ? degrees.ToString() : PageChartControl.ToFahrenheit(degrees).ToString());
 				if (k == 0)
 				{
-					item1 = string.Concat(item1, (!flag ? StringLookup.Resolve("a", 0) : StringLookup.Resolve("a_", 0)));
+					degreeLabel = string.Concat(degreeLabel, (!fahrenheit ? StringLookup.Resolve("a", 0) : StringLookup.Resolve("a_", 0)));
 				}
-				graphics.DrawString(item1, font, brush, (float)(location.X + meterWidth + 7), (float)(meterHeight + location.Y - num4 * k - 5));
+				graphics.DrawString(degreeLabel, font, brush, (float)(location.X + meterWidth + 7), (float)(meterHeight + location.Y - tickSpacing * k - 5));
 			}
 			float y1 = (int)(location.Y + meterHeight - value * meterHeight / valueScale);
-			int num8 = location.X + meterWidth / 2 + 2;
+			int barX = location.X + meterWidth / 2 + 2;
 			using (System.Drawing.Pen pen = new System.Drawing.Pen(Color.Black, 6f))
 			{
-				graphics.DrawLine(pen, (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+				graphics.DrawLine(pen, (float)barX, (float)(location.Y + meterHeight), (float)barX, y1);
 			}
 			if (report.Parts[i].Sensor != null)
 			{
-				float single1 = report.Parts[i].Sensor.Current;
+				float temperature = report.Parts[i].Sensor.Current;
 				y1 = location.Y + meterHeight - report.Parts[i].Sensor.Max * meterHeight / 120f;
 				graphics.DrawLine(Pens.Red, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.Parts[i].Sensor.Max : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Max)).ToString(), font, Brushes.Red, (float)(location.X + meterWidth - 4), y1 - 12f);
+				graphics.DrawString((!fahrenheit ? report.Parts[i].Sensor.Max : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Max)).ToString(), font, Brushes.Red, (float)(location.X + meterWidth - 4), y1 - 12f);
 				y1 = location.Y + meterHeight - report.Parts[i].Sensor.Min * meterHeight / 120f;
 				graphics.DrawLine(Pens.Green, (float)(location.X + meterWidth / 2 + 5), y1, (float)(location.X + meterWidth - 4), y1);
-				graphics.DrawString((!flag ? report.Parts[i].Sensor.Min : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Min)).ToString(), font, Brushes.Green, (float)(location.X + meterWidth - 4), y1);
-				float item2 = (single1 <= 120f ? single1 : 120f);
-				y1 = (int)(location.Y + meterHeight - item2 * meterHeight / 120f);
-				num8 = location.X + meterWidth / 2 + 4;
+				graphics.DrawString((!fahrenheit ? report.Parts[i].Sensor.Min : PageChartControl.ToFahrenheit(report.Parts[i].Sensor.Min)).ToString(), font, Brushes.Green, (float)(location.X + meterWidth - 4), y1);
+				float shownTemperature = (temperature <= 120f ? temperature : 120f);
+				y1 = (int)(location.Y + meterHeight - shownTemperature * meterHeight / 120f);
+				barX = location.X + meterWidth / 2 + 4;
 				using (System.Drawing.Pen pen = new System.Drawing.Pen(Color.Red, 2f))
 				{
-					graphics.DrawLine(pen, (float)num8, (float)(location.Y + meterHeight), (float)num8, y1);
+					graphics.DrawLine(pen, (float)barX, (float)(location.Y + meterHeight), (float)barX, y1);
 				}
 			}
 		}
