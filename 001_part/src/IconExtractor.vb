@@ -102,8 +102,6 @@ Public Module IconExtractor
 		SysIconIndex = &H4000
 		TypeName = &H400
 		UseFileAttributes = &H10
-		SHGFI_ICON = Icon
-		SHGFI_USEFILEATTRIBUTES = UseFileAttributes
 	End Enum
 	Public Enum IconSize As Int32
 		Large = 0

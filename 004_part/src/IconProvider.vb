@@ -113,7 +113,7 @@ Public Module IconProvider
 
         Dim shellInfo = New ShellFileInfo(True)
         Dim cbFileInfo As Integer = Marshal.SizeOf(shellInfo)
-        Dim uFlags = ShellIconFlags.SHGFI_ICON Or ShellIconFlags.SHGFI_USEFILEATTRIBUTES
+        Dim uFlags = ShellIconFlags.Icon Or ShellIconFlags.UseFileAttributes
         uFlags += size
 
         NativeMethods.SHGetFileInfo(filePath, 256, shellInfo, cbFileInfo, uFlags)
