@@ -1,5 +1,3 @@
-Imports INT
-Imports Utils
 Imports Microsoft.Win32
 
 Public Class RegistryToggleTweak012
