@@ -176,8 +176,7 @@ Public Class ByteFlagTweak : Implements IBooleanTweaker
             Return data(0) = 23
         End Get
         Set(value As Boolean)
-            Dim bytes() As Byte
-            bytes = {CType(If(value = True, 23, 0), Byte), 0, 0, 0}
+            Dim bytes() As Byte = {CType(If(value, 23, 0), Byte), 0, 0, 0}
             RegistryHelper.SetValue(Of Byte())(Registry.LocalMachine, StringTable.GetString("", 6), StringTable.GetString("", 8), bytes, RegistryView.Registry32)
         End Set
     End Property

@@ -269,7 +269,7 @@ Public Class RegistryToggleTweak092
                 RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 1), StringTable.GetString("", 6), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), If(value = True, 2, 1), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 5), StringTable.GetString("", 7), If(value, 2, 1), RegistryView.Default)
 
         End Set
     End Property
@@ -305,7 +305,7 @@ Public Class RegistryToggleTweak102
                 RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 7), StringTable.GetString("", 2), 3, RegistryView.Default)
             End If
 
-            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), If(value = True, 0, 2), RegistryView.Default)
+            RegistryHelper.SetValue(Of Integer)(Registry.LocalMachine, StringTable.GetString("", 8), StringTable.GetString("", 4), If(value, 0, 2), RegistryView.Default)
 
         End Set
     End Property
