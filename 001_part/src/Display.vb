@@ -25,7 +25,7 @@ Public Class RefreshIntervalSelector
         End Get
     End Property
 
-    Public Property CurrentInterval As Integer Implements Interfaces.IUpDownSelector.SelectedValue
+    Public Property Value As Integer Implements Interfaces.IUpDownSelector.SelectedValue
         Get
             Return SystemSettings.GetRangeValue()
         End Get

@@ -84,7 +84,7 @@ Public Class TweakTests
             component.SelectedValue = 35
             Assert.Equal(200, Value(Registry.CurrentUser, path, "RangeValue"))
             Assert.Equal(35, Value(Registry.CurrentUser, path, "ScaleValue"))
-            Assert.Equal(200, New RefreshIntervalSelector().CurrentInterval)
+            Assert.Equal(200, New RefreshIntervalSelector().Value)
             Assert.Equal(35, component.SelectedValue)
         Finally
             DeleteValue(Registry.CurrentUser, path, "RangeValue")
