@@ -17,8 +17,8 @@ Public Class SystemDwordTweak
 
 	Public Property Enabled() As Boolean Implements IBooleanTweaker.Value
 		Get
-			Dim x = Convert.ToInt32(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
-			Return If(x = 1, True, (If(x = 0, False, False)))
+			Dim enableLua = Convert.ToInt32(RegistryHelper2.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA", 0))
+			Return enableLua = 1
 		End Get
 		Set(value As Boolean)
 			If value Then
