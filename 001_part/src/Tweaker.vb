@@ -1,4 +1,4 @@
-Imports Interfaces, INT
+Imports Interfaces
 
 Public Class CompositeRegistryTweak
     Implements IBooleanTweaker
