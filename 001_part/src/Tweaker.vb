@@ -3,7 +3,7 @@ Imports Interfaces
 Public Class CompositeRegistryTweak
     Implements IBooleanTweaker
 #Region "Properties"
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -13,10 +13,10 @@ Public Class CompositeRegistryTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -67,7 +67,7 @@ End Class
 Public Class FolderPathTweak
     Implements IFolderTweaker
 #Region "Properties"
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -77,10 +77,10 @@ Public Class FolderPathTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -126,7 +126,7 @@ End Class
 
 Public Class FeatureOneTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -136,10 +136,10 @@ Public Class FeatureOneTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -160,7 +160,7 @@ End Class
 
 Public Class FeatureTwoTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -170,10 +170,10 @@ Public Class FeatureTwoTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -194,7 +194,7 @@ End Class
 
 Public Class FeatureThreeTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -204,10 +204,10 @@ Public Class FeatureThreeTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -228,7 +228,7 @@ End Class
 
 Public Class FeatureFourTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -238,10 +238,10 @@ Public Class FeatureFourTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -262,7 +262,7 @@ End Class
 
 Public Class FeatureFiveTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -272,10 +272,10 @@ Public Class FeatureFiveTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
@@ -296,7 +296,7 @@ End Class
 
 Public Class FeatureSixTweak
     Implements IBooleanTweaker
-    Private _tweakFile As String
+    Private _description As String
 
     Public ReadOnly Property Name As String Implements ITweaker.Name
         Get
@@ -306,10 +306,10 @@ Public Class FeatureSixTweak
 
     Public Property Description As String Implements ITweaker.Description
         Get
-            Return _tweakFile
+            Return _description
         End Get
         Private Set(value As String)
-            _tweakFile = value
+            _description = value
         End Set
     End Property
 
