@@ -1,17 +1,17 @@
 Imports Interfaces
 
 ''' <summary>
-''' Tweaks referened to launching programs
+''' Launches a program file the user picks
 ''' </summary>
 Public Class ConfirmedFileLauncher : Implements IProgramsLauncher
 	Private ReadOnly _initialPath As String
-	Private ReadOnly _fileDialogFilter As String
+	Private ReadOnly _extension As String
 
 	''' <param name="startFolder">Starting path of application</param>
-	''' <param name="filter">New filter like *.exe or *.bat</param>
-	Public Sub New(ByVal startFolder As String, ByVal filter As String)
+	''' <param name="extension">Extension of the program files offered, like exe or bat</param>
+	Public Sub New(ByVal startFolder As String, ByVal extension As String)
 		_initialPath = startFolder
-		_fileDialogFilter = filter
+		_extension = extension
 	End Sub
 
 	Public ReadOnly Property Name As String Implements ITweaker.Name
@@ -26,7 +26,7 @@ Public Class ConfirmedFileLauncher : Implements IProgramsLauncher
 			If (MessageBoxes.QuestionYesNo("You are now being asked to select program file, continue?") <> DialogResult.Yes) Then Return
 			Dim dialog = New OpenFileDialog With {
 								.CheckFileExists = True,
-								.Filter = String.Format("Executable (*.{0})|*.{0}|All files (*.*)|*.*", _fileDialogFilter),
+								.Filter = String.Format("Executable (*.{0})|*.{0}|All files (*.*)|*.*", _extension),
 								.InitialDirectory = _initialPath
 							}
 			If dialog.ShowDialog() <> DialogResult.OK Then Return
