@@ -72,7 +72,7 @@ Public Module IconExtractor
 		Return Nothing
 	End Function
 
-	Private Declare Auto Function SHGetFileInfo Lib "shell32" (ByVal pszPath As String, ByVal dwFileAttributes As Int32, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Int32, ByVal uFlagsn As ShellIconFlags) As Int32
+	Private Declare Auto Function SHGetFileInfo Lib "shell32" (ByVal pszPath As String, ByVal dwFileAttributes As Int32, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Int32, ByVal uFlags As ShellIconFlags) As Int32
 
 	<StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)>
 	Friend Structure ShellFileInfo
@@ -110,9 +110,9 @@ Public Module IconExtractor
 	Public Function ToIcon(ByVal source As Image) As Icon
 		Dim iconBitmap = New Bitmap(source)
 		Dim hIcon = iconBitmap.GetHicon()
-		Dim handle = Icon.FromHandle(hIcon)
+		Dim result = Icon.FromHandle(hIcon)
 		iconBitmap.Dispose()
-		Return handle
+		Return result
 	End Function
 
 	''' <summary>
