@@ -143,14 +143,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		this.BarButtonItem1.Caption = "Quick Browser";
 		this.BarButtonItem1.Id = 0;
 		this.BarButtonItem1.Name = "BarButtonItem1";
-		this.BarButtonItem1.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Bar_Btn_Click);
+		this.BarButtonItem1.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.RefreshButton_Click);
 		//
 		//BarButtonItem2
 		//
 		this.BarButtonItem2.Caption = "Delete Shortcut";
 		this.BarButtonItem2.Id = 1;
 		this.BarButtonItem2.Name = "BarButtonItem2";
-		this.BarButtonItem2.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Tweak_Delete_All_Click);
+		this.BarButtonItem2.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.DeleteEntry_Click);
 		//
 		//bar2
 		//
@@ -170,14 +170,14 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		this.BarButtonItem3.Caption = "Show Shortcuts";
 		this.BarButtonItem3.Id = 2;
 		this.BarButtonItem3.Name = "BarButtonItem3";
-		this.BarButtonItem3.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Main_Panel_Program);
+		this.BarButtonItem3.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.ShowEntries_Click);
 		//
 		//BarButtonItem4
 		//
 		this.BarButtonItem4.Caption = "Add Shortcut";
 		this.BarButtonItem4.Id = 3;
 		this.BarButtonItem4.Name = "BarButtonItem4";
-		this.BarButtonItem4.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this._Panel_Main);
+		this.BarButtonItem4.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.ShowActions_Click);
 		//
 		//barDockControl1
 		//
@@ -296,7 +296,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		this.TreeList1.SelectImageList = this.ImageList3;
 		this.TreeList1.Size = new System.Drawing.Size(863, 648);
 		this.TreeList1.TabIndex = 4;
-		this.TreeList1.FocusedNodeChanged += new DevExpress.XtraTreeList.FocusedNodeChangedEventHandler(this._TreeList_Prop);
+		this.TreeList1.FocusedNodeChanged += new DevExpress.XtraTreeList.FocusedNodeChangedEventHandler(this.TreeList1_FocusedNodeChanged);
 		//
 		//TreeListColumn1
 		//

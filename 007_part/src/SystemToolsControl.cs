@@ -25,7 +25,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 
     public SystemToolsControl()
     {
-	Load += _Main_Panel_Program_Activate;
+	Load += SystemToolsControl_Load;
 	shellRegistry = new ShellIntegration.ShellRegistry();
 	InitializeComponent();
 	GroupControl1.LookAndFeel.SkinName = "Money Twins";
@@ -39,8 +39,8 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	{
 		ImageScalingSize = new System.Drawing.Size(24, 24)
 	};
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"), new EventHandler(this._UI_Shortcuts));
-	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), ImageLoader.GetBitmap("81a2c086-0e49-4e1c-b706-81f7d6268f94"), new EventHandler(this._Shortcut_Click));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 3), ImageLoader.GetBitmap("12a9fdba-50f8-4aeb-83ff-7e3e17b0f351"), new EventHandler(this.RefreshMenuItem_Click));
+	shortcutMenu.Items.Add(StringLookup.Resolve("", 5), ImageLoader.GetBitmap("81a2c086-0e49-4e1c-b706-81f7d6268f94"), new EventHandler(this.DeleteMenuItem_Click));
 	TreeList1.ContextMenuStrip = shortcutMenu;
 
     // Disable customization for this control
@@ -94,17 +94,17 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	this.GroupBox3.Text = StringLookup.Resolve("", 5);
     }
 
-    private void _Shortcut_Click(object sender, EventArgs e)
+    private void DeleteMenuItem_Click(object sender, EventArgs e)
     {
-	this._Tweak_Delete_All_Click(sender, e as ItemClickEventArgs);
+	this.DeleteEntry_Click(sender, e as ItemClickEventArgs);
     }
 
-    private void _UI_Shortcuts(object sender, EventArgs e)
+    private void RefreshMenuItem_Click(object sender, EventArgs e)
     {
 	LoadEntries();
     }
 
-    private void _Main_Panel_Program_Activate(object sender, EventArgs e)
+    private void SystemToolsControl_Load(object sender, EventArgs e)
     {
 	this.LoadEntries();
     }
@@ -119,7 +119,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	    TreeList1.BeginUpdate();
 	    TreeList1.Nodes.Clear();
 	    var windowsFolder = Environment.GetFolderPath(Environment.SpecialFolder.Windows);
-	    var setting = new[] {
+	    var hiddenVerbs = new[] {
 		    StringLookup.Resolve("", 0),
 		    StringLookup.Resolve("", 3),
 		    StringLookup.Resolve("", 0),
@@ -131,11 +131,11 @@ public sealed partial class SystemToolsControl : BaseUserControl
 		    windowsFolder + StringLookup.Resolve("", 8),
 		    StringLookup.Resolve("", 0)
 	    };
-	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), setting, 0);
-	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), setting, 10);
-	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 7), StringLookup.Resolve("", 0), setting, 2);
-	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 1), StringLookup.Resolve("", 8), setting, 2);
-	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 8), StringLookup.Resolve("", 3), StringLookup.Resolve("", 8), setting, 1);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 5), StringLookup.Resolve("", 3), hiddenVerbs, 0);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 5), StringLookup.Resolve("", 0), hiddenVerbs, 10);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 4), StringLookup.Resolve("", 7), StringLookup.Resolve("", 0), hiddenVerbs, 2);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 1), StringLookup.Resolve("", 8), hiddenVerbs, 2);
+	    shellRegistry.PopulateShellTree(TreeList1, StringLookup.Resolve("", 8), StringLookup.Resolve("", 3), StringLookup.Resolve("", 8), hiddenVerbs, 1);
 	    shellRegistry.PopulateUserKeys(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 4), 4);
 	    shellRegistry.PopulateSendToFiles(TreeList1, StringLookup.Resolve("", 0), 5, this.ImageList3);
 	    shellRegistry.PopulateRegisteredExtensions(TreeList1, StringLookup.Resolve("", 1), StringLookup.Resolve("", 2), 6, this.ImageList3);
@@ -147,7 +147,7 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	}
     }
 
-    private void _TreeList_Prop(object sender, FocusedNodeChangedEventArgs e)
+    private void TreeList1_FocusedNodeChanged(object sender, FocusedNodeChangedEventArgs e)
     {
 	if (e.Node != null) {
 	    if (Operators.ConditionalCompareObjectEqual(e.Node.GetValue(StringLookup.Resolve("", 6)), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue(StringLookup.Resolve("", 6)), "", false) && Operators.ConditionalCompareObjectEqual(e.Node.GetValue("Extra"), "", false)) {
@@ -159,12 +159,12 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	}
     }
 
-    private void _Bar_Btn_Click(object sender, ItemClickEventArgs e)
+    private void RefreshButton_Click(object sender, ItemClickEventArgs e)
     {
 	LoadEntries();
     }
 
-    private void _Tweak_Delete_All_Click(object sender, ItemClickEventArgs e)
+    private void DeleteEntry_Click(object sender, ItemClickEventArgs e)
     {
 	if (TreeList1.FocusedNode == null) {
 	    return;
@@ -172,11 +172,11 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	if (MessageBox.Show(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(StringLookup.Resolve("", 6), TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 3))), StringLookup.Resolve("", 0))), StringLookup.Resolve("", 1), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) == DialogResult.Yes) {
 	    try {
 		if (Operators.ConditionalCompareObjectNotEqual(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 1)), "", false)) {
-		    var Regs = TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 0)).ToString();
-		    if (Regs == StringLookup.Resolve("", 0)) {
+		    var rootCaption = TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 0)).ToString();
+		    if (rootCaption == StringLookup.Resolve("", 0)) {
 			shellRegistry.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.ClassesRoot, Conversions.ToString(TreeList1.FocusedNode.GetValue(StringLookup.Resolve("", 6))));
 		    }
-		    else if (Regs == "Current user") {
+		    else if (rootCaption == "Current user") {
 			shellRegistry.DeleteKeyTreeQuietly(Microsoft.Win32.Registry.CurrentUser, Conversions.ToString(TreeList1.FocusedNode.GetValue("Current user")));
 		    }
 		}
@@ -191,22 +191,22 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	}
     }
 
-    private void _Main_Panel_Program(object sender, ItemClickEventArgs e)
+    private void ShowEntries_Click(object sender, ItemClickEventArgs e)
     {
 	this.LoadEntries();
     }
 
-    private void _Panel_Main(object sender, ItemClickEventArgs e)
+    private void ShowActions_Click(object sender, ItemClickEventArgs e)
     {
 	try {
 	    PanelControl2.Visible = true;
 	    PanelControl2.Enabled = true;
 	    TreeList1.Visible = false;
 	    TreeList1.Enabled = false;
-	    Button5.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 7));
+	    Button5.Enabled = !IsCommandListed(StringLookup.Resolve("", 7));
 	    Button1.Enabled = !shellRegistry.KeyExists();
-	    Button11.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 5));
-	    Button10.Enabled = !_Find_Program_Name(StringLookup.Resolve("", 2));
+	    Button11.Enabled = !IsCommandListed(StringLookup.Resolve("", 5));
+	    Button10.Enabled = !IsCommandListed(StringLookup.Resolve("", 2));
 	    Button14.Enabled = !shellRegistry.HasRegisteredValue(StringLookup.Resolve("", 7));
 	    Button4.Enabled = !shellRegistry.HasRegisteredValue(StringLookup.Resolve("", 1));
 	    if (shellRegistry.ContextMenuEnabled) {
@@ -228,13 +228,13 @@ public sealed partial class SystemToolsControl : BaseUserControl
 	}
     }
 
-    private bool _Find_Program_Name(string path)
+    private bool IsCommandListed(string path)
     {
-	var loopTo = (short)(TreeList1.Nodes.Count - 1);
-	for (var index = 0; index <= loopTo; index++) {
-	    var loopTo1 = TreeList1.Nodes[index].Nodes.Count - 1;
-	    for (var index2 = 0; index2 <= loopTo1; index2++) {
-		var value = Environment.ExpandEnvironmentVariables(Conversions.ToString(TreeList1.Nodes[index].Nodes[index2].GetValue(StringLookup.Resolve("", 3))));
+	var lastGroup = (short)(TreeList1.Nodes.Count - 1);
+	for (var groupIndex = 0; groupIndex <= lastGroup; groupIndex++) {
+	    var lastEntry = TreeList1.Nodes[groupIndex].Nodes.Count - 1;
+	    for (var entryIndex = 0; entryIndex <= lastEntry; entryIndex++) {
+		var value = Environment.ExpandEnvironmentVariables(Conversions.ToString(TreeList1.Nodes[groupIndex].Nodes[entryIndex].GetValue(StringLookup.Resolve("", 3))));
 		if (value.ToLower() == path.ToLower()) {
 		    return true;
 		}
