@@ -39,7 +39,7 @@ public class SelectionDialog : Form
 	}
 
 	
-	private void OnForce()
+	private void RaiseAccepted()
 	{
 		if(Accepted != null)
 		{
@@ -48,7 +48,7 @@ public class SelectionDialog : Form
 	}
 
 	
-	private void OnCancel()
+	private void RaiseCancelled()
 	{
 		if(Cancelled != null)
 		{
@@ -58,9 +58,9 @@ public class SelectionDialog : Form
 
 	private void btbFix_Click(object sender, System.EventArgs e)
 	{
-		OnForce();
+		RaiseAccepted();
 		Close();
-		OnCancel();
+		RaiseCancelled();
 	}
 	public ListView.ListViewItemCollection Items
 	{
@@ -70,7 +70,7 @@ public class SelectionDialog : Form
 	private void btnForce_Click(object sender, System.EventArgs e)
 	{
 		Close();
-		OnCancel();
+		RaiseCancelled();
 	}
 
 	/// <summary>
