@@ -212,7 +212,7 @@ public class GradientBorderPanel : UserControl
         br.Dispose();
         if (borderLineStyle == BorderStyle.FixedSingle)
         {
-            var bp = new Pen(borderColor, (float) borderWidth);
+            var bp = new Pen(borderColor, borderWidth);
             pevent.Graphics.DrawPath(bp, p);
             bp.Dispose();
         } else if (borderLineStyle == BorderStyle.Fixed3D)
@@ -251,45 +251,45 @@ public class GradientBorderPanel : UserControl
                     graph.AddRectangle(Rectangle.Inflate(r, -border, -border));
                     return graph;
                 }
-                var left = r.Width - 1 - border;
+                var right = r.Width - 1 - border;
                 var bottom = r.Height - 1 - border;
-                int diametr;
+                int diameter;
                 // add the right-top corner
                 if ((curveStyle & FlagKind.Option2) != 0)
                 {
-                    diametr = radius * 2;
+                    diameter = radius * 2;
                 } else
                 {
-                    diametr = 1;
+                    diameter = 1;
                 }
-                graph.AddArc(left - diametr, border, diametr, diametr, 270, 90);
+                graph.AddArc(right - diameter, border, diameter, diameter, 270, 90);
                 // add the bottom-right corner
                 if ((curveStyle & FlagKind.Option8) != 0)
                 {
-                    diametr = radius * 2;
+                    diameter = radius * 2;
                 } else
                 {
-                    diametr = 1;
+                    diameter = 1;
                 }
-                graph.AddArc(left - diametr, bottom - diametr, diametr, diametr, 0, 90);
+                graph.AddArc(right - diameter, bottom - diameter, diameter, diameter, 0, 90);
                 // add the bottom-left corner
                 if ((curveStyle & FlagKind.Option4) != 0)
                 {
-                    diametr = radius * 2;
+                    diameter = radius * 2;
                 } else
                 {
-                    diametr = 1;
+                    diameter = 1;
                 }
-                graph.AddArc(border, bottom - diametr, diametr, diametr, 90, 90);
+                graph.AddArc(border, bottom - diameter, diameter, diameter, 90, 90);
                 // add the top-left corner
                 if ((curveStyle & FlagKind.Option1) != 0)
                 {
-                    diametr = radius * 2;
+                    diameter = radius * 2;
                 } else
                 {
-                    diametr = 1;
+                    diameter = 1;
                 }
-                graph.AddArc(border, border, diametr, diametr, 180, 90);
+                graph.AddArc(border, border, diameter, diameter, 180, 90);
                 // close the start point
                 graph.CloseFigure();
             }
