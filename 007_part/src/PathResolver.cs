@@ -150,7 +150,7 @@ using Microsoft.VisualBasic.CompilerServices;
 
         private static string GetSystemDriveRoot()
         {
-            return Directory.GetParent(Directory.GetParent(Environment.SystemDirectory.ToString()).ToString()).ToString();
+            return Directory.GetParent(Directory.GetParent(Environment.SystemDirectory).ToString()).ToString();
         }
         
         public static string ResolveExecutablePath(string path)

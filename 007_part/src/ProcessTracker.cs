@@ -147,9 +147,9 @@ public static class ProcessTracker
         return processUnknown.ExecutablePath;
     }
 
-    public static bool ContainsProcessName(string nm)
+    public static bool ContainsProcessName(string name)
     {
-        return processes.Values.Any(a => a.name == nm);
+        return processes.Values.Any(a => a.name == name);
     }
 
     public static IEnumerable<ProcessInfo> GetAllProcesses()
