@@ -52,57 +52,57 @@ public partial class ListLoader
     {
         list.SmallImageList = images;
         list.BeginUpdate();
-        IEnumerator enumerator1;
-        string[] items = new string[9];
+        IEnumerator enumerator;
+        string[] cells = new string[9];
         list.Items.Clear();
         string methodName = StringLookup.Resolve("", 0);
         object[] args = new object[1];
         args[0] = StringLookup.Resolve("", 5) + RegistryWriter.WmiClassName;
         this.items = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(this.source, null, methodName, args, null, null, null));
-        enumerator1 = ((IEnumerable)this.items).GetEnumerator();
-        while (enumerator1.MoveNext())
+        enumerator = ((IEnumerable)this.items).GetEnumerator();
+        while (enumerator.MoveNext())
         {
-            this.currentItem = RuntimeHelpers.GetObjectValue(enumerator1.Current);
+            this.currentItem = RuntimeHelpers.GetObjectValue(enumerator.Current);
             try
             {
-                items[0] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 1), new object[0], null, null, null).ToString();
-                items[1] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 1), new object[0], null, null, null).ToString();
-                items[2] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 5), new object[0], null, null, null).ToString();
-                items[3] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 8), new object[0], null, null, null).ToString();
-                if ((Strings.InStr(items[3].ToLower(), StringLookup.Resolve("", 2), CompareMethod.Binary) > 0) && Strings.InStr(items[3].ToLower(), StringLookup.Resolve("", 3), CompareMethod.Binary) == 0)
+                cells[0] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 1), new object[0], null, null, null).ToString();
+                cells[1] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 1), new object[0], null, null, null).ToString();
+                cells[2] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 5), new object[0], null, null, null).ToString();
+                cells[3] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 8), new object[0], null, null, null).ToString();
+                if ((Strings.InStr(cells[3].ToLower(), StringLookup.Resolve("", 2), CompareMethod.Binary) > 0) && Strings.InStr(cells[3].ToLower(), StringLookup.Resolve("", 3), CompareMethod.Binary) == 0)
                 {
-                    items[3] = items[3].Replace(StringLookup.Resolve("", 3), StringLookup.Resolve("", 4));
+                    cells[3] = cells[3].Replace(StringLookup.Resolve("", 3), StringLookup.Resolve("", 4));
                 }
-                items[7] = PathResolver.ResolveExecutablePath(items[3]);
-                if (items[7] != "")
+                cells[7] = PathResolver.ResolveExecutablePath(cells[3]);
+                if (cells[7] != "")
                 {
-                    items[4] = PathResolver.PathExists(items[7]) ? StringLookup.Resolve("", 3) : StringLookup.Resolve("", 3);
+                    cells[4] = PathResolver.PathExists(cells[7]) ? StringLookup.Resolve("", 3) : StringLookup.Resolve("", 3);
                 }
                 else
                 {
-                    items[4] = StringLookup.Resolve("", 2);
+                    cells[4] = StringLookup.Resolve("", 2);
                 }
                 try
                 {
-                    items[5] = ListLoader.FileCompany(items[7]);
+                    cells[5] = ListLoader.FileCompany(cells[7]);
                 }
                 catch (Exception ex)
                 {
                     ErrorLogger.ReportException(ex);
                 }
-                items[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
-                ListViewItem row = new ListViewItem(items);
-                ListLoader.ShowItemDetail(row, items[7]);
-                if (items[4] == StringLookup.Resolve("", 1))
+                cells[8] = NewLateBinding.LateGet(this.currentItem, null, StringLookup.Resolve("", 7), new object[0], null, null, null).ToString();
+                ListViewItem row = new ListViewItem(cells);
+                ListLoader.ShowItemDetail(row, cells[7]);
+                if (cells[4] == StringLookup.Resolve("", 1))
                 {
                     row.ForeColor = Color.Maroon;
                 }
-                Icon icon1 = IconExtractor.GetShellFileIcon(items[7], IconExtractor.IconSize.Small, "");
-                if (icon1 != null)
+                Icon icon = IconExtractor.GetShellFileIcon(cells[7], IconExtractor.IconSize.Small, "");
+                if (icon != null)
                 {
                     if (images.Images != null)
                     {
-                        images.Images.Add(icon1);
+                        images.Images.Add(icon);
                     }
                     row.ImageIndex = images.Images.Count - 1;
                 }
