@@ -22,7 +22,7 @@ public class PartitionCard : LinkLabelPanel
         ));
     }
 
-    public void ShowDetails(VideoAdapter.SubPageInfo drive, VideoAdapter performance)
+    public void ShowDetails(VideoAdapter.SubPageInfo drive, VideoAdapter adapter)
     {
         this.driveInfo = drive;
         if (this.driveInfo == null)
@@ -41,7 +41,7 @@ public class PartitionCard : LinkLabelPanel
                     "u9\"/sx",
                     1
                 ),
-                performance.LinkSpeed
+                adapter.LinkSpeed
             );
     }
 
