@@ -75,24 +75,13 @@ public partial class LinkLabelPanel : UserControl
     /// </summary>
     public LinkLabelPanel()
     {
-        ControlEventHandler handler = null;
-        EventHandler labelClickHandler = null;
         InitializeComponent();
         DoubleBuffered = true;
-        if (handler == null)
-        {
-            handler = new ControlEventHandler(this.OnChildControlAdded);
-        }
-        this.ControlAdded += handler;
+        this.ControlAdded += new ControlEventHandler(this.OnChildControlAdded);
         MouseEnter += new EventHandler(OnMouseEnter);
         MouseLeave += new EventHandler(OnMouseLeave);
         this.Cursor = Cursors.Hand;
-        var label1 = _title;
-        if (labelClickHandler == null)
-        {
-            labelClickHandler = new EventHandler(label1_Click);
-        }
-        _title.Click += labelClickHandler;
+        _title.Click += new EventHandler(Title_Click);
         _title.MouseLeave +=new EventHandler(OnMouseLeave);
         _title.MouseEnter += new EventHandler(OnMouseEnter);
 
@@ -196,17 +185,11 @@ public partial class LinkLabelPanel : UserControl
         c.MouseEnter += this.OnMouseEnter;
         if (c is LabelControl || c is Label)
         {
-            var control = c;
-            EventHandler click = null;
-            if (click == null)
-            {
-                click = new EventHandler(ControlClick);
-            }
-            control.Click += click;
+            c.Click += new EventHandler(ControlClick);
         }
     }
 
-    private void label1_Click(object sender, EventArgs e)
+    private void Title_Click(object sender, EventArgs e)
     {
         this.OnClick(EventArgs.Empty);
         if (Click != null)
@@ -223,7 +206,7 @@ public partial class LinkLabelPanel : UserControl
     /// <param name="e">Event parameters</param>
     private void ControlClick(object sender, EventArgs e)
     {
-        label1_Click(sender, e);
+        Title_Click(sender, e);
     }
     #endregion
 }
