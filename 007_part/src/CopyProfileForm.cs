@@ -13,12 +13,12 @@ public class CopyProfileForm : BaseForm
 {
     private static string valueName;
     public static ProfileHost ActiveHost;
-    private static ListViewItem lvcustom;
-    private static RegistryKey regkey;
+    private static ListViewItem listItem;
+    private static RegistryKey folderKey;
     private string mode;
     private bool copy;
-    private string newlocation;
-    private string overall;
+    private string targetFolder;
+    private string sourceFolder;
 
     #region  Constructors and destructors
 
@@ -38,7 +38,7 @@ public class CopyProfileForm : BaseForm
 
 
     #endregion
-    #region Let's Explain it
+    #region Texts
 
     public void RefreshTexts()
     {
@@ -129,30 +129,30 @@ public class CopyProfileForm : BaseForm
         string[] row = new string[4];
         try
         {
-            regkey = Registry.LocalMachine.OpenSubKey(StringLookup.Resolve("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\Shell Folders", 6));
+            folderKey = Registry.LocalMachine.OpenSubKey(StringLookup.Resolve("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\Shell Folders", 6));
 
             // / HKEY_LOCAL_MACHINE
 
             row[0] = ClassifyName(StringLookup.Resolve("Version", 4));
-            row[1] = Convert.ToString(regkey.GetValue(StringLookup.Resolve("5", 2)));
+            row[1] = Convert.ToString(folderKey.GetValue(StringLookup.Resolve("5", 2)));
             row[2] = StringLookup.Resolve("_301", 7);
             row[3] = StringLookup.Resolve("1", 1);
 
-            lvcustom = new ListViewItem(row);
+            listItem = new ListViewItem(row);
 
             if (IsListedKnownLocation(row[2], row[1]))
             {
-                lvcustom.ForeColor = Color.Maroon;
+                listItem.ForeColor = Color.Maroon;
             }
             else if (IsKnownLocation(row[2], row[1]) == false)
             {
-                lvcustom.ForeColor = Color.Navy;
+                listItem.ForeColor = Color.Navy;
             }
             else {
-                lvcustom.ForeColor = Color.Black;
+                listItem.ForeColor = Color.Black;
             }
 
-            list.Items.Add(lvcustom);
+            list.Items.Add(listItem);
         }
         catch (Exception ex)
         {
@@ -161,29 +161,29 @@ public class CopyProfileForm : BaseForm
 
         try
         {
-            regkey = Registry.CurrentUser.OpenSubKey(StringLookup.Resolve("Version", 4));
+            folderKey = Registry.CurrentUser.OpenSubKey(StringLookup.Resolve("Version", 4));
 
-            foreach (var name in regkey.GetValueNames())
+            foreach (var name in folderKey.GetValueNames())
             {
                 valueName = name;
                 row[0] = ClassifyName(valueName);
-                row[1] = Convert.ToString(regkey.GetValue(valueName));
+                row[1] = Convert.ToString(folderKey.GetValue(valueName));
                 row[2] = valueName;
                 row[3] = StringLookup.Resolve("0", 0);
-                lvcustom = new ListViewItem(row);
+                listItem = new ListViewItem(row);
                 if (IsListedKnownLocation(row[2], row[1]))
                 {
-                    lvcustom.ForeColor = Color.Maroon;
+                    listItem.ForeColor = Color.Maroon;
                 }
                 else if (IsKnownLocation(row[2], row[1]) == false)
                 {
-                    lvcustom.ForeColor = Color.Navy;
+                    listItem.ForeColor = Color.Navy;
                 }
                 else {
-                    lvcustom.ForeColor = Color.Black;
+                    listItem.ForeColor = Color.Black;
                 }
 
-                list.Items.Add(lvcustom);
+                list.Items.Add(listItem);
             }
         }
         catch (Exception ex)
@@ -192,17 +192,17 @@ public class CopyProfileForm : BaseForm
         }
     }
 
-    public void ApplyOperation(string child, string regname, string dirname, string olddir, string newdir)
+    public void ApplyOperation(string operation, string regname, string dirname, string olddir, string newdir)
     {
         try
         {
             if (olddir != "" & newdir != "")
             {
-                if (child == StringLookup.Resolve("5", 2))
+                if (operation == StringLookup.Resolve("5", 2))
                 {
                     PrepareMove(olddir, newdir, true);
                 }
-                else if (child == StringLookup.Resolve("Version", 6))
+                else if (operation == StringLookup.Resolve("Version", 6))
                 {
                     PrepareCopy(olddir, newdir, true);
                 }
@@ -244,9 +244,9 @@ public class CopyProfileForm : BaseForm
 
         if (label3.Text != "")
         {
-            char oldpath = buttonEdit1.Text[0];
-            char drive = label3.Text[0];
-            if (oldpath.ToString().ToLower() == drive.ToString().ToLower())
+            char targetDrive = buttonEdit1.Text[0];
+            char currentDrive = label3.Text[0];
+            if (targetDrive.ToString().ToLower() == currentDrive.ToString().ToLower())
             {
                 if (MessageBox.Show(StringLookup.Resolve("Missing_20Path", 4), StringLookup.Resolve("Version", 8), MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                 {
@@ -265,10 +265,10 @@ public class CopyProfileForm : BaseForm
         return true;
     }
 
-    public string ClassifyName(string st)
+    public string ClassifyName(string name)
     {
-        st = st.ToLower();
-        switch (st)
+        name = name.ToLower();
+        switch (name)
         {
             case var key when key == StringLookup.Resolve("", 0):
                 return StringLookup.Resolve("", 2);
@@ -318,7 +318,7 @@ public class CopyProfileForm : BaseForm
                 return StringLookup.Resolve("", 3);
             default:
                 {
-                    return st;
+                    return name;
                 }
         }
     }
@@ -447,42 +447,42 @@ public class CopyProfileForm : BaseForm
 
     public void PrepareCopy(string source, string destination, bool keep)
     {
-        overall = source;
-        newlocation = destination;
+        sourceFolder = source;
+        targetFolder = destination;
         copy = keep;
         mode = StringLookup.Resolve("_307", 7);
-        Rununtilfinish();
+        CopyFolder();
     }
 
     public void PrepareMove(string source, string destination, bool keep)
     {
-        overall = source;
-        newlocation = destination;
+        sourceFolder = source;
+        targetFolder = destination;
         copy = keep;
         mode = StringLookup.Resolve("_308", 8);
-        Rununtilfinish();
+        CopyFolder();
         try
         {
-            Directory.Delete(overall, true);
+            Directory.Delete(sourceFolder, true);
         }
         catch
         {
         }
     }
 
-    private void Rununtilfinish()
+    private void CopyFolder()
     {
         try
         {
-            if (!Directory.Exists(newlocation))
+            if (!Directory.Exists(targetFolder))
             {
-                Directory.CreateDirectory(newlocation);
+                Directory.CreateDirectory(targetFolder);
             }
 
             Application.DoEvents();
 
-            CopyFiles(overall, newlocation);
-            CopySubfolders(overall);
+            CopyFiles(sourceFolder, targetFolder);
+            CopySubfolders(sourceFolder);
         }
         catch (Exception ex)
         {
@@ -495,7 +495,7 @@ public class CopyProfileForm : BaseForm
     {
         foreach (var subdir in Directory.GetDirectories(folder))
         {
-            string subfolder = newlocation + StringLookup.Resolve(@"\", 5) + subdir.Remove(0, overall.Length + 1);
+            string subfolder = targetFolder + StringLookup.Resolve(@"\", 5) + subdir.Remove(0, sourceFolder.Length + 1);
             Directory.CreateDirectory(subfolder);
             try
             {
@@ -570,7 +570,7 @@ public class CopyProfileForm : BaseForm
         Close();
     }
 
-    public void ApplySetting(string stype, string regname, string dirname, string path)
+    public void ApplySetting(string operation, string regname, string dirname, string path)
     {
         string regpath = "";
         string filepath = "";
@@ -680,11 +680,11 @@ public class CopyProfileForm : BaseForm
             filepath = Directory.GetParent(Environment.SystemDirectory) + StringLookup.Resolve("4", 8);
         }
 
-        if (stype == StringLookup.Resolve("8", 5))
+        if (operation == StringLookup.Resolve("8", 5))
         {
             PrepareMove(path, filepath, true);
         }
-        else if (stype == StringLookup.Resolve("Nombre", 5))
+        else if (operation == StringLookup.Resolve("Nombre", 5))
         {
             PrepareCopy(path, filepath, true);
         }
