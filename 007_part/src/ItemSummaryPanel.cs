@@ -23,9 +23,8 @@ public class ItemSummaryPanel : LinkLabelPanel
 		}
 		else
 		{
-			snapshot = source;
 			countLabel.Text = source.Devices.SelectMany(device => device.Rows).Count().ToString(CultureInfo.InvariantCulture);
-			var items = source.Devices.SelectMany(device => device.Rows).Where(item => (int)item.GetItemKind() == 512).ToArray();
+			var items = source.Devices.SelectMany(device => device.Rows).Where(item => item.GetItemKind() == ItemKind.Current).ToArray();
 			maxValueLabel.Text = (items.Any() ? DiskHealthPanel.FormatTemperature(items.Max(item => item.Current)) : StringLookup.Resolve("", 6));
 		}
 	}
