@@ -348,93 +348,90 @@ public class CopyProfileForm : BaseForm
 
     public bool IsKnownLocation(string name, string path)
     {
-        bool flag = false;
-        string dirpath = "";
-        string systemDrive = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 5) + Environment.UserName;
+        string defaultPath = "";
+        string userFolder = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 5) + Environment.UserName;
         name = name.ToLower();
         switch (name)
         {
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 6);
+                defaultPath = userFolder + StringLookup.Resolve("", 6);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 4);
+                defaultPath = userFolder + StringLookup.Resolve("", 4);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 2);
+                defaultPath = userFolder + StringLookup.Resolve("", 2);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 3);
+                defaultPath = userFolder + StringLookup.Resolve("", 3);
                 break;
             case var key when key == StringLookup.Resolve("", 1):
-                dirpath = systemDrive + StringLookup.Resolve("", 5);
+                defaultPath = userFolder + StringLookup.Resolve("", 5);
                 break;
             case var key when key == StringLookup.Resolve("", 2):
-                dirpath = systemDrive + StringLookup.Resolve("", 7);
+                defaultPath = userFolder + StringLookup.Resolve("", 7);
                 break;
             case var key when key == StringLookup.Resolve("", 6):
-                dirpath = systemDrive + StringLookup.Resolve("", 1);
+                defaultPath = userFolder + StringLookup.Resolve("", 1);
                 break;
             case var key when key == StringLookup.Resolve("", 3):
-                dirpath = systemDrive + StringLookup.Resolve("", 1);
+                defaultPath = userFolder + StringLookup.Resolve("", 1);
                 break;
             case var key when key == StringLookup.Resolve("", 7):
-                dirpath = systemDrive + StringLookup.Resolve("", 4);
+                defaultPath = userFolder + StringLookup.Resolve("", 4);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 6);
+                defaultPath = userFolder + StringLookup.Resolve("", 6);
                 break;
             case var key when key == StringLookup.Resolve("", 6):
-                dirpath = systemDrive + StringLookup.Resolve("", 2);
+                defaultPath = userFolder + StringLookup.Resolve("", 2);
                 break;
             case var key when key == StringLookup.Resolve("", 2):
-                dirpath = systemDrive + StringLookup.Resolve("", 3);
+                defaultPath = userFolder + StringLookup.Resolve("", 3);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 3);
+                defaultPath = userFolder + StringLookup.Resolve("", 3);
                 break;
             case var key when key == StringLookup.Resolve("", 3):
-                dirpath = systemDrive + StringLookup.Resolve("", 5);
+                defaultPath = userFolder + StringLookup.Resolve("", 5);
                 break;
             case var key when key == StringLookup.Resolve("", 7):
-                dirpath = systemDrive + StringLookup.Resolve("", 4);
+                defaultPath = userFolder + StringLookup.Resolve("", 4);
                 break;
             case var key when key == StringLookup.Resolve("", 3):
-                dirpath = systemDrive + StringLookup.Resolve("", 6);
+                defaultPath = userFolder + StringLookup.Resolve("", 6);
                 break;
             case var key when key == StringLookup.Resolve("", 2):
-                dirpath = systemDrive + StringLookup.Resolve("", 3);
+                defaultPath = userFolder + StringLookup.Resolve("", 3);
                 break;
             case var key when key == StringLookup.Resolve("", 7):
-                dirpath = systemDrive + StringLookup.Resolve("", 3);
+                defaultPath = userFolder + StringLookup.Resolve("", 3);
                 break;
             case var key when key == StringLookup.Resolve("", 6):
-                dirpath = systemDrive + StringLookup.Resolve("", 7);
+                defaultPath = userFolder + StringLookup.Resolve("", 7);
                 break;
             case var key when key == StringLookup.Resolve("", 8):
-                dirpath = systemDrive + StringLookup.Resolve("", 5);
+                defaultPath = userFolder + StringLookup.Resolve("", 5);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 6);
+                defaultPath = userFolder + StringLookup.Resolve("", 6);
                 break;
             case var key when key == StringLookup.Resolve("", 4):
-                dirpath = Directory.GetParent(Environment.SystemDirectory) + StringLookup.Resolve("", 5);
+                defaultPath = Directory.GetParent(Environment.SystemDirectory) + StringLookup.Resolve("", 5);
                 break;
             case var key when key == StringLookup.Resolve("", 0):
-                dirpath = systemDrive + StringLookup.Resolve("", 1);
+                defaultPath = userFolder + StringLookup.Resolve("", 1);
                 break;
         }
 
-        if (dirpath != "")
+        if (defaultPath != "")
         {
             try
             {
-                if (path.ToLower() == dirpath.ToLower())
+                if (path.ToLower() == defaultPath.ToLower())
                 {
                     return true;
                 }
-
-                flag = false;
             }
             catch (Exception ex)
             {
@@ -442,7 +439,7 @@ public class CopyProfileForm : BaseForm
             }
         }
 
-        return flag;
+        return false;
     }
 
     public void PrepareCopy(string source, string destination, bool keep)
@@ -574,7 +571,7 @@ public class CopyProfileForm : BaseForm
     {
         string regpath = "";
         string filepath = "";
-        string systemDrive = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 1) + Environment.UserName;
+        string userFolder = Path.GetPathRoot(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) + StringLookup.Resolve("", 1) + Environment.UserName;
         dirname = dirname.ToLower();
         if (regname == StringLookup.Resolve("4", 5))
         {
@@ -582,91 +579,91 @@ public class CopyProfileForm : BaseForm
             {
                 case var key when key == StringLookup.Resolve("", 5):
                     regpath = StringLookup.Resolve("", 6);
-                    filepath = systemDrive + StringLookup.Resolve("", 7);
+                    filepath = userFolder + StringLookup.Resolve("", 7);
                     break;
                 case var key when key == StringLookup.Resolve("", 8):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 6);
+                    filepath = userFolder + StringLookup.Resolve("", 6);
                     break;
                 case var key when key == StringLookup.Resolve("", 1):
                     regpath = StringLookup.Resolve("", 7);
-                    filepath = systemDrive + StringLookup.Resolve("", 2);
+                    filepath = userFolder + StringLookup.Resolve("", 2);
                     break;
                 case var key when key == StringLookup.Resolve("", 4):
                     regpath = StringLookup.Resolve("", 3);
-                    filepath = systemDrive + StringLookup.Resolve("", 8);
+                    filepath = userFolder + StringLookup.Resolve("", 8);
                     break;
                 case var key when key == StringLookup.Resolve("", 6):
                     regpath = StringLookup.Resolve("", 8);
-                    filepath = systemDrive + StringLookup.Resolve("", 4);
+                    filepath = userFolder + StringLookup.Resolve("", 4);
                     break;
                 case var key when key == StringLookup.Resolve("", 0):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 1);
+                    filepath = userFolder + StringLookup.Resolve("", 1);
                     break;
                 case var key when key == StringLookup.Resolve("", 4):
                     regpath = StringLookup.Resolve("", 8);
-                    filepath = systemDrive + StringLookup.Resolve("", 6);
+                    filepath = userFolder + StringLookup.Resolve("", 6);
                     break;
                 case var key when key == StringLookup.Resolve("", 6):
                     regpath = StringLookup.Resolve("", 4);
-                    filepath = systemDrive + StringLookup.Resolve("", 5);
+                    filepath = userFolder + StringLookup.Resolve("", 5);
                     break;
                 case var key when key == StringLookup.Resolve("", 6):
                     regpath = StringLookup.Resolve("", 0);
-                    filepath = systemDrive + StringLookup.Resolve("", 8);
+                    filepath = userFolder + StringLookup.Resolve("", 8);
                     break;
                 case var key when key == StringLookup.Resolve("", 1):
                     regpath = StringLookup.Resolve("", 3);
-                    filepath = systemDrive + StringLookup.Resolve("", 7);
+                    filepath = userFolder + StringLookup.Resolve("", 7);
                     break;
                 case var key when key == StringLookup.Resolve("", 3):
                     regpath = StringLookup.Resolve("", 6);
-                    filepath = systemDrive + StringLookup.Resolve("", 2);
+                    filepath = userFolder + StringLookup.Resolve("", 2);
                     break;
                 case var key when key == StringLookup.Resolve("", 4):
                     regpath = StringLookup.Resolve("", 1);
-                    filepath = systemDrive + StringLookup.Resolve("", 8);
+                    filepath = userFolder + StringLookup.Resolve("", 8);
                     break;
                 case var key when key == StringLookup.Resolve("", 2):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 6);
+                    filepath = userFolder + StringLookup.Resolve("", 6);
                     break;
                 case var key when key == StringLookup.Resolve("", 7):
                     regpath = StringLookup.Resolve("", 6);
-                    filepath = systemDrive + StringLookup.Resolve("", 1);
+                    filepath = userFolder + StringLookup.Resolve("", 1);
                     break;
                 case var key when key == StringLookup.Resolve("", 3):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 4);
+                    filepath = userFolder + StringLookup.Resolve("", 4);
                     break;
                 case var key when key == StringLookup.Resolve("", 0):
                     regpath = StringLookup.Resolve("", 4);
-                    filepath = systemDrive + StringLookup.Resolve("", 4);
+                    filepath = userFolder + StringLookup.Resolve("", 4);
                     break;
                 case var key when key == StringLookup.Resolve("", 2):
                     regpath = StringLookup.Resolve("", 4);
-                    filepath = systemDrive + StringLookup.Resolve("", 7);
+                    filepath = userFolder + StringLookup.Resolve("", 7);
                     break;
                 case var key when key == StringLookup.Resolve("", 3):
                     regpath = StringLookup.Resolve("", 1);
-                    filepath = systemDrive + StringLookup.Resolve("", 2);
+                    filepath = userFolder + StringLookup.Resolve("", 2);
                     break;
                 case var key when key == StringLookup.Resolve("", 3):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 0);
+                    filepath = userFolder + StringLookup.Resolve("", 0);
                     break;
                 case var key when key == StringLookup.Resolve("", 6):
                     regpath = StringLookup.Resolve("", 2);
-                    filepath = systemDrive + StringLookup.Resolve("", 1);
+                    filepath = userFolder + StringLookup.Resolve("", 1);
                     break;
                 case var key when key == StringLookup.Resolve("", 1):
                     regpath = StringLookup.Resolve("", 3);
-                    filepath = systemDrive + StringLookup.Resolve("", 6);
+                    filepath = userFolder + StringLookup.Resolve("", 6);
                     break;
                 case var key when key == StringLookup.Resolve("", 6):
                     regpath = StringLookup.Resolve("", 1);
-                    filepath = systemDrive + StringLookup.Resolve("", 8);
+                    filepath = userFolder + StringLookup.Resolve("", 8);
                     break;
                 default:
                     {
