@@ -77,7 +77,7 @@ public class CpuInfo
 public class VideoAdapter
 {
 	public string Name, b, LinkSpeed;
-	public int d;
+	public int PortNumber;
 	public string MediumType;
 	public int RemainingLife;
 	public SubPageInfo[] Partitions;

@@ -741,7 +741,7 @@ public class HardwareMonitor : IDisposable
             int portNumber = 0;
             if (this.monitor.d(fnStorageIndex, ref portNumber))
             {
-                foStorageInfo.d = portNumber;
+                foStorageInfo.PortNumber = portNumber;
             }
             foStorageInfo.MediumType = this.GetMediumType(fnStorageIndex);
 

@@ -55,8 +55,8 @@ public class PageDetailsControl : BaseUserControl {
             }
             this.detailEdit.Text = page.n;
             this.secondDetailEdit.Text = page.o;
-            if (page.d > 0) {
-                this.degreeEdit.Text = page.d + "°";
+            if (page.PortNumber > 0) {
+                this.degreeEdit.Text = page.PortNumber + "°";
                 this.valueEdit.Text = page.MediumType;
                 this.percentEdit.Text = page.RemainingLife + "%";
             } else {
