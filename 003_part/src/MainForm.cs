@@ -526,7 +526,7 @@ internal sealed partial class MainForm : RibbonForm, ISaveable
 	{
 		if (!Diagnostics2.b() && Diagnostics2.a() <= 0)
 		{
-			if (MessageBoxes.QuestionYesNo(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
+			if (MessageBoxes.b(Resources.UACIsEnabled) == DialogResult.Yes && ConfirmationDialog.b() == DialogResult.OK)
 			{
 				return true;
 			}
